@@ -1,0 +1,43 @@
+''*****************************************************************************************************************************
+''*****************************************************************************************************************************
+''************************************* F U N C I O N   D E  U T I L I D A D E S ********************************************
+''*****************************************************************************************************************************
+Public Module funFechas
+
+    ''' <summary>
+    ''' Converts "YYYYMMDD" to "DD/MM/YYYY". Strings shorter than 8 come back unchanged, and
+    ''' characters after the eighth are dropped.
+    ''' </summary>
+    Public Function CadenaFecha(ByRef fff As String) As String
+        '----------
+        'MySql->VB
+        '----------
+        If Len(fff) >= 8 Then
+            CadenaFecha = Mid$(fff, 7, 2) & "/" & Mid$(fff, 5, 2) & "/" & Mid$(fff, 1, 4)
+        Else
+            CadenaFecha = fff
+        End If
+    End Function
+    '-----------------------------------------------------------------------------------------------------------------
+    Public Function FechaCadena(ByRef fff As String) As String
+        '----------
+        '=>MySql
+        '----------
+        'dandole formato a la fecha para la cadena SQL
+        If Len(fff) = 9 Then
+            ' Input is "DD/MM/YYYY", and 9 characters means a one-digit day. Because fff is ByRef,
+            ' the caller's string is padded too.
+            fff = "0" & fff
+        End If
+        ' Output is "YYYYMMDD".
+        FechaCadena = Mid$(fff, 7, 4) & Mid$(fff, 4, 2) & Mid$(fff, 1, 2)
+    End Function
+    '-----------------------------------------------------------------------------------------------------------------
+    Public Function ValFecha(ByRef fecha As String) As Long
+        '------------------------------------------------------------------------------
+        'La constante: vbSunday, vbFirstJan1 no se requieren, pues son 
+        'los valores por defecto
+        ValFecha = DateDiff(DateInterval.Day, CadenaFecha("01000101"), fecha)
+    End Function
+    '-----------------------------------------------------------------------------------------------------------------
+End Module

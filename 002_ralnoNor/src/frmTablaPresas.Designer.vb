@@ -1,0 +1,96 @@
+Partial Class frmTablaPresas
+    Inherits System.Windows.Forms.Form
+
+#Region "Declaraciones de Eventos"
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents optDatos_0 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDatos_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDatos_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDatos_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtDatos_4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_8 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_0 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_11 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_24 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_23 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_22 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_21 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_20 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_19 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_18 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_17 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_16 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_15 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_14 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_13 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_10 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_9 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_12 As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtDatos_25 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txtDatos_27 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_26 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnOK_Si As System.Windows.Forms.Button
+    Friend WithEvents btnOK_No As System.Windows.Forms.Button
+    Friend WithEvents optValor_0 As System.Windows.Forms.RadioButton
+    Friend WithEvents optValor_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents txtDatos_28 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatos_29 As System.Windows.Forms.TextBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents CtlPanelRelleno1 As braraZo.ctlPanelRelleno
+    Friend WithEvents CtlBotonBouncingHover1 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlBotonBouncingHover2 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlPanelRelleno2 As braraZo.ctlPanelRelleno
+    Public WithEvents optBoton_0 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents optBoton_1 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlBotonBouncingHover3 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlPanelRelleno3 As braraZo.ctlPanelRelleno
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CtlBotonBouncingHover4 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlBotonBouncingHover5 As braraZo.ctlBotonBouncingHover
+    Friend WithEvents CtlPanelRelleno4 As braraZo.ctlPanelRelleno
+    Friend WithEvents picTitulo_1 As System.Windows.Forms.Panel
+    Friend WithEvents lblTitulo As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents picEle_0 As System.Windows.Forms.Panel
+    Friend WithEvents txtEle_1 As System.Windows.Forms.TextBox
+    Friend WithEvents btnEle_1 As braraZo.ctlBotonBouncingHover
+
+#End Region
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class frmTarifasAntiguas
+    Inherits System.Windows.Forms.Form
+End Class

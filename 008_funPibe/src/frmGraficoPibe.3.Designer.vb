@@ -1,0 +1,53 @@
+Partial Class frmGraficoPibe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuArcExp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfigPag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfigImp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVerGra As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGraEje2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picLeyendaMapa As System.Windows.Forms.Panel
+    Friend WithEvents picTitulo_1 As braraZo.ctlPanelRelleno
+    Friend WithEvents btnTitulo_1 As System.Windows.Forms.Button
+    Friend WithEvents lblTitulo_1 As System.Windows.Forms.Label
+    Friend WithEvents btnTitulo_2 As System.Windows.Forms.Button
+    Friend WithEvents mnuGraPropisX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGraPropisY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picResize_1 As System.Windows.Forms.PictureBox
+    Protected WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Public WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents panPar As System.Windows.Forms.Panel
+    Friend WithEvents pan_3 As System.Windows.Forms.Panel
+    Friend WithEvents chkCandado_9 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDatos_3 As System.Windows.Forms.TextBox
+    Friend WithEvents btnAbajo_3 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_3 As System.Windows.Forms.Button
+    Public WithEvents lblUnis_3 As System.Windows.Forms.Label
+    Friend WithEvents txtInc_3 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_3 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_3 As System.Windows.Forms.Label
+    Friend WithEvents pan_2 As System.Windows.Forms.Panel
+    Friend WithEvents chkCandado_8 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDatos_2 As System.Windows.Forms.TextBox
+    Friend WithEvents btnAbajo_2 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_2 As System.Windows.Forms.Button
+    Public WithEvents lblUnis_2 As System.Windows.Forms.Label
+    Friend WithEvents txtInc_2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_2 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_2 As System.Windows.Forms.Label
+    Friend WithEvents pan_1 As System.Windows.Forms.Panel
+    Friend WithEvents chkCandado_2 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDatos_1 As System.Windows.Forms.TextBox
+    Friend WithEvents btnAbajo_1 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_1 As System.Windows.Forms.Button
+    Public WithEvents lblUnis_1 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_1 As System.Windows.Forms.Label
+    Friend WithEvents txtInc_1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_1 As System.Windows.Forms.Label
+    Friend WithEvents pan_0 As System.Windows.Forms.Panel
+End Class

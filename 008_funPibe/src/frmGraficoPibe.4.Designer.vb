@@ -1,0 +1,51 @@
+Partial Class frmGraficoPibe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkCandado_1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDatos_0 As System.Windows.Forms.TextBox
+    Friend WithEvents btnAbajo_0 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_0 As System.Windows.Forms.Button
+    Public WithEvents lblUnis_0 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_0 As System.Windows.Forms.Label
+    Friend WithEvents txtInc_0 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_0 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents cmdBoton_4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picPuntos As System.Windows.Forms.Panel
+    Friend WithEvents imgPuntos As System.Windows.Forms.Panel
+    Friend WithEvents lblPuntos As System.Windows.Forms.Label
+    Friend WithEvents chkPuntos As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdOK_0 As System.Windows.Forms.Button
+    Friend WithEvents cmdOK_1 As System.Windows.Forms.Button
+    Friend WithEvents mnuDat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDat_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDat_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHerExc_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdBoton_7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txtDatos_6 As System.Windows.Forms.TextBox
+    Friend WithEvents chkCandado_5 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnAbajo_6 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_6 As System.Windows.Forms.Button
+    Friend WithEvents txtInc_6 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_6 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_6 As System.Windows.Forms.Label
+    Friend WithEvents pan_5 As System.Windows.Forms.Panel
+    Friend WithEvents txtDatos_5 As System.Windows.Forms.TextBox
+    Friend WithEvents chkCandado_4 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnAbajo_5 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_5 As System.Windows.Forms.Button
+    Friend WithEvents txtInc_5 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_5 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_5 As System.Windows.Forms.Label
+    Friend WithEvents pan_4 As System.Windows.Forms.Panel
+    Friend WithEvents txtDatos_4 As System.Windows.Forms.TextBox
+    Friend WithEvents chkCandado_3 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnAbajo_4 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_4 As System.Windows.Forms.Button
+    Friend WithEvents txtInc_4 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_4 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_4 As System.Windows.Forms.Label
+    Friend WithEvents pan_8 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,3 @@
+Imports funGene
+Imports funGDI
+Imports funGDI.funGDI

@@ -1,0 +1,56 @@
+Partial Class frmGraficoSlug
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents picMapa As System.Windows.Forms.PictureBox
+    Friend WithEvents mnuArcExp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfigPag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuArcConfigImp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSerMov_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVerGra As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGraEje2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picLeyendaMapa As System.Windows.Forms.Panel
+    Friend WithEvents picTitulo_1 As braraZo.ctlPanelRelleno
+    Friend WithEvents btnTitulo_1 As System.Windows.Forms.Button
+    Friend WithEvents lblTitulo_1 As System.Windows.Forms.Label
+    Friend WithEvents btnTitulo_2 As System.Windows.Forms.Button
+    Friend WithEvents mnuGraPropisX As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGraPropisY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picResize_1 As System.Windows.Forms.PictureBox
+    Protected WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Public WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents cmdBoton_4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picPuntos As System.Windows.Forms.Panel
+    Friend WithEvents imgPuntos As System.Windows.Forms.Panel
+    Friend WithEvents lblPuntos As System.Windows.Forms.Label
+    Friend WithEvents chkPuntos As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdOK_0 As System.Windows.Forms.Button
+    Friend WithEvents cmdOK_1 As System.Windows.Forms.Button
+    Friend WithEvents mnuDat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDat_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDat_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHerExc_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdBoton_7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picParametros As System.Windows.Forms.Panel
+    Friend WithEvents picTitulo_2 As braraZo.ctlPanelRelleno
+    Friend WithEvents btnTitulo_12 As System.Windows.Forms.Button
+    Friend WithEvents lblTitulo_2 As System.Windows.Forms.Label
+    Friend WithEvents btnTitulo_11 As System.Windows.Forms.Button
+    Friend WithEvents panPar As System.Windows.Forms.Panel
+    Friend WithEvents pan_3 As System.Windows.Forms.Panel
+    Friend WithEvents txtDatos_3 As System.Windows.Forms.TextBox
+    Friend WithEvents chkCandado_3 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnAbajo_3 As System.Windows.Forms.Button
+    Friend WithEvents btnArriba_3 As System.Windows.Forms.Button
+    Public WithEvents lblUnis_3 As System.Windows.Forms.Label
+    Friend WithEvents txtInc_3 As System.Windows.Forms.TextBox
+    Friend WithEvents lblInc_3 As System.Windows.Forms.Label
+    Friend WithEvents lblDatos_3 As System.Windows.Forms.Label
+    Friend WithEvents pan_2 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,246 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmCalcuINF
+    Inherits braraZo.ctlFormRelleno
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCalcuINF))
+        Me.picAceptar = New System.Windows.Forms.Panel()
+        Me.bbb = New System.Windows.Forms.Button()
+        Me.BAceptar_0 = New System.Windows.Forms.Button()
+        Me.BAceptar_1 = New System.Windows.Forms.Button()
+        Me.ComboBox_1 = New System.Windows.Forms.ComboBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.lblFecha_2 = New System.Windows.Forms.Label()
+        Me.lblFecha_1 = New System.Windows.Forms.Label()
+        Me.DateTimePicker_2 = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker_1 = New System.Windows.Forms.DateTimePicker()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.cmdTabla_1 = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.cmdTabla_2 = New System.Windows.Forms.Button()
+        Me.txtDatos_4 = New System.Windows.Forms.TextBox()
+        Me.lblRotulo_4 = New System.Windows.Forms.Label()
+        Me.txtDatos_3 = New System.Windows.Forms.TextBox()
+        Me.lblRotulo_3 = New System.Windows.Forms.Label()
+        Me.picAceptar.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'picAceptar
+        '
+        Me.picAceptar.BackColor = System.Drawing.Color.Transparent
+        Me.picAceptar.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.picAceptar.Controls.Add(Me.bbb)
+        Me.picAceptar.Controls.Add(Me.BAceptar_0)
+        Me.picAceptar.Controls.Add(Me.BAceptar_1)
+        Me.picAceptar.Cursor = System.Windows.Forms.Cursors.Default
+        Me.picAceptar.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.picAceptar, "picAceptar")
+        Me.picAceptar.Name = "picAceptar"
+        Me.picAceptar.TabStop = True
+        '
+        'bbb
+        '
+        Me.bbb.BackColor = System.Drawing.Color.Transparent
+        Me.bbb.Cursor = System.Windows.Forms.Cursors.Default
+        resources.ApplyResources(Me.bbb, "bbb")
+        Me.bbb.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.bbb.Name = "bbb"
+        Me.bbb.TabStop = False
+        Me.bbb.UseVisualStyleBackColor = False
+        '
+        'BAceptar_0
+        '
+        Me.BAceptar_0.BackColor = System.Drawing.Color.Transparent
+        Me.BAceptar_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BAceptar_0.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BAceptar_0.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.BAceptar_0, "BAceptar_0")
+        Me.BAceptar_0.Name = "BAceptar_0"
+        Me.BAceptar_0.UseVisualStyleBackColor = False
+        '
+        'BAceptar_1
+        '
+        Me.BAceptar_1.BackColor = System.Drawing.Color.Transparent
+        Me.BAceptar_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.BAceptar_1.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.BAceptar_1, "BAceptar_1")
+        Me.BAceptar_1.Name = "BAceptar_1"
+        Me.BAceptar_1.UseVisualStyleBackColor = False
+        '
+        'ComboBox_1
+        '
+        resources.ApplyResources(Me.ComboBox_1, "ComboBox_1")
+        Me.ComboBox_1.Name = "ComboBox_1"
+        '
+        'Label1
+        '
+        resources.ApplyResources(Me.Label1, "Label1")
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Name = "Label1"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Controls.Add(Me.lblFecha_2)
+        Me.GroupBox1.Controls.Add(Me.lblFecha_1)
+        Me.GroupBox1.Controls.Add(Me.DateTimePicker_2)
+        Me.GroupBox1.Controls.Add(Me.DateTimePicker_1)
+        resources.ApplyResources(Me.GroupBox1, "GroupBox1")
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.TabStop = False
+        '
+        'lblFecha_2
+        '
+        resources.ApplyResources(Me.lblFecha_2, "lblFecha_2")
+        Me.lblFecha_2.Name = "lblFecha_2"
+        '
+        'lblFecha_1
+        '
+        resources.ApplyResources(Me.lblFecha_1, "lblFecha_1")
+        Me.lblFecha_1.Name = "lblFecha_1"
+        '
+        'DateTimePicker_2
+        '
+        resources.ApplyResources(Me.DateTimePicker_2, "DateTimePicker_2")
+        Me.DateTimePicker_2.Name = "DateTimePicker_2"
+        '
+        'DateTimePicker_1
+        '
+        resources.ApplyResources(Me.DateTimePicker_1, "DateTimePicker_1")
+        Me.DateTimePicker_1.Name = "DateTimePicker_1"
+        Me.DateTimePicker_1.Value = New Date(2007, 6, 7, 0, 0, 0, 0)
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox2.Controls.Add(Me.cmdTabla_1)
+        Me.GroupBox2.Controls.Add(Me.Panel1)
+        Me.GroupBox2.Controls.Add(Me.cmdTabla_2)
+        Me.GroupBox2.Controls.Add(Me.txtDatos_4)
+        Me.GroupBox2.Controls.Add(Me.lblRotulo_4)
+        Me.GroupBox2.Controls.Add(Me.txtDatos_3)
+        Me.GroupBox2.Controls.Add(Me.lblRotulo_3)
+        resources.ApplyResources(Me.GroupBox2, "GroupBox2")
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.TabStop = False
+        '
+        'cmdTabla_1
+        '
+        resources.ApplyResources(Me.cmdTabla_1, "cmdTabla_1")
+        Me.cmdTabla_1.Name = "cmdTabla_1"
+        Me.cmdTabla_1.UseVisualStyleBackColor = True
+        '
+        'Panel1
+        '
+        resources.ApplyResources(Me.Panel1, "Panel1")
+        Me.Panel1.Name = "Panel1"
+        '
+        'cmdTabla_2
+        '
+        resources.ApplyResources(Me.cmdTabla_2, "cmdTabla_2")
+        Me.cmdTabla_2.Name = "cmdTabla_2"
+        Me.cmdTabla_2.UseVisualStyleBackColor = True
+        '
+        'txtDatos_4
+        '
+        Me.txtDatos_4.AcceptsReturn = True
+        Me.txtDatos_4.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDatos_4.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDatos_4.ForeColor = System.Drawing.SystemColors.WindowText
+        resources.ApplyResources(Me.txtDatos_4, "txtDatos_4")
+        Me.txtDatos_4.Name = "txtDatos_4"
+        '
+        'lblRotulo_4
+        '
+        resources.ApplyResources(Me.lblRotulo_4, "lblRotulo_4")
+        Me.lblRotulo_4.BackColor = System.Drawing.Color.Transparent
+        Me.lblRotulo_4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblRotulo_4.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblRotulo_4.Name = "lblRotulo_4"
+        '
+        'txtDatos_3
+        '
+        Me.txtDatos_3.AcceptsReturn = True
+        Me.txtDatos_3.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDatos_3.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDatos_3.ForeColor = System.Drawing.SystemColors.WindowText
+        resources.ApplyResources(Me.txtDatos_3, "txtDatos_3")
+        Me.txtDatos_3.Name = "txtDatos_3"
+        '
+        'lblRotulo_3
+        '
+        resources.ApplyResources(Me.lblRotulo_3, "lblRotulo_3")
+        Me.lblRotulo_3.BackColor = System.Drawing.Color.Transparent
+        Me.lblRotulo_3.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblRotulo_3.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblRotulo_3.Name = "lblRotulo_3"
+        '
+        'frmCalcuINF
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor1 = System.Drawing.Color.FromArgb(CType(CType(129, Byte), Integer), CType(CType(169, Byte), Integer), CType(CType(226, Byte), Integer))
+        Me.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.ComboBox_1)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.picAceptar)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.siN
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmCalcuINF"
+        Me.picAceptar.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Public WithEvents picAceptar As System.Windows.Forms.Panel
+    Public WithEvents bbb As System.Windows.Forms.Button
+    Public WithEvents BAceptar_0 As System.Windows.Forms.Button
+    Public WithEvents BAceptar_1 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox_1 As System.Windows.Forms.ComboBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblFecha_2 As System.Windows.Forms.Label
+    Friend WithEvents lblFecha_1 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker_2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker_1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdTabla_1 As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents cmdTabla_2 As System.Windows.Forms.Button
+    Public WithEvents txtDatos_4 As System.Windows.Forms.TextBox
+    Public WithEvents lblRotulo_4 As System.Windows.Forms.Label
+    Public WithEvents txtDatos_3 As System.Windows.Forms.TextBox
+    Public WithEvents lblRotulo_3 As System.Windows.Forms.Label
+End Class

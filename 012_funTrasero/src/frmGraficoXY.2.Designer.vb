@@ -1,0 +1,276 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmGraficoXY
+    Inherits braraZo.ctlFormRelleno
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmGraficoXY))
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripDropDownButton1 = New System.Windows.Forms.ToolStripDropDownButton()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.panPropis = New System.Windows.Forms.Panel()
+        Me.btnExpand = New System.Windows.Forms.Button()
+        Me.Lista_0 = New braraZo.ctlCheckedListBox()
+        Me.txtDatos_0 = New System.Windows.Forms.TextBox()
+        Me.txtDatos_2 = New System.Windows.Forms.TextBox()
+        Me.txtDatos_1 = New System.Windows.Forms.TextBox()
+        Me.lblRotulo_0 = New System.Windows.Forms.Label()
+        Me.lblLista_0 = New System.Windows.Forms.Label()
+        Me.lblRotulo_2 = New System.Windows.Forms.Label()
+        Me.lblRotulo_1 = New System.Windows.Forms.Label()
+        Me.picMapa = New System.Windows.Forms.PictureBox()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.picAceptar = New System.Windows.Forms.Panel()
+        Me.bbb = New System.Windows.Forms.Button()
+        Me.btnMarcar_2 = New System.Windows.Forms.Button()
+        Me.btnMarcar_1 = New System.Windows.Forms.Button()
+        Me.ToolStrip1.SuspendLayout()
+        Me.panPropis.SuspendLayout()
+        CType(Me.picMapa, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.picAceptar.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.BackColor = System.Drawing.Color.FromArgb(CType(CType(129, Byte), Integer), CType(CType(169, Byte), Integer), CType(CType(226, Byte), Integer))
+        Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(20, 20)
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton1, Me.ToolStripSeparator3, Me.ToolStripDropDownButton1, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripSeparator1, Me.ToolStripButton2})
+        resources.ApplyResources(Me.ToolStrip1, "ToolStrip1")
+        Me.ToolStrip1.Name = "ToolStrip1"
+        '
+        'ToolStripButton1
+        '
+        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        resources.ApplyResources(Me.ToolStripButton1, "ToolStripButton1")
+        Me.ToolStripButton1.Name = "ToolStripButton1"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        resources.ApplyResources(Me.ToolStripSeparator3, "ToolStripSeparator3")
+        '
+        'ToolStripDropDownButton1
+        '
+        Me.ToolStripDropDownButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripDropDownButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2})
+        resources.ApplyResources(Me.ToolStripDropDownButton1, "ToolStripDropDownButton1")
+        Me.ToolStripDropDownButton1.Name = "ToolStripDropDownButton1"
+        '
+        'ToolStripMenuItem1
+        '
+        resources.ApplyResources(Me.ToolStripMenuItem1, "ToolStripMenuItem1")
+        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
+        '
+        'ToolStripMenuItem2
+        '
+        resources.ApplyResources(Me.ToolStripMenuItem2, "ToolStripMenuItem2")
+        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
+        '
+        'ToolStripButton3
+        '
+        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        resources.ApplyResources(Me.ToolStripButton3, "ToolStripButton3")
+        Me.ToolStripButton3.Name = "ToolStripButton3"
+        '
+        'ToolStripButton4
+        '
+        Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        resources.ApplyResources(Me.ToolStripButton4, "ToolStripButton4")
+        Me.ToolStripButton4.Name = "ToolStripButton4"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        resources.ApplyResources(Me.ToolStripSeparator1, "ToolStripSeparator1")
+        '
+        'ToolStripButton2
+        '
+        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        resources.ApplyResources(Me.ToolStripButton2, "ToolStripButton2")
+        Me.ToolStripButton2.Name = "ToolStripButton2"
+        '
+        'panPropis
+        '
+        Me.panPropis.BackColor = System.Drawing.Color.Transparent
+        Me.panPropis.Controls.Add(Me.picAceptar)
+        Me.panPropis.Controls.Add(Me.btnExpand)
+        Me.panPropis.Controls.Add(Me.Lista_0)
+        Me.panPropis.Controls.Add(Me.txtDatos_0)
+        Me.panPropis.Controls.Add(Me.txtDatos_2)
+        Me.panPropis.Controls.Add(Me.txtDatos_1)
+        Me.panPropis.Controls.Add(Me.lblRotulo_0)
+        Me.panPropis.Controls.Add(Me.lblLista_0)
+        Me.panPropis.Controls.Add(Me.lblRotulo_2)
+        Me.panPropis.Controls.Add(Me.lblRotulo_1)
+        resources.ApplyResources(Me.panPropis, "panPropis")
+        Me.panPropis.Name = "panPropis"
+        '
+        'btnExpand
+        '
+        Me.btnExpand.BackgroundImage = My.Resources.Resources.navigate_left
+        resources.ApplyResources(Me.btnExpand, "btnExpand")
+        Me.btnExpand.Name = "btnExpand"
+        Me.btnExpand.UseVisualStyleBackColor = True
+        '
+        'Lista_0
+        '
+        Me.Lista_0.CheckOnlyOne = False
+        Me.Lista_0.FormattingEnabled = True
+        resources.ApplyResources(Me.Lista_0, "Lista_0")
+        Me.Lista_0.Name = "Lista_0"
+        '
+        'txtDatos_0
+        '
+        Me.txtDatos_0.AcceptsReturn = True
+        Me.txtDatos_0.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDatos_0.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDatos_0.ForeColor = System.Drawing.SystemColors.WindowText
+        resources.ApplyResources(Me.txtDatos_0, "txtDatos_0")
+        Me.txtDatos_0.Name = "txtDatos_0"
+        '
+        'txtDatos_2
+        '
+        Me.txtDatos_2.AcceptsReturn = True
+        Me.txtDatos_2.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDatos_2.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDatos_2.ForeColor = System.Drawing.SystemColors.WindowText
+        resources.ApplyResources(Me.txtDatos_2, "txtDatos_2")
+        Me.txtDatos_2.Name = "txtDatos_2"
+        '
+        'txtDatos_1
+        '
+        Me.txtDatos_1.AcceptsReturn = True
+        Me.txtDatos_1.BackColor = System.Drawing.SystemColors.Window
+        Me.txtDatos_1.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtDatos_1.ForeColor = System.Drawing.SystemColors.WindowText
+        resources.ApplyResources(Me.txtDatos_1, "txtDatos_1")
+        Me.txtDatos_1.Name = "txtDatos_1"
+        '
+        'lblRotulo_0
+        '
+        resources.ApplyResources(Me.lblRotulo_0, "lblRotulo_0")
+        Me.lblRotulo_0.BackColor = System.Drawing.Color.Transparent
+        Me.lblRotulo_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblRotulo_0.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblRotulo_0.Name = "lblRotulo_0"
+        '
+        'lblLista_0
+        '
+        resources.ApplyResources(Me.lblLista_0, "lblLista_0")
+        Me.lblLista_0.BackColor = System.Drawing.Color.Transparent
+        Me.lblLista_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblLista_0.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblLista_0.Name = "lblLista_0"
+        '
+        'lblRotulo_2
+        '
+        resources.ApplyResources(Me.lblRotulo_2, "lblRotulo_2")
+        Me.lblRotulo_2.BackColor = System.Drawing.Color.Transparent
+        Me.lblRotulo_2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblRotulo_2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblRotulo_2.Name = "lblRotulo_2"
+        '
+        'lblRotulo_1
+        '
+        resources.ApplyResources(Me.lblRotulo_1, "lblRotulo_1")
+        Me.lblRotulo_1.BackColor = System.Drawing.Color.Transparent
+        Me.lblRotulo_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lblRotulo_1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.lblRotulo_1.Name = "lblRotulo_1"
+        '
+        'picMapa
+        '
+        Me.picMapa.BackColor = System.Drawing.Color.White
+        resources.ApplyResources(Me.picMapa, "picMapa")
+        Me.picMapa.Name = "picMapa"
+        Me.picMapa.TabStop = False
+        '
+        'picAceptar
+        '
+        Me.picAceptar.BackColor = System.Drawing.Color.Transparent
+        Me.picAceptar.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.picAceptar.Controls.Add(Me.bbb)
+        Me.picAceptar.Controls.Add(Me.btnMarcar_2)
+        Me.picAceptar.Controls.Add(Me.btnMarcar_1)
+        Me.picAceptar.Cursor = System.Windows.Forms.Cursors.Default
+        Me.picAceptar.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.picAceptar, "picAceptar")
+        Me.picAceptar.Name = "picAceptar"
+        Me.picAceptar.TabStop = True
+        '
+        'bbb
+        '
+        Me.bbb.BackColor = System.Drawing.Color.Transparent
+        Me.bbb.Cursor = System.Windows.Forms.Cursors.Default
+        resources.ApplyResources(Me.bbb, "bbb")
+        Me.bbb.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.bbb.Name = "bbb"
+        Me.bbb.TabStop = False
+        Me.bbb.UseVisualStyleBackColor = False
+        '
+        'btnMarcar_2
+        '
+        Me.btnMarcar_2.BackColor = System.Drawing.Color.Transparent
+        Me.btnMarcar_2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnMarcar_2.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.btnMarcar_2, "btnMarcar_2")
+        Me.btnMarcar_2.Name = "btnMarcar_2"
+        Me.btnMarcar_2.UseVisualStyleBackColor = False
+        '
+        'btnMarcar_1
+        '
+        Me.btnMarcar_1.BackColor = System.Drawing.Color.Transparent
+        Me.btnMarcar_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.btnMarcar_1.ForeColor = System.Drawing.SystemColors.ControlText
+        resources.ApplyResources(Me.btnMarcar_1, "btnMarcar_1")
+        Me.btnMarcar_1.Name = "btnMarcar_1"
+        Me.btnMarcar_1.UseVisualStyleBackColor = False
+        '
+        'frmGraficoXY
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor1 = System.Drawing.Color.FromArgb(CType(CType(129, Byte), Integer), CType(CType(169, Byte), Integer), CType(CType(226, Byte), Integer))
+        Me.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
+        Me.Controls.Add(Me.picMapa)
+        Me.Controls.Add(Me.panPropis)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Name = "frmGraficoXY"
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.panPropis.ResumeLayout(False)
+        Me.panPropis.PerformLayout()
+        CType(Me.picMapa, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.picAceptar.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmNumCurva
+    Inherits braraZo.ctlFormRelleno
+
+End Class

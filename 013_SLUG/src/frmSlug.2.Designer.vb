@@ -1,0 +1,55 @@
+Partial Class frmSlug
+	Inherits System.Windows.Forms.Form
+
+    Public WithEvents picEstado As Panel
+    Public WithEvents picPanel_4 As Panel
+    Public WithEvents picPanel_3 As Panel
+    Public WithEvents picPanel_2 As Panel
+    Public WithEvents picPanel_1 As Panel
+    Public WithEvents picPanel_0 As Panel
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents mnuVen As ToolStripMenuItem
+    Friend WithEvents mnuVenInd As ToolStripMenuItem
+    Friend WithEvents mnuVenInd_0 As ToolStripMenuItem
+    Friend WithEvents mnuVenInd_1 As ToolStripMenuItem
+    Friend WithEvents mnuVenInd_2 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As ToolStripSeparator
+    Friend WithEvents mnuAyu As ToolStripMenuItem
+    Friend WithEvents mnuAyuMan As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripSeparator
+    Friend WithEvents mnuAyuAce As ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents cmdBoton_0 As ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator24 As ToolStripSeparator
+    Friend WithEvents cmdBoton_11 As ToolStripButton
+    Friend WithEvents cmdBoton_12 As ToolStripButton
+    Friend WithEvents cmdBoton_13 As ToolStripButton
+    Friend WithEvents cmdBoton_22 As ToolStripButton
+    Friend WithEvents cmdBoton_23 As ToolStripButton
+    Friend WithEvents cmdBoton_21 As ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents cmdBoton_91 As ToolStripButton
+    Friend WithEvents cmdBoton_92 As ToolStripButton
+    Friend WithEvents mnuVenHijo_1 As ToolStripMenuItem
+    Friend WithEvents mnuVenHijo_2 As ToolStripMenuItem
+    Friend WithEvents mnuVenHijo_3 As ToolStripMenuItem
+    Friend WithEvents mnuVenHijo_4 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents mnuVenHijo_5 As ToolStripMenuItem
+    Friend WithEvents mnuVenHijo_6 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents mnuVenHijo_10 As ToolStripMenuItem
+    Friend WithEvents mnuHer As ToolStripMenuItem
+    Friend WithEvents mnuHerOpti As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents mnuHerCurva As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents mnuHerIdioma As ToolStripMenuItem
+    Friend WithEvents mnuHerIdioma_1 As ToolStripMenuItem
+    Friend WithEvents mnuHerIdioma_2 As ToolStripMenuItem
+    Friend WithEvents cmdBoton_1 As ToolStripButton
+    Friend WithEvents mnuVenHijo_11 As ToolStripMenuItem
+    Friend WithEvents cmdBoton_24 As ToolStripButton
+    Friend WithEvents cmdBoton_14 As ToolStripButton
+End Class

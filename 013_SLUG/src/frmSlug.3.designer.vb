@@ -1,0 +1,55 @@
+Partial Class frmSlug
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuHerModo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHerModo_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHerModo_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHerModo_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdBoton_2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents panPestas As System.Windows.Forms.Panel
+    Friend WithEvents prPan_1 As braraZo.ctlPanelRelleno
+    Friend WithEvents prPan_3 As braraZo.ctlPanelRelleno
+    Friend WithEvents lbl_3 As System.Windows.Forms.Label
+    Friend WithEvents prPan_2 As braraZo.ctlPanelRelleno
+    Friend WithEvents lbl_2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_1 As System.Windows.Forms.Label
+    Friend WithEvents panBotones As System.Windows.Forms.Panel
+    Friend WithEvents glBoton_0 As braraZo.GlassButton
+    Friend WithEvents prPanSepa As braraZo.ctlPanelRelleno
+    Friend WithEvents lblSepa As System.Windows.Forms.Label
+    Friend WithEvents panLin_1 As System.Windows.Forms.Panel
+    Friend WithEvents panIzda As System.Windows.Forms.Panel
+    Friend WithEvents panDcha As System.Windows.Forms.Panel
+    Friend WithEvents mnuPro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProOpen_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProOpen_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProCerrar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProGuardar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProComo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuImp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImpPro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuImpCar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImpCarBDA_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImpCarBDA_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExpSer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProPropis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProPropis_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProConfigPag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProConfigImp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProWord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuProFin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents panTree As System.Windows.Forms.Panel
+    Friend WithEvents treeV_1 As System.Windows.Forms.TreeView
+    Friend WithEvents panDALRONIA As System.Windows.Forms.Panel
+    Friend WithEvents mnuVer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents picSplitter As System.Windows.Forms.Panel
+End Class
