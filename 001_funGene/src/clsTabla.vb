@@ -309,7 +309,7 @@ Public Class clsTabla
             Next
         End If
     End Sub
-    Public Sub New(ByVal oArchivo As funGene.clsArchivo, Optional ByVal _camposFijos As Integer = 1)
+    Public Sub New(ByVal oArchivo As clsArchivo, Optional ByVal _camposFijos As Integer = 1)
         MyClass.New(_camposFijos)
         ' On an empty file name or a failed read, the object is reset. This also puts numFijos
         ' back to 1 and discards the requested count.
