@@ -37,7 +37,7 @@ Public Module funFechas
         '------------------------------------------------------------------------------
         'La constante: vbSunday, vbFirstJan1 no se requieren, pues son 
         'los valores por defecto
-        ValFecha = DateDiff(DateInterval.Day, CadenaFecha("01000101"), fecha)
+        ValFecha = DateDiff(DateInterval.Day, CDate(CadenaFecha("01000101")), CDate(fecha))
     End Function
     '-----------------------------------------------------------------------------------------------------------------
 End Module

@@ -876,7 +876,6 @@ Public Module funDeclara
         ''' nAlto and Width to nAncho. The ByRef arguments are only read here.
         ''' </summary>
         Public Sub New(ByVal nID As Integer, ByRef oRecuadro As Rectangle, ByRef elTexto As String, ByRef oControl As CheckBox)
-            MyBase.New()
             Me.nID = nID
             Me.nOrden = nID
             Me.nIzda = oRecuadro.Left
@@ -1325,7 +1324,6 @@ Public Module funDeclara
         Public FechaFin As Date
         Public Valor As Object
         Public Sub New(ByVal fechaInicial As DateTime, ByVal fechaFinal As DateTime, ByVal valor As Object)
-            MyBase.New()
             FechaIni = fechaInicial
             FechaFin = fechaFinal
             Me.Valor = valor

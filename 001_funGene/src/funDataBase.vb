@@ -1,0 +1,293 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Text
+
+''' <summary>
+''' Data types between OLE DB, .NET and dBASE, and reading and writing of clsTabla as a dBASE
+''' (.dbf) file.
+''' </summary>
+Public Module funDataBase
+
+#Region "Tipos"
+    ''' <summary>
+    ''' The dBASE field type of an OLE DB type: "C" text, "N" number, "L" logical, "D" date;
+    ''' "" for anything else (binary, GUID, variants...).
+    ''' </summary>
+    Public Function TipoOleDB2TipoDBF(ByVal eTipo As OleDbType) As String
+        Select Case eTipo
+            Case OleDbType.Char, OleDbType.VarChar, OleDbType.WChar, OleDbType.BSTR,
+                 OleDbType.LongVarChar, OleDbType.LongVarWChar, OleDbType.VarWChar
+                Return "C"
+            Case OleDbType.BigInt, OleDbType.Decimal, OleDbType.Currency, OleDbType.Double, OleDbType.Numeric,
+                 OleDbType.Integer, OleDbType.UnsignedBigInt, OleDbType.UnsignedInt, OleDbType.VarNumeric,
+                 OleDbType.Single, OleDbType.SmallInt, OleDbType.TinyInt, OleDbType.UnsignedSmallInt,
+                 OleDbType.UnsignedTinyInt
+                Return "N"
+            Case OleDbType.Boolean
+                Return "L"
+            Case OleDbType.Date, OleDbType.DBDate, OleDbType.DBTimeStamp, OleDbType.DBTime, OleDbType.Filetime
+                Return "D"
+            Case Else
+                Return ""
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The OLE DB type that holds a .NET type. Unknown types (and Nothing) give VarWChar.
+    ''' </summary>
+    Public Function TipoSystem2TipoOleDB(ByVal eTipo As Type) As OleDbType
+        If eTipo Is Nothing Then Return OleDbType.VarWChar
+        Select Case Type.GetTypeCode(eTipo)
+            Case TypeCode.String, TypeCode.Char : Return OleDbType.VarWChar
+            Case TypeCode.Boolean : Return OleDbType.Boolean
+            Case TypeCode.Byte : Return OleDbType.UnsignedTinyInt
+            Case TypeCode.SByte : Return OleDbType.TinyInt
+            Case TypeCode.Int16 : Return OleDbType.SmallInt
+            Case TypeCode.UInt16 : Return OleDbType.UnsignedSmallInt
+            Case TypeCode.Int32 : Return OleDbType.Integer
+            Case TypeCode.UInt32 : Return OleDbType.UnsignedInt
+            Case TypeCode.Int64 : Return OleDbType.BigInt
+            Case TypeCode.UInt64 : Return OleDbType.UnsignedBigInt
+            Case TypeCode.Single : Return OleDbType.Single
+            Case TypeCode.Double : Return OleDbType.Double
+            Case TypeCode.Decimal : Return OleDbType.Decimal
+            Case TypeCode.DateTime : Return OleDbType.Date
+        End Select
+        If eTipo Is GetType(Guid) Then Return OleDbType.Guid
+        If eTipo Is GetType(Byte()) Then Return OleDbType.VarBinary
+        If eTipo Is GetType(TimeSpan) Then Return OleDbType.DBTime
+        Return OleDbType.VarWChar
+    End Function
+
+    ''' <summary>
+    ''' The .NET type of an OLE DB type. Unknown types give System.String.
+    ''' </summary>
+    Public Function TipoOleDB2TipoSystem(ByVal eTipo As OleDbType) As Type
+        Select Case eTipo
+            Case OleDbType.Boolean : Return GetType(Boolean)
+            Case OleDbType.UnsignedTinyInt : Return GetType(Byte)
+            Case OleDbType.TinyInt : Return GetType(SByte)
+            Case OleDbType.SmallInt : Return GetType(Short)
+            Case OleDbType.UnsignedSmallInt : Return GetType(UShort)
+            Case OleDbType.Integer : Return GetType(Integer)
+            Case OleDbType.UnsignedInt : Return GetType(UInteger)
+            Case OleDbType.BigInt : Return GetType(Long)
+            Case OleDbType.UnsignedBigInt : Return GetType(ULong)
+            Case OleDbType.Single : Return GetType(Single)
+            Case OleDbType.Double : Return GetType(Double)
+            Case OleDbType.Decimal, OleDbType.Numeric, OleDbType.Currency, OleDbType.VarNumeric : Return GetType(Decimal)
+            Case OleDbType.Date, OleDbType.DBDate, OleDbType.DBTimeStamp, OleDbType.Filetime : Return GetType(DateTime)
+            Case OleDbType.DBTime : Return GetType(TimeSpan)
+            Case OleDbType.Guid : Return GetType(Guid)
+            Case OleDbType.Binary, OleDbType.VarBinary, OleDbType.LongVarBinary : Return GetType(Byte())
+            Case Else : Return GetType(String)
+        End Select
+    End Function
+#End Region
+
+#Region "clsTabla en dBASE"
+    ''' <summary>
+    ''' True when sNombre can name a new field of esaTabla: not blank, without the characters
+    ''' that break a column expression ([ ] . ' " `), and not already a field of the table
+    ''' (case ignored).
+    ''' </summary>
+    Public Function nombreOK(ByVal sNombre As String, ByVal esaTabla As clsTabla) As Boolean
+        If sNombre Is Nothing OrElse sNombre.Trim = "" Then Return False
+        If sNombre.IndexOfAny(New Char() {"["c, "]"c, "."c, "'"c, """"c, "`"c}) >= 0 Then Return False
+        If esaTabla IsNot Nothing AndAlso esaTabla.existeCampo(sNombre) Then Return False
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Writes the user fields of esaTabla (not the internal ones) and all its rows to
+    ''' oArchivo as a dBASE III file, adding the extension "dbf" when the name has none. Field
+    ''' names are cut to 10 characters; texts are written in code page 1252, up to 254
+    ''' characters. Numbers take 19 digits (5 decimals unless integer), dates yyyyMMdd, logicals
+    ''' T/F; nulls are written blank. False when the table has no user fields or writing fails.
+    ''' </summary>
+    Public Function grabaTabla(ByVal esaTabla As clsTabla, ByVal oArchivo As clsArchivo) As Boolean
+        Try
+            Dim dt As DataTable = esaTabla.todaLaTabla(False)
+            If dt Is Nothing OrElse dt.Columns.Count = 0 Then Return False
+            Dim enc As Encoding = Encoding.GetEncoding(1252)
+
+            Dim nCol As Integer = dt.Columns.Count
+            Dim aTipo(nCol - 1) As Char, aLargo(nCol - 1) As Integer, aDeci(nCol - 1) As Integer
+            Dim aNombre(nCol - 1) As String
+            For i As Integer = 0 To nCol - 1
+                Dim dc As DataColumn = dt.Columns(i)
+                Dim sTipo As String = TipoOleDB2TipoDBF(TipoSystem2TipoOleDB(dc.DataType))
+                aNombre(i) = dc.ColumnName
+                If aNombre(i).Length > 10 Then aNombre(i) = aNombre(i).Substring(0, 10)
+                Select Case sTipo
+                    Case "N"
+                        aTipo(i) = "N"c : aLargo(i) = 19
+                        Select Case Type.GetTypeCode(dc.DataType)
+                            Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal : aDeci(i) = 5
+                            Case Else : aDeci(i) = 0
+                        End Select
+                    Case "L" : aTipo(i) = "L"c : aLargo(i) = 1
+                    Case "D" : aTipo(i) = "D"c : aLargo(i) = 8
+                    Case Else
+                        aTipo(i) = "C"c
+                        Dim nMax As Integer = 1
+                        For Each dr As DataRow In dt.Rows
+                            If Not IsDBNull(dr(i)) Then nMax = Math.Max(nMax, dr(i).ToString.Length)
+                        Next
+                        aLargo(i) = Math.Min(254, nMax)
+                End Select
+            Next
+
+            Dim nLargoFila As Integer = 1
+            For i As Integer = 0 To nCol - 1 : nLargoFila += aLargo(i) : Next
+            Dim nLargoCabe As Integer = 32 + 32 * nCol + 1
+
+            Dim sRuta As String = oArchivo.NombreCompleto
+            If Path.GetExtension(sRuta) = "" Then sRuta &= ".dbf"
+
+            Using fs As New FileStream(sRuta, FileMode.Create, FileAccess.Write),
+                  bw As New BinaryWriter(fs)
+                Dim hoy As Date = Date.Today
+                bw.Write(CByte(3))
+                bw.Write(CByte(hoy.Year Mod 100)) : bw.Write(CByte(hoy.Month)) : bw.Write(CByte(hoy.Day))
+                bw.Write(CInt(dt.Rows.Count))
+                bw.Write(CShort(nLargoCabe))
+                bw.Write(CShort(nLargoFila))
+                bw.Write(New Byte(19) {})
+                For i As Integer = 0 To nCol - 1
+                    Dim aNom(10) As Byte
+                    Dim bNom() As Byte = Encoding.ASCII.GetBytes(aNombre(i))
+                    Array.Copy(bNom, aNom, Math.Min(10, bNom.Length))
+                    bw.Write(aNom)
+                    bw.Write(CByte(AscW(aTipo(i))))
+                    bw.Write(New Byte(3) {})
+                    bw.Write(CByte(aLargo(i)))
+                    bw.Write(CByte(aDeci(i)))
+                    bw.Write(New Byte(13) {})
+                Next
+                bw.Write(CByte(&HD))
+
+                Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+                For Each dr As DataRow In dt.Rows
+                    bw.Write(CByte(&H20))
+                    For i As Integer = 0 To nCol - 1
+                        Dim o As Object = dr(i)
+                        Dim s As String = ""
+                        If Not IsDBNull(o) AndAlso o IsNot Nothing Then
+                            Select Case aTipo(i)
+                                Case "N"c
+                                    s = CDbl(o).ToString("F" & aDeci(i).ToString, inv)
+                                    If s.Length > aLargo(i) Then s = CDbl(o).ToString("E" & Math.Max(0, aLargo(i) - 8).ToString, inv)
+                                    s = s.PadLeft(aLargo(i))
+                                Case "L"c : s = If(CBool(o), "T", "F")
+                                Case "D"c : s = CDate(o).ToString("yyyyMMdd", inv)
+                                Case Else : s = o.ToString
+                            End Select
+                        End If
+                        Dim b() As Byte = enc.GetBytes(s.PadRight(aLargo(i)))
+                        bw.Write(b, 0, aLargo(i))
+                    Next
+                Next
+                bw.Write(CByte(&H1A))
+            End Using
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Reads a dBASE file (oArchivo, extension "dbf" added when the name has none) into
+    ''' esaTabla, which must be open and empty of user fields: each field becomes a column (C as
+    ''' String, N as Double or Integer when it has no decimals, F as Double, L as Boolean, D as
+    ''' Date, anything else as String) and each record not marked deleted becomes a row. Fields
+    ''' named like the internal ones fill those. Texts are read in code page 1252. False when the
+    ''' file cannot be read or a field is rejected.
+    ''' </summary>
+    Public Function leeTabla(ByVal oArchivo As clsArchivo, ByVal esaTabla As clsTabla) As Boolean
+        Try
+            Dim sRuta As String = oArchivo.NombreCompleto
+            If Not File.Exists(sRuta) AndAlso Path.GetExtension(sRuta) = "" Then sRuta &= ".dbf"
+            Dim enc As Encoding = Encoding.GetEncoding(1252)
+            Dim dt As New DataTable(Path.GetFileNameWithoutExtension(sRuta))
+            Dim aTipo As New List(Of Char), aLargo As New List(Of Integer), aDeci As New List(Of Integer)
+
+            Using fs As New FileStream(sRuta, FileMode.Open, FileAccess.Read, FileShare.Read),
+                  br As New BinaryReader(fs)
+                br.ReadBytes(4)
+                Dim nFilas As Integer = br.ReadInt32
+                Dim nLargoCabe As Integer = br.ReadInt16
+                Dim nLargoFila As Integer = br.ReadInt16
+                br.ReadBytes(20)
+                Do While fs.Position < nLargoCabe - 1
+                    Dim aDesc() As Byte = br.ReadBytes(32)
+                    If aDesc.Length < 32 OrElse aDesc(0) = &HD Then Exit Do
+                    Dim nFin As Integer = Array.IndexOf(aDesc, CByte(0))
+                    If nFin < 0 OrElse nFin > 11 Then nFin = 11
+                    Dim sNombre As String = Encoding.ASCII.GetString(aDesc, 0, nFin).Trim
+                    Dim cTipo As Char = Char.ToUpperInvariant(ChrW(aDesc(11)))
+                    Dim nLargo As Integer = aDesc(16)
+                    Dim nDeci As Integer = aDesc(17)
+                    If cTipo = "C"c Then nLargo += 256 * nDeci : nDeci = 0
+                    Dim tTipo As Type
+                    Select Case cTipo
+                        Case "N"c : tTipo = If(nDeci = 0 AndAlso nLargo < 10, GetType(Integer), GetType(Double))
+                        Case "F"c : tTipo = GetType(Double)
+                        Case "L"c : tTipo = GetType(Boolean)
+                        Case "D"c : tTipo = GetType(Date)
+                        Case Else : tTipo = GetType(String)
+                    End Select
+                    Dim dc As New DataColumn(sNombre, tTipo)
+                    If tTipo Is GetType(String) Then dc.MaxLength = nLargo
+                    dt.Columns.Add(dc)
+                    aTipo.Add(cTipo) : aLargo.Add(nLargo) : aDeci.Add(nDeci)
+                Loop
+                fs.Position = nLargoCabe
+
+                Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+                For n As Integer = 1 To nFilas
+                    Dim aFila() As Byte = br.ReadBytes(nLargoFila)
+                    If aFila.Length < nLargoFila Then Exit For
+                    If aFila(0) = &H2A Then Continue For
+                    Dim dr As DataRow = dt.NewRow
+                    Dim nPos As Integer = 1
+                    For i As Integer = 0 To aTipo.Count - 1
+                        Dim s As String = enc.GetString(aFila, nPos, aLargo(i))
+                        nPos += aLargo(i)
+                        Dim st As String = s.Trim
+                        Select Case aTipo(i)
+                            Case "N"c, "F"c
+                                Dim d As Double
+                                If Double.TryParse(st.Replace(","c, "."c), Globalization.NumberStyles.Float, inv, d) Then
+                                    dr(i) = d
+                                End If
+                            Case "L"c
+                                If st <> "" AndAlso st <> "?" Then dr(i) = "TtYySs".Contains(st.Substring(0, 1))
+                            Case "D"c
+                                Dim f As Date
+                                If Date.TryParseExact(st, "yyyyMMdd", inv, Globalization.DateTimeStyles.None, f) Then dr(i) = f
+                            Case Else
+                                dr(i) = s.TrimEnd(" "c, ChrW(0))
+                        End Select
+                    Next
+                    dt.Rows.Add(dr)
+                Next
+            End Using
+
+            For Each dc As DataColumn In dt.Columns
+                If Not esaTabla.existeCampo(dc.ColumnName) Then
+                    If Not esaTabla.addCampo(dc) Then Return False
+                End If
+            Next
+            For Each dr As DataRow In dt.Rows
+                If Not esaTabla.addFila(dr) Then Return False
+            Next
+            esaTabla.Nombre = dt.TableName
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+#End Region
+
+End Module
