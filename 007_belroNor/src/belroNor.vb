@@ -189,7 +189,7 @@ Public Class clsCurvaBomba
 #End Region
 
 #Region "Interface IConNombre"
-    Public Property IDE() As Integer Implements funDeclara.IConNombre.IDE
+    Public Property IDE() As Integer Implements funGene.funDeclara.IConNombre.IDE
         Get
             Return nIde
         End Get
@@ -198,7 +198,7 @@ Public Class clsCurvaBomba
         End Set
     End Property
 
-    Public Property Nombre() As String Implements funDeclara.IConNombre.Nombre
+    Public Property Nombre() As String Implements funGene.funDeclara.IConNombre.Nombre
         Get
             Return sNombre
         End Get
@@ -330,7 +330,7 @@ Public Class clsCurvaBomba
     ''' Points are appended to any that already exist. On an exception it returns False, and
     ''' fields read before the failure keep their new values.
     ''' </summary>
-    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean Implements funDeclara.IConNombre.DeSerializaXML
+    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean Implements IConNombreSerializable.DeSerializaXML
         Try
             Dim nodo As Xml.XmlNode
             nodo = doc.SelectSingleNode(cabecera & "id")
@@ -384,7 +384,7 @@ Public Class clsCurvaBomba
         Return True
     End Function
 
-    Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements funDeclara.IConNombre.SerializaXML
+    Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements IConNombreSerializable.SerializaXML
         writer.WriteElementString("id", nIde.ToString)
         writer.WriteElementString("nombre", sNombre)
         ' The comment gives the readable type name. The reader only uses the numeric "tipo"
@@ -518,7 +518,7 @@ Public Class clsListadoCurvas
 #End Region
 
 #Region "Interface IConNombre"
-    Public Property IDE() As Integer Implements funDeclara.IConNombre.IDE
+    Public Property IDE() As Integer Implements funGene.funDeclara.IConNombre.IDE
         Get
             Return nIde
         End Get
@@ -527,7 +527,7 @@ Public Class clsListadoCurvas
         End Set
     End Property
 
-    Public Property Nombre() As String Implements funDeclara.IConNombre.Nombre
+    Public Property Nombre() As String Implements funGene.funDeclara.IConNombre.Nombre
         Get
             Return sNombre
         End Get
@@ -587,7 +587,7 @@ Public Class clsListadoCurvas
     ''' Curves are appended to any that already exist. A curve that fails to read is skipped.
     ''' addCurva then gives the rest new IDEs, so the ids stored in the file are not kept.
     ''' </summary>
-    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean Implements funDeclara.IConNombre.DeSerializaXML
+    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean Implements IConNombreSerializable.DeSerializaXML
         Try
             Dim nodo As Xml.XmlNode
             nodo = doc.SelectSingleNode(cabecera & "id")
@@ -627,7 +627,7 @@ Public Class clsListadoCurvas
         Return True
     End Function
 
-    Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements funDeclara.IConNombre.SerializaXML
+    Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements IConNombreSerializable.SerializaXML
         writer.WriteElementString("id", nIde.ToString)
         writer.WriteElementString("nombre", sNombre)
         writer.WriteStartElement("Curvas")

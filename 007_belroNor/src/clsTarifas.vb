@@ -652,7 +652,7 @@ Public Class clsTarifas
 
         Return True
     End Function
-    Public Function ficheroEscribe() As Boolean Implements IConArchivoSerializable.ficheroEscribe
+    Public Function ficheroEscribe() As Boolean
         Dim esteArchivo As clsArchivo
         Dim nombreFichero As String
         Dim renombrar As Boolean = False
@@ -688,7 +688,7 @@ Public Class clsTarifas
         Return ficheroEscribe(esteArchivo)
     End Function
 
-    Public Function ficheroEscribe(ByVal eseArchivo As clsArchivo) As Boolean Implements IConArchivoSerializable.ficheroEscribe
+    Public Function ficheroEscribe(ByVal eseArchivo As clsArchivo) As Boolean
         Dim estaOK As Boolean = False
         Try
             ' Any existing file is deleted before the new one is written.
@@ -731,11 +731,11 @@ Public Class clsTarifas
         Return estaOK
     End Function
 
-    Public Function ficheroLee() As Boolean Implements IConArchivoSerializable.ficheroLee
+    Public Function ficheroLee() As Boolean
         Return ficheroLee(Archivo)
     End Function
 
-    Public Function ficheroLee(ByVal eseArchivo As clsArchivo) As Boolean Implements IConArchivoSerializable.ficheroLee
+    Public Function ficheroLee(ByVal eseArchivo As clsArchivo) As Boolean
         Dim Ficheroleido As Boolean
         Dim doc As XmlDocument = New XmlDocument()
         Dim reader As XmlTextReader = Nothing

@@ -192,7 +192,7 @@ Public MustInherit Class clsCapa
     End Property
 
     'Seguro??
-    Public Property Archivo() As funGene.clsArchivo
+    Public Property Archivo() As funGene.clsArchivo Implements funGene.funDeclara.IConArchivo.Archivo
         Get
             Return oArchivo
         End Get
@@ -677,7 +677,7 @@ Public MustInherit Class clsCapa
     ''' number that fails to convert throws, and the catch returns False; settings read before that
     ''' point stay applied.
     ''' </summary>
-    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument, ByRef misCampos As ArrayList) As Boolean Implements funGene.funDeclara.IConArchivo.DeSerializaXML
+    Public Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument, ByRef misCampos As ArrayList) As Boolean
 #Region "Definicion de Variables"
         Dim leeApartadoAux As System.Xml.XmlNode
         Dim toleLaCapa As Boolean
@@ -1181,7 +1181,7 @@ Public MustInherit Class clsCapa
     ''' Writes the layer in the same element layout that DeSerializaXML reads. On failure it returns
     ''' False and leaves any open elements unclosed in the writer.
     ''' </summary>
-    Public Overridable Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements funGene.funDeclara.IConArchivo.SerializaXML
+    Public Overridable Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean
         Try
             'XML ATRIBUTO
             '<id>numero</id>
@@ -1469,10 +1469,10 @@ Public MustInherit Class clsCapa
         ToString = Me.Nombre
     End Function
 
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements funGene.funDeclara.IConArchivo.guardar
     End Function
 
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConArchivo.sePuedeCerrar
     End Function
 
 End Class

@@ -88,7 +88,7 @@ Public Class clsListadoCapas
     End Property
 #Region "implementacion de la interface IConArchivoSerializable"
 #Region "clsInfoArchivoNoSerializable"
-    Property Archivo() As clsArchivo Implements funDeclara.IConArchivoSerializable.Archivo
+    Property Archivo() As clsArchivo Implements funGene.funDeclara.IConArchivoSerializable.Archivo
         Get
             Return Me.miArchivo
         End Get
@@ -97,7 +97,7 @@ Public Class clsListadoCapas
         End Set
     End Property
 
-    Property Descripcion() As String Implements funDeclara.IConArchivoSerializable.Descripcion
+    Property Descripcion() As String Implements funGene.funDeclara.IConArchivoSerializable.Descripcion
         Get
             ' Descripcion, Fecha, Filtro and Nombre all read and write miArchivo, so they need it
             ' set; iniciaClase does this.
@@ -108,7 +108,7 @@ Public Class clsListadoCapas
         End Set
     End Property
 
-    Property Fecha() As Date Implements funDeclara.IConArchivoSerializable.Fecha
+    Property Fecha() As Date Implements funGene.funDeclara.IConArchivoSerializable.Fecha
         Get
             Return Me.miArchivo.Fecha
         End Get
@@ -117,7 +117,7 @@ Public Class clsListadoCapas
         End Set
     End Property
 
-    Property Filtro() As String Implements funDeclara.IConArchivoSerializable.Filtro
+    Property Filtro() As String Implements funGene.funDeclara.IConArchivoSerializable.Filtro
         Get
             Return Me.miArchivo.Filtro
         End Get
@@ -126,7 +126,7 @@ Public Class clsListadoCapas
         End Set
     End Property
 
-    Property HayCambios() As Boolean Implements funDeclara.IConArchivoSerializable.HayCambios
+    Property HayCambios() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.HayCambios
         Get
             Return Me.bHayCambios
         End Get
@@ -136,7 +136,7 @@ Public Class clsListadoCapas
     End Property
 
 
-    Property IDE() As Integer Implements funDeclara.IConArchivoSerializable.IDE
+    Property IDE() As Integer Implements funGene.funDeclara.IConArchivoSerializable.IDE
         Get
             Return nId
         End Get
@@ -145,7 +145,7 @@ Public Class clsListadoCapas
         End Set
     End Property
 
-    Property Nombre() As String Implements funDeclara.IConArchivoSerializable.Nombre
+    Property Nombre() As String Implements funGene.funDeclara.IConArchivoSerializable.Nombre
         Get
             Return miArchivo.Nombre
         End Get

@@ -12,8 +12,8 @@ Imports funGene.funDeclara.message
 
 <Serializable()> _
 Public Class clsMapa
-    Implements funDeclara.IEnumerable
-    Implements funDeclara.IDibujable
+    Implements funGene.funDeclara.IEnumerable
+    Implements funGene.funDeclara.IDibujable
     ''' <summary>
     ''' These numbers are stored as "tipo" in the XML and index aNumTipos. Renumbering them
     ''' breaks saved files and the counters.
@@ -46,7 +46,7 @@ Public Class clsMapa
     Private nAlto As Integer
     Private nAncho As Integer
 
-    Property Borra As Boolean Implements funDeclara.IDibujable.Borra
+    Property Borra As Boolean Implements funGene.funDeclara.IDibujable.Borra
         Get
             Return bToyBorrao
         End Get
@@ -55,7 +55,7 @@ Public Class clsMapa
         End Set
     End Property
 
-    Property HayCambios As Boolean Implements funDeclara.IDibujable.HayCambios
+    Property HayCambios As Boolean Implements funGene.funDeclara.IDibujable.HayCambios
         Get
             Return bHeCambiado
         End Get
@@ -63,7 +63,7 @@ Public Class clsMapa
             bHeCambiado = value
         End Set
     End Property
-    Property Height As Integer Implements funDeclara.IDibujable.Height
+    Property Height As Integer Implements funGene.funDeclara.IDibujable.Height
         Get
             Return miRectReal.Height
         End Get
@@ -71,7 +71,7 @@ Public Class clsMapa
             miRectReal.Height = value
         End Set
     End Property
-    Public Property Index As Integer Implements funDeclara.IDibujable.Index
+    Public Property Index As Integer Implements funGene.funDeclara.IDibujable.Index
         Get
             Return nIndice2
         End Get
@@ -85,7 +85,7 @@ Public Class clsMapa
     ''' Left, Top, Width and Height describe the window rectangle (DocWin). They are separate
     ''' from Ancho and Alto, the page size.
     ''' </summary>
-    Property Left As Integer Implements funDeclara.IDibujable.Left
+    Property Left As Integer Implements funGene.funDeclara.IDibujable.Left
         Get
             Return miRectReal.Left
         End Get
@@ -93,7 +93,7 @@ Public Class clsMapa
             miRectReal.X = value
         End Set
     End Property
-    Public Property Nombre As String Implements funDeclara.IDibujable.Nombre
+    Public Property Nombre As String Implements funGene.funDeclara.IDibujable.Nombre
         Get
             Return _Nombre
         End Get
@@ -101,7 +101,7 @@ Public Class clsMapa
             _Nombre = value
         End Set
     End Property
-    Public Property Orden As Integer Implements funDeclara.IDibujable.Orden
+    Public Property Orden As Integer Implements funGene.funDeclara.IDibujable.Orden
         Get
             Return nOrden
         End Get
@@ -111,12 +111,12 @@ Public Class clsMapa
     End Property
 
     ' Tipo: Desolver en un iDibujable
-    Public ReadOnly Property Tipo As funGene.funDeclara.eTiposForm Implements funDeclara.IDibujable.Tipo
+    Public ReadOnly Property Tipo As funGene.funDeclara.eTiposForm Implements funGene.funDeclara.IDibujable.Tipo
         Get
             Return funDeclara.eTiposForm.Mapa
         End Get
     End Property
-    Public Property Top As Integer Implements funDeclara.IDibujable.Top
+    Public Property Top As Integer Implements funGene.funDeclara.IDibujable.Top
         Get
             Return miRectReal.Top
         End Get
@@ -125,7 +125,7 @@ Public Class clsMapa
         End Set
     End Property
 
-    Public Property Visible As Boolean Implements funDeclara.IDibujable.Visible
+    Public Property Visible As Boolean Implements funGene.funDeclara.IDibujable.Visible
         Get
             Return bVisible
         End Get
@@ -134,7 +134,7 @@ Public Class clsMapa
         End Set
     End Property
 
-    Public Property Width As Integer Implements funDeclara.IDibujable.Width
+    Public Property Width As Integer Implements funGene.funDeclara.IDibujable.Width
         Get
             Return miRectReal.Width
         End Get
@@ -164,12 +164,12 @@ Public Class clsMapa
     End Property
 
     ' Count:          Funcion que debe dar el número de capas que lleva.  
-    Public ReadOnly Property Count As Integer Implements funDeclara.IEnumerable.Count
+    Public ReadOnly Property Count As Integer Implements funGene.funDeclara.IEnumerable.Count
         Get
             Return aGraficos.Count
         End Get
     End Property
-    Public ReadOnly Property Enumera As ArrayList Implements funDeclara.IEnumerable.Enumera
+    Public ReadOnly Property Enumera As ArrayList Implements funGene.funDeclara.IEnumerable.Enumera
         Get
             Return aGraficos
         End Get
@@ -215,7 +215,7 @@ Public Class clsMapa
             nIndice = Value
         End Set
     End Property
-    Public Property Lienzo As PictureBox Implements funDeclara.IDibujable.Lienzo
+    Public Property Lienzo As PictureBox Implements funGene.funDeclara.IDibujable.Lienzo
         Get
             Return picMapa
         End Get
@@ -297,9 +297,9 @@ Public Class clsMapa
 
     End Sub
 
-    Public Event actualizaLienzo As funDeclara.IDibujable.actualizaLienzoEventHandler Implements funDeclara.IDibujable.actualizaLienzo
-    Public Event dibujaLienzo As funDeclara.IDibujable.dibujaLienzoEventHandler Implements funDeclara.IDibujable.dibujaLienzo
-    Public Event refrescaLienzo As funDeclara.IDibujable.refrescaLienzoEventHandler Implements funDeclara.IDibujable.refrescaLienzo
+    Public Event actualizaLienzo As funGene.funDeclara.IDibujable.actualizaLienzoEventHandler Implements funGene.funDeclara.IDibujable.actualizaLienzo
+    Public Event dibujaLienzo As funGene.funDeclara.IDibujable.dibujaLienzoEventHandler Implements funGene.funDeclara.IDibujable.dibujaLienzo
+    Public Event refrescaLienzo As funGene.funDeclara.IDibujable.refrescaLienzoEventHandler Implements funGene.funDeclara.IDibujable.refrescaLienzo
     ' A2011_1221_0054
     Public Function Add(ByVal miGrafi As clsGrafiInfo, bAutoAjuste As Boolean) As Boolean
         Dim bRetorno As Boolean = False
@@ -602,7 +602,7 @@ Public Class clsMapa
     ''' <summary>
     ''' Returns a new Bitmap, so later redraws of Lienzo do not change the returned image.
     ''' </summary>
-    Public Function generaImagen(bReDibuja As Boolean, nPintaEscala As Byte) As Image Implements funDeclara.IDibujable.generaImagen
+    Public Function generaImagen(bReDibuja As Boolean, nPintaEscala As Byte) As Image Implements funGene.funDeclara.IDibujable.generaImagen
         Dim bmpMapa As Bitmap
         Dim pmpMapa As PictureBox = New PictureBox
 

@@ -20,7 +20,7 @@ Imports System.Xml.Serialization
 ''' This is one map view. It holds its layers in drawing order, a current map rectangle (the
 ''' base rectangle), a study area, a maximum extent and a history of earlier rectangles.
 ''' </summary>
-<Serializable()> Public Class clsVista : Inherits clsGeoRectangulo : Implements IDibujable
+<Serializable()> Public Class clsVista : Inherits clsGeoRectangulo : Implements IDibujable, funGene.funDeclara.IEnumerable
 
     Private sAli As String
     Private nOrden As Integer
@@ -553,7 +553,7 @@ Leave_Function:
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public ReadOnly Property Count() As Integer Implements IDibujable.Count
+    Public ReadOnly Property Count() As Integer Implements funGene.funDeclara.IEnumerable.Count
         Get
             Count = misCapas.Count
         End Get
@@ -576,7 +576,7 @@ Leave_Function:
         End If
         Return nResp
     End Function
-    Public ReadOnly Property Enumera() As ArrayList Implements IDibujable.Enumera
+    Public ReadOnly Property Enumera() As ArrayList Implements funGene.funDeclara.IEnumerable.Enumera
         Get
             Return misCapas
         End Get
@@ -586,7 +586,7 @@ Leave_Function:
     ''' <param name="Index">Indice buscado</param>
     ''' <returns>clsCapa</returns>
     ''' <remarks>Si no existe devuelve Nothinmg</remarks>
-    Public Function Item(ByVal Index As Integer) As clsCapa Implements IDibujable.Item
+    Public Function Item(ByVal Index As Integer) As clsCapa
         ' Index is 0-based, and an out-of-range value gives Nothing instead of an exception.
         Return If(misCapas.Count > 0 And 0 <= Index And Index < misCapas.Count, misCapas(Index), Nothing)
     End Function
@@ -611,7 +611,7 @@ Leave_Function:
     ''' <param name="Index">.Indice de la capa</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function Remove(ByVal Index As Integer) As Boolean Implements IDibujable.Remove
+    Public Function Remove(ByVal Index As Integer) As Boolean
         ' The index is 0-based. Remaining layers keep their IDE until reNumeraIDE is called.
         Try
             If misCapas.Count > 0 And 0 <= Index And Index < misCapas.Count Then
@@ -956,7 +956,7 @@ fin_funcion:
             oCapaX.HayCambios = False
         Next
     End Sub
-    Public Function dibuja(ByVal G As Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As RectangleF
+    Public Function dibuja(ByVal G As Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As RectangleF Implements IDibujable.dibuja
         Try
             ' On an exception this returns the default RectangleF, which is all zeros.
             Dim miAreaReal As New Rectangle(0, 0, Lienzo.Width, Lienzo.Height)
@@ -980,7 +980,7 @@ fin_funcion:
         Me.dibujarClase(Gr, New Rectangle(0, 0, Lienzo.Width, Lienzo.Height), bRedibuja, Color.PaleGreen.ToArgb, 1)
         Call cierraLienzo(Lienzo, bb, True)
     End Function
-    Public Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean
+    Public Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean Implements IDibujable.dibujarClase
         Dim miLapiz As Pen
         Dim miBrocha As Brush
         Dim miColor = Color.Black
@@ -1044,7 +1044,7 @@ ep_Salir:
         End If
         Return Nothing
     End Function
-    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nPintaEscala As Byte) As Image
+    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nPintaEscala As Byte) As Image Implements IDibujable.generaImagen
         Dim PICIN As New PictureBox
         If bReDibuja Then
             Call dibujaVista()
