@@ -42,11 +42,11 @@ Public Class clsPintaGrafico
     '----------------------------------------------
     Public bConservarRelacionAnchoAlto As Boolean = True ' 30-01-2014: para conservar la relación de aspecto del área de trabajo.
     '-------------------------------------------------
-    Public Event actualizaLienzo(sender As Object, oLienzo As PictureBox) Implements funGene.funDeclara.IDibujable.actualizaLienzo
-    Public Event dibujaLienzo(G As Graphics, factorAumento As Single) Implements funGene.funDeclara.IDibujable.dibujaLienzo
+    Public Event actualizaLienzo As funGene.funDeclara.IDibujable.actualizaLienzoEventHandler Implements funGene.funDeclara.IDibujable.actualizaLienzo
+    Public Event dibujaLienzo As funGene.funDeclara.IDibujable.dibujaLienzoEventHandler Implements funGene.funDeclara.IDibujable.dibujaLienzo
     Public Event dibujaResto(G As Graphics, nTipoSobrecarga As Byte)
     '------------------------------------------------------------
-    Public Event refrescaLienzo(ByVal sender As Object, ByVal bReSize As Boolean) Implements funGene.funDeclara.IDibujable.refrescaLienzo
+    Public Event refrescaLienzo As funGene.funDeclara.IDibujable.refrescaLienzoEventHandler Implements funGene.funDeclara.IDibujable.refrescaLienzo
 
     '------------------------------------------------------------
 
@@ -331,7 +331,7 @@ Public Class clsPintaGrafico
 
     '-------------------------------------------------
     ' 27-04-2011: respeta la relacion del tamaño inicial del lienzo
-    Public Function dibuja(ByVal G As Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As RectangleF
+    Public Function dibuja(ByVal G As Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As RectangleF Implements funGene.funDeclara.IDibujable.dibuja
         ' Any exception is swallowed, and the function then returns an empty RectangleF.
         Try
             Dim areaOri As RectangleF
@@ -433,7 +433,7 @@ Public Class clsPintaGrafico
         Return True
     End Function
     '-------------------------------------------------------------------------------------
-    Public Overridable Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional nModo As Integer = 0) As Boolean
+    Public Overridable Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional nModo As Integer = 0) As Boolean Implements funGene.funDeclara.IDibujable.dibujarClase
         Dim alto As Single
         Dim ancho As Single
 
@@ -457,7 +457,7 @@ Public Class clsPintaGrafico
         Return False
     End Function
 
-    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nTipoSobrecarga As Byte) As Image
+    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nTipoSobrecarga As Byte) As Image Implements funGene.funDeclara.IDibujable.generaImagen
         Dim ii As System.Drawing.Bitmap
         Dim GG As Graphics
 
