@@ -14,6 +14,8 @@ Public Class clsSimbolo
     Public sIde As String
 
     Public sTexto As String
+    ''' <summary>Pattern code of a hatch symbol (letter plus 12-character layers).</summary>
+    Public Trama As String
 
 
     Public miTexto As clsTexto
@@ -173,6 +175,7 @@ Public Class clsSimbolo
         Me.sIde = simboloOri.sIde
 
         Me.sTexto = simboloOri.sTexto
+        Me.Trama = simboloOri.Trama
 
 
         ' miTexto is cloned, so the source's miTexto must not be Nothing.
@@ -226,6 +229,7 @@ Public Class clsSimbolo
         Me.sIde = ""
 
         Me.sTexto = ""
+        Me.Trama = ""
 
         ' The default label text is empty, so it draws nothing until Texto is set.
         Me.miTexto = New clsTexto(0, 0, "", New System.Drawing.Font("Arial", 11), Color.Black, AlineacionesTexto.CC)
