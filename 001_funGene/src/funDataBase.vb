@@ -198,7 +198,7 @@ Public Module funDataBase
 
     ''' <summary>
     ''' Reads a dBASE file (oArchivo, extension "dbf" added when the name has none) into
-    ''' esaTabla, which must be open and empty of user fields: each field becomes a column (C as
+    ''' esaTabla: each field becomes a column (C as
     ''' String, N as Double or Integer when it has no decimals, F as Double, L as Boolean, D as
     ''' Date, anything else as String) and each record not marked deleted becomes a row. Fields
     ''' named like the internal ones fill those. Texts are read in code page 1252. False when the
@@ -274,14 +274,10 @@ Public Module funDataBase
                 Next
             End Using
 
-            For Each dc As DataColumn In dt.Columns
-                If Not esaTabla.existeCampo(dc.ColumnName) Then
-                    If Not esaTabla.addCampo(dc) Then Return False
-                End If
-            Next
-            For Each dr As DataRow In dt.Rows
-                If Not esaTabla.addFila(dr) Then Return False
-            Next
+            ' The structure and the rows are built by clsTabla itself, then copied into esaTabla.
+            Dim oLeida As New clsTabla(dt, esaTabla.CamposFijos)
+            If Not oLeida.Abierta OrElse oLeida.Filas <> dt.Rows.Count Then Return False
+            esaTabla.copiaClase(oLeida)
             esaTabla.Nombre = dt.TableName
             Return True
         Catch ex As Exception

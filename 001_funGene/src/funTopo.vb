@@ -35,8 +35,7 @@ Public Module funTopo
     End Function
 
     ''' <summary>
-    ''' Length of the line through the points in order. The ring is not closed here: a caller that
-    ''' wants the full perimeter of a polygon repeats the first point at the end.
+    ''' Perimeter of the polygon through the points in order, closed back to the first point.
     ''' </summary>
     Public Function calculaPerimetro(ByVal misPuntos As IList) As Double
         If misPuntos Is Nothing OrElse misPuntos.Count < 2 Then Return 0
@@ -47,7 +46,8 @@ Public Module funTopo
             nSuma += distPuntoPunto(pAnt, p)
             pAnt = p
         Next
-        Return nSuma
+        ' The ring is closed back to its first vertex; a list that repeats it adds nothing.
+        Return nSuma + distPuntoPunto(pAnt, aPuntoF(misPuntos(0)))
     End Function
 
     Private Function aPuntoF(ByVal o As Object) As PointF
