@@ -58,10 +58,13 @@ Public Class clsConexBD
             Return bConCadena
         End Get
     End Property
-    Public ReadOnly Property SoySQL() As Boolean
+    Public Property SoySQL() As Boolean
         Get
             Return bSoySQL
         End Get
+        Set(ByVal value As Boolean)
+            bSoySQL = value
+        End Set
     End Property
     ''' <summary>
     ''' Delimitador de fechas en las órdenes SQL: # en Access, ' en SQL Server.
@@ -71,45 +74,69 @@ Public Class clsConexBD
             Return If(bSoySQL, "'", "#")
         End Get
     End Property
-    Public ReadOnly Property ServidorBD() As String
+    Public Property ServidorBD() As String
         Get
             Return sServidor
         End Get
+        Set(ByVal value As String)
+            sServidor = value
+        End Set
     End Property
-    Public ReadOnly Property NombreBD() As String
+    Public Property NombreBD() As String
         Get
             Return sNombreBD
         End Get
+        Set(ByVal value As String)
+            sNombreBD = value
+        End Set
     End Property
-    Public ReadOnly Property UsuarioSQL() As String
+    Public Property UsuarioSQL() As String
         Get
             Return sUsuarioSQL
         End Get
+        Set(ByVal value As String)
+            sUsuarioSQL = value
+        End Set
     End Property
-    Public ReadOnly Property ContraseñaSQL() As String
+    Public Property ContraseñaSQL() As String
         Get
             Return sContraseñaSQL
         End Get
+        Set(ByVal value As String)
+            sContraseñaSQL = value
+        End Set
     End Property
-    Public ReadOnly Property SeguridadWindows() As Boolean
+    Public Property SeguridadWindows() As Boolean
         Get
             Return bSeguWin
         End Get
+        Set(ByVal value As Boolean)
+            bSeguWin = value
+        End Set
     End Property
-    Public ReadOnly Property FicheroMDB() As clsArchivo
+    Public Property FicheroMDB() As clsArchivo
         Get
             Return oFicheroMDB
         End Get
+        Set(ByVal value As clsArchivo)
+            oFicheroMDB = value
+        End Set
     End Property
-    Public ReadOnly Property UsuarioAccess() As String
+    Public Property UsuarioAccess() As String
         Get
             Return sUsuarioAccess
         End Get
+        Set(ByVal value As String)
+            sUsuarioAccess = value
+        End Set
     End Property
-    Public ReadOnly Property ContraseñaAccess() As String
+    Public Property ContraseñaAccess() As String
         Get
             Return sContraseñaAccess
         End Get
+        Set(ByVal value As String)
+            sContraseñaAccess = value
+        End Set
     End Property
 #End Region
 
