@@ -1,0 +1,75 @@
+Imports System.ComponentModel
+
+' _________________________________________________________________
+' Formulario base cuyo fondo se rellena con dos colores y un gradiente
+' _________________________________________________________________
+Public Class ctlFormRelleno
+    Inherits System.Windows.Forms.Form
+
+    Private mBackColor1 As Color = SystemColors.Control
+    Private mBackColor2 As Color = SystemColors.ControlDark
+    Private mGradiente As funGDI.funRelleno.tipoGradiente = funGDI.funRelleno.tipoGradiente.Vertical
+    Private bDegradado As Boolean
+
+    Public Sub New()
+        Me.SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)
+    End Sub
+
+    <Browsable(True), Category("Relleno"), DefaultValue(GetType(Color), "Control")> _
+    Public Property BackColor1 As Color
+        Get
+            Return mBackColor1
+        End Get
+        Set(ByVal value As Color)
+            mBackColor1 = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    <Browsable(True), Category("Relleno"), DefaultValue(GetType(Color), "ControlDark")> _
+    Public Property BackColor2 As Color
+        Get
+            Return mBackColor2
+        End Get
+        Set(ByVal value As Color)
+            mBackColor2 = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    <Browsable(True), Category("Relleno"), DefaultValue(GetType(funGDI.funRelleno.tipoGradiente), "Vertical")> _
+    Public Property Gradiente As funGDI.funRelleno.tipoGradiente
+        Get
+            Return mGradiente
+        End Get
+        Set(ByVal value As funGDI.funRelleno.tipoGradiente)
+            mGradiente = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    <Browsable(True), Category("Relleno"), DefaultValue(False)> _
+    Public Property DegradadoCentral As Boolean
+        Get
+            Return bDegradado
+        End Get
+        Set(ByVal value As Boolean)
+            bDegradado = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
+        rellenaFondo(e.Graphics, Me.ClientRectangle, mGradiente, mBackColor1, mBackColor2, bDegradado)
+    End Sub
+
+    ''' <summary>Rellena el rectángulo con la brocha del gradiente; sin área no pinta nada.</summary>
+    Friend Shared Sub rellenaFondo(ByVal g As Graphics, ByVal r As Rectangle, ByVal eGradiente As funGDI.funRelleno.tipoGradiente,
+                                   ByVal c1 As Color, ByVal c2 As Color, ByVal bCentral As Boolean)
+        If r.Width <= 0 OrElse r.Height <= 0 Then Return
+        Using miBrocha As Brush = funGDI.funRelleno.devuelveBrocha(New RectangleF(r.X, r.Y, r.Width, r.Height), eGradiente, c1, c2, bCentral)
+            g.FillRectangle(miBrocha, r)
+        End Using
+    End Sub
+
+End Class
