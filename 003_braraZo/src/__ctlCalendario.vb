@@ -2,7 +2,7 @@
 ''' MonthCalendar fixed at twelve months, 4 across and 3 down. It learns the pixel position of each
 ''' month's first Monday so pintaMe handlers can draw over any day through posicionFecha.
 ''' </summary>
-Public Class __ctlCalendario
+Partial Public Class __ctlCalendario
   Inherits MonthCalendar
 
   Protected Shared WM_PAINT As Integer = &HF
