@@ -302,9 +302,9 @@ Public Class ctlDataGridTextBoxColumnSoloNumeros
     Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
         Dim eRestTecla As funGene.funValidaTeclas.RestriccionTeclas
         If bDecimal Then
-            eRestTecla = funGene.funValidaTeclas.RestriccionTeclas.Decimales
+            eRestTecla = funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal
         Else
-            eRestTecla = funGene.funValidaTeclas.RestriccionTeclas.Numeros
+            eRestTecla = funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros
         End If
         ' The allowed keys are chosen per keystroke, so a change to EsDecimal applies from the
         ' next key.
@@ -383,6 +383,10 @@ End Class
 ''' <remarks></remarks>
 Public Class ctlDataGridTextAlignColumn
     Inherits ctlDataGridTextBoxColumn
+
+    Public Sub New(ByVal dgEstiloColumna As DataGridTableStyle, ByVal sCampo As String)
+        MyBase.New(dgEstiloColumna, sCampo)
+    End Sub
 
 
     Private _margin As Point

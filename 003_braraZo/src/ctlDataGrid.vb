@@ -106,7 +106,7 @@ Public Class ctlDataGrid
         End Get
 
     End Property
-    Private _tiGradiente As tipoGradiente = funRelleno.tipoGradiente.TG_FORWARDDIAGONAL
+    Private _tiGradiente As tipoGradiente = funRelleno.tipoGradiente.ForwardDiagonal
     Public Property Titulo_Relleno() As funGDI.funRelleno.tipoGradiente
         Get
             Return _tiGradiente
@@ -715,11 +715,11 @@ Public Class ctlDataGrid
                     If Me.bHayColSel AndAlso numCol = Me.nColu Then
                         miBrocha = devuelveBrocha(micelda, _
                                             _tiGradiente, _
-                                            _tiColor1, _tiColorSel,  , 20)
+                                            _tiColor1, _tiColorSel, False, 20)
                     Else
                         miBrocha = devuelveBrocha(micelda, _
                                             _tiGradiente, _
-                                            _tiColor1, _tiColor2, , 20)
+                                            _tiColor1, _tiColor2, False, 20)
                     End If
                     gr.FillRectangle(miBrocha, micelda)
                     gr.DrawRectangle(New System.Drawing.Pen(Me.GridLineColor), micelda)
@@ -768,15 +768,15 @@ Public Class ctlDataGrid
             ' When the cell is narrower than the text width minus 3, the title is left-aligned
             ' from the cell edge. Otherwise it is centred at the midpoint plus 3.
             If rs.Width < nTam - 3 Then
-                alinea = AlineacionesTexto.ALI_IZQ_ABAJO
+                alinea = AlineacionesTexto.LL
                 nLeft = rs.Left
             Else
-                alinea = AlineacionesTexto.ALI_CENTRO_ABAJO
+                alinea = AlineacionesTexto.LC
                 nLeft = rs.Left + rs.Width / 2 + 3
             End If
 
             rsTam = pintaTexto(G, nLeft, nTop, _
-                 sTexto, miFuente, Me.HeaderForeColor, alinea)
+                 sTexto, miFuente, Me.HeaderForeColor, alinea, 0)
         End If
 
     End Sub
@@ -794,18 +794,18 @@ Public Class ctlDataGrid
         nTop = rs.Top + Me.Font.GetHeight(G) / 2 + 6
         Select Case miColumna.Alignment
             Case HorizontalAlignment.Left
-                alinea = funGDI.funGDI.AlineacionesTexto.ALI_IZQ_ABAJO
+                alinea = funGDI.funGDI.AlineacionesTexto.LL
                 nLeft = rs.Left + 3
             Case HorizontalAlignment.Center
-                alinea = funGDI.funGDI.AlineacionesTexto.ALI_CENTRO_ABAJO
+                alinea = funGDI.funGDI.AlineacionesTexto.LC
                 nLeft = rs.Left + rs.Width / 2 + 3
             Case Else
-                alinea = funGDI.funGDI.AlineacionesTexto.ALI_DCHA_ABAJO
+                alinea = funGDI.funGDI.AlineacionesTexto.LR
                 nLeft = rs.Left + rs.Width - 3
         End Select
 
         rs = funGDI.funGDI.pintaTexto(G, nLeft, nTop, _
-                sTexto, Me.Font, Me.HeaderForeColor, alinea, , True)
+                sTexto, Me.Font, Me.HeaderForeColor, alinea, 0, True)
 
     End Sub
 

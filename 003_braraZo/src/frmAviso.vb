@@ -56,7 +56,7 @@ Public Class frmAviso
         Me.Font = Me.sTexto.Font
     End Sub
     Public Sub New(ByVal _sTexto As String)
-        MyClass.New(New funGDI.clsTexto(0, 0, _sTexto, New Font("Comic Sans MS", 16, FontStyle.Bold), SystemColors.Info, AlineacionesTexto.CentroMedio, 0))
+        MyClass.New(New funGDI.clsTexto(0, 0, _sTexto, New Font("Comic Sans MS", 16, FontStyle.Bold), SystemColors.Info, AlineacionesTexto.CC, 0))
     End Sub
 #End Region
 #Region "Funciones"
@@ -86,7 +86,7 @@ Public Class frmAviso
                 sTexto.escribeMe(miG, cX + i, cY + i)
             End If
         Next
-        miBrocha = devuelveBrocha(rectContenedor, tipoGradiente.ModoNuestro, System.Drawing.Color.Blue, System.Drawing.Color.DeepSkyBlue, True, 20)
+        miBrocha = devuelveBrocha(rectContenedor, tipoGradiente.DesdeCentro, System.Drawing.Color.Blue, System.Drawing.Color.DeepSkyBlue, True, 20)
         sTexto.escribeMe(miG, cX + DISTANCIA - 2, cY + DISTANCIA - 2, miBrocha)
     End Sub
 #End Region

@@ -100,7 +100,7 @@ Public Class frmNombre
 
     Private Sub frmHerramientas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         elToolTip = New ToolTip
-        sIdioma = IdiomaDeLaLibreria()
+        sIdioma = funGene.funDeclara.IdiomaDeLaLibreria()
 
         Establecer_Idioma()
 

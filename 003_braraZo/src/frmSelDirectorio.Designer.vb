@@ -165,7 +165,7 @@ Partial Class frmSelDirectorio
     Me.Controls.Add(Me.panBot)
     Me.Controls.Add(Me.panTop)
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-    Me.Gradiente = funGDI.funRelleno.tipoGradiente.Raising_Diagonal_Forward
+    Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
     Me.MaximizeBox = False
     Me.MinimizeBox = False
     Me.Name = "frmSelDirectorio"

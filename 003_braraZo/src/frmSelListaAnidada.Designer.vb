@@ -149,7 +149,7 @@ Partial Class frmSelListaAnidada
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.b2_Horizontal
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSelListaAnidada"

@@ -76,7 +76,7 @@ Partial Class frmZoom
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TrackBar1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.b8_Diagonal_Inversa
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.BackwardDiagonal
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
