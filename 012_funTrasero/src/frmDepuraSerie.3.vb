@@ -1,4 +1,4 @@
-#If _MyType = "WindowsForms" Then
+﻿#If _MyType = "WindowsForms" Then
 Option Explicit On
 #End If
 Imports CH = funciones.funCH
@@ -44,7 +44,6 @@ Partial Public Class frmDepuraSerie
     Private miProyecto As funDeclara.IConSeries
 
     '--------------------IdeConGrafico------------------------
-    Private miGrafico As clsGrafico
     '#### Heredado de la I del Gráfico
     Public Property ElProyecto() As funDeclara.IConSeries
         Get
@@ -67,7 +66,6 @@ Partial Public Class frmDepuraSerie
     End Property
 
     '*************************IconoListas******************************
-    Private miSerieCopia As clsSerieDatos = Nothing
     Private bHayAlgo As Boolean = False
     Public Property HayAlgo() As Boolean
         Get

@@ -1,4 +1,4 @@
-Option Strict Off
+﻿Option Strict Off
 Option Explicit On
 
 Imports System.Drawing
@@ -98,25 +98,20 @@ Partial Public Class frmDepuraSerie
     Private sNombre As String
 
     '*return true if graph is containing something ptc return bHayAlgo
-    Private bHayAlgo As Boolean
     '*possible maximum amount of variables used
     Private nVarMax As Integer
     '*array to store fields which will be represented
     Private aCampoR() As Integer
 
     '*project in which belongs window
-    Protected miProyecto As funDeclara.IConSeries
 
     '*acceso a clsGrafico
 
     '*acceso a ventana de Notas
-    Friend WithEvents fNotas As braraZo.frmNotas
 
     Private bMeMeto As Boolean
     Private moviendo As Boolean
     Private bSiDibujo As Boolean
-    Private bCerrarForm As Boolean
-    Private bHayCambios As Boolean
 
     '*punto in which is set
     Private pPunto1 As System.Drawing.Point
@@ -129,7 +124,6 @@ Partial Public Class frmDepuraSerie
     ''' This is an untyped list, so its elements come back as Object. With Option Strict Off they
     ''' are late-bound at use, and a wrong element type fails only at run time.
     ''' </summary>
-    Private esaListaSeries As ArrayList
 
     '*el gráfico en memoria
     Private oGrafico As funGDI.clsGrafico
@@ -159,14 +153,8 @@ Partial Public Class frmDepuraSerie
     ''' Like esaListaSeries, this holds Object elements. A cast or late-bound call is needed to use
     ''' them as checkboxes or anything else.
     ''' </summary>
-    Private colCheks As ArrayList
-    Private bVerLeyenda As Boolean
-    Private nAltoLeyendaMapa As Integer
-    Private nAltoPicParametros As Integer
-    Private bHayQueDibujar As Boolean
 
     '-> Mostrar u ocultar todo menos el gráfico de las series
-    Private bVerResto As Boolean
 
     Private bHayExcel As Boolean
 
@@ -174,7 +162,6 @@ Partial Public Class frmDepuraSerie
     ''' This array is declared without bounds, so it is Nothing until it is allocated, as are aMapex
     ''' and aCampoR. Indexing any of them earlier throws NullReferenceException.
     ''' </summary>
-    Private apicPanel() As funGDI.funGDI.PanelEx
 
     ''' <summary>
     ''' Being Private and Const, the value is fixed at compile time and visible only within this
@@ -183,8 +170,6 @@ Partial Public Class frmDepuraSerie
     Private Const tMinWidth As Integer = 125
 
     '*Evento MuestraAyuda
-    Public Event MuestraAyuda As MuestraAyudaEventHandler
 
     '*Evento MeCierro
-    Public Event MeCierro As MeCierroEventHandler
 End Class
