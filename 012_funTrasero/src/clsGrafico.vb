@@ -1,4 +1,4 @@
-Imports System.Drawing
+﻿Imports System.Drawing
 Imports System.Collections
 Imports System.Collections.Generic
 Imports funGene
@@ -105,9 +105,9 @@ Partial Public Class clsGrafico
 #Region " ----------------------------- definición de eventos "
 
 #Region " ----------------------- codigo necesario para la interfase IDibujable"
-    Public Event actualizaLienzo() Implements funGene.funDeclara.IDibujable.actualizaLienzo
-    Public Event dibujaLienzo() Implements funGene.funDeclara.IDibujable.dibujaLienzo
-    Public Event refrescaLienzo() Implements funGene.funDeclara.IDibujable.refrescaLienzo
+    Public Event actualizaLienzo As funGene.funDeclara.IDibujable.actualizaLienzoEventHandler Implements funGene.funDeclara.IDibujable.actualizaLienzo
+    Public Event dibujaLienzo As funGene.funDeclara.IDibujable.dibujaLienzoEventHandler Implements funGene.funDeclara.IDibujable.dibujaLienzo
+    Public Event refrescaLienzo As funGene.funDeclara.IDibujable.refrescaLienzoEventHandler Implements funGene.funDeclara.IDibujable.refrescaLienzo
 #End Region
 
 
@@ -117,7 +117,7 @@ Partial Public Class clsGrafico
 
 #Region " ----------------------------- definición de propiedades "
 
-    Public Property FechaFinal() As Date
+    Public Property FechaFinal() As Date Implements funDeclara.ITratamientoTempo.FechaFinal
         Get
             Return Me._fechaFinal
         End Get
@@ -130,7 +130,7 @@ Partial Public Class clsGrafico
         End Set
     End Property
 
-    Public Property FechaInicio() As Date
+    Public Property FechaInicio() As Date Implements funDeclara.ITratamientoTempo.FechaInicio
         Get
             Return Me._fechaInicio
         End Get
@@ -143,7 +143,7 @@ Partial Public Class clsGrafico
         End Set
     End Property
 
-    Public Property FormatoFecha() As String
+    Public Property FormatoFecha() As String Implements funDeclara.ITratamientoTempo.FormatoFecha
         Get
             Return Me._formatoFecha
         End Get
@@ -159,7 +159,7 @@ Partial Public Class clsGrafico
         End Set
     End Property
 
-    Public Property Intervalo() As Integer
+    Public Property Intervalo() As Integer Implements funDeclara.ITratamientoTempo.Intervalo
         Get
             Return Me.numInter
         End Get
@@ -170,7 +170,7 @@ Partial Public Class clsGrafico
         End Set
     End Property
 
-    Public Property TratamientoTemporal() As funDeclara.Tratamiento_Temporal
+    Public Property TratamientoTemporal() As funDeclara.Tratamiento_Temporal Implements funDeclara.ITratamientoTempo.TratamientoTemporal
         Get
             Return Me.oTratamientoTemp
         End Get
@@ -775,7 +775,7 @@ Partial Public Class clsGrafico
 
     ''' <summary>dibuja el grafico en el contexto que lo llama</summary>
     ''' <param name="G">contexto que recibe el control</param>
-    Public Function dibuja(ByVal G As System.Drawing.Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As System.Drawing.RectangleF
+    Public Function dibuja(ByVal G As System.Drawing.Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As System.Drawing.RectangleF Implements funGene.funDeclara.IDibujable.dibuja
         Try
             Dim miRectReal As Rectangle = New Rectangle(0, 0, Me.Lienzo.Width, Me.Lienzo.Height)
             Dim miAreaDibu As RectangleF = ajustaAreaLienzo(CType(miRectReal, RectangleF), New RectangleF(0, 0, nAncho, nAlto), 10)
@@ -1297,7 +1297,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
     ''' <summary>
     ''' genera una imagen del grafico. 
     ''' </summary>
-    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nPintaEscala As Byte) As System.Drawing.Image
+    Public Function generaImagen(ByVal bReDibuja As Boolean, ByVal nPintaEscala As Byte) As System.Drawing.Image Implements funGene.funDeclara.IDibujable.generaImagen
 
         Dim unaGrafica As New System.Windows.Forms.PictureBox, mIm As Bitmap
 

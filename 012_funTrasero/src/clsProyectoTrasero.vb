@@ -1,4 +1,4 @@
-Imports System.Windows.Forms
+﻿Imports System.Windows.Forms
 Imports System.Xml.Serialization
 Imports funGene.funGene
 Imports funGene.funExtensiones
@@ -90,7 +90,7 @@ Imports braraZo.braraZo
     End Property
 #End Region
 
-    Public Function fechaUltimoDato() As Date
+    Public Function fechaUltimoDato() As Date Implements funDeclara.ITratamientoTempo.fechaUltimoDato
         Return funTrasero.fechaUltimoDato(Me)
     End Function
 
@@ -104,7 +104,7 @@ Imports braraZo.braraZo
     ''' compruebaNombreSeries then returns an empty string. Otherwise the series object itself is
     ''' renamed if needed and gets IDE = count + 1, so the third series gets IDE 3.
     ''' </summary>
-    Public Function AddSerie(esaSerie As clsSerieDatosTempo) As Boolean
+    Public Function AddSerie(esaSerie As clsSerieDatosTempo) As Boolean Implements funDeclara.ITratamientoTempoConSeries.meteSerie
         ' Añade una Serie al ArrayList de Series, controlando posible nombre duplicado.
         Dim sNombre = Me.compruebaNombreSeries(esaSerie.Nombre)
         If sNombre <> "" Then
@@ -162,7 +162,7 @@ L0:
             Return Me.misGraficos.Count
         End Get
     End Property
-    <XmlIgnore()> Public ReadOnly Property CuentaSeries As Integer
+    <XmlIgnore()> Public ReadOnly Property CuentaSeries As Integer Implements funDeclara.IConSeries.CuentaSeries
         Get
             Return Me.misSeries.Count
         End Get
@@ -172,7 +172,7 @@ L0:
             Return Me.misGraficos
         End Get
     End Property
-    <XmlIgnore()> Public ReadOnly Property EnumeraSeries As ArrayList
+    <XmlIgnore()> Public ReadOnly Property EnumeraSeries As ArrayList Implements funDeclara.IConSeries.EnumeraSeries
         Get
             Return Me.misSeries
         End Get
@@ -181,6 +181,17 @@ L0:
     ''' nIndex is 0-based, unlike the 1-based Index set on each chart. An out-of-range index returns
     ''' Nothing.
     ''' </summary>
+    Public Function meteSeries(laLista As Generic.List(Of clsSerieDatosTempo)) As Boolean Implements funDeclara.ITratamientoTempoConSeries.meteSeries
+        ' Adds each series of the list as AddSerie does; True only when every one was added.
+        Dim bTodas As Boolean = True
+        For Each cSerie As clsSerieDatosTempo In laLista
+            If Not Me.AddSerie(cSerie) Then bTodas = False
+        Next
+        Return bTodas
+    End Function
+    Public Sub iniciaSeries() Implements funDeclara.ITratamientoTempoConSeries.iniciaSeries
+        Me.misSeries.Clear()
+    End Sub
     Public Function ItemGrafico(nIndex As Integer) As clsGrafico
         If Me.misGraficos.Count > 0 Then
             If funGene.funMates.InterCerrado(0, nIndex, Me.misGraficos.Count - 1) Then

@@ -1,4 +1,4 @@
-Imports funGene.funMates
+﻿Imports funGene.funMates
 Imports funGene.funExtensiones
 Imports funGene.funDeclara
 Imports funGDI
@@ -14,7 +14,7 @@ Imports funGene
 Public Class clsRepresentaSerie
 #Region "Estado interno"
     Private numID As Integer
-    Private miSerie As funTrasero.clsSerieDatos
+    Private miSerie As clsSerieDatos
     Private tipoRepre As Tipo_Representacion
     Private colorLin As Color
     Private anchoLin As Byte

@@ -282,8 +282,8 @@ teEscribo:
 #Region "abstract"
     Public MustOverride Function limpiarDatos() As Boolean
     Public MustOverride Function obtenerDatosVector(ByRef serX As Single(), ByRef serY As Single()) As Integer
-    Public MustOverride Function guardar() As Boolean
-    Public MustOverride Function sePuedeCerrar() As Boolean
+    Public MustOverride Function guardar() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.guardar
+    Public MustOverride Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.sePuedeCerrar
 #End Region
 
 End Class

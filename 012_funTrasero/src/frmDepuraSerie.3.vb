@@ -35,8 +35,6 @@ Partial Public Class frmDepuraSerie
     Inherits System.Windows.Forms.Form
     Implements funGene.funDeclara.IConNombre, funDeclara.IConGrafico
 
-    Public Event MuestraAyuda(ByVal cualForm As String)
-    Public Event MeCierro()
 
 #Region "Variables Globales"
 
@@ -178,13 +176,13 @@ Partial Public Class frmDepuraSerie
     End Function
     '*******************************************************************************************
     '*******************************************************************************************
-    Public Function generaImagen(ByVal nPintaEscala As Byte) As Drawing.Image
+    Public Function generaImagen(ByVal nPintaEscala As Byte) As Drawing.Image Implements funDeclara.IConGrafico.generaImagen
         ' bMeCuelo = True makes sure the chart is redrawn before miGrafico produces the image.
         dibujar(True, bVerResto, True, True)
         Return miGrafico.generaImagen(False, nPintaEscala)
     End Function
     '**************************************************************************************************
-    Public Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean
+    Public Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean Implements funDeclara.IConGrafico.refrescar
         ' The vista draw uses bVerResto. bRedibujaEleGr is passed only to refresEleGraf.
         dibujar(bRedibujaVista, bVerResto, False, True)
         refresEleGraf(0, bRedibujaEleGr)

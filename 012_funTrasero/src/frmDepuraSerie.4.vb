@@ -1,4 +1,4 @@
-Imports funGene
+﻿Imports funGene
 Imports funGene.funDeclara
 Imports funGDI.funGDI
 Imports funSuiteCH.funDeclara
@@ -279,7 +279,7 @@ Partial Public Class frmDepuraSerie
 
     End Sub
 
-    Public Sub Mapex2Vista(nnn As Integer)
+    Public Sub Mapex2Vista(nnn As Integer) Implements funDeclara.IConGrafico.Mapex2Vista
         Dim uMapEx As Integer = UBound(aMapEx)
         If uMapEx <= 0 Then Exit Sub
 
@@ -309,7 +309,7 @@ Partial Public Class frmDepuraSerie
 
     End Sub
 
-    Public Sub Vista2Mapex(Optional bCompruebo As Boolean = True)
+    Public Sub Vista2Mapex(Optional bCompruebo As Boolean = True) Implements funDeclara.IConGrafico.Vista2Mapex
         Dim bIgual As Boolean = False
         ' With bCompruebo False the current view is stored even when it equals the entry at
         ' numExt.

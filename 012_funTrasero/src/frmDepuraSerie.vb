@@ -169,6 +169,10 @@ Partial Public Class frmDepuraSerie
     ''' </summary>
     Private Const tMinWidth As Integer = 125
 
+    Public Event MuestraAyuda As MuestraAyudaEventHandler
+
+    Public Event MeCierro As MeCierroEventHandler
+
     '*Evento MuestraAyuda
 
     '*Evento MeCierro

@@ -1,4 +1,4 @@
-Imports System.Drawing.Text
+﻿Imports System.Drawing.Text
 Imports System.Windows.Forms.VisualStyles
 Imports funGene.funDeclara
 Imports funGene
@@ -133,7 +133,7 @@ Partial Public Class frmGrafico
         End If
     End Function
 
-    Public Function generaImagen(nPintaEscala As Byte) As Image
+    Public Function generaImagen(nPintaEscala As Byte) As Image Implements funDeclara.IConGrafico.generaImagen
         ' bMeCuelo forces the draw even when bSiDibujo is off, so the exported image shows the
         ' current state.
         dibujar(True, bVerResto, True)
@@ -364,7 +364,7 @@ Partial Public Class frmGrafico
         End Set
     End Property
 
-    Property ElGrafico As clsGrafico
+    Property ElGrafico As clsGrafico Implements funDeclara.IConGrafico.ElGrafico
         Get
             Return miGrafico
         End Get

@@ -1,4 +1,4 @@
-Option Strict Off
+﻿Option Strict Off
 Option Explicit On
 Imports funGene.modERROR
 Imports funGene.modCADENAS
@@ -73,7 +73,7 @@ Public Class frmGraficoTempo
         End Try
     End Sub
 
-    Public Property ElGrafico As clsGrafico
+    Public Property ElGrafico As clsGrafico Implements funDeclara.IConGrafico.ElGrafico
         Get
             Return miGrafico
         End Get
@@ -154,7 +154,7 @@ Public Class frmGraficoTempo
 
     End Function
 
-    Public Function generaImagen(ByVal nPintaEscala As Byte) As Image
+    Public Function generaImagen(ByVal nPintaEscala As Byte) As Image Implements funDeclara.IConGrafico.generaImagen
         ' Forces a full redraw so the image matches the current settings.
         dibujar(True, bVerResto, True, True)
 

@@ -1,4 +1,4 @@
-Imports funDeclara
+﻿Imports funDeclara
 Imports funGDI
 Imports funGene
 Imports funSeries
@@ -18,7 +18,7 @@ Public Class frmGraficoXY
 
     Private WithEvents miGrafico As clsGrafico
 
-    Public Property ElGrafico() As clsGrafico
+    Public Property ElGrafico() As clsGrafico Implements funDeclara.IConGrafico.ElGrafico
         Get
             Return miGrafico
         End Get
@@ -108,7 +108,7 @@ Public Class frmGraficoXY
         End If
     End Function
 
-    Public Function generaImagen(ByVal nPintaEscala As Byte) As Image
+    Public Function generaImagen(ByVal nPintaEscala As Byte) As Image Implements funDeclara.IConGrafico.generaImagen
         ' Forces a redraw through the bMeCuelo flag so the exported image reflects the current
         ' state even while bSiDibujo is down.
         dibujar(True, bVerResto, True, True)

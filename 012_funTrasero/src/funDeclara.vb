@@ -1,4 +1,4 @@
-Public Module funDeclara
+﻿Public Module funDeclara
 
     ''' <summary>
     ''' The extension is stored without the dot. APLI_TRASERO_FILTROPROYECTO spells the same
@@ -709,6 +709,13 @@ Public Module funDeclara
         Public Property TratamientoTemporal() As Tratamiento_Temporal Implements ITratamientoTempo.TratamientoTemporal
     End Class
 
+    ''' <summary>A time treatment that also holds a list of time series.</summary>
+    Public Interface ITratamientoTempoConSeries
+        Inherits ITratamientoTempo, IConSeries
+        Sub iniciaSeries()
+        Function meteSerie(ByVal laSerie As clsSerieDatosTempo) As Boolean
+        Function meteSeries(ByVal laLista As Generic.List(Of clsSerieDatosTempo)) As Boolean
+    End Interface
     Public Interface IConSeries
 
         ReadOnly Property CuentaSeries() As Integer
@@ -720,6 +727,8 @@ Public Module funDeclara
         Sub Mapex2Vista(ByVal nnn As Integer)
         Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean
         Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True)
+        Property ElGrafico() As clsGrafico
+        Function generaImagen(ByVal nPintaEscala As Byte) As System.Drawing.Image
 
     End Interface
 

@@ -1,0 +1,3 @@
+''' <summary>A point picked on an XY series while the series is edited.</summary>
+Public Class clsPuntoXY
+End Class
