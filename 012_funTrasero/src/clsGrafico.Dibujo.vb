@@ -1,0 +1,65 @@
+Imports System.Drawing
+
+Partial Public Class clsGrafico
+
+    ''' <summary>
+    ''' Draws the whole chart into G inside miAreaL: the title above, the axes inside the borders
+    ''' (they also fix the scale ranges the series use), then every visible series by its kind,
+    ''' bars side by side, and the frame. Returns False when nothing could be drawn.
+    ''' </summary>
+    Public Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean Implements funGene.funDeclara.IDibujable.dibujarClase
+        Dim miAreaDibu As New RectangleF(miAreaL.Left + bordeIzquierdo, miAreaL.Top + bordeSuperior,
+                                         miAreaL.Width - bordeIzquierdo - bordeDerecho, miAreaL.Height - bordeSuperior - bordeInferior)
+        If miAreaDibu.Width <= 0 OrElse miAreaDibu.Height <= 0 OrElse misSeries Is Nothing Then Return False
+        Try
+            If _tituloGrafico IsNot Nothing AndAlso _tituloGrafico.Visible Then
+                _tituloGrafico.escribeMe(G, miAreaL.Left + (miAreaL.Width - _tituloGrafico.TextWidth(G)) / 2, miAreaL.Top + (bordeSuperior - _tituloGrafico.TextHeight(G)) / 2)
+            End If
+
+            ' bars of several series share each slot: count them first
+            Dim bHayEje2 As Boolean = False
+            numSeriesBar = 0
+            For Each miSerie As clsRepresentaSerie In misSeries
+                If miSerie.Visible Then
+                    If miSerie.TipoRepresentacion = funDeclara.Tipo_Representacion.Barras Then numSeriesBar += 1
+                    If miSerie.EjeVertical = 2 Then bHayEje2 = True
+                End If
+            Next
+
+            Dim lapiz As New Pen(Color.Black, 1)
+            oEjeX.dibujaMe(G, Me.TratamientoTemporal, CInt(miAreaDibu.Left), CInt(miAreaDibu.Right), CInt(miAreaDibu.Bottom), CInt(miAreaDibu.Top),
+                           numSeriesBar > 0, 5, pintaCuadricula, True, lapiz, Not oEjeX.SoyTemporal, pintaCuadricula)
+            oEjeY.dibujaMe(G, Me.TratamientoTemporal, CInt(miAreaDibu.Bottom), CInt(miAreaDibu.Top), CInt(miAreaDibu.Left), CInt(miAreaDibu.Right),
+                           False, 5, pintaCuadricula, Not bHayEje2, lapiz, True, pintaCuadricula)
+            If bHayEje2 Then
+                oEjeY_2.dibujaMe(G, Me.TratamientoTemporal, CInt(miAreaDibu.Bottom), CInt(miAreaDibu.Top), CInt(miAreaDibu.Right), CInt(miAreaDibu.Left),
+                                 False, 5, False, False, lapiz, True)
+            End If
+
+            Dim nOffset As Integer = 0
+            For Each miSerie As clsRepresentaSerie In misSeries
+                If Not miSerie.Visible OrElse miSerie.SerieDatos Is Nothing Then Continue For
+                Dim eseEje As clsEje = If(miSerie.EjeVertical = 2, oEjeY_2, oEjeY)
+                Dim nMax As Single = eseEje.ValorMaxAux, nMin As Single = eseEje.ValorMinAux
+                Select Case miSerie.TipoRepresentacion
+                    Case funDeclara.Tipo_Representacion.Barras
+                        nOffset += 1
+                        dibujaSerieBarras(G, miAreaDibu, miSerie, nOffset, False, nMax, nMin, eseEje.EscalaLogaritmica)
+                    Case funDeclara.Tipo_Representacion.Lineas
+                        dibujaSerieLineas(G, miAreaDibu, miSerie, nMax, nMin, eseEje.EscalaLogaritmica)
+                    Case funDeclara.Tipo_Representacion.Puntos, funDeclara.Tipo_Representacion.Circunferencias
+                        dibujaSeriePuntos(G, miAreaDibu, miSerie, nMax, nMin, eseEje.EscalaLogaritmica)
+                    Case funDeclara.Tipo_Representacion.Personalizada
+                        RaiseEvent dibujaSeriePersonal(G, miAreaDibu, miSerie, nMax, nMin, eseEje.EscalaLogaritmica)
+                End Select
+            Next
+
+            If marcoGrafica Then G.DrawRectangle(lapiz, miAreaDibu.Left, miAreaDibu.Top, miAreaDibu.Width, miAreaDibu.Height)
+            lapiz.Dispose()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+End Class
