@@ -203,7 +203,7 @@ Public Module funTrasero
 
         nNumDatos = numeroIntervalos(iTempo)
         ' The last value starts (count - 1) intervals after FechaInicio. For example, 3 monthly
-        ' groups of 5 from January 2000 give a last date of October 2000.
+        ' groups of 5 from January 2000 give a last date of November 2000.
         nHaciaAtras = (nNumDatos - 1) * iTempo.Intervalo
         Return DateAdd(intervaloFecha(iTempo.TratamientoTemporal), nHaciaAtras, iTempo.FechaInicio)
     End Function
