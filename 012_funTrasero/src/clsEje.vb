@@ -836,9 +836,9 @@ Public Class clsEje
         bEsLoga = False
         bEsFija = False
         nOrienta = 0 'Absicas
-        oRotulo = New funGDI.clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.eatCenter, 0)
+        oRotulo = New funGDI.clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.CC, 0)
         bVerDivisiones = True
-        oRotuloDatos = New funGDI.clsTexto(0, 0, "", New Font("Small Fonts", 7, FontStyle.Regular), Color.Black, AlineacionesTexto.eatCenter, 0)
+        oRotuloDatos = New funGDI.clsTexto(0, 0, "", New Font("Small Fonts", 7, FontStyle.Regular), Color.Black, AlineacionesTexto.CC, 0)
         bFijaInterEsc = False
         nPasoIntervalo = 0
         oTipoOleDB = OleDb.OleDbType.Single
@@ -854,7 +854,7 @@ Public Class clsEje
         bObliga0 = False
         ' An empty array, not Nothing, so the Count check in dibujaMe works by default.
         aDivisionesPerso = {}
-        oRotulosExtra = New funGDI.clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.eatCenter, 0)
+        oRotulosExtra = New funGDI.clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.CC, 0)
         losExtras = New List(Of vTipoDuplo)
     End Sub
 End Class

@@ -278,7 +278,7 @@ Partial Public Class clsGrafico
     End Property
     Public ReadOnly Property Tipo() As funGene.funDeclara.eTiposForm Implements funGene.funDeclara.IDibujable.Tipo
         Get
-            Return funGene.funDeclara.eTiposForm.Trazador
+            Return funGene.funDeclara.eTiposForm.Grafico
         End Get
     End Property
     Public Property Top() As Integer Implements funGene.funDeclara.IDibujable.Top

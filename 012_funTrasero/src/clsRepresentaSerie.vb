@@ -292,7 +292,7 @@ Public Class clsRepresentaSerie
 
         bRotulos = False
         ReDim aRotulos(0)
-        rotuTexto = New clsTexto(0, 0, "", New Font("Arial", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.CentroCentro, 0.0F)
+        rotuTexto = New clsTexto(0, 0, "", New Font("Arial", 9, FontStyle.Bold), Color.Black, AlineacionesTexto.CC, 0.0F)
 
         bHayCambios = False
     End Sub

@@ -333,7 +333,7 @@ Salida:
         ' Control keys such as Backspace are not filtered.
         If KeyAscii >= 32 Then
             Select Case elIndex
-                Case 11 : e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.SoloNumeros, "")
+                Case 11 : e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
             End Select
 
         End If

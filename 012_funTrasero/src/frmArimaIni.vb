@@ -250,7 +250,7 @@ Public Class frmArimaIni
     End Sub
 
     Private Sub txtDatos_3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosDecimales, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
 

@@ -211,7 +211,7 @@ Public Class frmArmax_1
    ''' </summary>
    Private Sub BAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click, BAceptar_1.Click
       Dim Boton As Button = sender
-      Dim nBoton As Integer = Boton.Name.getIndex
+      Dim nBoton As Integer = getIndex(Boton.Name)
       Dim Poner As Boolean = True
 
       Dim fFec01 As Date
@@ -228,8 +228,8 @@ Public Class frmArmax_1
          End If
          ' Dates are rounded to the project's time treatment before they are compared with the
          ' series ranges. Start and end use different flags.
-         fFec01 = fFec01.redondeaFecha(_miProyecto.TratamientoTemporal, True)
-         fFec02 = fFec02.redondeaFecha(_miProyecto.TratamientoTemporal, False)
+         fFec01 = redondeaFecha(fFec01, _miProyecto.TratamientoTemporal, True)
+         fFec02 = redondeaFecha(fFec02, _miProyecto.TratamientoTemporal, False)
 
          ' Poner is tested first, so a series that DaButi found missing is never dereferenced.
          ' Each later check runs only while nothing has failed, so the user sees at most one
@@ -385,7 +385,7 @@ Public Class frmArmax_1
       DaButi()
    End Sub
    Private Sub txtDatos_3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress
-      e = limitaTeclas(sender, e, RestriccionTeclas.JustoReal, "")
+      e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
    End Sub
    Private Sub txtDatos_3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_3.LostFocus
       Dim Teja As TextBox = sender

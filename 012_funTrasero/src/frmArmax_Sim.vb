@@ -227,7 +227,7 @@ Public Class frmArmax_Sim
 #Region "Validaciones"
 
     Private Sub txtDatos_3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Numerica, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_3.LostFocus

@@ -892,7 +892,7 @@ Partial Class frmCalcuETP
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.vertical_inverso
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCalcuETP"

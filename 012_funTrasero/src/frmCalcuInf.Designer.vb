@@ -211,7 +211,7 @@ Partial Class frmCalcuINF
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.siN
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCalcuINF"

@@ -300,7 +300,7 @@ Public Class frmCalcuINF
         End If
     End Sub
     Private Sub txtDatos_3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress
-        e = funGene.limitaTeclas(sender, e, funGene.RestriccionTeclas.FPositivos, "")
+        e = funGene.limitaTeclas(sender, e, funGene.RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
     Private Sub txtDatos_3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_3.LostFocus
         If (sValor3 <> Me.txtDatos_3.Text) Then
@@ -325,7 +325,7 @@ Public Class frmCalcuINF
         End If
     End Sub
     Private Sub txtDatos_4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_4.KeyPress
-        e = funGene.limitaTeclas(sender, e, funGene.RestriccionTeclas.Positivos, "")
+        e = funGene.limitaTeclas(sender, e, funGene.RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub txtDatos_4_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_4.LostFocus
         If (sValor4 <> Me.txtDatos_4.Text) Then

@@ -381,7 +381,7 @@ Public Class frmCalcuLLU
   End Sub
 
   Private Sub TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress, txtDatos_2.KeyPress
-    e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosDosDecimales, "")
+    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
   End Sub
 
   Private Sub TextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_2.LostFocus, txtDatos_3.LostFocus

@@ -239,7 +239,7 @@ Partial Class frmCompRegSim
         Me.DataGrid_1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.DataGrid_1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.DataGrid_1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.DataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.IzquierdaDerecha_Colores_oOo
+        Me.DataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Horizontal
         '
         'lblNota_1
         '
@@ -434,7 +434,7 @@ Partial Class frmCompRegSim
         Me.Controls.Add(Me.txtDatos_0)
         Me.Controls.Add(Me.lblRotulo_0)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.IzquierdaDerecha_Colores_oOo
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCompRegSim"

@@ -133,7 +133,7 @@ Public Class frmCorrelogra
         Dim Hecho As Boolean
         Dim dFecha1, dFecha2 As DateTime
         oControl = CType(sender, System.Windows.Forms.Button)
-        nIndice = oControl.Name.getIndex()
+        nIndice = getIndex(oControl.Name)
 
         Hecho = True
         dFecha1 = DateTimePicker_1.Value
@@ -223,7 +223,7 @@ Public Class frmCorrelogra
         Dim dFecha As DateTime
 
         oControl = CType(sender, Windows.Forms.DateTimePicker)
-        nIndice = oControl.Name.getIndex
+        nIndice = getIndex(oControl.Name)
         dFecha = oControl.Value
         ' The start picker rounds with True and the end picker with False, the same as the accept
         ' path.

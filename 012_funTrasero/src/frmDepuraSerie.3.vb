@@ -269,7 +269,7 @@ Partial Public Class frmDepuraSerie
                 ' Points run from 1 to NumeroDatos. Each point whose aColorPunto entry is 1 is
                 ' returned as ValorNulo.
                 For r As Integer = 1 To actualizaSerie.NumeroDatos
-                    If miSerieRepre.aColorPunto.Item(r) = 1 Then actualizaSerie.Valor(r) = actualizaSerie.ValorNulo
+                    If miSerieRepre.aColorPunto(r) = 1 Then actualizaSerie.Valor(r) = actualizaSerie.ValorNulo
                 Next
             End If
         End If

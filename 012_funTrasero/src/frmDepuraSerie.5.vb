@@ -23,7 +23,7 @@ Partial Public Class frmDepuraSerie
             g.Clear(.BackColor)
 
             Dim bru As Brush
-            bru = funRelleno.devuelveBrocha(.ClientRectangle, funRelleno.tipoGradiente.GradientePorcentualr, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
+            bru = funRelleno.devuelveBrocha(.ClientRectangle, funRelleno.tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
             g.FillRectangle(bru, .ClientRectangle)
 
             g.Dispose()
@@ -396,9 +396,9 @@ Handles miGrafico.refrescaLienzo
         miS = CType(miGrafico.Enumera(CInt(tsmi.Tag) - 1), clsRepresentaSerie)
 
         If tsmi.Checked Then
-            miS.EjeVertical = clsGrafico.enumEjeVert.vEje2
+            miS.EjeVertical = 2
         Else
-            miS.EjeVertical = clsGrafico.enumEjeVert.vEje1
+            miS.EjeVertical = 1
         End If
         ' Moving a series between vertical axes changes each axis's range, so totals are
         ' recomputed before redrawing.
@@ -616,7 +616,7 @@ fin:
                     Me.bTracking = False : Me.bDobleClick = False
 
                     ' A new clsGrafico is built on picMapa for every left press.
-                    oGrafico = New clsGrafico(CType(picMapa, Control))
+                    oGrafico = New funGDI.clsGrafico(CType(picMapa, Control))
 
                     Select Case nOpcion
                         Case 0  ' puntos
@@ -813,7 +813,7 @@ fin:
         If ncAscII >= 32 Then
             Select Case nItem
                 Case 1
-                    e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
             End Select
         End If
 

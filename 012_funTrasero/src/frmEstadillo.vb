@@ -336,7 +336,7 @@ Public Class frmEstadillo
         columnaActual = Me.DataGridView_1.CurrentCell.ColumnIndex
         ' Only the value column, index 2, is editable text, so only its keys are restricted.
         If columnaActual = 2 Then
-            e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros_y_separadores, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End If
     End Sub
 #Region "eventos de grid"

@@ -705,7 +705,7 @@ Partial Public Class frmGrafico
         G = getGraphicsObject(imgSplitter)
         G.Clear(imgSplitter.BackColor)
 
-        Dim br As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.hAbajo, Color.FromArgb(192, 192, 192), _
+        Dim br As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), _
                             Color.FromArgb(64, 64, 64), False, 20)
 
         G.FillRectangle(br, imgSplitter.ClientRectangle)

@@ -60,7 +60,7 @@ Partial Public Class frmGrafico
 
         miSerieDatos = miGrafico.serieActiva.SerieDatos
         miForm = New frmProSerie(miSerieDatos, _
-                             bEsVer:=True)
+                             bSoloLectura:=True)
         If miForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
         End If

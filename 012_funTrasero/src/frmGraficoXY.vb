@@ -569,7 +569,7 @@ Public Class frmGraficoXY
             ' Keeps the palette slot, the list colour and the series colour in step, using the
             ' same +1 offset as cargaGrafico.
             aColores(ePosicion + 1) = vItem.miColor
-            Lista_0.set_ColorItem(ePosicion, aColores(ePosicion + 1))
+            Lista_0.ColorItem(ePosicion) = aColores(ePosicion + 1)
             Lista_0.Invalidate()
 
             refrescar()

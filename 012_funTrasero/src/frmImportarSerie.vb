@@ -64,7 +64,7 @@ Public Class frmImportarSerie
         ' And evaluates all three checks. If any is empty, nothing is imported and nothing is
         ' reported.
         If buscaDir(txtBuscar_0.Text, FileAttribute.Directory) <> "" And buscaDir(txtBuscar_1.Text, FileAttribute.Normal) <> "" And txtDatos_2.Text.Trim <> "" Then
-            Dim Fic As clsArchivo
+            Dim Fic As funGene.clsArchivo
             Dim Serie As New clsSerieDatosTempo
             With Serie
                 .TipoSerieTemporal = Tipo_Serie_Temporal.Nivel
@@ -74,7 +74,7 @@ Public Class frmImportarSerie
                 .Unidades = "cm"
                 .Nombre = txtDatos_2.Text.Trim
             End With
-            Fic = New clsArchivo(txtBuscar_1.Text)
+            Fic = New funGene.clsArchivo(txtBuscar_1.Text)
             ' The series file is written only when the import reports success.
             If importaSerieDesdeASCII_Tipo1(Fic, Serie) Then
                 ' txtBuscar_0 already ends in "\", so "C:\datos\" & "rio" & ".s_xml" gives
@@ -152,21 +152,21 @@ Public Class frmImportarSerie
 
     Private Sub cmdBuscar_1_Click(sender As Object, e As EventArgs) Handles cmdBuscar_1.Click
         Dim colArchivos, colNada As ArrayList
-        Dim Fic As clsArchivo
+        Dim Fic As funGene.clsArchivo
         Dim sFiltro As String
         Dim sTitulo As String = APLI_GENE_ITEM_SELECCIONAR + "..."
         ' Static keeps the last folder used between clicks.
         Static sDirAnterior As String = ""
 
         colArchivos = New ArrayList
-        Fic = New clsArchivo
+        Fic = New funGene.clsArchivo
         colNada = Nothing
         If sDirAnterior = "" Then
             sDirAnterior = dirActual()
         End If
         sFiltro = "Ficheros ASCII (*.txt)|*.txt"
         colArchivos = buscaArchivo(True, sTitulo, sDirAnterior, "", "", sFiltro, 0, False)
-        Fic = CType(colArchivos(0), clsArchivo)
+        Fic = CType(colArchivos(0), funGene.clsArchivo)
         If Fic.NombreCompleto <> "" Then
             txtBuscar_1.Text = Fic.NombreCompleto
             sDirAnterior = Fic.PathArchivo()

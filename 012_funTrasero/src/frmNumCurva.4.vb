@@ -406,7 +406,7 @@ Partial Public Class frmNumCurva
 
         For i As Integer = 0 To 83
             Dim aModo As AlineacionesTexto
-            aModo = AlineacionesTexto.MiddleCenter
+            aModo = AlineacionesTexto.CC
             ' A hidden label keeps its bounds and Text, which are read below and in
             ' panTabla_MouseClick. Hidden controls get no mouse events, so from here on the
             ' lblDato handlers stop firing and panTabla_MouseClick does the selection.

@@ -321,7 +321,7 @@ Partial Class frmProEje
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.GroupBox3)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.gradienteDiagonal
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

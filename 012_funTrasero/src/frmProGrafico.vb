@@ -35,11 +35,11 @@ Partial Public Class frmProGrafico
     Dim elToolTip3 As clsToolTipEx
     Dim elToolTip4 As clsToolTipEx
     Dim sNombre As String
-    Dim oTitulo As clsTexto
+    Dim oTitulo As funGDI.clsTexto
     Dim oVentana As Ventana
-    Dim oEjeX As clsTexto
-    Dim oEjeY As clsTexto
-    Dim oEjeY2 As clsTexto
+    Dim oEjeX As funGDI.clsTexto
+    Dim oEjeY As funGDI.clsTexto
+    Dim oEjeY2 As funGDI.clsTexto
     Dim sIdioma As String = "es-ES"
 
     Private Sub Establecer_Idioma()

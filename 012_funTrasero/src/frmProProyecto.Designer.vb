@@ -233,7 +233,7 @@ Partial Class frmProProyecto
         Me.Controls.Add(Me.lblRotulo_0)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ARRIBA_ABAJO
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmProProyecto"

@@ -241,7 +241,7 @@ Public Class frmProProyecto
     Private Sub NumericUpDown1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NumericUpDown1.KeyPress
         ' Assigning e only rebinds the local parameter. Any effect on the keystroke has to come
         ' from limitaTeclas changing e itself.
-        e = limitaTeclas(sender, e, RestriccionTeclas.EsInteger, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub optTipoDat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optTipoDat_4.CheckedChanged, optTipoDat_3.CheckedChanged, optTipoDat_2.CheckedChanged, optTipoDat_1.CheckedChanged
         Dim Boton As System.Windows.Forms.RadioButton = CType(sender, System.Windows.Forms.RadioButton)

@@ -180,7 +180,7 @@ Public Class frmProRepreSerie
 
         Dim Panel As Panel
         Dim Index As Integer
-        Dim instColor As funGDI.frmColorPicker
+        Dim instColor As braraZo.frmColorPicker
         Dim indi As Integer
         Dim nColores As Integer
 
@@ -189,7 +189,7 @@ Public Class frmProRepreSerie
         Panel = CType(sender, System.Windows.Forms.Panel)
         Index = funMisce.getIndex(Panel.Name)
 
-        instColor = New funGDI.frmColorPicker(aMisColores)
+        instColor = New braraZo.frmColorPicker(aMisColores)
         instColor.elColor = Panel.BackColor
         If (instColor.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK) Then
             Panel.BackColor = (instColor.elColor)
@@ -214,7 +214,7 @@ Public Class frmProRepreSerie
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         '/// Restringimos las pulsaciones del teclado
-        e = limitaTeclas(sender, e, RestriccionTeclas.Entero, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
 

@@ -823,7 +823,7 @@ Partial Class frmProSerie
         Me.Controls.Add(Me.panTodo)
         Me.Controls.Add(Me.panSalir)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.HaciaBajo
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmProSerie"

@@ -601,7 +601,7 @@ Public Class frmProSerie
     End Sub
 
     Private Sub txtDatos_2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress, txtDatos_4.KeyPress, txtDatos_2.KeyPress, txtDatos_5.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.soloNumeros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_2.LostFocus
@@ -655,7 +655,7 @@ Public Class frmProSerie
     End Sub
 
     Private Sub txtDatos_6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_6.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.soloDecimales, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_6_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_6.LostFocus

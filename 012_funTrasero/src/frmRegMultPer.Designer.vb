@@ -213,7 +213,7 @@ Partial Class frmRegMult
     Me.Controls.Add(Me.ComboBox_2)
     Me.Controls.Add(Me.Label2)
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-    Me.Gradiente = funGDI.funRelleno.tipoGradiente.Abajo_derecha
+    Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
     Me.MaximizeBox = False
     Me.MinimizeBox = False
     Me.Name = "frmRegMult"

@@ -291,7 +291,7 @@ Public Class frmSerieDota
 					 txtVol_10.KeyPress, _
 					 txtVol_11.KeyPress, _
 					 txtVol_12.KeyPress
-		e = limitaTeclas(sender, e, RestriccionTeclas.Numerico, "")
+		e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 	End Sub
 	Private Sub txtVol_LostFocus(ByVal sender As Object, ByVal e As EventArgs) _
 			 Handles txtVol_1.LostFocus, _

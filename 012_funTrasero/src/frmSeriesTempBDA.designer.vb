@@ -117,7 +117,7 @@ Partial Class frmSeriesTempBDA
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Concavo_Mas
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSeriesTempBDA"

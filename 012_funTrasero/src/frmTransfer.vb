@@ -1083,7 +1083,7 @@ Partial Public Class frmTransfer
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress, txtDatos_5.KeyPress, txtDatos_6.KeyPress, txtDatos_11.KeyPress, txtDatos_2.KeyPress, txtDatos_1.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numerico, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
@@ -1170,7 +1170,7 @@ Partial Public Class frmTransfer
     End Sub
 
     Private Sub txtDatos_7_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_7.KeyPress, txtDatos_9.KeyPress, txtDatos_10.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numerico, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_7_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_7.LostFocus
@@ -1202,7 +1202,7 @@ Partial Public Class frmTransfer
     End Sub
 
     Private Sub txtDatos_8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_8.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Enteros, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_8_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_8.LostFocus

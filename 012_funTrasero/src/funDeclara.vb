@@ -548,7 +548,7 @@
                 ' dropped without error and the previous start date stays. A new header has no
                 ' valid assignment yet, so it keeps the Date default of 0001-01-01. FechaFinal is
                 ' computed from that default too.
-                If InterCerrado(New Date(1900, 1, 1), value, New Date(2100, 1, 1)) Then miFechaIni = value
+                If funGene.funMates.InterCerrado(New Date(1900, 1, 1), value, New Date(2100, 1, 1)) Then miFechaIni = value
             End Set
         End Property
         Private _formatoFecha As String
@@ -578,7 +578,7 @@
                 ' The value goes through fMin with 30 and then fMax with 1, so callers cannot
                 ' store anything past those two bounds. Until this setter runs, the structure
                 ' field holds 0. In that state FechaFinal's offset is 0 whatever numDatos is.
-                miIntervalo = fMax(1, fMin(value, 30))
+                miIntervalo = funGene.funMates.fMax(1, funGene.funMates.fMin(value, 30))
             End Set
         End Property
         Private miTratamiento As Tratamiento_Temporal

@@ -457,7 +457,7 @@ Public Module funSeries
             '-----------------------------
             i = 1
             ' This loop ends because NumeroDatosBuenos > 0 guarantees a non-null value.
-            Do While laSerie.Dato(i) = laSerie.ValorNulo
+            Do While laSerie.valor(i) = laSerie.ValorNulo
                 i += 1
             Loop
 
@@ -473,9 +473,9 @@ Public Module funSeries
             '---------------------
             Do While Not se_pueden_poner_mas
 
-                If laSerie.Dato(kini) <> laSerie.ValorNulo Then
+                If laSerie.valor(kini) <> laSerie.ValorNulo Then
                     '-- datos que se van examinando con respecto a último dato elegido
-                    nAux = laSerie.Dato(kini) - laSerie.Dato(i)
+                    nAux = laSerie.valor(kini) - laSerie.valor(i)
                     ' Dividing by the item distance spreads a change across null gaps. Example: a
                     ' fall of 3 m over 4 items counts as -0.75 per item.
                     laPendienteActual = nAux / (kini - i)
@@ -507,15 +507,15 @@ Public Module funSeries
             Next kini
 
             'lee el último dato actualizado en el vector depurado (depurado)
-            elVector_depurado(i) = laSerie.Dato(i)
+            elVector_depurado(i) = laSerie.valor(i)
             kini = i + 1
             ' a partir de kini examina el resto de puntos desde el último maximoo desde el primero
             Do While kini <= nDATOS
 
                 '------ si el dato de la serie no es nulo
-                If laSerie.Dato(kini) <> laSerie.ValorNulo Then
+                If laSerie.valor(kini) <> laSerie.ValorNulo Then
                     'almacena el último dato que aún pasa el filtro
-                    nAux = laSerie.Dato(kini) - elVector_depurado(i)
+                    nAux = laSerie.valor(kini) - elVector_depurado(i)
                     ' The comparison uses the last kept value, not the previous raw value. After a
                     ' rejected drop, the next values are judged against the level before it.
                     laPendienteActual = nAux / (kini - i)
@@ -526,7 +526,7 @@ Public Module funSeries
                         nAux = laSerie.ValorNulo
                     Else
                         '---- si va en sentido bueno entuviasmado lo guarda
-                        nAux = laSerie.Dato(kini)
+                        nAux = laSerie.valor(kini)
                         ' Only an accepted value becomes the new reference point.
                         i = kini
                     End If
@@ -637,8 +637,8 @@ Public Module funSeries
             fech = laSerie.Index(i)
 
             ' A null value is exported as an empty cell, and its date is kept.
-            If laSerie.Dato(i) <> laSerie.ValorNulo Then
-                col2 = laSerie.Dato(i).ToString
+            If laSerie.valor(i) <> laSerie.ValorNulo Then
+                col2 = laSerie.valor(i).ToString
             Else
                 col2 = ""
             End If
@@ -1537,9 +1537,9 @@ Public Module funSeries
 
             '---- introduce los datos en su lugar del vector
             For i = nIndexIni To nIndexFin
-                If miSerie.Dato(i) <> miSerie.ValorNulo Then
+                If miSerie.valor(i) <> miSerie.ValorNulo Then
                     faux = miSerie.Index(i)
-                    misDatos(faux.Month).Add(miSerie.Dato(i))
+                    misDatos(faux.Month).Add(miSerie.valor(i))
                 End If
             Next
 
@@ -1616,7 +1616,7 @@ TheEnd:
 
         '---- introduce los datos en su lugar del vector
         For i = nIndexIni To nIndexFin
-            If miSerie.Dato(i) <> miSerie.ValorNulo Then
+            If miSerie.valor(i) <> miSerie.ValorNulo Then
                 faux = miSerie.Index(i)
                 ' In a leap year, days from 29 February on move back one. So 29 Feb shares slot 59
                 ' with 28 Feb, and 1 Mar 2024 (day 61) joins 1 Mar 2023 in slot 60. The result
@@ -1625,7 +1625,7 @@ TheEnd:
                 If Date.IsLeapYear(faux.Year) Then
                     If dia >= 60 Then dia -= 1
                 End If
-                misDatos(dia).Add(miSerie.Dato(i))
+                misDatos(dia).Add(miSerie.valor(i))
             End If
         Next
 
@@ -2152,8 +2152,8 @@ TheEnd:
 
             ' Null items add nothing to the sum and are not counted, so they only matter through
             ' the completeness test above.
-            If esaSerieTempo.Dato(i) <> esaSerieTempo.ValorNulo Then
-                Valor += esaSerieTempo.Dato(i)
+            If esaSerieTempo.valor(i) <> esaSerieTempo.ValorNulo Then
+                Valor += esaSerieTempo.valor(i)
                 nDatos += 1
             End If
 
@@ -2277,15 +2277,15 @@ TheEnd:
             End Select
 
             ' A null source value fills all of its slots with null.
-            If esaSerieTempo.Dato(i) <> esaSerieTempo.ValorNulo Then
+            If esaSerieTempo.valor(i) <> esaSerieTempo.ValorNulo Then
 
                 If esaSerieTempo.TipoValor = 2 Then
 
-                    Valor = esaSerieTempo.Dato(i)
+                    Valor = esaSerieTempo.valor(i)
 
                 Else
 
-                    Valor = esaSerieTempo.Dato(i) / nDaaux
+                    Valor = esaSerieTempo.valor(i) / nDaaux
 
                 End If
 
@@ -2374,11 +2374,11 @@ TheEnd:
             For j = 1 To esaSerieTempo.Intervalo
                 k += 1
 
-                If esaSerieTempo.Dato(i) <> esaSerieTempo.ValorNulo Then
+                If esaSerieTempo.valor(i) <> esaSerieTempo.ValorNulo Then
                     If esaSerieTempo.TipoValor = 2 Then
-                        elDato(k) = CSng(esaSerieTempo.Dato(i))
+                        elDato(k) = CSng(esaSerieTempo.valor(i))
                     Else
-                        elDato(k) = CSng(esaSerieTempo.Dato(i) / esaSerieTempo.Intervalo)
+                        elDato(k) = CSng(esaSerieTempo.valor(i) / esaSerieTempo.Intervalo)
                     End If
                 Else
                     elDato(k) = esaSerieTempo.ValorNulo
