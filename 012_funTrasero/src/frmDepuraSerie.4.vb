@@ -74,7 +74,7 @@ Partial Public Class frmDepuraSerie
 
 
     ' ********* Rutinas dedicadas al menu de Symbology
-    Public Function propiedadesSerie() As Boolean
+    Public Function propiedadesSerie() As Boolean Implements IConGrafico.propiedadesSerie
 
         Dim miSerie As clsRepresentaSerie
         Dim frmConfSerie2 As frmProRepreSerie

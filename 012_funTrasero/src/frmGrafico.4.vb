@@ -102,7 +102,7 @@ Partial Public Class frmGrafico
     End Sub
 
 
-    Public Function propiedadesSerie() As Boolean
+    Public Function propiedadesSerie() As Boolean Implements funDeclara.IConGrafico.propiedadesSerie
 
         Dim NuevaSerieCorreçao As clsRepresentaSerie
         Dim nRes As DialogResult

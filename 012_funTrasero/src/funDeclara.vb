@@ -729,6 +729,7 @@
         Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True)
         Property ElGrafico() As clsGrafico
         Function generaImagen(ByVal nPintaEscala As Byte) As System.Drawing.Image
+        Function propiedadesSerie() As Boolean
 
     End Interface
 
