@@ -635,7 +635,7 @@
             FechaFinal = Now
             TratamientoTemporal = Tratamiento_Temporal.diario
             Intervalo = 1
-            FormatoFecha = formatoFecha(TratamientoTemporal)
+            FormatoFecha = funTrasero.formatoFecha(TratamientoTemporal)
             misSeries = New ArrayList
         End Sub
         ''' <summary>
