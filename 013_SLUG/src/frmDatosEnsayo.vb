@@ -15,7 +15,7 @@ Imports System.Threading
 ''' </summary>
 Friend Class frmDatosEnsayo
     Inherits braraZo.ctlFormRelleno
-    Implements funDeclara.IFormuChildSlug
+    Implements funGene.funDeclara.IFormuChild
     Implements funGene.funDeclara.IFormuPop
 
     Private miTabla As DataTable
@@ -215,7 +215,7 @@ Friend Class frmDatosEnsayo
 
         ' Only a recovery test requires a flow rate above zero. On failure the user is warned and
         ' the function returns False. Other test types always pass.
-        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.Recuperacion Then
+        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte Then
             nTemp = funGene.funExtensiones.ToNumber(txtDatos_22.Text)
             If nTemp <= 0 Then
                 MessageBox.Show(funSLUG.funDeclara.APLI_SLUG_AVISO101, funGene.funDeclara.APLI_GENE_AVISO37, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -303,7 +303,7 @@ Friend Class frmDatosEnsayo
 		txtDatos_23.Text = eseEnsayo.H0.ToString
         ' For a recovery test the H0 box shows H, which matches the LostFocus handler: there,
         ' editing H also sets H0.
-        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.Recuperacion Then
+        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte Then
             txtDatos_23.Text = eseEnsayo.H.ToString
         End If
         txtDatos_24.Text = eseEnsayo.LW.ToString
@@ -366,14 +366,14 @@ Friend Class frmDatosEnsayo
 		Dim miRow As DataRow = miTabla.NewRow
 		miRow("Item") = nRow + 1
         miRow("Modo") = funSLUG.funDeclara.EnumToString(eseItem.MODO)
-        ' Cooper-Jacob rows fill T and S. All other methods fill K, and Bouwer also fills Le.
+        ' Cooper rows fill T and S. All other methods fill K, and high conductivity also fills Le.
         ' Unused columns stay DBNull.
-        If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.CooperJacob Then
+        If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper Then
             miRow("T") = funGene.funCadenas.fFormatoLimitado(eseItem.nTT, 3, True)
             miRow("S") = funGene.funCadenas.fFormatoLimitado(eseItem.nSS, 3, True)
         Else
             miRow("K") = funGene.funCadenas.fFormatoLimitado(eseItem.nKK, 3, True)
-            If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.Bouwer Then
+            If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
 				miRow("Le") = funGene.funCadenas.fFormatoLimitado(eseItem.LE, 3, True)
 			End If
 		End If
@@ -615,12 +615,12 @@ Friend Class frmDatosEnsayo
             If CInt(miRow.Item("Item")) = eseItem.IDE Then
                 miRow.BeginEdit()
                 miRow("Modo") = funSLUG.funDeclara.EnumToString(eseItem.MODO)
-                If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.CooperJacob Then
+                If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper Then
                     miRow("T") = funGene.funCadenas.fFormatoLimitado(eseItem.nTT, 3, True)
                     miRow("S") = funGene.funCadenas.fFormatoLimitado(eseItem.nSS, 3, True)
                 Else
                     miRow("K") = funGene.funCadenas.fFormatoLimitado(eseItem.nKK, 3, True)
-                    If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.Bouwer Then miRow("Le") = funGene.funCadenas.fFormatoLimitado(eseItem.LE, 3, True)
+                    If eseItem.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then miRow("Le") = funGene.funCadenas.fFormatoLimitado(eseItem.LE, 3, True)
                 End If
                 miRow.EndEdit()
             End If
@@ -746,10 +746,10 @@ Friend Class frmDatosEnsayo
             miItem = cmbDatos_1.SelectedItem
             eseEnsayo.TipoEnsayo = miItem.nIDE
 
-            ToolStrip1.Enabled = (eseEnsayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.Ninguno)
-            cmbDatos_1.Enabled = (eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.Ninguno)
-            lblIndice_7.Visible = (eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.Slug)
-            txtDatos_22.Enabled = (eseEnsayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.Slug)
+            ToolStrip1.Enabled = (eseEnsayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.None)
+            cmbDatos_1.Enabled = (eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.None)
+            lblIndice_7.Visible = (eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar)
+            txtDatos_22.Enabled = (eseEnsayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.NivelVar)
 
             RaiseEvent CambiaTipoEnsayo()
 
@@ -991,7 +991,7 @@ Friend Class frmDatosEnsayo
                     Case 14
                         eseEnsayo.H = funGene.funExtensiones.ToNumber(miControl.Text)
                         ' In a recovery test H0 follows H, matching what meteDatos shows.
-                        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.Recuperacion Then
+                        If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte Then
                             eseEnsayo.H0 = eseEnsayo.H
                             txtDatos_23.Text = miControl.Text
                         End If

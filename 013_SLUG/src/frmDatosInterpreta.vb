@@ -1,6 +1,6 @@
 Friend Class frmDatosInterpreta
     Inherits braraZo.ctlFormRelleno
-    Implements funDeclara.IFormuChildSlug
+    Implements funGene.funDeclara.IFormuChild
 
     Public Event CambiaDatosCalculo()
     Public Event CambiaNombre()
@@ -46,7 +46,7 @@ Friend Class frmDatosInterpreta
         End Set
     End Property
 
-    Public Property MeMeto() As Boolean Implements funDeclara.IFormuChildSlug.MeMeto
+    Public Property MeMeto() As Boolean Implements funGene.funDeclara.IFormuChild.MeMeto
         Get
             Return bMeMeto
         End Get
@@ -55,7 +55,7 @@ Friend Class frmDatosInterpreta
         End Set
     End Property
 
-    Public Property Orden() As Integer Implements funDeclara.IFormuChildSlug.Orden
+    Public Property Orden() As Integer Implements funGene.funDeclara.IFormuChild.Orden
         Get
             Return nOrden
         End Get
@@ -76,7 +76,7 @@ Friend Class frmDatosInterpreta
         End Set
     End Property
 
-    Public ReadOnly Property Proyecto() As funGene.clsProyecto Implements funDeclara.IFormuChildSlug.Proyecto
+    Public ReadOnly Property Proyecto() As funGene.clsProyecto Implements funGene.funDeclara.IFormuChild.Proyecto
         Get
             Return eseProyecto
         End Get
@@ -181,15 +181,15 @@ Friend Class frmDatosInterpreta
     Public Function comprobar() As Boolean Implements funGene.funDeclara.IFormuChild.comprobar
         Dim bResulta As Boolean
         bResulta = False
-        If esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.nucleos Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande_L Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz Then
+        If esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Bouwer Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
             If esaInterpreta.MiEnsayo.LI <= 0 Or esaInterpreta.MiEnsayo.RW <= 0 Then
                 MessageBox.Show(funSLUG.funDeclara.APLI_SLUG_AVISO102, funGene.funDeclara.APLI_GENE_AVISO37, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Function
             End If
         End If
-        ' Casagrande methods need LI <= LW <= H. For example, LI = 2, LW = 3, H = 5 passes, and LI
+        ' Hvorslev and Bouwer-Rice need LI <= LW <= H. For example, LI = 2, LW = 3, H = 5 passes, and LI
         ' = 4, LW = 3 fails.
-        If esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande_L Then
+        If esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Bouwer Then
             Dim nLi, nLw As Single
             nLi = esaInterpreta.MiEnsayo.LI
             nLw = esaInterpreta.MiEnsayo.LW
@@ -204,7 +204,7 @@ Friend Class frmDatosInterpreta
                 Exit Function
             End If
         End If
-        If esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz Then
+        If esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
             If esaInterpreta.LE <= 0 Then
                 MessageBox.Show(funGene.funExtensiones.ToUpperFirst(funGene.funDeclara.APLI_GENE_ITEM_ERROR) + " Le <= 0", funGene.funDeclara.APLI_GENE_AVISO37, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
@@ -299,8 +299,8 @@ Friend Class frmDatosInterpreta
         chkCandado_3.Checked = esaInterpreta.bFijo(3)
         chkCandado_4.Checked = esaInterpreta.bFijo(4)
 
-        chkCandado_3.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-        chkCandado_4.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
+        chkCandado_3.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+        chkCandado_4.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
 
         ' From here on, user edits are written to esaInterpreta. bHayCambios is reset because the
         ' filling above is not a change.
@@ -329,7 +329,7 @@ Friend Class frmDatosInterpreta
 
     ''' <summary>
     ''' Shows the field groups for the current method and rebuilds the method list for the test
-    ''' type. A CBR test offers four methods and a nucleos test two. Any other type leaves the list
+    ''' type. A variable-head test offers four methods and a constant-head test two. Any other type leaves the list
     ''' empty.
     ''' </summary>
     Private Sub cambiaTipoEnsayo()
@@ -337,16 +337,16 @@ Friend Class frmDatosInterpreta
 
         ' With no interpretation loaded, iTipo stays 0 and only the list is rebuilt.
         If Not esaInterpreta Is Nothing Then
-            grp_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            grp_2.Visible = Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            chkDatos_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            lblRotulo_6.Visible = (iTipo = funSLUG.funDeclara.tipo_ensayo.CBR) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            txtDatos_6.Visible = (iTipo = funSLUG.funDeclara.tipo_ensayo.CBR) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblRotulo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            txtDatos_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblUnis_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblInfo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            If (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz) Then
+            grp_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            grp_2.Visible = Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            chkDatos_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            lblRotulo_6.Visible = (iTipo = funSLUG.funDeclara.tipo_ensayo.NivelVar) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            txtDatos_6.Visible = (iTipo = funSLUG.funDeclara.tipo_ensayo.NivelVar) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblRotulo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            txtDatos_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblUnis_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblInfo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            If (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc) Then
                 lblInfo_7.Text = funDeclara.elToolTip.GetToolTip(txtDatos_7)
 
             End If
@@ -354,14 +354,14 @@ Friend Class frmDatosInterpreta
         End If
 
         cmbDatos_1.Items.Clear()
-        If iTipo = funSLUG.funDeclara.tipo_ensayo.CBR Then
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Casagrande, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Casagrande)))
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Casagrande_L, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Casagrande_L)))
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Boussinesq, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Boussinesq)))
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)))
-        ElseIf iTipo = funSLUG.funDeclara.tipo_ensayo.nucleos Then
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.fondos, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.fondos)))
-            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.NuevaVersion, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.NuevaVersion)))
+        If iTipo = funSLUG.funDeclara.tipo_ensayo.NivelVar Then
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Hvorslev, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Hvorslev)))
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Bouwer, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Bouwer)))
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Cooper, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Cooper)))
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.AltaConduc, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.AltaConduc)))
+        ElseIf iTipo = funSLUG.funDeclara.tipo_ensayo.NivelCte Then
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.Lefranc, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.Lefranc)))
+            cmbDatos_1.Items.Add(New funGene.funDeclara.vTipoDuplo(funSLUG.funDeclara.metodo_interpreta.GilgGavard, funSLUG.funDeclara.EnumToString(funSLUG.funDeclara.metodo_interpreta.GilgGavard)))
         End If
     End Sub
 
@@ -478,39 +478,39 @@ Friend Class frmDatosInterpreta
         Dim duloX As funGene.funDeclara.vTipoDuplo
 
         ' Besides storing MODO, this is the only place that shows the formula panels and the
-        ' Casagrande-only controls. meteDatos relies on it by selecting the method while bMeMeto
+        ' Hvorslev-only controls. meteDatos relies on it by selecting the method while bMeMeto
         ' is True.
         If bMeMeto Then
             duloX = cmbDatos_1.SelectedItem
             esaInterpreta.MODO = CType(duloX.nIDE, funSLUG.funDeclara.metodo_interpreta)
 
-            grp_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            grp_2.Visible = Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            chkDatos_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            lblRotulo_6.Visible = (esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.CBR) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            txtDatos_6.Visible = (esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.CBR) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblRotulo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            txtDatos_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblUnis_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            lblInfo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            If (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz) Then
+            grp_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            grp_2.Visible = Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            chkDatos_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            lblRotulo_6.Visible = (esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            txtDatos_6.Visible = (esaInterpreta.MiEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar) And (esaInterpreta.MODO <> funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblRotulo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            txtDatos_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblUnis_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            lblInfo_7.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            If (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc) Then
                 lblInfo_7.Text = funDeclara.elToolTip.GetToolTip(txtDatos_7)
 
             End If
 
-            chkDatos_2.Visible = (Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq) And (Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            panFormu_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Boussinesq
-            panFormu_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande_L
-            panFormu_3.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.fondos Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.NuevaVersion
-            panFormu_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz
-            chkCandado_3.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            chkCandado_4.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.IndeterminadoMatriz)
-            ' btn_1, lblRotulo_5, cmbDatos_2 and btn_2 apply to Casagrande only, not Casagrande_L.
+            chkDatos_2.Visible = (Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper) And (Not esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            panFormu_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper
+            panFormu_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Bouwer
+            panFormu_3.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Lefranc Or esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.GilgGavard
+            panFormu_4.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc
+            chkCandado_3.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            chkCandado_4.Visible = (esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc)
+            ' btn_1, lblRotulo_5, cmbDatos_2 and btn_2 apply to Hvorslev only, not Bouwer-Rice.
             ' Load hides them until a method is selected.
-            btn_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande
-            lblRotulo_5.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande
-            cmbDatos_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande
-            btn_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Casagrande
+            btn_1.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev
+            lblRotulo_5.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev
+            cmbDatos_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev
+            btn_2.Visible = esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.Hvorslev
 
             bHayCambios = bHayCambios OrElse bMeMeto
         End If
@@ -554,7 +554,7 @@ Friend Class frmDatosInterpreta
         Me.Location = LocaPorDefecto
 
         ' Fields 6 and 7 share one row. Field 6 is only shown when MODO is not
-        ' IndeterminadoMatriz, and field 7 only when it is, so they never overlap.
+        ' high conductivity, and field 7 only when it is, so they never overlap.
         txtDatos_7.Top = txtDatos_6.Top
         lblRotulo_7.Top = lblRotulo_6.Top
 

@@ -5,7 +5,7 @@ Imports funSLUG
 
 Partial Friend Class frmDatosMedidas
     Inherits braraZo.ctlFormRelleno
-    Implements IFormuChildSlug
+    Implements funGene.funDeclara.IFormuChild
 
 
     Public Event CambiaDuracion(ByVal elEnsayo As clsEnsayoSlug, ByVal nDura As Single)
@@ -102,11 +102,11 @@ Partial Friend Class frmDatosMedidas
         End Get
     End Property
 
-    Public Property Nombre As String Implements IFormuChildSlug.Nombre
+    Public Property Nombre As String Implements funGene.funDeclara.IFormuChild.Nombre
 
-    Public Property Texto As String Implements IFormuChildSlug.Texto
+    Public Property Texto As String Implements funGene.funDeclara.IFormuChild.Texto
 
-    Public Sub cambiaIdioma() Implements IFormuChildSlug.cambiaIdioma
+    Public Sub cambiaIdioma() Implements funGene.funDeclara.IFormuChild.cambiaIdioma
         Try
 
             Dim Contenedor As New System.Resources.ResourceManager(GetType(frmDatosMedidas))
@@ -155,7 +155,7 @@ Partial Friend Class frmDatosMedidas
         End Try
     End Sub
 
-    Public Sub cerrarMe() Implements IFormuChildSlug.cerrarMe
+    Public Sub cerrarMe() Implements funGene.funDeclara.IFormuChild.cerrarMe
         Try
             ' This must be set before Close so that FormClosing lets the form close. Excel is shut
             ' down first.
@@ -168,18 +168,18 @@ Partial Friend Class frmDatosMedidas
 
     End Sub
 
-    Public Function comprobar() As Boolean Implements IFormuChildSlug.comprobar
+    Public Function comprobar() As Boolean Implements funGene.funDeclara.IFormuChild.comprobar
 
         Return True
 
     End Function
 
-    Public Sub habilitaMe(ByVal bSi As Boolean) Implements IFormuChildSlug.habilitaMe
+    Public Sub habilitaMe(ByVal bSi As Boolean) Implements funGene.funDeclara.IFormuChild.habilitaMe
 
         Me.Enabled = bSi
     End Sub
 
-    Public Sub iniFormu() Implements IFormuChildSlug.iniFormu
+    Public Sub iniFormu() Implements funGene.funDeclara.IFormuChild.iniFormu
         DataGridView_1.Tag = "Medidas"
 
         actualizaGrid()
@@ -266,7 +266,7 @@ Partial Friend Class frmDatosMedidas
 
     End Function
 
-    Public Function validar() As Boolean Implements IFormuChildSlug.validar
+    Public Function validar() As Boolean Implements funGene.funDeclara.IFormuChild.validar
         Dim bSeguimos As Boolean
 
         bSeguimos = True

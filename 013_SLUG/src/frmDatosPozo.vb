@@ -20,7 +20,7 @@ Imports funTrasero
 ''' object, and the test list in the grid mirrors the well's LosEnsayos.
 ''' </summary>
 Friend Class frmDatosPozo
-    Implements funGene.funDeclara.IFormuPop, IFormuChildSlug
+    Implements funGene.funDeclara.IFormuPop, funGene.funDeclara.IFormuChild
 
     Public Event HeCambiado As IFormuChild.HeCambiadoEventHandler Implements IFormuChild.HeCambiado
     Public Event CambiaNombre()
@@ -75,7 +75,7 @@ Friend Class frmDatosPozo
             pAquiEstoy = value
         End Set
     End Property
-    Public Property MeMeto() As Boolean Implements IFormuChildSlug.MeMeto
+    Public Property MeMeto() As Boolean Implements funGene.funDeclara.IFormuChild.MeMeto
         Get
             Return bMeMeto
         End Get
@@ -101,14 +101,14 @@ Friend Class frmDatosPozo
             meteDatos(value)
         End Set
     End Property
-    Public ReadOnly Property Proyecto() As clsProyecto Implements IFormuChildSlug.Proyecto
+    Public ReadOnly Property Proyecto() As clsProyecto Implements funGene.funDeclara.IFormuChild.Proyecto
         Get
             Return eseProyecto
         End Get
     End Property
 
-    Public Property Nombre As String Implements IFormuChildSlug.Nombre
-    Public Property Texto As String Implements IFormuChildSlug.Texto
+    Public Property Nombre As String Implements funGene.funDeclara.IFormuChild.Nombre
+    Public Property Texto As String Implements funGene.funDeclara.IFormuChild.Texto
 
     Private colorCeldaFija As Color
     Private sTexto As String
@@ -224,7 +224,7 @@ Friend Class frmDatosPozo
         bHayCambios = False
     End Sub
 
-    Public Function meteDatos(ByVal miProyecto As clsProyecto) As Boolean Implements IFormuChildSlug.meteDatos
+    Public Function meteDatos(ByVal miProyecto As clsProyecto) As Boolean Implements funGene.funDeclara.IFormuChild.meteDatos
         eseProyecto = miProyecto
 
         ' Only the project's first well is edited, so the project must hold at least one well.
@@ -321,7 +321,7 @@ Friend Class frmDatosPozo
         Return True
     End Function
 
-    Public Function sacaDatos() As funGene.clsProyecto Implements IFormuChildSlug.sacaDatos
+    Public Function sacaDatos() As funGene.clsProyecto Implements funGene.funDeclara.IFormuChild.sacaDatos
         ' The form's flag is merged with Or so a pending project change is never cleared here.
         ' Only the form's own flag is reset.
         eseProyecto.HayCambios = eseProyecto.HayCambios Or bHayCambios
@@ -329,7 +329,7 @@ Friend Class frmDatosPozo
         Return eseProyecto
     End Function
 
-    Public Function validar() As Boolean Implements IFormuChildSlug.validar
+    Public Function validar() As Boolean Implements funGene.funDeclara.IFormuChild.validar
 
         Return True
     End Function

@@ -33,7 +33,7 @@ Imports funSLUG.funSlug
 ''' </summary>
 Friend Class frmDatosProyecto
     Inherits ctlFormRelleno
-    Implements funDeclara.IFormuChildSlug
+    Implements funGene.funDeclara.IFormuChild
     Implements IFormuPop
 
 #Region "Variables a nivel de Modulo"

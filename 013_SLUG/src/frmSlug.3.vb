@@ -73,10 +73,10 @@ Partial Public Class frmSlug
                             " > " & _
                             "[" & funDeclara.sRotu4 & "]"
             Case 5
-                ' Pumping tests get a measurements node at index 0 ahead of their interpretations,
+                ' Variable-head tests get a measurements node at index 0 ahead of their interpretations,
                 ' so interpretation IDE n sits at index n there and at n - 1 otherwise. For
-                ' example, IDE 2 is Nodes(2) in a pumping test and Nodes(1) in a slug test.
-                Dim nIdx As Integer = Me.fDatInter.Interpretacion.IDE - If(fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.eBombeo, 0, 1)
+                ' example, IDE 2 is Nodes(2) in a variable-head test and Nodes(1) in a constant-head test.
+                Dim nIdx As Integer = Me.fDatInter.Interpretacion.IDE - If(fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar, 0, 1)
                 sTextoInf = "[" & funGene.funDeclara.APLI_GENE_ITEM_PROYECTO.ToUpper & ": " & Me.ProyectoActual.Nombre & "]" & _
                             " > " & _
                             "[" & funHidro.funDeclara.APLI_HIDRO_ITEM_POZO.ToUpper & ": " & Me.fDatPozo.Pozo.Nombre & "]" & _
@@ -176,7 +176,7 @@ Partial Public Class frmSlug
 
                 Me.lbl_2.Text = funHidro.funDeclara.APLI_HIDRO_ITEM_POZO.ToUpper & ": " & Me.fDatPozo.Pozo.Nombre
                 Me.lbl_3.Text = funSLUG.funDeclara.APLI_SLUG_ITEM_ENSAYO.ToUpper & ": " & Me.fDatEnsayo.Ensayo.Nombre
-                ' Index 0 is the measurements node, which creaTreeView adds only for pumping
+                ' Index 0 is the measurements node, which creaTreeView adds only for variable-head
                 ' tests.
                 Me.treeV_1.SelectedNode = Me.treeV_1.Nodes(Me.fDatPozo.Pozo.IDE - 1).Nodes(Me.fDatEnsayo.Ensayo.IDE - 1).Nodes(0)
                 If bMarcaTree Then
@@ -190,9 +190,9 @@ Partial Public Class frmSlug
 
                 Me.lbl_2.Text = funHidro.funDeclara.APLI_HIDRO_ITEM_POZO.ToUpper & ": " & Me.fDatPozo.Pozo.Nombre
                 Me.lbl_3.Text = funSLUG.funDeclara.APLI_SLUG_ITEM_ENSAYO.ToUpper & ": " & Me.fDatEnsayo.Ensayo.Nombre
-                ' Same index shift as in actualizaPanel: the measurements node moves pumping-test
+                ' Same index shift as in actualizaPanel: the measurements node moves variable-head-test
                 ' interpretations down by one place.
-                nIdx = Me.fDatInter.Interpretacion.IDE - If(fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.eBombeo, 0, 1)
+                nIdx = Me.fDatInter.Interpretacion.IDE - If(fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar, 0, 1)
                 Me.treeV_1.SelectedNode = Me.treeV_1.Nodes(Me.fDatPozo.Pozo.IDE - 1).Nodes(Me.fDatEnsayo.Ensayo.IDE - 1).Nodes(nIdx)
                 If bMarcaTree Then
                     Me.treeV_1.SelectedNode.BackColor = Color.PowderBlue
@@ -228,7 +228,7 @@ Partial Public Class frmSlug
         For Each oFormChild In Me.misFormus
             ' Every child form must pass its check. The first failure stops here, before anything
             ' is calculated or marked as changed.
-            If Not DirectCast(oFormChild, funDeclara.IFormuChildSlug).comprobar() Then Return False
+            If Not DirectCast(oFormChild, funGene.funDeclara.IFormuChild).comprobar() Then Return False
         Next
 
         Dim sNotas As String = funSLUG.funCalculos.LlamaCalculos(eseEnsayo, esaInterpretacion,
@@ -313,7 +313,7 @@ Partial Public Class frmSlug
     ' *****************************************************
     Private Sub cargaDatos()
         For Each oFormChild In Me.misFormus
-            With DirectCast(oFormChild, funDeclara.IFormuChildSlug)
+            With DirectCast(oFormChild, funGene.funDeclara.IFormuChild)
 
                 ' MeMeto is False only while meteDatos fills the form. If meteDatos throws, the
                 ' flag stays False.
@@ -468,9 +468,9 @@ Partial Public Class frmSlug
                 oNodeEnsayo = oNodePozo.Nodes.Add(funSLUG.funDeclara.APLI_SLUG_ITEM_ENSAYO.ToUpper & ": " & oEnsayoSlug.Nombre)
                 oNodeEnsayo.Name = "ensayo_" & oEnsayoSlug.IDE.ToString
                 oNodeEnsayo.Tag = oEnsayoSlug
-                ' Only pumping tests get this node, and it is added before the interpretations.
+                ' Only variable-head tests get this node, and it is added before the interpretations.
                 ' Every index lookup on the third level relies on this order.
-                If oEnsayoSlug.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.eBombeo Then
+                If oEnsayoSlug.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelVar Then
                     Dim oNodeMedida As TreeNode
                     oNodeMedida = oNodeEnsayo.Nodes.Add(funDeclara.sRotu4)
                     oNodeMedida.Name = "medidas"
@@ -494,7 +494,7 @@ Partial Public Class frmSlug
         ' Only the change flags are cleared. The data in the forms and the project is not
         ' reloaded.
         For Each oFormChild In Me.misFormus
-            With DirectCast(oFormChild, funDeclara.IFormuChildSlug)
+            With DirectCast(oFormChild, funGene.funDeclara.IFormuChild)
                 .HayCambios = False
             End With
         Next

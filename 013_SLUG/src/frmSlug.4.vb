@@ -188,7 +188,7 @@ Partial Public Class frmSlug
     End Function
     Public Function mePuedoCerrar() As Boolean
 
-        Dim fChild As funDeclara.IFormuChildSlug
+        Dim fChild As funGene.funDeclara.IFormuChild
         Dim bSal As Boolean
 
         ' Returns True with nothing checked when there is no project or when
@@ -447,7 +447,7 @@ Partial Public Class frmSlug
     End Sub
     Private Sub sacaDatos()
 
-        Dim fChild As funDeclara.IFormuChildSlug
+        Dim fChild As funGene.funDeclara.IFormuChild
 
         For Each fChild In misFormus
             fChild.sacaDatos()
@@ -610,7 +610,7 @@ Partial Public Class frmSlug
         actualizaPanel(1)
 
     End Sub
-    Private Sub fDatProyec_HeCambiado()
+    Private Sub fDatProyec_HeCambiado() Handles fDatProyec.HeCambiado
 
         fDatProyec.sacaDatos()
 
@@ -710,7 +710,7 @@ Partial Public Class frmSlug
         fDatProyec.cambiaItemLista(eseItem)
 
     End Sub
-    Private Sub fDatPozo_HeCambiado()
+    Private Sub fDatPozo_HeCambiado() Handles fDatPozo.HeCambiado
 
         fDatPozo.sacaDatos()
 
@@ -811,7 +811,7 @@ Partial Public Class frmSlug
         End If
 
     End Sub
-    Private Sub fDatEnsayo_HeCambiado()
+    Private Sub fDatEnsayo_HeCambiado() Handles fDatEnsayo.HeCambiado
 
         fDatEnsayo.sacaDatos()
 

@@ -138,7 +138,7 @@ Private Sub fDatInter_CambiaPesta(ByVal nIndex As Integer) Handles fDatInter.Cam
 
 End Sub
 
-Private Sub fDatInter_HeCambiado()
+Private Sub fDatInter_HeCambiado() Handles fDatInter.HeCambiado
 
     fDatInter.sacaDatos()
     actualizaBarHer()
@@ -205,7 +205,7 @@ End Sub
 Private Sub frmSlug_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
     Dim nCont As Integer
-    Dim miFormu As IFormuChildSlug
+    Dim miFormu As funGene.funDeclara.IFormuChild
 
     ' Unless bCerrarForm is already set, this close is cancelled and handed to cerrarAplicacion.
     ' The cleanup below runs only for a close that is not cancelled.
@@ -225,7 +225,7 @@ Private Sub frmSlug_FormClosing(ByVal sender As Object, ByVal e As System.Window
         ' Walks backwards through misFormus, the reverse of the order Load added the panels. The
         ' interpretation form closes first and the project form last.
         For nCont = misFormus.Count - 1 To 0 Step -1
-            miFormu = CType(misFormus(nCont), IFormuChildSlug)
+            miFormu = CType(misFormus(nCont), funGene.funDeclara.IFormuChild)
             miFormu.cerrarMe()
             miFormu = Nothing
         Next
@@ -410,9 +410,9 @@ Private Sub frmSlug_MdiChildActivate(ByVal sender As Object, ByVal e As System.E
 
         Dim MiFormu As Form = CType(sender, Form)
         Dim nInd As Integer
-        Dim wChild As IFormuChildSlug = CType(MiFormu.ActiveMdiChild, IFormuChildSlug)
+        Dim wChild As funGene.funDeclara.IFormuChild = CType(MiFormu.ActiveMdiChild, funGene.funDeclara.IFormuChild)
 
-        ' Returns when no child is active. A child that is not an IFormuChildSlug throws on the
+        ' Returns when no child is active. A child that is not an funGene.funDeclara.IFormuChild throws on the
         ' cast and is absorbed by the Catch.
         If wChild Is Nothing Then Return
 
@@ -723,9 +723,9 @@ Dim laPB As PictureBox
 
     sacaDatos()
 
-    ' A graph image is rendered only for eEsca tests, on an off-screen 800 x 500 box. For other
-    ' types laImagenA stays Nothing.
-    If fDatInter.Interpretacion.MiEnsayo.TipoEnsayo = tipo_ensayo.eEsca Then
+    ' A graph image is rendered only for tests with a type, on an off-screen 800 x 500 box. Otherwise
+    ' laImagenA stays Nothing.
+    If fDatInter.Interpretacion.MiEnsayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.None Then
         supGraf = creaGrafico(fDatInter.Interpretacion, False)
         If Not (supGraf Is Nothing) AndAlso supGraf.Count > 0 Then
             laPB = New PictureBox

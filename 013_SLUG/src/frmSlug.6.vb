@@ -40,7 +40,7 @@ Partial Public Class frmSlug
         Dim miMenu As ToolStripMenuItem = sender
         Dim vIndice As Integer, bHay As Boolean, oArchivo As New funGene.clsArchivo
         Dim sIdio As String, sMannual As String
-        Dim fSlug As IFormuChildSlug
+        Dim fSlug As funGene.funDeclara.IFormuChild
         If miMenu.Name = "" Then Return
 
         vIndice = getIndex(miMenu.Name)
@@ -75,7 +75,7 @@ Partial Public Class frmSlug
         funSLUG.funDeclara.IdiomaDeLaLibreria = funDeclara.idiomaAplicacion
 
         Establecer_Idioma()                 'textos formularios
-        ' Every entry of misFormus is expected to implement IFormuChildSlug.
+        ' Every entry of misFormus is expected to implement funGene.funDeclara.IFormuChild.
         For Each fSlug In misFormus
             fSlug.cambiaIdioma()
         Next
@@ -95,7 +95,7 @@ Partial Public Class frmSlug
 
     Private Sub mnuVenInd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuVenInd_0.Click, mnuVenInd_1.Click, mnuVenInd_2.Click
         Dim miMenu As ToolStripMenuItem = sender
-        Dim fSlug As IFormuChildSlug
+        Dim fSlug As funGene.funDeclara.IFormuChild
         Dim miForm As Form
         Select Case getIndex(miMenu.Name)
             Case 0          'Cascada
