@@ -48,7 +48,7 @@ Partial Public Class frmGraficoSlug
     Private Shared ChildInstance As frmGraficoSlug = Nothing
 
     Protected WithEvents miGrafico As clsGrafico
-    Private miSerieCopia As clsEleBase = Nothing
+    Private miSerieCopia As clsRepresentaSerie = Nothing
 
     Public Event MuestraAyuda As MuestraAyudaEventHandler
     Public Event MuestraNotasInterpretacion As MuestraNotasInterpretacionEventHandler

@@ -301,7 +301,7 @@ Friend Class frmDatosEnsayo
 		NumericUpDown_1.Value = nNUEMP
 		txtDatos_22.Text = eseEnsayo.QQ.ToString
 		txtDatos_23.Text = eseEnsayo.H0.ToString
-        ' For a recovery test the H0 box shows H, which matches the LostFocus handler: there,
+        ' For a constant-head test the H0 box shows H, which matches the LostFocus handler: there,
         ' editing H also sets H0.
         If eseEnsayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte Then
             txtDatos_23.Text = eseEnsayo.H.ToString

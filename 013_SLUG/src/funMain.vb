@@ -31,8 +31,8 @@ Public Module funMain
         '' Estableces dirección de trabajo actual.
         ChDir(Windows.Forms.Application.StartupPath)
         ' Takes the drive from the first character of the start path, so the process works from
-        ' the program's own folder.
-        ChDrive(Left(Windows.Forms.Application.StartupPath, 1))
+        ' the program's own folder; a path without a drive letter has no drive to change to.
+        If Mid(Windows.Forms.Application.StartupPath, 2, 1) = ":" Then ChDrive(Left(Windows.Forms.Application.StartupPath, 1))
 
         ' Iniciación directorio de trabajo.
         dirTrabajo = My.Settings.sDirTrabajo
