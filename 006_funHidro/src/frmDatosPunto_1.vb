@@ -1,4 +1,4 @@
-Imports funGene
+﻿Imports funGene
 Imports funGene.funDeclara
 Imports funGene.funMates
 Imports funGene.funValidaTeclas
@@ -97,11 +97,27 @@ Friend Class frmDatosPunto_1
     Public Shadows Property Texto() As String Implements funGene.funDeclara.IFormuChild.Texto
 #End Region
     ''' <summary>
+    ''' Builds the panel as a child hosted inside miPapa's panels (not a top-level window).
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point, ByVal ProyectoInventario As clsProyectoHidro, ByVal SoyAlta As Boolean, ByVal SoloLectura As Boolean)
+        InitializeComponent()
+        TopLevel = False
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
+        Location = andeAndo
+        elProyecto = ProyectoInventario
+        bSoyAlta = SoyAlta
+        bSoloLectura = SoloLectura
+        oColorSelSi = Color.FromArgb(221, 236, 254)
+        oColorSelNo = SystemColors.Window
+    End Sub
+    ''' <summary>
     ''' Only one form exists at a time. If a live instance already exists, every argument is ignored
     ''' and the same form is brought to the front. A new one is built only when none exists or the
     ''' old one was disposed.
     ''' </summary>
-    Public Shared Function Instance(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point, ByVal ProyectoInventario As funHidro.clsProyectoHidro, ByVal nVersionBD As Integer, ByVal SoyAlta As Boolean, ByVal SoloLectura As Boolean) As frmDatosPunto_1
+    Public Shared Function Instance(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point, ByVal ProyectoInventario As clsProyectoHidro, ByVal nVersionBD As Integer, ByVal SoyAlta As Boolean, ByVal SoloLectura As Boolean) As frmDatosPunto_1
         If ChildInstance Is Nothing OrElse ChildInstance.IsDisposed Then
             ChildInstance = New frmDatosPunto_1(miPapa, miOrden, andeAndo, ProyectoInventario, SoyAlta, SoloLectura)
         End If
@@ -269,7 +285,7 @@ Friend Class frmDatosPunto_1
     ''' Shows the given point, or hides the data panel when it is Nothing. Change tracking is off
     ''' during the copy, and the form always ends not dirty.
     ''' </summary>
-    Private Function meteDatos(ByVal elPunto As funHidro.clsPuntoDalronia) As Boolean Implements funDeclara.IFormuChildHidro.meteDatos
+    Private Function meteDatos(ByVal elPunto As clsPuntoDalronia) As Boolean Implements funDeclara.IFormuChildHidro.meteDatos
 
         esePunto = elPunto
         bMeMeto = False
@@ -609,7 +625,7 @@ Friend Class frmDatosPunto_1
     Private Sub frmHerramientas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         elToolTip = New ToolTip()
         sIdioma = funGene.funDeclara.IdiomaDeLaLibreria
-        Establecer_Idioma()
+        cambiaIdioma()
 
 
         iniFormu()
