@@ -311,11 +311,11 @@ Imports System
             Call MyBase.SerializaXML(writer)
             ' The enum name goes in an XML comment for human readers only. The element itself
             ' gets the numeric value, which is what DeSerializaXML converts back.
-            writer.WriteComment(EnumToString(Of tipo_captacion)(Me.Tipo))
+            writer.WriteComment(EnumToString(Me.Tipo))
             ' These element names must match those looked up in DeSerializaXML. Renaming one
             ' makes existing files load silently with the default for that field.
             writer.WriteElementString("tipoCaptacion", Me.Tipo)
-            writer.WriteComment(EnumToString(Of metodo_perforacion)(Me.MetodoPerforacion))
+            writer.WriteComment(EnumToString(Me.MetodoPerforacion))
             writer.WriteElementString("metodoPerforacion", Me.MetodoPerforacion)
             ' Single.ToString uses the current culture, so the decimal separator in the file
             ' depends on the machine that saved it.

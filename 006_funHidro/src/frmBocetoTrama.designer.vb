@@ -202,7 +202,7 @@ Partial Class frmBocetoTrama
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Central
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmBocetoTrama"

@@ -183,7 +183,7 @@ Public Class frmDatosPunto
                         ' keeps its key is not checked against itself.
                         If bSoyAlta OrElse Not bSoyAlta And (sHoja <> esePunto.Hoja Or sOctante <> esePunto.Octante Or sPunto <> esePunto.Punto Or sNombre <> esePunto.Nombre) Then
                             If funInventario.compruebaExistePunto(elProyecto.ConexionBDInventario, sHoja, sOctante, sPunto, sNombre) Then
-                                MsgBox(funHidro.APLI_HIDRO_AVISO128 & ".", MsgBoxStyle.Exclamation, funGene.APLI_GENE_AVISO37)
+                                MsgBox(funDeclara.APLI_HIDRO_AVISO128 & ".", MsgBoxStyle.Exclamation, funGene.APLI_GENE_AVISO37)
                                 bOK = False
                             End If
                         End If

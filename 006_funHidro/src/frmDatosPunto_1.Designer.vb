@@ -806,7 +806,7 @@ Partial Class frmDatosPunto_1
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.GradHoriz
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDatosPunto_1"

@@ -660,11 +660,11 @@ Friend Class frmDatosPunto_1
         If numberKey >= 32 Then
             Select Case nIndex
                 Case 1, 2, 3
-                    e = limitaTeclasSolo(sender, e, funValidaTeclas.RestriccionTeclas.SIN_LETRAS, "")
+                    e = limitaTeclasSolo(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
                 Case 11, 12, 13
-                    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.SIN_LETRAS, "")
+                    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
                 Case 14
-                    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.SIN_COMILLAS, "")
+                    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
                 Case 4, 5, 6, 7, 8, 9, 10
             End Select
         ElseIf numberKey = 13 Then

@@ -720,7 +720,7 @@ Partial Class frmDibujoTrama
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Quebrado
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmDibujoTrama"

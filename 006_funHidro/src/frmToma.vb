@@ -309,11 +309,11 @@ salirAceptar:
         If KeyAscii >= 32 Then
             Select Case Index
                 Case 1, 2, 3    ' hoja, octante, toma
-                    e = limitaTeclasSolo(sender, e, RestriccionTeclas.SoloNúmeros, "")
+                    e = limitaTeclasSolo(sender, e, RestriccionTeclas.Solo_numeros, "")
                 Case 11, 12, 13 ' X del punto, y coordenada y  zona
-                    e = limitaTeclas(sender, e, RestriccionTeclas.SoloNúmeros, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
                 Case 14         ' Cota
-                    e = limitaTeclas(sender, e, RestriccionTeclas.numerico, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
             End Select
         End If
 

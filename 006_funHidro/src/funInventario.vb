@@ -1451,6 +1451,98 @@ Public Module funInventario
 
   End Function
 
+  ''' <summary>Fills elPuntoAgua from its PUNTO_AGUA row (sheet, octant, intake and, when given, name)
+  ''' and its photos from TS_IMAGENES; each photo's file is looked for in sDirFotos.
+  ''' </summary>
+  ''' <returns>The same point, or Nothing when no row matches.</returns>
+  Public Function sacaDatosPunto(ByVal cnn As OleDbConnection, ByVal sDirFotos As String, _
+                                 ByVal sHoja As String, ByVal sOctante As String, _
+                                 ByVal sToma As String, ByVal sNombre As String, _
+                                 ByRef elPuntoAgua As clsPuntoDalronia) As clsPuntoDalronia
+    Dim tabla As New DataTable
+    Dim cSql As String = "SELECT * FROM [PUNTO_AGUA] WHERE [C_HOJA] = ? AND [C_OCT] = ? AND [C_TOMA] = ?"
+    If sNombre <> "" Then cSql &= " AND [NOMBRE] = ?"
+    If cnn.State <> ConnectionState.Open Then cnn.Open()
+    Using cmd As New OleDbCommand(cSql, cnn)
+      cmd.Parameters.AddWithValue("C_HOJA", sHoja)
+      cmd.Parameters.AddWithValue("C_OCT", sOctante)
+      cmd.Parameters.AddWithValue("C_TOMA", sToma)
+      If sNombre <> "" Then cmd.Parameters.AddWithValue("NOMBRE", sNombre)
+      Using da As New OleDbDataAdapter(cmd)
+        da.Fill(tabla)
+      End Using
+    End Using
+    If tabla.Rows.Count = 0 Then Return Nothing
+
+    If elPuntoAgua Is Nothing Then elPuntoAgua = New clsPuntoDalronia()
+    Dim f As DataRow = tabla.Rows(0)
+    Dim leeTexto = Function(sCampo As String) CStr(If(tabla.Columns.Contains(sCampo) AndAlso Not IsDBNull(f(sCampo)), f(sCampo), ""))
+    Dim leeNum = Function(sCampo As String) If(IsNumeric(leeTexto(sCampo)), CDbl(leeTexto(sCampo)), 0.0)
+    Dim leeSiNo = Function(sCampo As String) leeTexto(sCampo) <> "" AndAlso CBool(f(sCampo))
+    With elPuntoAgua
+      .IDE = CInt(leeNum("ID"))
+      .Hoja = sHoja
+      .Octante = sOctante
+      .Punto = sToma
+      .Nombre = leeTexto("NOMBRE")
+      .X_UTM = leeNum("X_UTM")
+      .Y_UTM = leeNum("Y_UTM")
+      .Huso = CInt(leeNum("HUSO"))
+      .Cota = leeNum("COTA")
+      .Tipo = CType(CInt(leeNum("TIPO_CAPTA")), tipo_captacion)
+      .Provincia = leeTexto("C_PROV")
+      .Municipio = leeTexto("C_TM")
+      .Cuenca = leeTexto("C_CH")
+      .Subcuenca = leeTexto("C_CUEN")
+      .Acuifero = leeTexto("C_ACU")
+      .Localidad = leeTexto("TOPONIMIA")
+      .Paraje = leeTexto("PARAJE")
+      .MetodoPerforacion = CType(CInt(leeNum("MPERFO")), metodo_perforacion)
+      .Profundidad = CSng(leeNum("PROF"))
+      .Diametro = leeTexto("DIAM")
+      .Nivel = leeTexto("NIVEL")
+      .EstaInstalado = leeSiNo("INSTALADO")
+      .ProfundidadBomba = leeTexto("PROF_ASP")
+      .PotenciaBomba = leeTexto("HP")
+      .CaudalBomba = leeTexto("CAUDAL")
+      .MarcaBomba = leeTexto("MARCA")
+      .Propietario = leeTexto("PROPIETARIO")
+      .Contratista = leeTexto("CONTRATA")
+      .UsoUrbano = leeSiNo("U_UR")
+      .UsoDomestico = leeSiNo("U_DOMES")
+      .UsoAgricola = leeSiNo("U_AGRI")
+      .UsoIndustrial = leeSiNo("U_INDUS")
+      .UsoAmbiental = leeSiNo("U_AMB")
+      .Observaciones = leeTexto("OBSERVACIO")
+      .Autor = leeTexto("AUTOR")
+      Dim dFecha As Date
+      If Date.TryParseExact(leeTexto("FECHA"), "yyyyMMdd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dFecha) Then .FechaDatos = dFecha
+    End With
+
+    ' Photos of the point, in their stored order.
+    Dim tFotos As New DataTable
+    Using cmd As New OleDbCommand("SELECT * FROM [TS_IMAGENES] WHERE [IDP] = ? ORDER BY [ORDEN]", cnn)
+      cmd.Parameters.AddWithValue("IDP", elPuntoAgua.IDE)
+      Using da As New OleDbDataAdapter(cmd)
+        da.Fill(tFotos)
+      End Using
+    End Using
+    elPuntoAgua.Fotos.Clear()
+    For Each r As DataRow In tFotos.Rows
+      Dim laFoto As New vFoto(CInt(r("ID")))
+      laFoto.nOrden = If(IsDBNull(r("ORDEN")), 0, CInt(r("ORDEN")))
+      laFoto.sArchi = If(IsDBNull(r("ARCHIVO")), "", CStr(r("ARCHIVO")))
+      laFoto.sTitulo = If(IsDBNull(r("TITULO")), "", CStr(r("TITULO")))
+      laFoto.sObserva = If(IsDBNull(r("OBSERVA")), "", CStr(r("OBSERVA")))
+      Dim dFoto As Date
+      If Not IsDBNull(r("FECHA")) AndAlso Date.TryParseExact(CStr(r("FECHA")), "yyyyMMdd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dFoto) Then laFoto.laFecha = dFoto
+      laFoto.oArchiOri = New clsArchivo(sDirFotos & laFoto.sArchi)
+      elPuntoAgua.Fotos.Add(laFoto)
+    Next
+
+    Return elPuntoAgua
+  End Function
+
   ''' <summary>Carga la lista de provincias en un ComboBox con los datos de ESP_PROV.
   ''' </summary>
   ''' <param name="elCombo">Comboox sobre el que se va a cargar la lista de provincias.</param>

@@ -481,7 +481,7 @@ Public Module funTramas
         Dim nTopeY As Integer
         Dim nTamSimbol As Single
         Dim nSeno, sPhi, cPhi As Single
-        Dim mSimbolo As New clsTexto(0, 0, "", New Font("Arial", 11, FontStyle.Bold), laParteTrama.colorTrama, funGDI.AlineacionesTexto.Centro_Horizontal, 0.0F)
+        Dim mSimbolo As New clsTexto(0, 0, "", New Font("Arial", 11, FontStyle.Bold), laParteTrama.colorTrama, funGDI.AlineacionesTexto.CC, 0.0F)
 
         nAnc = nnWidth
         nAlto = nnHeight
@@ -675,7 +675,7 @@ Public Module funTramas
                         G.DrawLine(miLapiz, nIniX2 - (nAlargue * nSever), nFinY, nIniX2 + (nAlargue * (1 + nSever)), nFinY)
                         ' i = 2, 3, 4 puts three dots at x + 44.4, 49.95 and 55.5.
                         For i = nRep To n Step 1
-                            G.DrawLine(miLapiz, nIniX2 - 1 + (nAlargue * (1 + (i / 6))), nFinY, nIniX2 + 1 + (nAlargue * (1 + (i / 6))), nFinY)
+                            G.DrawLine(miLapiz, nIniX2 - 1 + (nAlargue * (1 + CSng(i / 6))), nFinY, nIniX2 + 1 + (nAlargue * (1 + CSng(i / 6))), nFinY)
                         Next
                     Next
                 Next
@@ -700,7 +700,7 @@ Public Module funTramas
                         nIniX2 = nFinX + nTopeY
                         G.DrawLine(miLapiz, nIniX2 - (nAlargue * nSever), nFinY, nIniX2 + (nAlargue * (1 + nSever)), nFinY)
                         ' One dash from x to x + 33.3 and a dot at x + 55.5.
-                        G.DrawLine(miLapiz, nIniX2 - 1 + (nAlargue * (1 + (2 / 3))), nFinY, nIniX2 + 1 + (nAlargue * (1 + (2 / 3))), nFinY)
+                        G.DrawLine(miLapiz, nIniX2 - 1 + (nAlargue * (1 + CSng(2 / 3))), nFinY, nIniX2 + 1 + (nAlargue * (1 + CSng(2 / 3))), nFinY)
                     Next
                 Next
                 Dim nAux As Integer = 1
@@ -954,10 +954,10 @@ Public Module funTramas
                 ' of the centre to the other.
                 For nFinX = -nKK To nKK Step laParteTrama.tamTrama
                     G.DrawLine(miLapiz,
-                    Math.Round((nIniX1) - ((nFinX) * sPhi) - (nKK * cPhi)),
-                    Math.Round((nIniY1) + ((nFinX) * cPhi) - (nKK * sPhi)),
-                    Math.Round((nIniX1) - ((nFinX) * sPhi) + (nKK * cPhi)),
-                    Math.Round((nIniY1) + ((nFinX) * cPhi) + (nKK * sPhi)))
+                    CInt((nIniX1) - ((nFinX) * sPhi) - (nKK * cPhi)),
+                    CInt((nIniY1) + ((nFinX) * cPhi) - (nKK * sPhi)),
+                    CInt((nIniX1) - ((nFinX) * sPhi) + (nKK * cPhi)),
+                    CInt((nIniY1) + ((nFinX) * cPhi) + (nKK * sPhi)))
                 Next
         End Select
         miLapiz.Dispose()
