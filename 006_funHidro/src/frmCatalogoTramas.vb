@@ -108,7 +108,7 @@ Public Class frmCatalogoTramas
 
             panCen.Controls.Add(misTramas(i))
 
-            elToolTip.SetToolTip(misTramas(i), miListaTramas(i).Descripcion)
+            elToolTip.SetToolTip(misTramas(i), miListaTramas(i).sDescri)
 
             AddHandler misTramas(i).MouseClick, AddressOf misTramas_MouseClick
             AddHandler misTramas(i).MouseDoubleClick, AddressOf misTramas_MouseDoubleClick

@@ -180,7 +180,7 @@ Public Class frmDibujoTrama
         'NÚMEROS
         miSimbolo = New clsSimbolo
         With miSimbolo
-            .Tipo = clsSimbolo.tipoSimbolo.Trama
+            .Tipo = funGDI.TipoSimbolo.Trama
             .nStyle = 0
             .nSize = 1
             .bOutLine = True

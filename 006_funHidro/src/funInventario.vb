@@ -642,7 +642,7 @@ Public Module funInventario
         unSimbolo = New clsSimbolo(nIDE)
         With unSimbolo
           .Trama = sTrama
-          .Descripcion = sDescripcion
+          .sDescri = sDescripcion
         End With
         miListaTramasAcondicionamiento.Add(unSimbolo)
         unSimbolo = Nothing
@@ -687,7 +687,7 @@ Public Module funInventario
         unSimbolo = New clsSimbolo(nIDE)
         With unSimbolo
           .Trama = sTrama
-          .Descripcion = sDescripcion
+          .sDescri = sDescripcion
         End With
         miListaTramasLitologia.Add(unSimbolo)
         unSimbolo = Nothing
@@ -735,7 +735,7 @@ Public Module funInventario
         unSimbolo = New clsSimbolo(nIDE)
         With unSimbolo
           .Trama = sTrama
-          .Descripcion = sDescripcion
+          .sDescri = sDescripcion
         End With
         miListaTubosFiltros.Add(unSimbolo)
         unSimbolo = Nothing
@@ -766,7 +766,7 @@ Public Module funInventario
         unSimbolo = New clsSimbolo(nIDE)
         With unSimbolo
           .Trama = sTrama
-          .Descripcion = sDescripcion
+          .sDescri = sDescripcion
         End With
         miListaTubosFiltros.Add(unSimbolo)
         unSimbolo = Nothing
@@ -777,7 +777,7 @@ Public Module funInventario
 
     ' The tubes and the shifted filters are merged by IDE. The tubes come first as long as their
     ' IDs stay below N_VERSION.
-    miListaTubosFiltros.Sort(Function(x, y) x.IDE.CompareTo(y.IDE))
+    miListaTubosFiltros.Sort(Function(x, y) x.nIDE.CompareTo(y.nIDE))
 
     elProyecto.ConexionBDInventario.closeConex()
 
@@ -816,7 +816,7 @@ Public Module funInventario
 
         unSimbolo = New clsSimbolo(nIDE)
         With unSimbolo
-          .Descripcion = sDescripcion
+          .sDescri = sDescripcion
           .Visible = sDefecto
         End With
         miListaTubosNaturaleza.Add(unSimbolo)

@@ -22,130 +22,130 @@ Public Module funTramas
         Dim nKGrupo As Integer = 0
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a000000000000", .Descripcion = "Sin definir"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a000000000000", .sDescri = "Sin definir"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a101012000200", .Descripcion = "Calizas"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a101012000200", .sDescri = "Calizas"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a102012000200", .Descripcion = "Calizas recristalizadas"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a102012000200", .sDescri = "Calizas recristalizadas"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a111012000200", .Descripcion = "Dolomías"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a111012000200", .sDescri = "Dolomías"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a112012000200", .Descripcion = "Dolomías recristalizadas"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a112012000200", .sDescri = "Dolomías recristalizadas"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a121012000200", .Descripcion = "Pizarras"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a121012000200", .sDescri = "Pizarras"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a122011500000", .Descripcion = "Arenas"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a122011500000", .sDescri = "Arenas"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a123011500000", .Descripcion = "Arcilla"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a123011500000", .sDescri = "Arcilla"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a12001250A000", .Descripcion = "Margas"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a12001250A000", .sDescri = "Margas"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a124011500000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a124011500000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a125011500000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a125011500000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a126011500000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a126011500000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a501011505120", .Descripcion = "Grava 1"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a501011505120", .sDescri = "Grava 1"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a502011505120", .Descripcion = "Grava 2"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a502011505120", .sDescri = "Grava 2"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a503011505120", .Descripcion = "Grava 3"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a503011505120", .sDescri = "Grava 3"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a50401250B150", .Descripcion = "Hexágono"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a50401250B150", .sDescri = "Hexágono"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a50501200A150", .Descripcion = "Araña"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a50501200A150", .sDescri = "Araña"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a506012007150", .Descripcion = "Fósiles"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a506012007150", .sDescri = "Fósiles"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20101300A000", .Descripcion = "Círculos"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20101300A000", .sDescri = "Círculos"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a202013006000", .Descripcion = "Círculos rellenos"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a202013006000", .sDescri = "Círculos rellenos"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20501300B000", .Descripcion = "Elipse horizontal"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20501300B000", .sDescri = "Elipse horizontal"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20601300B000", .Descripcion = "Elipse horizontal rellena"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20601300B000", .sDescri = "Elipse horizontal rellena"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20401300B000", .Descripcion = "Elipse vertical rellena"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20401300B000", .sDescri = "Elipse vertical rellena"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20701300A000", .Descripcion = "Uña"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a20701300A000", .sDescri = "Uña"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a305012003000", .Descripcion = "0"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a305012003000", .sDescri = "0"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a301012003000", .Descripcion = "+"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a301012003000", .sDescri = "+"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a302012003000", .Descripcion = "x"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a302012003000", .sDescri = "x"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a303012003000", .Descripcion = "v"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a303012003000", .sDescri = "v"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a307012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a307012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a308012003000", .Descripcion = "~"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a308012003000", .sDescri = "~"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a310012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a310012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a311012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a311012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a313012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a313012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a314012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a314012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a315012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a315012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a316012003000", .Descripcion = ""})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a316012003000", .sDescri = ""})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a401012003000", .Descripcion = "Yesos"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a401012003000", .sDescri = "Yesos"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a403011503000", .Descripcion = "Sílice"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a403011503000", .sDescri = "Sílice"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a208011001000", .Descripcion = "Puntos"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a208011001000", .sDescri = "Puntos"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a402012003000", .Descripcion = "Uves"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a402012003000", .sDescri = "Uves"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a406011503000", .Descripcion = "Cuadraditos"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a406011503000", .sDescri = "Cuadraditos"})
 
         nKGrupo += 1
-        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a801011000000", .Descripcion = "Líneas con ángulo"})
+        miLista.Add(New clsSimbolo(nKGrupo) With {.Trama = "a801011000000", .sDescri = "Líneas con ángulo"})
 
         Return miLista
     End Function
