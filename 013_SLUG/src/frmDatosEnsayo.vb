@@ -197,7 +197,7 @@ Friend Class frmDatosEnsayo
 
 	End Sub
 
-    Public Sub cerrarMe()
+    Public Sub cerrarMe() Implements funGene.funDeclara.IFormuChild.cerrarMe
         Try
             ' Setting this before Close lets FormClosing allow the close instead of hiding the
             ' form.
@@ -207,7 +207,7 @@ Friend Class frmDatosEnsayo
         End Try
     End Sub
 
-    Public Function comprobar() As Boolean
+    Public Function comprobar() As Boolean Implements funGene.funDeclara.IFormuChild.comprobar
 
         Dim bSiguiente As Boolean = False
         Dim sAviso As String = ""
@@ -229,11 +229,11 @@ Friend Class frmDatosEnsayo
 
     End Function
 
-    Public Sub habilitaMe(ByVal bSi As Boolean)
+    Public Sub habilitaMe(ByVal bSi As Boolean) Implements funGene.funDeclara.IFormuChild.habilitaMe
         Me.Enabled = bSi
     End Sub
 
-    Public Sub iniFormu()
+    Public Sub iniFormu() Implements funGene.funDeclara.IFormuChild.iniFormu
 
         ' The picker range comes from fIni and fFin, and meteDatos clamps loaded dates into it.
         DateTimePicker_1.MinDate = funDeclara.fIni
@@ -336,7 +336,7 @@ Friend Class frmDatosEnsayo
 
     End Function
 
-    Public Function validar() As Boolean
+    Public Function validar() As Boolean Implements funGene.funDeclara.IFormuChild.validar
 
         Dim bSiguiente As Boolean = True
 

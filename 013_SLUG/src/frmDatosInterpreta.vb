@@ -93,7 +93,7 @@ Friend Class frmDatosInterpreta
     ''' Setting the thread UI culture first makes the GetString calls below return text in
     ''' funDeclara.idiomaAplicacion.
     ''' </summary>
-    Public Sub cambiaIdioma()
+    Public Sub cambiaIdioma() Implements funGene.funDeclara.IFormuChild.cambiaIdioma
         Try
             Dim oRes As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmDatosInterpreta))
             System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(funDeclara.idiomaAplicacion)

@@ -45,7 +45,7 @@ Friend Class frmDatosPozo
     Private nOrden As Integer
 
     Private bHayCambios As Boolean
-    Public Property HayCambios As Boolean Implements IFormuPop.HayCambios
+    Public Property HayCambios As Boolean Implements IFormuChild.HayCambios
         Get
             Return bHayCambios
         End Get
@@ -59,7 +59,7 @@ Friend Class frmDatosPozo
     Private nOpcion As Integer
     Private pAquiEstoy As Point
 
-    Public Property Index() As Integer Implements IFormuPop.Index
+    Public Property Index() As Integer Implements IFormuChild.Index
         Get
             Return nIndice
         End Get
@@ -67,7 +67,7 @@ Friend Class frmDatosPozo
             nIndice = Value
         End Set
     End Property
-    Public Property LocaPorDefecto As Point Implements IFormuPop.LocaPorDefecto
+    Public Property LocaPorDefecto As Point Implements IFormuChild.LocaPorDefecto
         Get
             Return pAquiEstoy
         End Get
@@ -83,7 +83,7 @@ Friend Class frmDatosPozo
             bMeMeto = value
         End Set
     End Property
-    Public Property Orden() As Integer Implements IFormuPop.Orden
+    Public Property Orden() As Integer Implements IFormuChild.Orden
         Get
             Return nOrden
         End Get
@@ -114,7 +114,7 @@ Friend Class frmDatosPozo
     Private sTexto As String
 
     Private bCerrarForm As Boolean
-    Public Sub cambiaIdioma()
+    Public Sub cambiaIdioma() Implements IFormuChild.cambiaIdioma
         Try
             Dim manejador As New Resources.ResourceManager(GetType(frmDatosPozo))
             Dim nPos As Integer
@@ -180,7 +180,7 @@ Friend Class frmDatosPozo
         End Try
     End Sub
 
-    Public Sub cerrarMe() Implements IFormuPop.cerrarMe
+    Public Sub cerrarMe() Implements IFormuChild.cerrarMe
         Try
             bCerrarForm = True
             Me.Close()
@@ -188,16 +188,16 @@ Friend Class frmDatosPozo
         End Try
     End Sub
 
-    Public Function comprobar() As Boolean
+    Public Function comprobar() As Boolean Implements IFormuChild.comprobar
 
         Return True
     End Function
 
-    Public Sub habilitaMe(ByVal bSi As Boolean) Implements IFormuPop.habilitaMe
+    Public Sub habilitaMe(ByVal bSi As Boolean) Implements IFormuChild.habilitaMe
         Me.Enabled = bSi
     End Sub
 
-    Public Sub iniFormu()
+    Public Sub iniFormu() Implements IFormuChild.iniFormu
         Dim miQuery As String
 
         ' Map sheet is 4 digits, octant 1 and point 4. Easting is 6 digits, northing 7 and zone 2.

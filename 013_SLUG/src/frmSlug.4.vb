@@ -359,11 +359,11 @@ Partial Public Class frmSlug
 
         ' Margin and window size depend on the MODO of the interpretation shown in fDatInter,
         ' not on elTexto, so the text passed in should belong to that interpretation.
-        If fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.MANUAL Then
-            ' en Un Pote por defecto, margen izquierda para los bullets
+        If fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper Then
+            ' Cooper and high-conductivity reports list their iterations: larger windows, small margin
             fNotas.MargenIzda = 2
             fNotas.Ventana = New Rectangle(10, 10, 675, 500)
-        ElseIf fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.IHIT_THREE_MATERIAL Then
+        ElseIf fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
             fNotas.MargenIzda = 2
             fNotas.Ventana = New Rectangle(10, 10, 650, 350)
         Else

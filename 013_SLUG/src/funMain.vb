@@ -40,7 +40,7 @@ Public Module funMain
 
         ' -- IDIOMA DE APLICACIÓN
         idiomaAplicacion = My.Settings.idioma
-        IdiomaDeLaLibreria = idiomaAplicacion
+        funSLUG.funDeclara.IdiomaDeLaLibreria = idiomaAplicacion
 
 
         '' Buscar Manual
