@@ -526,11 +526,11 @@ Imports System.Xml
         Next
     End Sub
 
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.guardar
         guardar = True
     End Function
 
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.sePuedeCerrar
         Dim bCambios As Boolean = False
         bCambios = bHayCambios
         If Not bCambios Then

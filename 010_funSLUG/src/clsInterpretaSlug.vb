@@ -51,7 +51,7 @@ Public Class clsInterpretaSlug
 #End Region
 
 #Region "Propiedades"
-	Public Property HayCambios As Boolean
+	Public Property HayCambios As Boolean Implements IConNombre_Guarda.HayCambios
 		Get
 			Return bHayCambios
 		End Get
@@ -366,7 +366,7 @@ Public Class clsInterpretaSlug
 		End Try
 	End Function
 
-	Public Function guardar() As Boolean
+	Public Function guardar() As Boolean Implements IConNombre_Guarda.guardar
 		Return True
 	End Function
 
@@ -389,7 +389,7 @@ Public Class clsInterpretaSlug
 		Return True
 	End Function
 
-	Public Function sePuedeCerrar() As Boolean
+	Public Function sePuedeCerrar() As Boolean Implements IConNombre_Guarda.sePuedeCerrar
 		Dim elCambio As Boolean = False
 		elCambio = bHayCambios
 		Return confirCerrar(Me, elCambio, APLI_PIBE_AVISO81 & "." & vbCrLf & APLI_GENE_AVISO80_1)
