@@ -1,5 +1,8 @@
 Imports braraZo
 
+' WinForms and System.Drawing under Mono are not safe across threads: test classes run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class RellenoTests
     ' Forms and panels fill their background with the colours their designers set.
     <Fact>
@@ -95,6 +98,24 @@ Public Class ControlesTests
         Using b As New ctlXpProgressBar With {.PositionMin = 0, .PositionMax = 10}
             b.Position = 25
             Assert.Equal(10, b.Position)
+        End Using
+    End Sub
+End Class
+
+Public Class FormulariosConRecursosTests
+    ' Forms take their layout, texts, images and icon from their own resources as they open.
+    <Fact>
+    Public Sub AbrenConSusRecursos()
+        Using f As New frmColorPicker({Color.Red}) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            Assert.Equal("Selección de color", f.Text)
+        End Using
+        Using f As New frmProConexBD(Nothing) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            Assert.Equal("Conexión con la base de datos", f.Text)
+        End Using
+        Using f As New frmNotas
+            f.Show() : Application.DoEvents()
         End Using
     End Sub
 End Class
