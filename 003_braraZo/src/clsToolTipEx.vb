@@ -13,6 +13,20 @@ Public Class clsToolTipEx
             miLetra = Value
         End Set
     End Property
+    Private miFondo As Color = SystemColors.Info
+    ''' <summary>
+    ''' The colour is kept as given for the own drawing; the base tooltip takes it opaque, since
+    ''' Mono's refuses a translucent one.
+    ''' </summary>
+    Public Shadows Property BackColor() As Color
+        Get
+            Return miFondo
+        End Get
+        Set(ByVal value As Color)
+            miFondo = value
+            MyBase.BackColor = Color.FromArgb(255, value)
+        End Set
+    End Property
     '--
     Public Sub New()
         MyBase.New()
