@@ -653,7 +653,7 @@ Public Module belroNor
         'Introducimos los datos en sí del gráfico
         nCursor = esaCurva.count()
         'decide acerca del tipo de línea que representará los datos
-        miGrafico = New clsGrafico With {.TipoDeSeries = Tipo_Serie.Lineas, .Nombre = "CurvaGastos"}
+        miGrafico = New clsGrafico With {.TipoDeSeries = Tipo_Serie.XY, .Nombre = "CurvaGastos"}
         With miGrafico
             .TituloGrafico.Texto = ""
             .RotuloVertical = If(tipo = 1, _

@@ -462,7 +462,7 @@ Public Class clsTarifas
         oArchivoTaris.Fecha = Now
         nIde = 0
         sNombre = APLI_IXSAVEL_TARIFA
-        _version = numVersion("4.0.0")
+        _version = funGene.funMisce.numVersion("4.0.0")
 
         _impuesto = 0
         _alquiler = 0
@@ -550,7 +550,7 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "version")
             If elNodo IsNot Nothing Then
-                _version = numVersion(elNodo.InnerXml)
+                _version = funGene.funMisce.numVersion(elNodo.InnerXml)
             End If
             elNodo = doc.SelectSingleNode(cabecera & "fechaCreacion")
             If elNodo IsNot Nothing Then
