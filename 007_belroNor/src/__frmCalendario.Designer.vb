@@ -242,7 +242,7 @@ Partial Class __frmCalendario
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Logarítmico_1000
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCalendario"

@@ -173,7 +173,7 @@ Public Class clsCurvaBomba
     ''' </summary>
     Private Shared aTipo_Curva_Bomba() As String = New String() {"ninguna", "caracteristica", "rendimiento"}
 
-    Public Function EnumToString(ByVal eseItem As Tipo_Curva_Bomba) As String
+    Public Shared Function EnumToString(ByVal eseItem As Tipo_Curva_Bomba) As String
         Select Case eseItem
             Case Tipo_Curva_Bomba.None
                 Return aTipo_Curva_Bomba(0)

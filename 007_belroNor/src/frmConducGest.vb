@@ -344,11 +344,11 @@ Public Class frmConducGest
             Case 0
                 ' The name becomes a table name, so only file-name characters and underscore are
                 ' allowed.
-                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.NombreFichero, "_")
+                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras_mas_lista, "_")
             Case 2
-                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Alfabetico, "")
+                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
             Case 4, 5
-                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Reales1, "")
+                e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
         End Select
         ' Enter moves to the next field instead of being typed.
         If e.KeyChar = ChrW(Keys.Enter) Then

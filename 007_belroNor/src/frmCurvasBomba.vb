@@ -306,7 +306,7 @@ Public Class frmCurvasBomba
             nColumna += 1
             Grid.Columns(nColumna).HeaderText = ToUpperFirst(APLI_GENE_ITEM_NOMBRE)
             nColumna += 1
-            Grid.Columns(nColumna).HeaderText = ToUpperFirst(EnumToString(Tipo_Representacion.Caracteristica))
+            Grid.Columns(nColumna).HeaderText = ToUpperFirst(clsCurvaBomba.EnumToString(clsCurvaBomba.Tipo_Curva_Bomba.Caracteristica))
         ElseIf Grid Is DataGridView_2 Then
             nColumna += 1
             Grid.Columns(nColumna).HeaderText = sRotu_1
@@ -882,7 +882,7 @@ Public Class frmCurvasBomba
                 '' Nada
             Case Is > 0
                 ' Only digits and "." as the decimal mark in the Q and H columns.
-                e = limitaTeclas(sender, e, RestriccionTeclas.Numeric_Decimal, ".")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, ".")
         End Select
 
     End Sub

@@ -138,7 +138,7 @@ Partial Class frmSelFecha
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.leftRight
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmSelFecha"

@@ -125,7 +125,7 @@ Partial Class frmTablaConducc
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.CentroCorner
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTablaConducc"

@@ -49,7 +49,7 @@ Public Class frmTablaConducc
 
         Try
 
-            btnSalir.Text = "&" + funDeclara.APLI_GENE_ITEM_SALIR
+            btnSalir.Text = "&" + funGene.funDeclara.APLI_GENE_ITEM_SALIR
 
             Dim res As New Resources.ResourceManager(GetType(frmTablaConducc))
             Dim cul As New Globalization.CultureInfo(sIdioma)
@@ -60,7 +60,7 @@ Public Class frmTablaConducc
 
         Catch
 
-            funDeclara.idiomaError(sIdioma)
+            funGene.funDeclara.idiomaError(sIdioma)
 
         End Try
 
@@ -381,11 +381,11 @@ Public Class frmTablaConducc
                         ' a name containing a bracket from ending the identifier early. The table
                         ' is dropped before the catalogue row is deleted.
                         Dim cCommand As String = "DROP TABLE [" + cNomTube.Trim.Replace("]", "]]") + "]"
-                        ejecutaComando(miConexionBD, cCommand)
+                        funADO.ejecutaComando(miConexionBD, cCommand)
 
                         ' Single quotes are doubled so the name stays one SQL string literal.
                         cCommand = "DELETE FROM [Materiales] WHERE NOMBRE = '" + cNomTube.Trim.Replace("'", "''") + "'"
-                        ejecutaComando(miConexionBD, cCommand)
+                        funADO.ejecutaComando(miConexionBD, cCommand)
 
                         iniFormu()
                         reNumeracion()

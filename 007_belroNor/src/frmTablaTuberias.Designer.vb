@@ -183,7 +183,7 @@ Partial Class frmTablaTuberias
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DiagonalCentro
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmTablaTuberias"

@@ -358,7 +358,7 @@ Partial Public Class frmTablaTuberias
                     sTexto = sTexto.Substring(0, 10)
                 End If
             Case Else
-                e = limitaTeclas(sender, e, RestriccionTeclas.Numerico_entero_positivo, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
         End Select
     End Sub
 

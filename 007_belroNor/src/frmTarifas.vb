@@ -328,7 +328,7 @@ Partial Public Class frmTarifas
 
     Private Sub txtReactiva_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtReactiva_311.KeyPress, txtReactiva_312.KeyPress, txtReactiva_313.KeyPress, txtReactiva_314.KeyPress
         ' limitaTeclas returns the args to use from here on.
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numericas, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
             ' Enter moves to the next box instead of reaching the TextBox.
@@ -346,7 +346,7 @@ Partial Public Class frmTarifas
     End Sub
 
     Private Sub txtTarifaAlta_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtTarifaAlta_311.KeyPress, txtTarifaAlta_312.KeyPress, txtTarifaAlta_313.KeyPress, txtTarifaAlta_314.KeyPress, txtTarifaAlta_315.KeyPress, txtTarifaAlta_316.KeyPress, txtTarifaAlta_317.KeyPress, txtTarifaAlta_318.KeyPress, txtTarifaAlta_319.KeyPress, txtTarifaAlta_320.KeyPress, txtTarifaAlta_321.KeyPress, txtTarifaAlta_322.KeyPress, txtTarifaAlta_323.KeyPress, txtTarifaAlta_324.KeyPress, txtTarifaAlta_325.KeyPress, txtTarifaAlta_326.KeyPress, txtTarifaAlta_327.KeyPress, txtTarifaAlta_328.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numericas, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
             System.Windows.Forms.SendKeys.Send("{TAB}")
@@ -360,7 +360,7 @@ Partial Public Class frmTarifas
     End Sub
 
     Private Sub txtTarifaBaja_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtTarifaBaja_311.KeyPress, txtTarifaBaja_312.KeyPress, txtTarifaBaja_313.KeyPress, txtTarifaBaja_314.KeyPress, txtTarifaBaja_315.KeyPress, txtTarifaBaja_316.KeyPress, txtTarifaBaja_317.KeyPress, txtTarifaBaja_318.KeyPress, txtTarifaBaja_319.KeyPress, txtTarifaBaja_320.KeyPress, txtTarifaBaja_321.KeyPress, txtTarifaBaja_322.KeyPress, txtTarifaBaja_323.KeyPress, txtTarifaBaja_324.KeyPress, txtTarifaBaja_325.KeyPress, txtTarifaBaja_326.KeyPress, txtTarifaBaja_327.KeyPress, txtTarifaBaja_328.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numericas, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
             System.Windows.Forms.SendKeys.Send("{TAB}")

@@ -307,7 +307,7 @@ Partial Public Class frmTarifasAntiguas
 	
 	
 	Private Sub txtReactiva_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtReactiva_114.KeyPress, txtReactiva_112.KeyPress, txtReactiva_113.KeyPress, txtReactiva_111.KeyPress, txtReactiva_214.KeyPress, txtReactiva_212.KeyPress, txtReactiva_213.KeyPress, txtReactiva_211.KeyPress, txtReactiva_314.KeyPress, txtReactiva_312.KeyPress, txtReactiva_313.KeyPress, txtReactiva_311.KeyPress
-		e = limitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+		e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 		' Enter is swallowed and turned into Tab, so it moves to the next field.
 		If e.KeyChar = vbCr Then
 			e.Handled = True
@@ -336,7 +336,7 @@ Partial Public Class frmTarifasAntiguas
 	''' Same key rules as txtReactiva_KeyPress, applied to every high-tariff box.
 	''' </summary>
 	Private Sub txtTarifaAlta_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTarifaAlta_118.KeyPress, txtTarifaAlta_114.KeyPress, txtTarifaAlta_117.KeyPress, txtTarifaAlta_120.KeyPress, txtTarifaAlta_113.KeyPress, txtTarifaAlta_116.KeyPress, txtTarifaAlta_115.KeyPress, txtTarifaAlta_119.KeyPress, txtTarifaAlta_111.KeyPress, txtTarifaAlta_127.KeyPress, txtTarifaAlta_123.KeyPress, txtTarifaAlta_125.KeyPress, txtTarifaAlta_121.KeyPress, txtTarifaAlta_126.KeyPress, txtTarifaAlta_124.KeyPress, txtTarifaAlta_128.KeyPress, txtTarifaAlta_122.KeyPress, txtTarifaAlta_112.KeyPress, txtTarifaAlta_217.KeyPress, txtTarifaAlta_220.KeyPress, txtTarifaAlta_213.KeyPress, txtTarifaAlta_216.KeyPress, txtTarifaAlta_212.KeyPress, txtTarifaAlta_215.KeyPress, txtTarifaAlta_219.KeyPress, txtTarifaAlta_211.KeyPress, txtTarifaAlta_227.KeyPress, txtTarifaAlta_223.KeyPress, txtTarifaAlta_225.KeyPress, txtTarifaAlta_221.KeyPress, txtTarifaAlta_226.KeyPress, txtTarifaAlta_224.KeyPress, txtTarifaAlta_228.KeyPress, txtTarifaAlta_222.KeyPress, txtTarifaAlta_218.KeyPress, txtTarifaAlta_214.KeyPress, txtTarifaAlta_317.KeyPress, txtTarifaAlta_320.KeyPress, txtTarifaAlta_313.KeyPress, txtTarifaAlta_316.KeyPress, txtTarifaAlta_312.KeyPress, txtTarifaAlta_315.KeyPress, txtTarifaAlta_319.KeyPress, txtTarifaAlta_311.KeyPress, txtTarifaAlta_327.KeyPress, txtTarifaAlta_323.KeyPress, txtTarifaAlta_325.KeyPress, txtTarifaAlta_321.KeyPress, txtTarifaAlta_326.KeyPress, txtTarifaAlta_324.KeyPress, txtTarifaAlta_328.KeyPress, txtTarifaAlta_322.KeyPress, txtTarifaAlta_318.KeyPress, txtTarifaAlta_314.KeyPress
-		e = limitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+		e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 		
 		If e.KeyChar = vbCr Then
 			e.Handled = True
@@ -361,7 +361,7 @@ Partial Public Class frmTarifasAntiguas
 	''' Same key rules as txtReactiva_KeyPress, applied to every low-tariff box.
 	''' </summary>
 	Private Sub txtTarifaBaja_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTarifaBaja_112.KeyPress, txtTarifaBaja_111.KeyPress, txtTarifaBaja_127.KeyPress, txtTarifaBaja_125.KeyPress, txtTarifaBaja_120.KeyPress, txtTarifaBaja_119.KeyPress, txtTarifaBaja_122.KeyPress, txtTarifaBaja_121.KeyPress, txtTarifaBaja_114.KeyPress, txtTarifaBaja_113.KeyPress, txtTarifaBaja_128.KeyPress, txtTarifaBaja_126.KeyPress, txtTarifaBaja_124.KeyPress, txtTarifaBaja_123.KeyPress, txtTarifaBaja_118.KeyPress, txtTarifaBaja_117.KeyPress, txtTarifaBaja_116.KeyPress, txtTarifaBaja_115.KeyPress, txtTarifaBaja_224.KeyPress, txtTarifaBaja_223.KeyPress, txtTarifaBaja_218.KeyPress, txtTarifaBaja_217.KeyPress, txtTarifaBaja_216.KeyPress, txtTarifaBaja_215.KeyPress, txtTarifaBaja_227.KeyPress, txtTarifaBaja_225.KeyPress, txtTarifaBaja_220.KeyPress, txtTarifaBaja_219.KeyPress, txtTarifaBaja_222.KeyPress, txtTarifaBaja_221.KeyPress, txtTarifaBaja_214.KeyPress, txtTarifaBaja_213.KeyPress, txtTarifaBaja_228.KeyPress, txtTarifaBaja_226.KeyPress, txtTarifaBaja_212.KeyPress, txtTarifaBaja_211.KeyPress, txtTarifaBaja_324.KeyPress, txtTarifaBaja_323.KeyPress, txtTarifaBaja_318.KeyPress, txtTarifaBaja_317.KeyPress, txtTarifaBaja_316.KeyPress, txtTarifaBaja_315.KeyPress, txtTarifaBaja_327.KeyPress, txtTarifaBaja_325.KeyPress, txtTarifaBaja_320.KeyPress, txtTarifaBaja_319.KeyPress, txtTarifaBaja_322.KeyPress, txtTarifaBaja_321.KeyPress, txtTarifaBaja_314.KeyPress, txtTarifaBaja_313.KeyPress, txtTarifaBaja_328.KeyPress, txtTarifaBaja_326.KeyPress, txtTarifaBaja_312.KeyPress, txtTarifaBaja_311.KeyPress
-		e = limitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+		e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 		
 		If e.KeyChar = vbCr Then
 			e.Handled = True

@@ -439,7 +439,7 @@ Partial Public Class frmTarifasPerso
         mifila = otrGrid.CurrentCell.RowIndex
         micolum = otrGrid.CurrentCell.ColumnIndex
         If nUDG = 2 Or nUDG = 3 Then
-            e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Numeros_y_puntoDecimal, "")
+            e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
         End If
 
     End Sub

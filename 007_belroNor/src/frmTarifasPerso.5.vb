@@ -742,7 +742,7 @@ Partial Public Class frmTarifasPerso
                         laTarifaActual.Nombre = elControl.Text
                         ' If another tariff already has this name, the name is replaced by the one
                         ' compruebaNombre returns, both in the box and in the tariff.
-                        If lasTarifas.cuentaTarifas(laTarifaActual) > 1 Then
+                        If lasTarifas.existeNombre(laTarifaActual) Then
                             elControl.Text = lasTarifas.compruebaNombre(elControl.Text)
                             laTarifaActual.Nombre = elControl.Text
                         End If
@@ -837,9 +837,9 @@ Partial Public Class frmTarifasPerso
         ' Alfanumero restriction, and the rest use soloNumeros.
         If keyascii >= 32 Then
             If nIndex = 0 Or nIndex = 11 Or nIndex = 12 Then
-                e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Alfanumero, "")
+                e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
             Else
-                e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.soloNumeros, "")
+                e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
             End If
         End If
 
@@ -861,7 +861,7 @@ Partial Public Class frmTarifasPerso
         Dim keyascii As Integer = Convert.ToInt32(e.KeyChar)
         '| Validar entrada
         If keyascii >= 32 Then
-            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Alfanumero, "")
+            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
         End If
     End Sub
 

@@ -822,7 +822,7 @@ Partial Class frmTarifasPerso
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Ascendente
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MinimizeBox = False
         Me.Name = "frmTarifasPerso"
         Me.ShowInTaskbar = False

@@ -210,7 +210,7 @@ Salir:
 
         ' Control characters such as Backspace skip the key filter.
         If iTecla >= 32 Then
-            e = limitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             '--
         End If
 
