@@ -6,7 +6,7 @@ Imports System.Text
 ''' Data types between OLE DB, .NET and dBASE, and reading and writing of clsTabla as a dBASE
 ''' (.dbf) file.
 ''' </summary>
-Public Module funDataBase
+Partial Public Module funDataBase
 
 #Region "Tipos"
     ''' <summary>

@@ -36,7 +36,7 @@ Public Module brimeTec
     Public Function creaVistaInvisible(ByRef xMin As Single, ByRef yMin As Single, ByRef xMax As Single,
                                        ByRef yMax As Single, Optional ByRef miVista As clsVista = Nothing,
                                        Optional ByRef nEscalaVista As Integer = 0, Optional ByVal nEscalaSalida As Integer = 0,
-                                       Optional ByVal nTipoEscala As Byte = 0, Optional ByVal eseArchiMPR As clsArchivo = Nothing,
+                                       Optional ByVal nTipoEscala As Byte = 0, Optional ByVal eseArchiMPR As funGene.clsArchivo = Nothing,
                                        Optional ByVal nParticularización As Integer = 0) As Image
         Dim miRectaYballa As New clsGeoRectangulo(xMin, yMin, xMax, yMax)
         Dim miImagen As Image = Nothing
@@ -165,7 +165,7 @@ ErrorHandler:
         End Select
     End Function
 
-    Public Function estiloSimbolo(ByVal miSimbolo As clsSimbolo) As vTipoDuplo
+    Public Function estiloSimbolo(ByVal miSimbolo As funGDI.clsSimbolo) As vTipoDuplo
         '07Mar2008
 
         Return estiloSimbolo(tipoSimbolo2tipoForma(miSimbolo.Tipo), miSimbolo.nStyle)
@@ -281,7 +281,7 @@ Salida:
         ChDir(sDirActual)
     End Function
 
-    Public Function grabaMap2BMP(ByRef miConexionExterna As clsConexionExterna, ByVal miFormMapa As IDibujable, ByVal oArchivo As clsArchivo, ByVal formatoImagen As ImageFormat) As Boolean
+    Public Function grabaMap2BMP(ByRef miConexionExterna As clsConexionExterna, ByVal miFormMapa As IDibujable, ByVal oArchivo As funGene.clsArchivo, ByVal formatoImagen As ImageFormat) As Boolean
         '22Jul2015
         '08Jun2009
         '07Mar2008

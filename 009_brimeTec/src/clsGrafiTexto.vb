@@ -88,7 +88,7 @@ Public Class clsGrafiTexto
         copia(miGrafiOri)
     End Sub
 
-    Public Sub New(ByVal _XX As Integer, ByVal _YY As Integer, ByVal Texto As String, ByVal FuenteLetras As Font, ByVal _Color As Color, Optional ByVal _Alin As AlineacionesTexto = AlineacionesTexto.IZQUIERDA_ABAJO, Optional ByVal _Rota As Single = 0)
+    Public Sub New(ByVal _XX As Integer, ByVal _YY As Integer, ByVal Texto As String, ByVal FuenteLetras As Font, ByVal _Color As Color, Optional ByVal _Alin As AlineacionesTexto = AlineacionesTexto.LL, Optional ByVal _Rota As Single = 0)
         ' The frame size passed here is replaced by the first dibujar.
         MyBase.New(_XX, _YY, 0, 0, TipoGrafico.Texto)
         iniciaClase()
@@ -105,7 +105,7 @@ Public Class clsGrafiTexto
     ''' </summary>
     Protected Shadows Sub iniciaClase()
         MyBase.iniciaClase()
-        miTexto = New clsTexto(0, 0, "", New Font("Arial", 11, Regular), Color.Black, AlineacionesTexto.IZQUIERDA_ABAJO, 0)
+        miTexto = New clsTexto(0, 0, "", New Font("Arial", 11, Regular), Color.Black, AlineacionesTexto.LL, 0)
         bCurva = False
     End Sub
 

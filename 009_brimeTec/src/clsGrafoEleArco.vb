@@ -866,4 +866,38 @@ Public Class clsGrafoEleArco
         MyBase.New()
         Call copia(miArcoOri)
     End Sub
+    ''' <summary>
+    ''' Writes the core of what DeSerializaXML reads: type, id, flags, label, both ends as 1-based
+    ''' positions in the layer and every point ("n x y") including both ends.
+    ''' </summary>
+    Public Overrides Function SerializaXML(ByVal _miCapa As clsCapaGrafo, ByRef writer As Xml.XmlTextWriter) As Boolean
+        Try
+            Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+            Dim nIni As Integer = 0, nFin As Integer = 0
+            For i As Integer = 1 To _miCapa.Count
+                Dim otro As clsGrafoEle = DirectCast(_miCapa.Item(i - 1), clsGrafoEle)
+                If otro.IDE = nEleIni Then nIni = i
+                If otro.IDE = nEleFin Then nFin = i
+            Next
+            writer.WriteElementString("tipoElemento", CInt(TipoArco).ToString)
+            writer.WriteElementString("id", IDE.ToString)
+            writer.WriteElementString("activo", If(bActivo, "1", "0"))
+            writer.WriteElementString("auxiliar", If(bAuxiliar, "1", "0"))
+            writer.WriteStartElement("texto")
+            writer.WriteElementString("texto", Texto)
+            writer.WriteElementString("visible", If(VerTexto, "1", "0"))
+            writer.WriteEndElement()
+            writer.WriteElementString("elementoInicial", nIni.ToString)
+            writer.WriteElementString("elementoFinal", nFin.ToString)
+            writer.WriteStartElement("vertices")
+            writer.WriteElementString("numero", aVertex.Count.ToString)
+            For n As Integer = 1 To aVertex.Count
+                writer.WriteElementString("vertice_" & n.ToString, n.ToString & " " & aVertex(n - 1).X.ToString(inv) & " " & aVertex(n - 1).Y.ToString(inv))
+            Next
+            writer.WriteEndElement()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 End Class

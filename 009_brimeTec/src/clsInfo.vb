@@ -140,8 +140,8 @@ Public MustInherit Class clsInfo
         bHayCambios = False
 
     End Sub
-    Public MustOverride Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean
-    Public MustOverride Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean
+    Public MustOverride Function DeSerializaXML(ByVal nVersion As Integer, ByVal cabecera As String, ByVal doc As System.Xml.XmlDocument) As Boolean Implements IConNombreSerializable.DeSerializaXML
+    Public MustOverride Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements IConNombreSerializable.SerializaXML
 
 End Class
 

@@ -352,7 +352,7 @@ fallo:
         End If
         Return bOk
     End Function
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.guardar
         ' With no path, or a path that cannot be found, the save-as dialog is used.
         If (Me.Archivo.NombreCompleto = "") OrElse funGene.buscaDir(Me.Archivo.NombreCompleto) = "" Then
             Return Me.guardarComo()
@@ -381,7 +381,7 @@ fallo:
         ChDir(funGene.dirActual)
         Return bOk
     End Function
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.sePuedeCerrar
 
     End Function
     Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements IConArchivoSerializable.SerializaXML

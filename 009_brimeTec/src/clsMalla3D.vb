@@ -96,7 +96,7 @@ Public Class clsMalla3D
     End Set
   End Property
 
-  Public Property Nombre As String
+  Public Property Nombre As String Implements funGene.funDeclara.IConArchivo.Nombre
     Get
       Return oArchivo.Nombre
     End Get
@@ -405,12 +405,23 @@ Public Class clsMalla3D
 
   End Function
 
-  Public Function guardar() As Boolean
+  Public Function guardar() As Boolean Implements funGene.funDeclara.IConArchivo.guardar
 
   End Function
 
-  Public Function sePuedeCerrar() As Boolean
+  Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConArchivo.sePuedeCerrar
 
   End Function
+
+    Public Overrides Function numerosColores(ByVal lAlgo As Boolean) As Integer
+        ' lAlgo adds one extra entry, as in clsMallaNumerica.
+        numerosColores = 256
+        If lAlgo Then numerosColores = numerosColores + 1
+    End Function
+
+    Public Overrides Function ImagenColores(Optional ByVal lValNul As Boolean = False) As System.Drawing.Imaging.ColorPalette
+        ' No palette of its own; callers must handle a missing palette, as with clsMallaNumerica.
+        Return Nothing
+    End Function
 
 End Class

@@ -167,4 +167,15 @@ Final:
 
   End Function
 
+    Public Overrides Function numerosColores(ByVal lAlgo As Boolean) As Integer
+        ' lAlgo adds one extra entry, as in clsMallaNumerica.
+        numerosColores = 2
+        If lAlgo Then numerosColores = numerosColores + 1
+    End Function
+
+    Public Overrides Function ImagenColores(Optional ByVal lValNul As Boolean = False) As System.Drawing.Imaging.ColorPalette
+        ' No palette of its own; callers must handle a missing palette, as with clsMallaNumerica.
+        Return Nothing
+    End Function
+
 End Class

@@ -516,7 +516,7 @@ Public Class clsMapa
     ''' nAncho and nAlto here are the canvas size and shadow the page fields. On failure the
     ''' result is an empty RectangleF.
     ''' </summary>
-    Public Function dibuja(G As Graphics, nAncho As Single, nAlto As Single) As RectangleF
+    Public Function dibuja(G As Graphics, nAncho As Single, nAlto As Single) As RectangleF Implements funGene.funDeclara.IDibujable.dibuja
         Dim miRectReal As New Rectangle(0, 0, Me.Ancho, Me.Alto)
 
         Try
@@ -553,7 +553,7 @@ Public Class clsMapa
     End Function
 
     ' dibujarClase:     Dibuja la clase 
-    Public Function dibujarClase(G As Graphics, miAreaL As RectangleF, bRedibuja As Boolean, miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean
+    Public Function dibujarClase(G As Graphics, miAreaL As RectangleF, bRedibuja As Boolean, miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean Implements funGene.funDeclara.IDibujable.dibujarClase
         Dim Retorno As Boolean
 
         Dim miRect As New Rectangle(0, 0, Me.Ancho, Me.Alto)

@@ -102,4 +102,10 @@ Imports funGDI
     Public MustOverride Sub ReBound()
 #End Region
 
+    ''' <summary>
+    ''' Puts the centroid at the middle of the bounds; polygon shapes override it.
+    ''' </summary>
+    Public Overridable Sub calculaCentroide()
+        Centroide = New PointF(CSng(xMed()), CSng(yMed()))
+    End Sub
 End Class

@@ -4,7 +4,7 @@ Imports funGene.funExtensiones
 Imports funGrafos
 Imports funDeclara
 Partial Public Class frmControlEjecucion_2
-    Inherits ctlFormRelleno
+    Inherits braraZo.ctlFormRelleno
 
     ''' <summary>
     ''' Runs the full simulation for NMESES months of days split into INTER-second intervals. Each

@@ -557,7 +557,7 @@ Public Module funDXF
 
 
     'Define los elementos de los formularios de imporación y tambien para el panel
-    Public Function creaCapaDXF(ByVal tipoShape As funGene.FunCapas.TipoFormas, ByVal nombreCapa As String) As clsCapaDxf
+    Public Function creaCapaDXF(ByVal tipoShape As funCapas.TipoFormas, ByVal nombreCapa As String) As clsCapaDxf
         Dim result As clsCapaDxf
         result = New clsCapaDxf(nombreCapa, tipoShape)
 
@@ -573,7 +573,7 @@ Public Module funDXF
     ''' of each row is the elevation. A shorter filasDatos throws when indexed. If misElementos
     ''' is empty, the layer receives a drawing that holds only layer "0" and no entities.
     ''' </summary>
-    Public Function creaCapaDXF(ByVal tipoShape As funGene.FunCapas.TipoFormas, ByVal nombreCapa As String, ByVal misElementos As ArrayList, ByVal filasDatos As ArrayList, ByVal tamLetra As Single) As clsCapaDxf
+    Public Function creaCapaDXF(ByVal tipoShape As funCapas.TipoFormas, ByVal nombreCapa As String, ByVal misElementos As ArrayList, ByVal filasDatos As ArrayList, ByVal tamLetra As Single) As clsCapaDxf
         Dim result As clsCapaDxf
         'pasamos las shapes al dxf
         Dim nuevoDXF As New clsDxf
