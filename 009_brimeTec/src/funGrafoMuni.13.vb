@@ -22,11 +22,10 @@ Imports funGrafos
 Imports funSuiteCH
 Imports System.Drawing
 
-Public Module funGrafoMuni
+Partial Public Module funGrafoMuni
 
 Friend _miGrafo As clsCapaGrafo
 
-Public NMESES As Integer
 Friend CONARCO(,) As Integer
 
 #Region "Cosas Muni"

@@ -5,36 +5,25 @@ Imports funDeclara
 ''' Module fields exist once per process, so every simulation run in the same process reads and
 ''' overwrites the same state.
 ''' </summary>
-Public Module funGrafoMuni
+Partial Public Module funGrafoMuni
 #Region "VARIABLES GLOBALES EN FUNGRAFOMUNI"
 
-    Public INTER, ITEMAX As Integer
     ''' <summary>
     ''' In VB.NET every name in a comma list takes the trailing type, so CERR and ALFAINI are both
     ''' Single.
     ''' </summary>
-    Public CERR, ALFAINI As Single
-    Public CFIC As Byte
-    Public NMESES As Integer 'Número de meses para la simulación
 
-    Public UsoALFA As Boolean
-    Public LimiteALFA As Single
-    Public RECAL As Boolean 'Para DEFAULT constantes.Pero también en Aforos no quiero recalibrar
 
     'Variables que controlan el modo Matriz
-    Public MatrizMinu As Boolean '19/12/07 Cambiamos a Booleano todas las que se ven por ahí
-    Public CBIG, HTOL, QTOL, CTOL As Single
     Friend miTablaMaterial As DataTable '25/10/07
 
 
-    Friend _miGrafo As clsCapaGrafo 'MARCA 30/9/2007
 
     ''' <summary>
     ''' These arrays are declared without bounds and stay Nothing until ReDim sizes them, so reading
     ''' one earlier throws NullReferenceException.
     ''' </summary>
     Friend Matriz(,) As Integer
-    Friend CONARCO(,) As Integer
     Friend CONNUSA(,) As Integer '31/10/07 hace falta???
     Friend CONNUEN(,) As Integer
     Friend NCONEC(,,) As Integer
@@ -54,12 +43,6 @@ Public Module funGrafoMuni
     Private aControlNodosEnLaSaca() As Boolean '01/07/05
     Friend CONTCAL(,,) As Integer 'bandera para el cálculo de los parámetros de calibración
     '30/11/99
-    Private NDIAS() As Integer 'para leer las series--------------------------------30/4/98
-    Friend TARPER(,) As Integer
-    Friend DOSPER(,) As Integer 'AQUI programación de modos
-    Friend TRESPA0(,) As Integer '10/12/07
-    Friend TRESPA1(,) As Integer
-    Friend SEISPER(,) As Integer '14/7/2005
 
     Private NTS As Integer
     Private NCON As Integer
@@ -72,7 +55,6 @@ Public Module funGrafoMuni
     ''' <summary>
     ''' Nothing until a List is created.
     ''' </summary>
-    Private laListaHitos As List(Of vHitoTempo)
 
     ''' <summary>
     ''' Componente GDI+ para dibujar
