@@ -20,7 +20,7 @@ Imports System.Xml
 Partial Public Class clsCapaGrafo
     Inherits clsCapa
     Implements IConElementos
-    Implements ITratamientoTempo
+    Implements IFuentesDatos
     ''' <summary>
     ''' The layer keeps aElementos with every node and arc in insertion order, plus aArcos and
     ''' aNodos as per-kind views of the same objects. aGraficosTxt holds one hidden label per
@@ -197,19 +197,19 @@ Partial Public Class clsCapaGrafo
         Return funTrasero.funTrasero.fechaUltimoDato(CType(Me, ITratamientoTempo))
     End Function
 
-    Public ReadOnly Property SeriesTemporales() As List(Of clsSerieDatosTempo) Implements ITratamientoTempo.SeriesTemporales
+    Public ReadOnly Property SeriesTemporales() As List(Of clsSerieDatosTempo) Implements IFuentesDatos.SeriesTemporales
         Get
             Return misSeriesTemp
         End Get
     End Property
 
-    Public ReadOnly Property SeriesCalibracion() As List(Of clsSerieDatosTempo) Implements ITratamientoTempo.SeriesCalibracion
+    Public ReadOnly Property SeriesCalibracion() As List(Of clsSerieDatosTempo) Implements IFuentesDatos.SeriesCalibracion
         Get
             Return misSeriesCali
         End Get
     End Property
 
-    Public Function AddSerieTempo(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.AddSerie
+    Public Function AddSerieTempo(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.AddSerie
         ' Only inflow, evaporation and demand series are accepted, and the matching counter
         ' goes up with each one. Any other type returns False and the series is not stored.
         If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then
@@ -223,12 +223,12 @@ Partial Public Class clsCapaGrafo
         Return False
     End Function
 
-    Public Function AddSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.AddSerieCali
+    Public Function AddSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.AddSerieCali
         misSeriesCali.Add(esaSerie)
         Return True
     End Function
 
-    Public Function IndexSerCali(ByVal nIDE As Integer) As clsSerieDatosTempo Implements ITratamientoTempo.IndexSerCali
+    Public Function IndexSerCali(ByVal nIDE As Integer) As clsSerieDatosTempo Implements IFuentesDatos.IndexSerCali
         ' Only IDs from 1 to the number of calibration series are looked up. Anything else
         ' returns Nothing.
         If InterCerrado(1, nIDE, misSeriesCali.Count) Then
@@ -244,7 +244,7 @@ Partial Public Class clsCapaGrafo
         Return Nothing
     End Function
 
-    Public Function IndexSerTempo(ByVal TipoSer As funTrasero.funDeclara.Tipo_Serie_Temporal, ByVal nIDE As Integer) As funTrasero.clsSerieDatosTempo Implements ITratamientoTempo.IndexSerTempo
+    Public Function IndexSerTempo(ByVal TipoSer As funTrasero.funDeclara.Tipo_Serie_Temporal, ByVal nIDE As Integer) As funTrasero.clsSerieDatosTempo Implements IFuentesDatos.IndexSerTempo
         For Each esaSerie As clsSerieDatosTempo In misSeriesTemp
             ' A series is identified by both its type and its IDE, so the same IDE may appear
             ' once per type.
@@ -255,7 +255,7 @@ Partial Public Class clsCapaGrafo
         Return Nothing
     End Function
 
-    Public Sub iniciaSeries() Implements ITratamientoTempo.iniciaSeries
+    Public Sub iniciaSeries() Implements IFuentesDatos.iniciaSeries
         misSeriesTemp = New List(Of clsSerieDatosTempo)
         misSeriesCali = New List(Of clsSerieDatosTempo)
         numSerAport = 0
@@ -263,7 +263,7 @@ Partial Public Class clsCapaGrafo
         numSerEvapo = 0
     End Sub
 
-    Public Function numeroSeriesPorTipo(ByVal eseTipo As funTrasero.funDeclara.Tipo_Serie_Temporal) As Integer Implements ITratamientoTempo.numeroSeriesPorTipo
+    Public Function numeroSeriesPorTipo(ByVal eseTipo As funTrasero.funDeclara.Tipo_Serie_Temporal) As Integer Implements IFuentesDatos.numeroSeriesPorTipo
         Select Case eseTipo
             Case Tipo_Serie_Temporal.Aportacion
                 Return numSerAport
@@ -308,7 +308,7 @@ Partial Public Class clsCapaGrafo
         Return lasSeries
     End Function
 
-    Public Function RemoveSerieTemp(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.RemoveSerieTemp
+    Public Function RemoveSerieTemp(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.RemoveSerieTemp
         ' The counter is decremented only when the series was actually in the list, which
         ' keeps it equal to the list contents.
         If misSeriesTemp.IndexOf(esaSerie) >= 0 Then
@@ -320,7 +320,7 @@ Partial Public Class clsCapaGrafo
         End If
         Return False
     End Function
-    Public Function RemoveSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.RemoveSerieCali
+    Public Function RemoveSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.RemoveSerieCali
         If misSeriesCali.IndexOf(esaSerie) >= 0 Then
             misSeriesCali.Remove(esaSerie)
             Return True
@@ -331,7 +331,7 @@ Partial Public Class clsCapaGrafo
     ''' <summary>
     ''' This overload scans only the calibration series. It returns 0 when there are none.
     ''' </summary>
-    Public Function ultimoIDESegunTipo() As Integer Implements ITratamientoTempo.ultimoIDESegunTipo
+    Public Function ultimoIDESegunTipo() As Integer Implements IFuentesDatos.ultimoIDESegunTipo
         Dim nMaxID As Integer = 0
         For Each laSerie As clsSerieDatosTempo In misSeriesCali
             nMaxID = fMax(nMaxID, laSerie.IDE)
@@ -343,7 +343,7 @@ Partial Public Class clsCapaGrafo
     ''' Highest IDE among temporal series of the given type, or 0 when there are none. A new
     ''' series would normally take this value + 1.
     ''' </summary>
-    Public Function ultimoIDESegunTipo(ByVal eseTipo As Tipo_Serie_Temporal) As Integer Implements ITratamientoTempo.ultimoIDESegunTipo
+    Public Function ultimoIDESegunTipo(ByVal eseTipo As Tipo_Serie_Temporal) As Integer Implements IFuentesDatos.ultimoIDESegunTipo
         Dim nMaxID As Integer = 0
         For Each laSerie As clsSerieDatosTempo In misSeriesTemp
             If laSerie.TipoSerieTemporal = eseTipo Then

@@ -300,7 +300,7 @@ Public Class clsMallaPoly
         End Get
     End Property
 
-    Public ReadOnly Property Poligono() As brimeTec.clsShapePoligono
+    Public ReadOnly Property Poligono() As clsShapePoligono
         Get
             Return miPoligono
         End Get

@@ -65,7 +65,7 @@ Public Class frmVistaSimple
     Private nRatonY As Integer
     Private eY As Integer
 
-    Private oGrafico As clsGrafico
+    Private oGrafico As funGDI.clsGrafico
 
     Private pPunto1 As Point
     Private pPunto2 As Point
@@ -1384,7 +1384,7 @@ Public Class frmVistaSimple
             miPunto = miVista.fPunto2UTM(CType(pPunto1, PointF))
 
             If nOpcion = 4 Then
-                oGrafico = New clsGrafico(picMapa)
+                oGrafico = New funGDI.clsGrafico(picMapa)
             End If
 
             ' Tracking starts only for zoom in, zoom out and pan. For pan, a clsGrafico over the

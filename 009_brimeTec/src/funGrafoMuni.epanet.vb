@@ -154,7 +154,7 @@ Partial Public Module funGrafoMuni
                 miTratamiento = value
             End Set
         End Property
-        Public Function fechaUltimoDato() As Date
+        Public Function fechaUltimoDato() As Date Implements funTrasero.funDeclara.ITratamientoTempo.fechaUltimoDato
             Return funTrasero.funTrasero.fechaUltimoDato(Me)
         End Function
         Public Overrides Function ToString() As String
