@@ -7,7 +7,7 @@ Imports System.Drawing
 ''' image.
 ''' </summary>
 <Serializable()> _
-Public Class clsSimbolo
+Partial Public Class clsSimbolo
     'Idenificacion general de la funcion
     Public nIDE As Integer
     Public sNombre, sDescri As String

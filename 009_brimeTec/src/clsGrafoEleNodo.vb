@@ -9,14 +9,70 @@ Imports funGDI
 Public Class clsGrafoEleNodo
     Inherits clsGrafoEle
 
+    ''' <summary>Elevation of the node.</summary>
+    Public Property Cota As Single
+    ''' <summary>A locked node keeps its position when edited.</summary>
+    Public Property PosicionBloqueada As Boolean
+    ''' <summary>Demand of each month, 1 to 12, as text (index 0 unused).</summary>
+    Public aDemanMes() As String = Enumerable.Repeat("0", 13).ToArray
+    ''' <summary>Share of the daily demand in each hour, 1 to 24, as text (index 0 unused).</summary>
+    Public aDemanDia() As String = Enumerable.Repeat("0", 25).ToArray
+
+    ''' <summary>Demand nodes: general, agricultural, urban and industrial.</summary>
+    Public Function soyDemanda() As Boolean
+        Select Case TipoNodo
+            Case funGrafos.TipoNodos.Demanda, funGrafos.TipoNodos.Demanda_agricola,
+                 funGrafos.TipoNodos.Demanda_urbana, funGrafos.TipoNodos.Demanda_industrial
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>Nodes that store water as a volume: reservoir, aquifer, wetland and tank.</summary>
+    Public Function soyAlmacen() As Boolean
+        Select Case TipoNodo
+            Case funGrafos.TipoNodos.Presa, funGrafos.TipoNodos.Acuifero,
+                 funGrafos.TipoNodos.Humedal, funGrafos.TipoNodos.Deposito
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Nodes that hold, take or treat water, so a conduction may end on them: plain nodes,
+    ''' storage, wells, springs and plants.
+    ''' </summary>
+    Public Function soyProduccion() As Boolean
+        Select Case TipoNodo
+            Case funGrafos.TipoNodos.Nodo, funGrafos.TipoNodos.Presa, funGrafos.TipoNodos.Acuifero,
+                 funGrafos.TipoNodos.Humedal, funGrafos.TipoNodos.Desaladora, funGrafos.TipoNodos.Potabilizadora,
+                 funGrafos.TipoNodos.Depuradora, funGrafos.TipoNodos.Deposito, funGrafos.TipoNodos.Planta_tratamiento,
+                 funGrafos.TipoNodos.Sondeo, funGrafos.TipoNodos.Manantial
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>Singular points of a pipe network: junction boxes and valves.</summary>
+    Public Function soySingular() As Boolean
+        Return TipoNodo = funGrafos.TipoNodos.Arqueta Or TipoNodo = funGrafos.TipoNodos.Valvula
+    End Function
+
     Public Overrides Sub copia(ByVal eseEleOri As clsGrafoEle)
         copiaPropiedades(eseEleOri)
+        If TypeOf eseEleOri Is clsGrafoEleNodo Then
+            Dim elNodo As clsGrafoEleNodo = DirectCast(eseEleOri, clsGrafoEleNodo)
+            Cota = elNodo.Cota
+            PosicionBloqueada = elNodo.PosicionBloqueada
+            aDemanMes = CType(elNodo.aDemanMes.Clone, String())
+            aDemanDia = CType(elNodo.aDemanDia.Clone, String())
+        End If
         Make(CSng(eseEleOri.xMed), CSng(eseEleOri.yMed), CSng(eseEleOri.xMed), CSng(eseEleOri.yMed))
     End Sub
 
     ''' <summary>
     ''' Reads the node under ruta: id, activo, auxiliar, texto/texto, texto/visible and its
-    ''' position x, y. The position is required; any failure gives False.
+    ''' position x, y, and cota, bloqueado and the demands by month and hour. The position is required; any failure gives False.
     ''' </summary>
     Public Overrides Function DeSerializaXML(ByVal _miCapa As clsCapaGrafo, ByVal nVersion As Integer, ByVal ruta As String, ByVal doc As Xml.XmlDocument) As Boolean
         Try
@@ -33,6 +89,14 @@ Public Class clsGrafoEleNodo
             Dim nX As Single = doc.SelectSingleNode(ruta & "x").InnerXml.ToString.ToNumber
             Dim nY As Single = doc.SelectSingleNode(ruta & "y").InnerXml.ToString.ToNumber
             Make(nX, nY, nX, nY)
+            xmlNode = doc.SelectSingleNode(ruta & "cota")
+            If xmlNode IsNot Nothing Then Cota = xmlNode.InnerXml.ToString.ToNumber
+            xmlNode = doc.SelectSingleNode(ruta & "bloqueado")
+            If xmlNode IsNot Nothing Then PosicionBloqueada = (xmlNode.InnerXml = "1")
+            xmlNode = doc.SelectSingleNode(ruta & "demandaMes")
+            If xmlNode IsNot Nothing Then devuelveElementos(xmlNode.InnerXml).CopyTo(aDemanMes, 1)
+            xmlNode = doc.SelectSingleNode(ruta & "demandaDia")
+            If xmlNode IsNot Nothing Then devuelveElementos(xmlNode.InnerXml).CopyTo(aDemanDia, 1)
             TuDeQuienEres = _miCapa
             Return True
         Catch ex As Exception
@@ -56,6 +120,10 @@ Public Class clsGrafoEleNodo
             writer.WriteEndElement()
             writer.WriteElementString("x", CDbl(xMed()).ToString(inv))
             writer.WriteElementString("y", CDbl(yMed()).ToString(inv))
+            writer.WriteElementString("cota", CDbl(Cota).ToString(inv))
+            writer.WriteElementString("bloqueado", If(PosicionBloqueada, "1", "0"))
+            writer.WriteElementString("demandaMes", String.Join(" ", aDemanMes.Skip(1)))
+            writer.WriteElementString("demandaDia", String.Join(" ", aDemanDia.Skip(1)))
             Return True
         Catch ex As Exception
             Return False
@@ -96,7 +164,7 @@ Public Class clsGrafoEleNodo
         ' The node is marked with a square of its colour, twice the symbol size.
         Dim misimb As New clsSimbolo(0, "", 0, miColor.ToArgb, CInt(2 * simbolo.nSize))
         Dim miPunto As New clsShapePunto(CSng(xMed()), CSng(yMed()))
-        miPunto.dibujar(draw, areaLienzo, areaReal, New Pen(miColor, 1.0), Nothing, misimb)
+        miPunto.dibujar(draw, areaLienzo, areaReal, New Pen(miColor, 1.0), Nothing, misimb, 0)
     End Sub
 
     Default Public Overrides ReadOnly Property BNDPlus(ByVal nMargen As Single) As clsGeoRectangulo

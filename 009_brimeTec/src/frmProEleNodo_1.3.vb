@@ -277,7 +277,7 @@ Partial Public Class frmProEleNodo_1
                 aVar(IE_TIPO_CURVA) = CurvaExponencial
             End If
             For nn = 0 To MAXIMAS_VARIABLES - 1
-                _miNodo.set_Variable(nn, aVar(nn))
+                _miNodo.Variable(nn) = aVar(nn)
             Next
 
             ' The list is cleared first so the filling-curve points replace the stored ones

@@ -443,8 +443,8 @@ Partial Public Module funGrafos
 
                     Case TipoNodos.Arqueta
                         ' Arquetas start with variables 2 and 4 set to 5.
-                        miNodo.set_Variable(2, 5)
-                        miNodo.set_Variable(4, 5)
+                        miNodo.Variable(2) = 5
+                        miNodo.Variable(4) = 5
 
                     Case TipoNodos.Humedal
 
@@ -471,8 +471,8 @@ Partial Public Module funGrafos
                             ' Municipal conductions start with variable 2 at -9999 and variable 6
                             ' at the straight distance between their endpoints, rounded half to
                             ' even, so 1234.5 becomes 1234.
-                            miArco.set_Variable(2, -9999)
-                            miArco.set_Variable(6, Math.Round(funGene.funTopo.distPuntoPunto(miArco.PuntoIni, miArco.PuntoFin)))
+                            miArco.Variable(2) = -9999
+                            miArco.Variable(6) = Math.Round(funGene.funTopo.distPuntoPunto(miArco.PuntoIni, miArco.PuntoFin))
 
                         End If
 
@@ -494,16 +494,16 @@ Partial Public Module funGrafos
 
                         If miNodoAna IsNot Nothing AndAlso miNodoAgua IsNot Nothing Then
                             ' Variables 2 and 3 both take variable 4 of the start node.
-                            miArco.set_Variable(2, miNodoAna.get_Variable(4))
-                            miArco.set_Variable(3, miNodoAna.get_Variable(4))
+                            miArco.Variable(2) = miNodoAna.Variable(4)
+                            miArco.Variable(3) = miNodoAna.Variable(4)
 
                             If miNodoAna.TipoNodo = TipoNodos.Acuifero And (miNodoAgua.TipoNodo = TipoNodos.Nodo _
                                                                                 Or miNodoAgua.TipoNodo = TipoNodos.Valvula) Then
                                 ' An aquifer draining into a plain node or a valve sets variable 4
                                 ' to 1; any other pair copies variable 4 of the end node.
-                                miArco.set_Variable(4, 1)
+                                miArco.Variable(4) = 1
                             Else
-                                miArco.set_Variable(4, miNodoAgua.get_Variable(4))
+                                miArco.Variable(4) = miNodoAgua.Variable(4)
                             End If
                         End If
 
