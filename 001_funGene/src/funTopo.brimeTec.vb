@@ -1,19 +1,5 @@
-' Punto con marcador y cruce de recuadros que usan las funciones de topología de brimeTec.
+' Cruce de recuadros que usan las funciones de topología de brimeTec.
 Partial Public Module funTopo
-
-    ''' <summary>
-    ''' Punto en coordenadas reales; Marcador_0 lo usa quien lo calcula para decir si es válido.
-    ''' </summary>
-    Public Class clsPunto
-        Public X As Double
-        Public Y As Double
-        Public Marcador_0 As Integer
-
-        Public Sub New(ByVal nX As Double, ByVal nY As Double)
-            X = nX
-            Y = nY
-        End Sub
-    End Class
 
     ''' <summary>
     ''' True cuando los dos recuadros se tocan o se solapan (un borde común cuenta).
