@@ -212,11 +212,11 @@ Partial Public Class clsCapaGrafo
     Public Function AddSerieTempo(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.AddSerie
         ' Only inflow, evaporation and demand series are accepted, and the matching counter
         ' goes up with each one. Any other type returns False and the series is not stored.
-        If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then
+        If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then
             misSeriesTemp.Add(esaSerie)
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Then numSerAport += 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Then numSerEvapo += 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then numSerDeman += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then numSerAport += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then numSerEvapo += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then numSerDeman += 1
 
             Return True
         End If
@@ -265,11 +265,11 @@ Partial Public Class clsCapaGrafo
 
     Public Function numeroSeriesPorTipo(ByVal eseTipo As funTrasero.funDeclara.Tipo_Serie_Temporal) As Integer Implements IFuentesDatos.numeroSeriesPorTipo
         Select Case eseTipo
-            Case Tipo_Serie_Temporal.Aportacion
+            Case Tipo_Serie_Temporal.Aportaciones
                 Return numSerAport
-            Case Tipo_Serie_Temporal.Demanda
+            Case Tipo_Serie_Temporal.Demandas
                 Return numSerDeman
-            Case Tipo_Serie_Temporal.Evaporacion
+            Case Tipo_Serie_Temporal.Evapotranspiración
                 Return numSerEvapo
             ' Calibration and any other types are not counted here and give 0.
             Case Else
@@ -294,15 +294,15 @@ Partial Public Class clsCapaGrafo
             ' an empty list.
             Select Case nOpc
                 Case 0
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion AndAlso laSerie.Unidades = "hm3" Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones AndAlso laSerie.Unidades = "hm3" Then lasSeries.Add(laSerie)
                 Case 1
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones Then lasSeries.Add(laSerie)
                 Case 2
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evaporacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración Then lasSeries.Add(laSerie)
                 Case 3
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Demanda Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Demandas Then lasSeries.Add(laSerie)
                 Case 12
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion Or laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evaporacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones Or laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración Then lasSeries.Add(laSerie)
             End Select
         Next
         Return lasSeries
@@ -313,9 +313,9 @@ Partial Public Class clsCapaGrafo
         ' keeps it equal to the list contents.
         If misSeriesTemp.IndexOf(esaSerie) >= 0 Then
             misSeriesTemp.Remove(esaSerie)
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Then numSerAport -= 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Then numSerEvapo -= 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then numSerDeman -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then numSerAport -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then numSerEvapo -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then numSerDeman -= 1
             Return True
         End If
         Return False
@@ -778,7 +778,7 @@ Partial Public Class clsCapaGrafo
 
         ' A hidden label is added at the same position as the element, keeping aGraficosTxt
         ' parallel to aElementos for Remove.
-        Dim miGrafiTxt As New clsGrafiTexto(CInt(eseElemento.xMed), CInt(eseElemento.yMed), eseElemento.Texto, New Font("Arial", 11), System.Drawing.Color.Black, funGDI.AlineacionesTexto.Centro, 0)
+        Dim miGrafiTxt As New clsGrafiTexto(CInt(eseElemento.xMed), CInt(eseElemento.yMed), eseElemento.Texto, New Font("Arial", 11), System.Drawing.Color.Black, funGDI.AlineacionesTexto.CC, 0)
         miGrafiTxt.Visible = False
         miGrafiTxt.Tag = eseElemento
         Me.aGraficosTxt.Add(miGrafiTxt)

@@ -1089,7 +1089,7 @@ Public MustInherit Class clsGrafoEle
         ' symbol. This gives the IDE, Index, Nombre and Texto members a symbol to write to.
         Me.bSeleccionable = True  ' Es seleccionable por defecto.
 
-        Me.rotulo = New funGDI.clsTexto(0, 0, "", fuenteRotulo, Color.FromArgb(255, 255, 0, 0), funGDI.funGDI.AlineacionesTexto.BI_Izda, 0)
+        Me.rotulo = New funGDI.clsTexto(0, 0, "", fuenteRotulo, Color.FromArgb(255, 255, 0, 0), funGDI.funGDI.AlineacionesTexto.LL, 0)
 
         Me.bActivo = True
 

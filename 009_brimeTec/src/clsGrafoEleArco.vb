@@ -473,9 +473,9 @@ Public Class clsGrafoEleArco
                             miCondi.nCondi = xmlNode.InnerXml.ToString.ToNumber
                         Else
                             If miCondi.SoyDeposito Then
-                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", enuCondiVolDeposito.bocaIzq, enuCondiVolDeposito.bocaDentro)
+                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", TipoCondicionDeposito.Superior, TipoCondicionDeposito.Inferior)
                             Else
-                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", enuCondiVolTramo.solera, enuCondiVolTramo.corona)
+                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", TipoCondicionDemanda.Superior, TipoCondicionDemanda.Inferior)
                             End If
                         End If
                     End If

@@ -352,7 +352,7 @@ Partial Class frmConfigGrafoMuni
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Diagonal_arriba
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmConfigGrafoMuni"

@@ -230,10 +230,10 @@ Public Class frmConfigGrafoMuni
     Select Case Index_
       Case 1
         ' The iteration box takes whole numbers only; the others accept decimals.
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numeros, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
       Case Else
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Decimal, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
     End Select
   End Sub

@@ -133,7 +133,7 @@ Partial Public Class frmControlEjecucion_2
         miVista.Lienzo = picMapa
 
         miGrafico = New clsGrafico
-        miGrafico.TipoDeSeries = Tipo_Serie.Line
+        miGrafico.TipoDeSeries = Tipo_Serie.XY
         miGrafico.Nombre = "Perfil"
         miGrafico.Lienzo = picPerfil
 

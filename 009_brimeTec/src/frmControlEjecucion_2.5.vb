@@ -180,7 +180,7 @@ Partial Public Class frmControlEjecucion_2
         miTexto_1 = New clsTexto With {
             .Font = CType(picMapa.Font, clsFontSerializable),
             .ColorFont = New clsColorSerializable(Color.Black),
-            .Alineacion = funGDI.funGDI.AlineacionesTexto.Centro}
+            .Alineacion = funGDI.funGDI.AlineacionesTexto.CC}
         lblFuente_1.Font = CType(miTexto_1.Font, Font)
         lblFuente_1.ForeColor = miTexto_1.ColorFont.Color
         lblFuente_1.Text = miTexto_1.Font.Name
@@ -188,7 +188,7 @@ Partial Public Class frmControlEjecucion_2
         miTexto_2 = New clsTexto With {
             .Font = CType(picMapa.Font, clsFontSerializable),
             .ColorFont = New clsColorSerializable(Color.Red),
-            .Alineacion = funGDI.funGDI.AlineacionesTexto.Centro}
+            .Alineacion = funGDI.funGDI.AlineacionesTexto.CC}
         lblFuente_2.Font = CType(miTexto_2.Font, Font)
         lblFuente_2.ForeColor = miTexto_2.ColorFont.Color
         lblFuente_2.Text = miTexto_2.Font.Name

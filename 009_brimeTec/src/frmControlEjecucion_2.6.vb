@@ -50,7 +50,7 @@ Partial Public Class frmControlEjecucion_2
         '   Inicializaciones
         miGrafico = New clsGrafico
         With miGrafico
-            .TipoDeSeries = Tipo_Serie.Matriz
+            .TipoDeSeries = Tipo_Serie.XY
             .Nombre = "Perfil"
         End With
 

@@ -377,7 +377,7 @@ Partial Class frmCurvaLlenadoGrafo
         Me.picTitulo_2.Controls.Add(Me.btnTitulo_11)
         Me.picTitulo_2.DegradadoCentral = False
         resources.ApplyResources(Me.picTitulo_2, "picTitulo_2")
-        Me.picTitulo_2.Gradiente = funGDI.funRelleno.tipoGradiente.ParaArriba
+        Me.picTitulo_2.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.picTitulo_2.Name = "picTitulo_2"
         '
         'btnTitulo_12
@@ -600,7 +600,7 @@ Partial Class frmCurvaLlenadoGrafo
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.WindowsXP_Right
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCurvaLlenadoGrafo"

@@ -1115,7 +1115,7 @@ Public Class frmCurvaLlenadoGrafo
         nFila = cGrid.CurrentCell.RowIndex
         nColu = cGrid.CurrentCell.ColumnIndex
         If nColu > 0 Then
-            e = limitaTeclas(sender, e, RestriccionTeclas.soloNumeros, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End If
 
     End Sub
@@ -1794,7 +1794,7 @@ Public Class frmCurvaLlenadoGrafo
         nKeyCode = AscW(e.KeyChar)
         If nKeyCode >= 32 Then
             bMeMeto = False      'Localiza que haya cambiado el valor del texto. No me importa Activar flag bHayCambios
-            e = limitaTeclas(sender, e, RestriccionTeclas.soloNumeros, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End If
 
     End Sub
@@ -1845,7 +1845,7 @@ Public Class frmCurvaLlenadoGrafo
     End Sub
 
     Private Sub txtInc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtInc_0.KeyPress, txtInc_1.KeyPress, txtInc_2.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.soloNumeroEnterosPositivo, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
     ''' <summary>
     ''' Clamped to 1..100, with empty or non-numeric text giving 1 and 250 giving 100.

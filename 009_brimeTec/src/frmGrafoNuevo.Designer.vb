@@ -218,7 +218,7 @@ Partial Class frmGrafoNuevo
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.txtDatos_0)
         Me.Controls.Add(Me.lblRotulo_0)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Normal
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmGrafoNuevo"
         Me.Text = "Propiedades del Grafo"

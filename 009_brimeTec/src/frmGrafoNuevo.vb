@@ -65,7 +65,7 @@ Public Class frmGrafoNuevo
       _miGrafo.Tipo_Grafo = CType(IIf(optTipo_1.Checked, funCapas.TipoGrafo.Ecologico, funCapas.TipoGrafo.Municipal), funCapas.TipoGrafo)
       If _miGrafo.Tipo_Grafo = funCapas.TipoGrafo.Ecologico Then
         _miGrafo.Unidad = "hm3"
-        _miGrafo.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.EnPasos    'mensual
+        _miGrafo.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.mensual    'mensual
       Else
         _miGrafo.Unidad = "m3/h"
         _miGrafo.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.Anual    'anual

@@ -55,9 +55,9 @@ Partial Public Class frmGrafoPropis
                             ' Only grid fields that hold time series are flagged, so the series
                             ' loaded from Excel count as modified.
                             For Each miCampo In Tabla.misCampos
-                                If TypeOf miCampo Is clsCampoGrid Then _
-                                    If TypeOf DirectCast(miCampo, clsCampoGrid).Contenido Is clsSerieDatosTempo Then _
-                                    DirectCast(miCampo, clsCampoGrid).HayCambios = True
+                                If TypeOf miCampo Is braraZo.clsCampoGrid Then _
+                                    If TypeOf DirectCast(miCampo, braraZo.clsCampoGrid).Contenido Is clsSerieDatosTempo Then _
+                                    DirectCast(miCampo, braraZo.clsCampoGrid).HayCambios = True
                             Next
                             gridT.Tag = Nothing
                             gridT.Tag = Tabla
@@ -182,7 +182,7 @@ Partial Public Class frmGrafoPropis
         End Select
     End Sub
     Private Sub txtDatos_1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus

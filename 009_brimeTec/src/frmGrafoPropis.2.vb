@@ -85,7 +85,7 @@ Partial Public Class frmGrafoPropis
 
         Dim Columna As DataGridViewColumn
         Dim Campo As clsCampo
-        Dim ColumnasDV As clsCampoGrid
+        Dim ColumnasDV As braraZo.clsCampoGrid
         Dim mEstacion As clsSerieDatosTempo
         Dim nDescrip As String
         Dim cont As Integer
@@ -130,7 +130,7 @@ Partial Public Class frmGrafoPropis
         For Each colTabla As DataColumn In laTabla.Columns
             Campo = params.buscaCampo(colTabla.ColumnName)
 
-            If TypeOf Campo Is clsCampoGrid Then
+            If TypeOf Campo Is braraZo.clsCampoGrid Then
                 ColumnasDV = Campo
 
                 If ColumnasDV IsNot Nothing AndAlso TypeOf ColumnasDV.Contenido Is clsSerieDatosTempo Then

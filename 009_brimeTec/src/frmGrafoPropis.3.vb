@@ -1,3 +1,4 @@
+Imports funGene
 Imports Microsoft.VisualBasic
 Imports System
 Imports System.Data
@@ -79,7 +80,7 @@ Partial Public Class frmGrafoPropis
                 nDV = 1
                 'FlujoEntraNodo sobre aportaciones o demandas
                 For Each miSerie In _miGrafo.SeriesTemporales
-                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.FlujoEntraNodo Then
+                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Caudal Then
                         ' Inflow series whose units contain "/" are rates, for example "m3/h", so
                         ' their value type is set to Maximo. Volume units such as "hm3" keep their
                         ' type.
@@ -91,7 +92,7 @@ Partial Public Class frmGrafoPropis
             Case funGrafos.sTxt_2
                 nDV = 2
                 For Each miSerie In _miGrafo.SeriesTemporales
-                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.ProyeccionPoblacion Then aSeries.Add(miSerie)
+                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Otra Then aSeries.Add(miSerie)
                 Next
 
             Case funGrafos.sTxt_3
@@ -103,7 +104,7 @@ Partial Public Class frmGrafoPropis
             Case funGrafos.sTxt_4
                 nDV = 4
                 For Each miSerie In _miGrafo.SeriesTemporales
-                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.MedidaEvaporacion Then aSeries.Add(miSerie)
+                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then aSeries.Add(miSerie)
                 Next
         End Select
 
@@ -185,7 +186,7 @@ Partial Public Class frmGrafoPropis
                 miColumna = CType(oGrid.Tag, clsTabla).Tabla.Columns(nCol)
 
                 miCampo = miTabla.buscaCampo(miColumna.ColumnName)
-                If Not miCampo Is Nothing AndAlso TypeOf (miCampo) Is clsCampoGrid AndAlso TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then
+                If Not miCampo Is Nothing AndAlso TypeOf (miCampo) Is braraZo.clsCampoGrid AndAlso TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then
                     miSeries = miCampo.Contenido
                     If Not miSeries Is Nothing Then
                         sNom = miSeries.Nombre
@@ -219,7 +220,7 @@ Partial Public Class frmGrafoPropis
         miCampo = miTabla.buscaCampo(miColumna.ColumnName)
 
         If miCampo Is Nothing Then Exit Sub
-        If Not TypeOf (miCampo) Is clsCampoGrid Then Exit Sub
+        If Not TypeOf (miCampo) Is braraZo.clsCampoGrid Then Exit Sub
         If Not TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then Exit Sub
 
         miSeries = miCampo.Contenido
@@ -305,8 +306,8 @@ fin4:
 
     Private Sub modificaColumna(ByVal Grid As DataGridView, ByVal miSerie As clsSerieDatosTempo, ByVal nCol As Integer)
         Dim miColumna As DataColumn = CType(Grid.Tag, clsTabla).Tabla.Columns(nCol)
-        ' buscaCampo must return a clsCampoGrid for this column, otherwise the cast fails.
-        Dim miCampo As clsCampoGrid = CType(Grid.Tag, clsTabla).buscaCampo(miColumna.ColumnName)
+        ' buscaCampo must return a braraZo.clsCampoGrid for this column, otherwise the cast fails.
+        Dim miCampo As braraZo.clsCampoGrid = CType(Grid.Tag, clsTabla).buscaCampo(miColumna.ColumnName)
 
         miColumna.Caption = miSerie.Nombre
         miCampo.MiAlias = miSerie.Nombre
@@ -364,9 +365,9 @@ fin4:
                 If InterCerrado(0, nIndex, miTabla.misCampos.Count - 1) Then
                     aCampos = miTabla.misCampos
                     miCampo = aCampos(nIndex)
-                    If TypeOf (miCampo) Is clsCampoGrid Then
-                        If TypeOf (CType(miCampo, clsCampoGrid).Contenido) Is clsSerieDatosTempo Then
-                            miSerie = CType(miCampo, clsCampoGrid).Contenido
+                    If TypeOf (miCampo) Is braraZo.clsCampoGrid Then
+                        If TypeOf (CType(miCampo, braraZo.clsCampoGrid).Contenido) Is clsSerieDatosTempo Then
+                            miSerie = CType(miCampo, braraZo.clsCampoGrid).Contenido
                         End If
                     End If
                 End If
@@ -396,14 +397,14 @@ fin4:
                     aCampos = miTabla.misCampos
                     miCampo = aCampos(nCol)
 
-                    If TypeOf (miCampo) Is clsCampoGrid Then
+                    If TypeOf (miCampo) Is braraZo.clsCampoGrid Then
                         If TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then
                             ' The field takes the new series and is flagged as changed only when
                             ' the table update succeeds. That flag is what makes
                             ' sacaSeriesDesdeTabla re-read the column later.
                             If cambiaSerieEnTabla(miTabla, miCampo, esaSerie) Then
                                 miCampo.Contenido = esaSerie
-                                CType(miCampo, clsCampoGrid).HayCambios = True
+                                CType(miCampo, braraZo.clsCampoGrid).HayCambios = True
                                 cambiaSerie = True
                             End If
                         End If
@@ -452,7 +453,7 @@ nueva:
                     aCampos = miTabla.misCampos
                     miCampo = aCampos(nCol)
 
-                    If TypeOf (miCampo) Is clsCampoGrid Then
+                    If TypeOf (miCampo) Is braraZo.clsCampoGrid Then
                         If TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then
                             miSerie = miCampo.Contenido
                             ' The field keeps its old series object when loading from the table
@@ -477,12 +478,12 @@ nueva:
 
         If Not miTabla Is Nothing Then
             For Each miCampo In miTabla.misCampos
-                If TypeOf (miCampo) Is clsCampoGrid Then
+                If TypeOf (miCampo) Is braraZo.clsCampoGrid Then
                     If TypeOf (miCampo.Contenido) Is clsSerieDatosTempo Then
                         miSerie = miCampo.Contenido
                         ' Only fields flagged as changed are re-read from the table. The others
                         ' are passed on unchanged.
-                        If CType(miCampo, clsCampoGrid).HayCambios = True Then
+                        If CType(miCampo, braraZo.clsCampoGrid).HayCambios = True Then
                             If cargaSerieDesdeTabla(miTabla, miCampo, miSerie) Then
                                 miCampo.Contenido = miSerie
                             Else

@@ -136,7 +136,7 @@ Partial Public Class frmGrafoPropis
         Dim ncol As Integer = DataGridView_1.CurrentCell.ColumnIndex
         ' Only columns after the first three take numeric input.
         If ncol > 2 Then
-            e = limitaTeclas(sender, e, RestriccionTeclas.Numericos, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End If
     End Sub
 
@@ -223,7 +223,7 @@ Partial Public Class frmGrafoPropis
                 miTablaDV(nPagina).Rows(nFil)(nCol) = fFormatoLimitado(singleAct, 3, True)
 
                 micampo = oTabla.buscaCampo(miTablaDV(nPagina).Columns(nCol).ColumnName)
-                CType(micampo, clsCampoGrid).HayCambios = True
+                CType(micampo, braraZo.clsCampoGrid).HayCambios = True
                 If oTabla.HayFilaTotal AndAlso micampo.SeSuma Then
                     Dim oTotal As Object = oTabla.totalColu(micampo, True, totalFilas)
                     'vuelvo a coger el número de filas porque el CalculoTotalGrupo a lo mejor ha añadido una
@@ -520,7 +520,7 @@ Partial Public Class frmGrafoPropis
         Select Case nPagina
             Case 1 'Aportaciones
                 sNombre = "aportación"
-                tiposSerie.Add(Tipo_Serie_Temporal.Aportación.ToString)
+                tiposSerie.Add(Tipo_Serie_Temporal.Aportaciones.ToString)
                 ' Ecological models measure inflows in hm3, the others in m3/h.
                 If _miGrafo.Tipo_Grafo = TipoGrafo.Ecologico Then
                     uniSeries.Add("hm3")
@@ -528,21 +528,21 @@ Partial Public Class frmGrafoPropis
                     uniSeries.Add("m3/h")
                 End If
                 uniSeries.Add("mm")
-                Tipo = Tipo_Serie_Temporal.Aportación
+                Tipo = Tipo_Serie_Temporal.Aportaciones
             Case 2 'Demandas
                 sNombre = "demandas"
-                tiposSerie.Add(Tipo_Serie_Temporal.Demanda.ToString)
+                tiposSerie.Add(Tipo_Serie_Temporal.Demandas.ToString)
                 uniSeries.Add("hm3")
-                Tipo = Tipo_Serie_Temporal.Demanda
+                Tipo = Tipo_Serie_Temporal.Demandas
             Case 3 'Calibraciones
                 sNombre = "calibraciones"
                 ' Calibrations get no series types or units to choose from.
-                Tipo = Tipo_Serie_Temporal.Ninguno
+                Tipo = Tipo_Serie_Temporal.Ninguna
             Case 4 'Evaporación
                 sNombre = "evaporación"
-                tiposSerie.Add(Tipo_Serie_Temporal.Evaporación.ToString)
+                tiposSerie.Add(Tipo_Serie_Temporal.Evapotranspiración.ToString)
                 uniSeries.Add("mm")
-                Tipo = Tipo_Serie_Temporal.Evaporación
+                Tipo = Tipo_Serie_Temporal.Evapotranspiración
         End Select
 
         If sNombre <> "" Then
@@ -591,7 +591,7 @@ Partial Public Class frmGrafoPropis
                     midtSerie = CType(nueSerie, clsSerieDatosTempo)
                     Select Case nPagina
                         Case 1  'Aportaciones
-                            Tipo = Tipo_Serie_Temporal.Aportación
+                            Tipo = Tipo_Serie_Temporal.Aportaciones
                             If _miGrafo.Tipo_Grafo = TipoGrafo.Ecologico Then
                                 tiposSerie.Add("hm3")
                             Else
@@ -599,13 +599,13 @@ Partial Public Class frmGrafoPropis
                             End If
                             tiposSerie.Add("mm")
                         Case 2  'Demandas
-                            Tipo = Tipo_Serie_Temporal.Demanda
+                            Tipo = Tipo_Serie_Temporal.Demandas
                             tiposSerie.Add("hm3")
                         Case 4
-                            Tipo = Tipo_Serie_Temporal.Evaporación
+                            Tipo = Tipo_Serie_Temporal.Evapotranspiración
                             tiposSerie.Add("mm")
                         Case Else
-                            Tipo = Tipo_Serie_Temporal.Ninguno
+                            Tipo = Tipo_Serie_Temporal.Ninguna
                     End Select
                     Dim frm As New frmTransformSerie(_miGrafo, midtSerie, Tipo, coef, tiposSerie)
                     ' Calibrations (page 3) skip the transform dialog and are copied with
@@ -621,7 +621,7 @@ Partial Public Class frmGrafoPropis
                         ' Keeps only the part of the series between the model's start and end
                         ' dates, scaled by coef.
                         newSerie.copiaRestringida(midtSerie, _miGrafo.FechaInicio, _miGrafo.FechaFinal, coef)
-                        If Tipo <> Tipo_Serie_Temporal.Ninguno Then newSerie.TipoSerieTemporal = Tipo
+                        If Tipo <> Tipo_Serie_Temporal.Ninguna Then newSerie.TipoSerieTemporal = Tipo
 
                         nuevoNombre = frm.SerieNombre
                         ' Appends "_bis" until the name is unique in the active table, so "serie"
@@ -723,7 +723,7 @@ Partial Public Class frmGrafoPropis
 
         ' The X axis holds dates.
         grafico.EjeX.TipoDatos = OleDb.OleDbType.Date
-        Dim opRepre As Tipo_Representacion = Tipo_Representacion.Línea
+        Dim opRepre As Tipo_Representacion = Tipo_Representacion.Lineas
         Dim dColor As Color = Color.Blue
         grafico.AddSerie(midtSerie, opRepre, dColor, 1, True, 1)
         Dim _frm As New frmGrafico(Nothing, grafico, False, False, True)

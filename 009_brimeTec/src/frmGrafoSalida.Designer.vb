@@ -186,7 +186,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_12
         '
@@ -220,7 +220,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid2.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid2.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid2.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_2
         '
@@ -275,7 +275,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid3.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid3.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid3.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid3.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid3.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_3
         '
@@ -329,7 +329,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid4.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid4.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid4.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid4.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid4.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_4
         '
@@ -383,7 +383,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid5.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid5.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid5.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid5.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid5.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_5
         '
@@ -437,7 +437,7 @@ Partial Class frmGrafoSalida
         Me.CtlDataGrid6.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid6.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid6.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid6.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.VerticalClaridadCentro
+        Me.CtlDataGrid6.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'tbPagina_6
         '

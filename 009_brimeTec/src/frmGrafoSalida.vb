@@ -347,7 +347,7 @@ Public Class frmGrafoSalida
             Next
         Next
 
-        tipoGrafi = funTrasero.funDeclara.Tipo_Representacion.Lineal
+        tipoGrafi = funTrasero.funDeclara.Tipo_Representacion.Lineas
         grafico = New funTrasero.clsGrafico("Series de Nodos", todasLasSeries)
         grafico.TituloGrafico.Texto = "Series de Nodos"
         grafico.RotuloVertical = unidades

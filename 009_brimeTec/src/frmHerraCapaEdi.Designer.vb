@@ -73,7 +73,7 @@ Partial Class frmHerraCapaEdi
         Me.ctlBoton_0.Seleccionado = False
         Me.ctlBoton_0.Size = New System.Drawing.Size(30, 30)
         Me.ctlBoton_0.TabIndex = 0
-        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.botónTexto
+        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         Me.ToolTip1.SetToolTip(Me.ctlBoton_0, "Activar/desactivar herramientas")
         '
         'frmHerraCapaEdi

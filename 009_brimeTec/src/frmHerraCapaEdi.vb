@@ -140,7 +140,7 @@ Public Class frmHerraCapaEdi
         creaBoton.TabStop = True
         creaBoton.Index = nIndex
         creaBoton.BackgroundImageLayout = ImageLayout.Center
-        creaBoton.Gradiente = funRelleno.tipoGradiente.Descendente_Vertical
+        creaBoton.Gradiente = funRelleno.tipoGradiente.Vertical
 
     End Function
 

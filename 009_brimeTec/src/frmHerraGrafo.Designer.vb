@@ -57,14 +57,14 @@ Partial Class frmHerraGrafo
         Me.ctlBoton_0.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.ctlBoton_0.DegradadoCentral = False
         Me.ctlBoton_0.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ctlBoton_0.Gradiente = funGDI.funRelleno.tipoGradiente.DegradadoVertical
+        Me.ctlBoton_0.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.ctlBoton_0.Index = 0
         Me.ctlBoton_0.Location = New System.Drawing.Point(5, 5)
         Me.ctlBoton_0.Name = "ctlBoton_0"
         Me.ctlBoton_0.Seleccionado = False
         Me.ctlBoton_0.Size = New System.Drawing.Size(30, 30)
         Me.ctlBoton_0.TabIndex = 0
-        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Standard
+        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         Me.ToolTip1.SetToolTip(Me.ctlBoton_0, "Activar/desactivar herramientas")
         '
         'CtlPanelRelleno1
@@ -75,7 +75,7 @@ Partial Class frmHerraGrafo
         Me.CtlPanelRelleno1.Controls.Add(Me.Grid0)
         Me.CtlPanelRelleno1.DegradadoCentral = False
         Me.CtlPanelRelleno1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.DegradadoVertical
+        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.CtlPanelRelleno1.Location = New System.Drawing.Point(24, 0)
         Me.CtlPanelRelleno1.Name = "CtlPanelRelleno1"
         Me.CtlPanelRelleno1.Size = New System.Drawing.Size(193, 275)
@@ -110,14 +110,14 @@ Partial Class frmHerraGrafo
         Me.ctlBotonHer_1.DegradadoCentral = False
         Me.ctlBotonHer_1.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ctlBotonHer_1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ctlBotonHer_1.Gradiente = funGDI.funRelleno.tipoGradiente.DegradadoDiagonal
+        Me.ctlBotonHer_1.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.ctlBotonHer_1.Index = 0
         Me.ctlBotonHer_1.Location = New System.Drawing.Point(0, 0)
         Me.ctlBotonHer_1.Name = "ctlBotonHer_1"
         Me.ctlBotonHer_1.Seleccionado = False
         Me.ctlBotonHer_1.Size = New System.Drawing.Size(123, 32)
         Me.ctlBotonHer_1.TabIndex = 7
-        Me.ctlBotonHer_1.Tipo = braraZo.ctlBotonPer.FormaBoton.RndRectangular
+        Me.ctlBotonHer_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Redondeado
         '
         'panBoton_C
         '
@@ -136,14 +136,14 @@ Partial Class frmHerraGrafo
         Me.ctlBotonHer_3.DegradadoCentral = False
         Me.ctlBotonHer_3.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ctlBotonHer_3.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ctlBotonHer_3.Gradiente = funGDI.funRelleno.tipoGradiente.DegradadoDiagonal
+        Me.ctlBotonHer_3.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.ctlBotonHer_3.Index = 0
         Me.ctlBotonHer_3.Location = New System.Drawing.Point(0, 0)
         Me.ctlBotonHer_3.Name = "ctlBotonHer_3"
         Me.ctlBotonHer_3.Seleccionado = False
         Me.ctlBotonHer_3.Size = New System.Drawing.Size(35, 32)
         Me.ctlBotonHer_3.TabIndex = 9
-        Me.ctlBotonHer_3.Tipo = braraZo.ctlBotonPer.FormaBoton.Standard
+        Me.ctlBotonHer_3.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'panBoton_I
         '
@@ -162,14 +162,14 @@ Partial Class frmHerraGrafo
         Me.ctlBotonHer_2.DegradadoCentral = False
         Me.ctlBotonHer_2.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ctlBotonHer_2.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ctlBotonHer_2.Gradiente = funGDI.funRelleno.tipoGradiente.DegradadoDiagonal
+        Me.ctlBotonHer_2.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.ctlBotonHer_2.Index = 0
         Me.ctlBotonHer_2.Location = New System.Drawing.Point(0, 0)
         Me.ctlBotonHer_2.Name = "ctlBotonHer_2"
         Me.ctlBotonHer_2.Seleccionado = False
         Me.ctlBotonHer_2.Size = New System.Drawing.Size(35, 32)
         Me.ctlBotonHer_2.TabIndex = 8
-        Me.ctlBotonHer_2.Tipo = braraZo.ctlBotonPer.FormaBoton.Standard
+        Me.ctlBotonHer_2.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'Grid0
         '

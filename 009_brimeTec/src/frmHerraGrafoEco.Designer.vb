@@ -37,14 +37,14 @@ Partial Class frmHerraGrafoEco
         Me.ctlBoton_0.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.ctlBoton_0.DegradadoCentral = False
         Me.ctlBoton_0.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ctlBoton_0.Gradiente = funGDI.funRelleno.tipoGradiente.Diag_hor_3d_dec
+        Me.ctlBoton_0.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.ctlBoton_0.Index = 0
         Me.ctlBoton_0.Location = New System.Drawing.Point(5, 5)
         Me.ctlBoton_0.Name = "ctlBoton_0"
         Me.ctlBoton_0.Seleccionado = False
         Me.ctlBoton_0.Size = New System.Drawing.Size(30, 30)
         Me.ctlBoton_0.TabIndex = 0
-        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Ninguno
+        Me.ctlBoton_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         Me.ToolTip1.SetToolTip(Me.ctlBoton_0, "Activar/desactivar herramientas")
         '
         'CtlPanelRelleno1
@@ -55,7 +55,7 @@ Partial Class frmHerraGrafoEco
         Me.CtlPanelRelleno1.Controls.Add(Me.Grid0)
         Me.CtlPanelRelleno1.DegradadoCentral = False
         Me.CtlPanelRelleno1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.Diag_hor_3d_dec
+        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.CtlPanelRelleno1.Location = New System.Drawing.Point(0, 0)
         Me.CtlPanelRelleno1.Name = "CtlPanelRelleno1"
         Me.CtlPanelRelleno1.Size = New System.Drawing.Size(185, 275)
@@ -68,14 +68,14 @@ Partial Class frmHerraGrafoEco
         Me.ctlBotonHer_1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.ctlBotonHer_1.DegradadoCentral = False
         Me.ctlBotonHer_1.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ctlBotonHer_1.Gradiente = funGDI.funRelleno.tipoGradiente.Diag_hor_3d_inc
+        Me.ctlBotonHer_1.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.ctlBotonHer_1.Index = 0
         Me.ctlBotonHer_1.Location = New System.Drawing.Point(3, 232)
         Me.ctlBotonHer_1.Name = "ctlBotonHer_1"
         Me.ctlBotonHer_1.Seleccionado = False
         Me.ctlBotonHer_1.Size = New System.Drawing.Size(126, 36)
         Me.ctlBotonHer_1.TabIndex = 7
-        Me.ctlBotonHer_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Rectangulo
+        Me.ctlBotonHer_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'Grid0
         '

@@ -153,27 +153,27 @@ Public Class frmHerraGrafoEco
 
         ReDim tipoNodos(13)
         i = 0
-        tipoNodos(i) = TipoNodos.Aportacion : i += 1
-        tipoNodos(i) = TipoNodos.Evaporacion : i += 1
-        tipoNodos(i) = TipoNodos.Nodo : i += 1
-        tipoNodos(i) = TipoNodos.Presa : i += 1
-        tipoNodos(i) = TipoNodos.Acuifero : i += 1
-        tipoNodos(i) = TipoNodos.Humedal : i += 1
-        tipoNodos(i) = TipoNodos.Depuradora : i += 1
-        tipoNodos(i) = TipoNodos.Desaladora : i += 1
-        tipoNodos(i) = TipoNodos.Potabilizadora : i += 1
-        tipoNodos(i) = TipoNodos.Demanda_agricola : i += 1
-        tipoNodos(i) = TipoNodos.Demanda_urbana : i += 1
-        tipoNodos(i) = TipoNodos.Demanda_industrial : i += 1
-        tipoNodos(i) = TipoNodos.Central_hidroelectrica : i += 1
-        tipoNodos(i) = TipoNodos.Caudal_ecologico : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Aportacion : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Evaporacion : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Nodo : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Presa : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Acuifero : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Humedal : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Depuradora : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Desaladora : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Potabilizadora : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Demanda_agricola : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Demanda_urbana : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Demanda_industrial : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Central_hidroelectrica : i += 1
+        tipoNodos(i) = funGrafos.TipoNodos.Caudal_ecologico : i += 1
 
         j = 0
         ' ReDim takes an upper bound, so 5 + 14 gives slots 0 to 19, one for each button.
         ReDim oBotonPer(tipoArco.Length + tipoNodos.Length)
         ' Boton nada
         Me.ToolTip1.SetToolTip(Me.ctlBoton_0, "Activar/desactivar herramientas")
-        Me.ctlBoton_0.Tag = TipoNodos.Nulo
+        Me.ctlBoton_0.Tag = funGrafos.TipoNodos.Nulo
         Me.ctlBoton_0.BackgroundImage = My.Resources._24_flecha
 
         oBotonPer(j) = ctlBoton_0
@@ -187,7 +187,7 @@ Public Class frmHerraGrafoEco
             Boton.Left = 5 + (tamBot + 2) * (j Mod numCol)
             Boton.Top = 5 + (tamBot + 2) * (j \ numCol)
             ' These types keep their slot but cannot be picked.
-            If tipoNodos(i) = TipoNodos.Desaladora Or tipoNodos(i) = TipoNodos.Potabilizadora Or tipoNodos(i) = TipoNodos.Demanda_industrial Then Boton.Enabled = False
+            If tipoNodos(i) = funGrafos.TipoNodos.Desaladora Or tipoNodos(i) = funGrafos.TipoNodos.Potabilizadora Or tipoNodos(i) = funGrafos.TipoNodos.Demanda_industrial Then Boton.Enabled = False
             oBotonPer(j) = Boton
             Grid0.Controls.Add(Boton)
         Next i

@@ -1,3 +1,5 @@
+Imports funGene
+Imports funTrasero
 Imports funGDI.funGDI
 Imports funGene.funGeneral
 Imports funGene.funMates

@@ -369,11 +369,11 @@ Partial Public Class frmProEleArco_1
         nIndice = getIndex(txt.Name)
         Select Case nIndice
             Case 1, 2
-                e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosRaya, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_menos, "")
             Case 7, 17, 18, 21, 23, 24
-                e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosEnteros, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
             Case 8, 9, 19, 20, 22, 26, 27
-                e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End Select
     End Sub
 
@@ -543,7 +543,7 @@ Partial Public Class frmProEleArco_1
     End Sub
 
     Private Sub txtVol_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtVol_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -297,14 +297,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_4.BackgroundImage = CType(resources.GetObject("btnAlin_4.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_4.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_4.DegradadoCentral = False
-        Me.btnAlin_4.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_4.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_4.Index = 0
         Me.btnAlin_4.Location = New System.Drawing.Point(32, 32)
         Me.btnAlin_4.Name = "btnAlin_4"
         Me.btnAlin_4.Seleccionado = False
         Me.btnAlin_4.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_4.TabIndex = 8
-        Me.btnAlin_4.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_4.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_8
         '
@@ -313,14 +313,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_8.BackgroundImage = CType(resources.GetObject("btnAlin_8.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_8.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_8.DegradadoCentral = False
-        Me.btnAlin_8.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_8.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_8.Index = 0
         Me.btnAlin_8.Location = New System.Drawing.Point(60, 60)
         Me.btnAlin_8.Name = "btnAlin_8"
         Me.btnAlin_8.Seleccionado = False
         Me.btnAlin_8.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_8.TabIndex = 7
-        Me.btnAlin_8.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_8.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_7
         '
@@ -329,14 +329,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_7.BackgroundImage = CType(resources.GetObject("btnAlin_7.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_7.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_7.DegradadoCentral = False
-        Me.btnAlin_7.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_7.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_7.Index = 0
         Me.btnAlin_7.Location = New System.Drawing.Point(32, 60)
         Me.btnAlin_7.Name = "btnAlin_7"
         Me.btnAlin_7.Seleccionado = False
         Me.btnAlin_7.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_7.TabIndex = 6
-        Me.btnAlin_7.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_7.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_6
         '
@@ -345,14 +345,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_6.BackgroundImage = CType(resources.GetObject("btnAlin_6.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_6.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_6.DegradadoCentral = False
-        Me.btnAlin_6.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_6.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_6.Index = 0
         Me.btnAlin_6.Location = New System.Drawing.Point(4, 60)
         Me.btnAlin_6.Name = "btnAlin_6"
         Me.btnAlin_6.Seleccionado = False
         Me.btnAlin_6.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_6.TabIndex = 5
-        Me.btnAlin_6.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_6.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_5
         '
@@ -361,14 +361,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_5.BackgroundImage = CType(resources.GetObject("btnAlin_5.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_5.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_5.DegradadoCentral = False
-        Me.btnAlin_5.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_5.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_5.Index = 0
         Me.btnAlin_5.Location = New System.Drawing.Point(60, 32)
         Me.btnAlin_5.Name = "btnAlin_5"
         Me.btnAlin_5.Seleccionado = False
         Me.btnAlin_5.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_5.TabIndex = 4
-        Me.btnAlin_5.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_5.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_3
         '
@@ -377,14 +377,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_3.BackgroundImage = CType(resources.GetObject("btnAlin_3.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_3.DegradadoCentral = False
-        Me.btnAlin_3.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_3.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_3.Index = 0
         Me.btnAlin_3.Location = New System.Drawing.Point(4, 32)
         Me.btnAlin_3.Name = "btnAlin_3"
         Me.btnAlin_3.Seleccionado = False
         Me.btnAlin_3.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_3.TabIndex = 3
-        Me.btnAlin_3.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_3.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_2
         '
@@ -393,14 +393,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_2.BackgroundImage = CType(resources.GetObject("btnAlin_2.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_2.DegradadoCentral = False
-        Me.btnAlin_2.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_2.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_2.Index = 0
         Me.btnAlin_2.Location = New System.Drawing.Point(60, 4)
         Me.btnAlin_2.Name = "btnAlin_2"
         Me.btnAlin_2.Seleccionado = False
         Me.btnAlin_2.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_2.TabIndex = 2
-        Me.btnAlin_2.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_2.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_1
         '
@@ -409,14 +409,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_1.BackgroundImage = CType(resources.GetObject("btnAlin_1.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_1.DegradadoCentral = False
-        Me.btnAlin_1.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_1.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_1.Index = 0
         Me.btnAlin_1.Location = New System.Drawing.Point(32, 4)
         Me.btnAlin_1.Name = "btnAlin_1"
         Me.btnAlin_1.Seleccionado = False
         Me.btnAlin_1.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_1.TabIndex = 1
-        Me.btnAlin_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'btnAlin_0
         '
@@ -425,14 +425,14 @@ Partial Class frmProEleArco_1
         Me.btnAlin_0.BackgroundImage = CType(resources.GetObject("btnAlin_0.BackgroundImage"), System.Drawing.Image)
         Me.btnAlin_0.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.btnAlin_0.DegradadoCentral = False
-        Me.btnAlin_0.Gradiente = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.btnAlin_0.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.btnAlin_0.Index = 0
         Me.btnAlin_0.Location = New System.Drawing.Point(4, 4)
         Me.btnAlin_0.Name = "btnAlin_0"
         Me.btnAlin_0.Seleccionado = False
         Me.btnAlin_0.Size = New System.Drawing.Size(26, 26)
         Me.btnAlin_0.TabIndex = 0
-        Me.btnAlin_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Cuadrado
+        Me.btnAlin_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
         '
         'Label2
         '
@@ -2334,7 +2334,7 @@ Partial Class frmProEleArco_1
         Me.DataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.DataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.DataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.MitadVertical
+        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'ToolStrip1
         '

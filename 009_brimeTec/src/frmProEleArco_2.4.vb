@@ -315,7 +315,7 @@ Partial Public Class frmProEleArco_2
 			' In the tariff grid, column 0 takes any key and the other columns take only numeric
 			' input.
 			If nChar >= Keys.Space And iCol > 0 Then
-				e = limitaTeclas(sender, e, RestriccionTeclas.Numero, "")
+				e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 			End If
 		Else
 			Select Case iCol
@@ -328,7 +328,7 @@ Partial Public Class frmProEleArco_2
 					End If
 				Case 3
 					If nChar >= Keys.Space Then
-						e = limitaTeclas(sender, e, RestriccionTeclas.Numero, "")
+						e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 					End If
 			End Select
 		End If

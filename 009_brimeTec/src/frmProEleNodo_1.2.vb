@@ -55,7 +55,7 @@ Partial Public Class frmProEleNodo_1
             ' A table name matching none of these cases leaves the collection empty.
             Case sTxt_1
                 For Each eSerieTempoTemp As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.stt_temporal_aporta Then
+                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then
                         If CType(eSerieTempoTemp, clsGeoPunto).IDE = nColumna Then
                             Coleccion.Add(eSerieTempoTemp)
                         End If
@@ -63,7 +63,7 @@ Partial Public Class frmProEleNodo_1
                 Next
             Case sTxt_2
                 For Each eSerieTempoTemp As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.stt_temporal_demanda Then
+                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then
                         If CType(eSerieTempoTemp, clsGeoPunto).IDE = nColumna Then Coleccion.Add(eSerieTempoTemp)
                     End If
                 Next
@@ -79,7 +79,7 @@ Partial Public Class frmProEleNodo_1
                 Next
             Case sTxt_4
                 For Each eSerieTempoTemp As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.stt_temporal_evapora Then
+                    If eSerieTempoTemp.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then
                         If CType(eSerieTempoTemp, clsGeoPunto).IDE = nColumna Then
                             Coleccion.Add(eSerieTempoTemp)
                         End If
@@ -270,11 +270,11 @@ Partial Public Class frmProEleNodo_1
         If cmbDatos_1.Items.Count > 0 Then
             Dim eSerieDatos As clsSerieDatosTempo
             If _miNodo.soyDemanda Then
-                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.stt_temporal_demanda, _miGrafo.SeriesTemporales)
+                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.Demandas, _miGrafo.SeriesTemporales)
             ElseIf _miNodo.TipoNodo = TipoNodos.Aportacion Then
-                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.stt_temporal_aporta, _miGrafo.SeriesTemporales)
+                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.Aportaciones, _miGrafo.SeriesTemporales)
             ElseIf _miNodo.TipoNodo = TipoNodos.Evaporacion Then
-                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.stt_temporal_evapora, _miGrafo.SeriesTemporales)
+                eSerieDatos = buscaSeriePorIDE(nColumna, Tipo_Serie_Temporal.Evapotranspiración, _miGrafo.SeriesTemporales)
             Else
                 eSerieDatos = buscaSeriePorIDE(nColumna, _miGrafo.SeriesCalibracion)
             End If
@@ -350,12 +350,12 @@ Partial Public Class frmProEleNodo_1
 
         ' The grid is loaded only when the graph has at least one series of the matching type. A
         ' failed load empties the series combo.
-        If _miNodo.TipoNodo = TipoNodos.Aportacion AndAlso _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.stt_temporal_aporta) > 0 Then
+        If _miNodo.TipoNodo = TipoNodos.Aportacion AndAlso _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Aportaciones) > 0 Then
             If Not cargaTablaEnGrid(DataGrid1, sTxt_1) Then
                 cmbDatos_1.Items.Clear()
             End If
         End If
-        If _miNodo.TipoNodo = TipoNodos.Evaporacion AndAlso _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.stt_temporal_evapora) > 0 Then
+        If _miNodo.TipoNodo = TipoNodos.Evaporacion AndAlso _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Evapotranspiración) > 0 Then
             If Not cargaTablaEnGrid(DataGrid1, sTxt_4) Then
                 cmbDatos_1.Items.Clear()
             End If

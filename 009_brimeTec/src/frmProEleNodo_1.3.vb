@@ -123,7 +123,7 @@ Partial Public Class frmProEleNodo_1
         cargaCombo(cmbDatos_1, _miGrafo, eTipoSerieHidrica.demanda_consumos)
         cmbDatos_1.Visible = True
 
-        If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.ST_DemandasConsumos) > 0 Then
+        If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Demandas) > 0 Then
             ' If the demand table cannot be loaded, the combo is emptied so no series can be
             ' chosen.
             If cargaTablaEnGrid(DataGrid1, sTxt_2) = False Then

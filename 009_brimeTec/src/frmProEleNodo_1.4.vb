@@ -183,7 +183,7 @@ Partial Public Class frmProEleNodo_1
 	End Sub
 
 	Private Sub txtVol_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-		e = limitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+		e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 	End Sub
 
 	Private Sub txtVol_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -324,7 +324,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_4.Seleccionado = False
     Me.btnAlin_4.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_4.TabIndex = 8
-    Me.btnAlin_4.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_4.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_8
     '
@@ -340,7 +340,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_8.Seleccionado = False
     Me.btnAlin_8.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_8.TabIndex = 7
-    Me.btnAlin_8.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_8.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_7
     '
@@ -356,7 +356,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_7.Seleccionado = False
     Me.btnAlin_7.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_7.TabIndex = 6
-    Me.btnAlin_7.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_7.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_6
     '
@@ -372,7 +372,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_6.Seleccionado = False
     Me.btnAlin_6.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_6.TabIndex = 5
-    Me.btnAlin_6.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_6.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_5
     '
@@ -388,7 +388,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_5.Seleccionado = False
     Me.btnAlin_5.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_5.TabIndex = 4
-    Me.btnAlin_5.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_5.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_3
     '
@@ -404,7 +404,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_3.Seleccionado = False
     Me.btnAlin_3.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_3.TabIndex = 3
-    Me.btnAlin_3.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_3.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_2
     '
@@ -420,7 +420,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_2.Seleccionado = False
     Me.btnAlin_2.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_2.TabIndex = 2
-    Me.btnAlin_2.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_2.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_1
     '
@@ -436,7 +436,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_1.Seleccionado = False
     Me.btnAlin_1.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_1.TabIndex = 1
-    Me.btnAlin_1.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_1.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'btnAlin_0
     '
@@ -452,7 +452,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_0.Seleccionado = False
     Me.btnAlin_0.Size = New System.Drawing.Size(26, 26)
     Me.btnAlin_0.TabIndex = 0
-    Me.btnAlin_0.Tipo = braraZo.ctlBotonPer.FormaBoton.rectangular
+    Me.btnAlin_0.Tipo = braraZo.ctlBotonPer.FormaBoton.Normal
     '
     'Label2
     '

@@ -97,7 +97,7 @@ Partial Public Class frmProEleNodo_2
             Case funGrafos.sTxt_1
 
                 For Each oSerie As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Ninguna_temporal_1 Then
+                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Ninguna Then
                         ' CType throws InvalidCastException for any series that is not a
                         ' clsGeoPunto.
                         If CType(oSerie, clsGeoPunto).IDE = nColumna Then
@@ -112,7 +112,7 @@ Partial Public Class frmProEleNodo_2
             Case funGrafos.sTxt_2
 
                 For Each oSerie As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Ninguna_temporal_2 Then
+                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Ninguna Then
                         If CType(oSerie, clsGeoPunto).IDE = nColumna Then
                             lasSerieTempos.Add(oSerie)
                             sUnidades = oSerie.Unidades
@@ -135,7 +135,7 @@ Partial Public Class frmProEleNodo_2
             Case funGrafos.sTxt_4 '"Serie de servidumbre"
 
                 For Each oSerie As clsSerieDatosTempo In _miGrafo.SeriesTemporales
-                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.curva_servidumbre_4 _
+                    If oSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Otra _
                     Then
                         If CType(oSerie, clsGeoPunto).IDE = nColumna Then
                             lasSerieTempos.Add(oSerie)

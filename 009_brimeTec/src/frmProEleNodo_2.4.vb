@@ -171,11 +171,11 @@ Partial Public Class frmProEleNodo_2
 		If cmbDatos_1.Items.Count > 0 Then
 			
 			If _miNodo.soyDemanda Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieDemanda, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Demandas, _miGrafo.SeriesTemporales)
 			ElseIf _miNodo.TipoNodo = funGrafos.TipoNodos.Aportacion Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieAportacion, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones, _miGrafo.SeriesTemporales)
 			ElseIf _miNodo.TipoNodo = funGrafos.TipoNodos.Evaporacion Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieEvaporacion, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración, _miGrafo.SeriesTemporales)
 			Else
 				serie = funGrafos.buscaSeriePorIDE(nColumna, _miGrafo.SeriesCalibracion)
 			End If
@@ -235,7 +235,7 @@ Partial Public Class frmProEleNodo_2
 		lblCombo_1.Visible = True
 		Call funGrafos.cargaCombo(cmbDatos_1, _miGrafo, idTipo)
 		cmbDatos_1.Visible = True
-		If _miGrafo.numeroSeriesPorTipo(funTrasero.funDeclara.Tipo_Serie_Temporal.serieAportacion) > 0 Then
+		If _miGrafo.numeroSeriesPorTipo(funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones) > 0 Then
 			' If the inflow table fails to load, the combo is emptied so the series selection in
 			' iniciaVariables is skipped.
 			If Not cargaTablaEnGrid(DataGrid1, funGrafos.sTxt_1) Then

@@ -378,13 +378,13 @@ Salida:
                     End If
                 Case 3
                     If sKey >= 32 Then
-                        e = limitaTeclas(sender, e, RestriccionTeclas.Numerico, "")
+                        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
                     End If
             End Select
         Else
             ' In the other grids every column but the first is numeric.
             If sKey >= 32 And (nColu) > 0 Then
-                e = limitaTeclas(sender, e, RestriccionTeclas.Numerico, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             End If
         End If
 

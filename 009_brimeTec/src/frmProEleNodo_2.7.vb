@@ -14,18 +14,18 @@ Partial Public Class frmProEleNodo_2
         Dim nIndice As Integer = getIndex(txt.Name)
         Select Case nIndice
             Case 9, 10, 11, 1, 2, 14, 15
-                e = limitaTeclas(sender, e, RestriccionTeclas.Decimal, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             Case 7, 21, 33, 34, 6, 5
-                e = limitaTeclas(sender, e, RestriccionTeclas.Entero, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
             Case 12, 13, 17, 18, 20, 22, 23, 24, 25, 28, 29, 30, 31, 32
-                e = limitaTeclas(sender, e, RestriccionTeclas.DecimalPositivo, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             Case 19
                 ' For Deposito nodes field 19 takes whole numbers only, to match its 0 to 48 range
                 ' on focus loss; other node types accept positive decimals.
                 If _miNodo.TipoNodo = TipoNodos.Deposito Then
-                    e = limitaTeclas(sender, e, RestriccionTeclas.Entero, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
                 Else
-                    e = limitaTeclas(sender, e, RestriccionTeclas.DecimalPositivo, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
                 End If
             Case Else
         End Select

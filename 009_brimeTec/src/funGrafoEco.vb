@@ -160,7 +160,7 @@ Public Module funGrafoEco
   lista = _miGrafo.SeriesTemporalesSegunTipo(3)
   If lista.Count > 0 Then
    If FI <> lista(0).NumeroDatos Then Debugger.Break()
-   nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Demanda)
+   nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Demandas)
    ReDim vDEMAN(FI, nAux)
    For Each serie In lista
     nCol = serie.IDE
@@ -182,8 +182,8 @@ Public Module funGrafoEco
   lista = _miGrafo.SeriesTemporalesSegunTipo(12)
   If lista.Count > 0 Then
    If FI <> lista(0).NumeroDatos Then Debugger.Break()
-   nUltAport = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Aportacion_mensual)
-   nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Evaporacion_mensual)
+   nUltAport = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Aportaciones)
+   nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Evapotranspiración)
    nAux += nUltAport
    ReDim vAPORT(FI, nAux)
    ReDim tipoAport(nAux)
@@ -191,11 +191,11 @@ Public Module funGrafoEco
     ' Evaporation series share vAPORT with inflow series, with their columns shifted past the
     ' last inflow IDE. tipoAport records how to read each column: 0 as given, 1 as depth in mm, 2
     ' as evaporation.
-    nCol = serie.IDE + If(serie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion_mensual, nUltAport, 0)
+    nCol = serie.IDE + If(serie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración, nUltAport, 0)
     For i2 = 1 To FI
      vAPORT(i2, nCol) = serie.valor(i2)
     Next
-    If serie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion_mensual Then
+    If serie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then
      nAux = 2
     ElseIf serie.Unidades = "mm" Then
      nAux = 1
@@ -911,7 +911,7 @@ Public Module funGrafoEco
      sNombre = "000" & miNodo.Index.ToString
      sNombre = "PZ_" & sNombre.Substring(sNombre.Length - 3) & "_" & Format(Now, "yyyyMMdd_HHmm")
      nuevaSerie = New funTrasero.clsSerieDatosTempo(sNombre, eseGrafo)
-     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel_calculado
+     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel
      nuevaSerie.Unidades = "m"
      nuevaSerie.Tag = miNodo.Nombre
      serie = nuevaSerie
@@ -930,7 +930,7 @@ Public Module funGrafoEco
      sNombre = "000" & miNodo.Index.ToString
      sNombre = "NV_" & sNombre.Substring(sNombre.Length - 3) & "_" & Format(Now, "yyyyMMdd_HHmm")
      nuevaSerie = New funTrasero.clsSerieDatosTempo(sNombre, eseGrafo)
-     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel_calculado
+     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel
      nuevaSerie.Unidades = "m"
      nuevaSerie.Tag = miNodo.Nombre
      serie = nuevaSerie
@@ -947,7 +947,7 @@ Public Module funGrafoEco
      sNombre = "000" & miNodo.Index.ToString
      sNombre = "NV_" & sNombre.Substring(sNombre.Length - 3) & "_" & Format(Now, "yyyyMMdd_HHmm")
      nuevaSerie = New funTrasero.clsSerieDatosTempo(sNombre, eseGrafo)
-     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel_calculado
+     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Nivel
      nuevaSerie.Unidades = "m"
      nuevaSerie.Tag = miNodo.Nombre
      serie = nuevaSerie
@@ -967,7 +967,7 @@ Public Module funGrafoEco
      sNombre = "000" & otroArco.Index.ToString
      sNombre = "QM_" & sNombre.Substring(sNombre.Length - 3) & "_" & Format(Now, "yyyyMMdd_HHmm")
      nuevaSerie = New funTrasero.clsSerieDatosTempo(sNombre, eseGrafo)
-     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Caudal_calculado
+     nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Caudal
      nuevaSerie.Unidades = "m³/mes"
      nuevaSerie.Tag = otroArco.Nombre
      serie = nuevaSerie
@@ -2030,9 +2030,9 @@ Public Module funGrafoEco
   Dim dd As Double = 0, vDEM As Double, vDEMCRI As Double = 0
   Dim oo As Object
 
-  If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Aportacion_mensual) > 0 Or _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Evaporacion_mensual) > 0 Then
-   NN2 = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Aportacion_mensual)
-   NT = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Evaporacion_mensual)
+  If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Aportaciones) > 0 Or _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Evapotranspiración) > 0 Then
+   NN2 = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Aportaciones)
+   NT = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Evapotranspiración)
    NT += NN2
   Else
    NT = 0
@@ -2306,7 +2306,7 @@ Public Module funGrafoEco
        vDEM = olNodo.VolMax(MESG - 1)
       Case Else
        mi2 = olNodo.ColumnaAportDeman
-       mySerie = buscaSeriePorIDE(mi2, Tipo_Serie_Temporal.Demanda, _miGrafo.SeriesTemporales)
+       mySerie = buscaSeriePorIDE(mi2, Tipo_Serie_Temporal.Demandas, _miGrafo.SeriesTemporales)
        If Not mySerie Is Nothing Then
         vRR1 = mySerie.valor(nInt)
        Else

@@ -145,8 +145,8 @@ Partial Public Module funGrafoMuni
                     If K = CONGO(L, 2) Then
                         JK = CONGO(L, 0)
                         miARCO = _miGrafo.OrdenArco(JK)
-                        Longitud = miARCO.Variable(funGrafos.enuVariableArcos.Longitud) + miARCO.Variable(funGrafos.enuVariableArcos.EsresorAsociado)
-                        DIAM = miARCO.Variable(funGrafos.enuVariableArcos.Diametro)
+                        Longitud = miARCO.Variable(CONDPOS.Longitud) + miARCO.Variable(CONDPOS.Long_Equival)
+                        DIAM = miARCO.Variable(CONDPOS.Diametro)
                         DIAM = DIAM / 1000
                         VEL = Math.Abs(QQ(L) / 3600)
                         mimaterial = miTablaMaterial.Select("codigo = '" & Replace(miARCO.sMaterial, "'", "''") & "'")
@@ -275,8 +275,8 @@ Partial Public Module funGrafoMuni
 
                     JK = CONGO(L, 0)
                     miARCO = _miGrafo.OrdenArco(JK)
-                    Longitud = miARCO.Variable(funGrafos.enuVariableArcos.Longitud) + miARCO.Variable(funGrafos.enuVariableArcos.EsresorAsociado)
-                    DIAM = miARCO.Variable(funGrafos.enuVariableArcos.Diametro)
+                    Longitud = miARCO.Variable(CONDPOS.Longitud) + miARCO.Variable(CONDPOS.Long_Equival)
+                    DIAM = miARCO.Variable(CONDPOS.Diametro)
                     ' Diameters are in millimetres: 300 becomes 0.3.
                     DIAM = DIAM / 1000
                     ' FUNHP gets the flow over 3600 without sign, e.g. 360 gives 0.1.

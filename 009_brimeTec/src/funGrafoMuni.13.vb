@@ -40,7 +40,7 @@ Friend CONARCO(,) As Integer
   Private Function _SALIDA_2(ByVal eseGrafo As clsCapaGrafo, ByRef misTablas As clsGrafoSalida, ByVal AUX2(,) As Double, ByVal AUX4(,) As Double, ByVal AUX12(,) As Double, ByVal AUX14(,) As Double, ByVal AUX22(,) As Single, ByVal AUX24(,) As Single) As Boolean
 
     Dim cadObjetos As String
-    Dim miCampo As clsCampoGrid
+    Dim miCampo As braraZo.clsCampoGrid
 
     Dim miArco As clsGrafoEleArco
     Dim mini As clsGrafoEleNodo
@@ -71,7 +71,7 @@ Friend CONARCO(,) As Integer
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "m3", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
     'Creamos los Campos:
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -79,7 +79,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -90,7 +90,7 @@ Friend CONARCO(,) As Integer
     For Each mini In _miGrafo.ListaNodos
       If mini.soyAlmacen Then
         cadObjetos = mini.Nombre
-        miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+        miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
         miCampo.MiAlias = mini.Texto
         miCampo.SeSuma = True
         miCampo.TipoTotalizacion = 1
@@ -141,7 +141,7 @@ Friend CONARCO(,) As Integer
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "€/m3", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
     'Creamos los Campos:
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -149,7 +149,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -161,7 +161,7 @@ Friend CONARCO(,) As Integer
       ' The unit-cost table lists only inflow and aquifer nodes.
       If mini.TipoNodo = TipoNodos.Aportacion Or mini.TipoNodo = TipoNodos.Acuifero Then
         cadObjetos = mini.Nombre
-        miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+        miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
         miCampo.MiAlias = mini.Texto
         miCampo.SeSuma = True
         miCampo.TipoTotalizacion = 2
@@ -207,7 +207,7 @@ Friend CONARCO(,) As Integer
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "mg/l", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
     'Creamos los Campos:
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -215,7 +215,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -226,7 +226,7 @@ Friend CONARCO(,) As Integer
     ' Quality is listed for every node, not only storage nodes.
     For Each mini In _miGrafo.ListaNodos
       cadObjetos = mini.Nombre
-      miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+      miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
       miCampo.PermiteNulo = True
       miCampo.MiAlias = mini.Texto
       miCampo.SeSuma = True
@@ -274,7 +274,7 @@ Friend CONARCO(,) As Integer
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "m3", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
     'Creamos los Campos:
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -282,7 +282,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -292,7 +292,7 @@ Friend CONARCO(,) As Integer
 
     For Each miArco In _miGrafo.ListaArcos
       cadObjetos = miArco.Nombre
-      miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+      miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
       miCampo.SeSuma = True
       miCampo.TipoTotalizacion = 1
       miCampo.ParaDatos = True
@@ -341,7 +341,7 @@ Friend CONARCO(,) As Integer
     miTabla.Contenido = Nothing
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "€", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -349,7 +349,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -363,7 +363,7 @@ Friend CONARCO(,) As Integer
       ' loops below use the same test.
       If miArco.TipoArco = TipoArcos.Conduccion Then
         cadObjetos = miArco.Nombre
-        miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+        miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
         miCampo.SeSuma = True
         miCampo.TipoTotalizacion = 1
         miCampo.ParaDatos = True
@@ -376,7 +376,7 @@ Friend CONARCO(,) As Integer
         miCampo = Nothing
       End If
     Next
-    miCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
     miCampo.SeSuma = True
     miCampo.TipoTotalizacion = 1
     miCampo.ParaDatos = True
@@ -457,7 +457,7 @@ Friend CONARCO(,) As Integer
     miTabla.Contenido = Nothing
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "€", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -465,7 +465,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -477,7 +477,7 @@ Friend CONARCO(,) As Integer
     For Each miArco In _miGrafo.ListaArcos
       If miArco.TipoArco = TipoArcos.Conduccion Then
         cadObjetos = miArco.Nombre
-        miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+        miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
         miCampo.SeSuma = True
         miCampo.TipoTotalizacion = 1
         miCampo.ParaDatos = True
@@ -490,7 +490,7 @@ Friend CONARCO(,) As Integer
         miCampo = Nothing
       End If
     Next
-    miCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
     miCampo.SeSuma = True
     miCampo.TipoTotalizacion = 1
     miCampo.ParaDatos = True
@@ -555,7 +555,7 @@ Friend CONARCO(,) As Integer
     miTabla.Contenido = Nothing
     miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "1", .misUnidades = "€", .TratamientoTemporal = Tratamiento_Temporal.Mensual, .Intervalo = 1, .FormatoFecha = "MM/yyyy"}
 
-    miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.Titulo = ""
     miCampo.Alineacion = HorizontalAlignment.Right
@@ -563,7 +563,7 @@ Friend CONARCO(,) As Integer
     miTabla.addCampo(miCampo)
     miCampo = Nothing
 
-    miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "", False, False, "")
     miCampo.PermiteNulo = True
     miCampo.ParaEjeTemporal = True
     miCampo.Alineacion = HorizontalAlignment.Center
@@ -575,7 +575,7 @@ Friend CONARCO(,) As Integer
     For Each miArco In _miGrafo.ListaArcos
       If miArco.TipoArco = TipoArcos.Conduccion Then
         cadObjetos = miArco.Nombre
-        miCampo = New clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
+        miCampo = New braraZo.clsCampoGrid(cadObjetos, "System.Single", 19, 5, "", False, False, "")
         miCampo.SeSuma = True
         miCampo.TipoTotalizacion = 1
         miCampo.ParaDatos = True
@@ -588,7 +588,7 @@ Friend CONARCO(,) As Integer
         miCampo = Nothing
       End If
     Next
-    miCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
+    miCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
     miCampo.SeSuma = True
     miCampo.TipoTotalizacion = 1
     miCampo.ParaDatos = True

@@ -1,3 +1,4 @@
+Imports funGene
 Imports braraZo.basDeclaHoja_Calculo
 Imports funGene.modGeneral
 Imports funTrasero.funDeclara
@@ -31,7 +32,7 @@ Partial Public Module funGrafoMuni
         Dim miValor As Single, miTotale As Single, miTotalei As Single, tempi As Single
 
         Dim ele As Integer, iin As Integer
-        Dim miCampo As clsCampoGrid
+        Dim miCampo As braraZo.clsCampoGrid
         Dim i As Integer, f As Integer, iValue As Integer
 
         Dim misFechas As DateTime = _miGrafo.FechaInicio
@@ -61,21 +62,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "m3"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -87,12 +88,12 @@ Partial Public Module funGrafoMuni
         For Each eseNodo In _miGrafo.ListaNodos
             If eseNodo.soyAlmacen Then
                 cValue = eseNodo.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.MiAlias = eseNodo.Texto
                 ' Volume columns are flagged for summing, but this table gets no TOTAL row, unlike
                 ' the six that follow.
                 miCampo.SeSuma = True
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 miCampo.Titulo = eseNodo.Texto & "|" & "(m3)"
@@ -142,21 +143,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "€/m3"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -171,11 +172,11 @@ Partial Public Module funGrafoMuni
             ' DataRow rejects with an ArgumentException.
             If eseNodo.TipoNodo = funGrafos.TipoNodos.Aportacion Or eseNodo.TipoNodo = funGrafos.TipoNodos.Acuifero Then
                 cValue = eseNodo.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.MiAlias = eseNodo.Texto
                 miCampo.SeSuma = True
                 ' Unit costs are averaged over the months in the totals row, not summed.
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Media
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuMedia
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 miCampo.Titulo = eseNodo.Texto & "|" & "(€/m3)"
@@ -239,21 +240,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "mg/l"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -267,11 +268,11 @@ Partial Public Module funGrafoMuni
             ' column.
             If eseNodo.bSeRepresenta And eseNodo.TipoNodo <> funGrafos.TipoNodos.Nodo_final Then
                 cValue = eseNodo.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.PermiteNulo = True
                 miCampo.MiAlias = eseNodo.Texto
                 miCampo.SeSuma = True
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Media
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuMedia
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 miCampo.Titulo = eseNodo.Texto & "|" & "(mg/l)"
@@ -339,21 +340,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "mg/l"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -365,11 +366,11 @@ Partial Public Module funGrafoMuni
         For Each eseNodo In _miGrafo.ListaNodos
             If eseNodo.bSeRepresenta And eseNodo.TipoNodo <> funGrafos.TipoNodos.Nodo_final Then
                 cValue = eseNodo.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.PermiteNulo = True
                 miCampo.MiAlias = eseNodo.Texto
                 miCampo.SeSuma = True
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Media
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuMedia
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 miCampo.Titulo = eseNodo.Texto & "|" & "(mg/l)"
@@ -433,21 +434,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "m3"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -459,9 +460,9 @@ Partial Public Module funGrafoMuni
         For Each eseArco In _miGrafo.ListaArcos
             If eseArco.bSeRepresenta Then
                 cValue = eseArco.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.SeSuma = True
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 If eseArco.TipoArco = funGrafos.TipoArcos.Conduccion_obligatoria Then
@@ -527,21 +528,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "€"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -551,7 +552,7 @@ Partial Public Module funGrafoMuni
         ' Separator columns are empty spacers of width 2, and their names must be unique.
         ' SEPARADOR_1 is fixed here, and each pumping arc then adds SEPARADOR_2, SEPARADOR_3 and
         ' so on through iTipo.
-        miCampo = New clsCampoGrid("SEPARADOR_1", "System.Exception", 7)
+        miCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception", 7)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Ancho = 2
@@ -568,9 +569,9 @@ Partial Public Module funGrafoMuni
                 ' loop repeats these tests at 619 and 640 and must stay in step with them.
                 If eseArco.TipoArco = funGrafos.TipoArcos.Conduccion And eseArco.Variable(5) > 0 Then
                     cValue = eseArco.Nombre
-                    miCampo = New clsCampoGrid(cValue & "_P", "System.Single", 19, 5)
+                    miCampo = New braraZo.clsCampoGrid(cValue & "_P", "System.Single", 19, 5)
                     miCampo.SeSuma = True
-                    miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                    miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                     miCampo.ParaDatos = True
                     miCampo.MiFormato = formatoN
                     miCampo.Titulo = eseArco.Texto & "|" & "TER. POT. (€)"
@@ -581,9 +582,9 @@ Partial Public Module funGrafoMuni
                     miCampo = Nothing
 
                     cValue = eseArco.Nombre
-                    miCampo = New clsCampoGrid(cValue & "_T", "System.Single", 19, 5)
+                    miCampo = New braraZo.clsCampoGrid(cValue & "_T", "System.Single", 19, 5)
                     miCampo.SeSuma = True
-                    miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                    miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                     miCampo.ParaDatos = True
                     miCampo.MiFormato = formatoN
                     miCampo.Titulo = eseArco.Texto & "|" & "TER. ENE. (€)"
@@ -594,9 +595,9 @@ Partial Public Module funGrafoMuni
                     miCampo = Nothing
 
                     cValue = eseArco.Nombre
-                    miCampo = New clsCampoGrid(cValue & "_C", "System.Single", 19, 5)
+                    miCampo = New braraZo.clsCampoGrid(cValue & "_C", "System.Single", 19, 5)
                     miCampo.SeSuma = True
-                    miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                    miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                     miCampo.ParaDatos = True
                     miCampo.MiFormato = formatoN
                     miCampo.Titulo = eseArco.Texto & "|" & "TOT. + IMP. (€)"
@@ -607,7 +608,7 @@ Partial Public Module funGrafoMuni
                     miCampo = Nothing
 
                     iTipo += 1
-                    miCampo = New clsCampoGrid("SEPARADOR_" & iTipo.ToString, "System.Exception", 7)
+                    miCampo = New braraZo.clsCampoGrid("SEPARADOR_" & iTipo.ToString, "System.Exception", 7)
                     miCampo.PermiteNulo = True
                     miCampo.Titulo = ""
                     miCampo.Ancho = 2
@@ -616,9 +617,9 @@ Partial Public Module funGrafoMuni
                 Else
                     If eseArco.Variable(10) > 0 Then
                         cValue = eseArco.Nombre
-                        miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                        miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                         miCampo.SeSuma = True
-                        miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                        miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                         miCampo.ParaDatos = True
                         miCampo.MiFormato = formatoN
                         miCampo.Titulo = eseArco.Texto & "|" & "(€)"
@@ -633,9 +634,9 @@ Partial Public Module funGrafoMuni
         Next
 
         'campoTOTAL
-        miCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5)
+        miCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5)
         miCampo.SeSuma = True
-        miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+        miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
         miCampo.ParaDatos = True
         miCampo.MiFormato = formatoN
         miCampo.Titulo = "TOTAL"
@@ -732,21 +733,21 @@ Partial Public Module funGrafoMuni
         With miTempoT
             .miTipo = funGrafos.ModoResultados.VOLUMENES
             .misUnidades = "horas"
-            .TratamientoTemporal = Tratamiento_Temporal.TOTMESES
+            .TratamientoTemporal = Tratamiento_Temporal.mensual
             .Intervalo = 1
             .FormatoFecha = "MM/yyyy"
         End With
         miTabla.Tag = miTempoT
 
         'campos
-        miCampo = New clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo1, "System.Int32", 11)
         miCampo.PermiteNulo = True
         miCampo.Titulo = ""
         miCampo.Alineacion = HorizontalAlignment.Right
         miCampo.Ancho = 30
         miTabla.addCampo(miCampo)
         miCampo = Nothing
-        miCampo = New clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
+        miCampo = New braraZo.clsCampoGrid(funGrafos.sCampo2, "System.String", 7, 0, "", , , "")
         miCampo.PermiteNulo = True
         miCampo.ParaEjeTemporal = True
         miCampo.Alineacion = HorizontalAlignment.Center
@@ -765,9 +766,9 @@ Partial Public Module funGrafoMuni
                 AndAlso TypeOf eseArco.Tag Is clsGrafoEleArco _
                 AndAlso CType(eseArco.Tag, clsGrafoEleArco).Variable(0) = 1 Then
                 cValue = eseArco.Nombre
-                miCampo = New clsCampoGrid(cValue, "System.Single", 19, 5)
+                miCampo = New braraZo.clsCampoGrid(cValue, "System.Single", 19, 5)
                 miCampo.SeSuma = True
-                miCampo.TipoTotalizacion = funGrafos.TipoSumas.Suma
+                miCampo.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 miCampo.Titulo = eseArco.Texto & "|" & "(horas)"

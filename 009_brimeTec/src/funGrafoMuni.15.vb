@@ -74,7 +74,7 @@ Partial Public Module funGrafoMuni
                                                           "", _
                                                           False, False, "")
                 eCampoCol.SeSuma = True
-                eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+                eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 eCampoCol.ParaDatos = True
                 eCampoCol.Titulo = miNodo.Texto & "|(m3)"
                 eCampoCol.MiAlias = eCampoCol.Titulo
@@ -163,7 +163,7 @@ Partial Public Module funGrafoMuni
                 eCampoCol.SeSuma = True
                 ' Costs per m3 are totalled as an average over the days. Volumes and euro amounts
                 ' are totalled as a sum.
-                eCampoCol.TipoTotalizacion = enumTotaliza.enuMedia
+                eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuMedia
                 eCampoCol.ParaDatos = True
                 eCampoCol.Titulo = miNodo.Texto & "|(€/m3)"
                 eCampoCol.MiAlias = eCampoCol.Titulo
@@ -240,7 +240,7 @@ Partial Public Module funGrafoMuni
                                                       False, False, "")
             eCampoCol.PermiteNulo = True
             eCampoCol.SeSuma = True
-            eCampoCol.TipoTotalizacion = enumTotaliza.enuMedia
+            eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuMedia
             eCampoCol.ParaDatos = True
             eCampoCol.Titulo = miNodo.Texto & "|(mg/l)"
             eCampoCol.MiAlias = eCampoCol.Titulo
@@ -317,7 +317,7 @@ Partial Public Module funGrafoMuni
                                                       "", _
                                                       False, False, "")
             eCampoCol.SeSuma = True
-            eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+            eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
             eCampoCol.ParaDatos = True
             If miArco.TipoArco = TipoArcos.Conduccion_obligatoria Then
                 ' Mandatory conduits take their title from LETRERO together with the node paired
@@ -396,7 +396,7 @@ Partial Public Module funGrafoMuni
                                                           "", _
                                                           False, False, "")
                 eCampoCol.SeSuma = True
-                eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+                eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 eCampoCol.ParaDatos = True
                 eCampoCol.Titulo = miArco.Texto & "|(€)"
                 eCampoCol.MiAlias = eCampoCol.Titulo
@@ -414,7 +414,7 @@ Partial Public Module funGrafoMuni
                                                   "", _
                                                   False, False, "")
         eCampoCol.SeSuma = True
-        eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+        eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
         eCampoCol.ParaDatos = True
         eCampoCol.Titulo = "TOTAL"
         eCampoCol.Alineacion = HorizontalAlignment.Right
@@ -525,7 +525,7 @@ Partial Public Module funGrafoMuni
                                                           "", _
                                                           False, False, "")
                 eCampoCol.SeSuma = True
-                eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+                eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 eCampoCol.ParaDatos = True
                 eCampoCol.Titulo = miArco.Texto & "|(€)"
                 eCampoCol.MiAlias = eCampoCol.Titulo
@@ -541,7 +541,7 @@ Partial Public Module funGrafoMuni
                                                   "", _
                                                   False, False, "")
         eCampoCol.SeSuma = True
-        eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+        eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
         eCampoCol.ParaDatos = True
         eCampoCol.Titulo = "TOTAL"
         eCampoCol.Alineacion = HorizontalAlignment.Right
@@ -634,7 +634,7 @@ Partial Public Module funGrafoMuni
                                                           "", _
                                                           False, False, "")
                 eCampoCol.SeSuma = True
-                eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+                eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
                 eCampoCol.ParaDatos = True
                 eCampoCol.Titulo = miArco.Texto & "|(€)"
                 eCampoCol.MiAlias = eCampoCol.Titulo
@@ -650,7 +650,7 @@ Partial Public Module funGrafoMuni
                                                   "", _
                                                   False, False, "")
         eCampoCol.SeSuma = True
-        eCampoCol.TipoTotalizacion = enumTotaliza.enuSuma
+        eCampoCol.TipoTotalizacion = funGene.clsCampo.enumTotaliza.enuSuma
         eCampoCol.ParaDatos = True
         eCampoCol.Titulo = "TOTAL"
         eCampoCol.Alineacion = HorizontalAlignment.Right

@@ -35,7 +35,7 @@ Partial Public Module funGrafoMuni
         Dim nRec As DataRow 'nuevo registro
         Dim LISTA As clsListaMIN0
         Dim miTabla As clsTabla
-        Dim miCampo As clsCampoGrid
+        Dim miCampo As braraZo.clsCampoGrid
         Dim objCele As Object, totalColu, Decimales As Integer
         Dim cad As String, pendiente As Single, motivoNofin As Byte
 
@@ -81,7 +81,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "m3"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -90,7 +90,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -104,7 +104,7 @@ Partial Public Module funGrafoMuni
                     If miNodo.soyAlmacen Then
                         cNom = miNodo.Nombre
                         'Campos (dato)
-                        miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                        miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                         miCampo.SeSuma = True
                         miCampo.TipoTotalizacion = 1   're
                         miCampo.ParaDatos = True
@@ -168,7 +168,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "€/m3"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -177,7 +177,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -191,7 +191,7 @@ Partial Public Module funGrafoMuni
                     If miNodo.TipoNodo = TipoNodos.Aportacion Or miNodo.TipoNodo = TipoNodos.Acuifero Then
                         cNom = miNodo.Nombre
                         'Campos (dato)
-                        miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                        miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                         miCampo.MiAlias = miNodo.Texto
                         miCampo.SeSuma = True
                         miCampo.TipoTotalizacion = 2   're
@@ -267,7 +267,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "mg/l"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -276,7 +276,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -290,7 +290,7 @@ Partial Public Module funGrafoMuni
                     If miNodo.bSeRepresenta And miNodo.TipoNodo <> TipoNodos.Nodo_final Then
                         cNom = miNodo.Nombre
                         'Campos (dato)
-                        miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                        miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                         ' Nulls are needed here because days flagged -9999 leave the cell empty.
                         miCampo.PermiteNulo = True
                         miCampo.SeSuma = True
@@ -370,7 +370,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "mg/l"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -379,7 +379,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -391,7 +391,7 @@ Partial Public Module funGrafoMuni
                     If miNodo.bSeRepresenta And miNodo.TipoNodo <> TipoNodos.Nodo_final Then
                         cNom = miNodo.Nombre
                         'Campos (dato)
-                        miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                        miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                         miCampo.PermiteNulo = True
                         miCampo.SeSuma = True
                         miCampo.TipoTotalizacion = 2   're
@@ -463,7 +463,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "m3"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -472,7 +472,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -484,7 +484,7 @@ Partial Public Module funGrafoMuni
                     If miArco.bSeRepresenta Then
                         cNom = miArco.Nombre
                         'Campos (dato)
-                        miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                        miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                         miCampo.SeSuma = True
                         miCampo.TipoTotalizacion = 1   're
                         miCampo.ParaDatos = True
@@ -558,7 +558,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Contenido = Nothing
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "€"}
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right 'v3
@@ -567,7 +567,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True  're
                 miCampo.Alineacion = HorizontalAlignment.Center 'v3
@@ -575,7 +575,7 @@ Partial Public Module funGrafoMuni
                 miTabla.addCampo(miCampo)
                 miCampo = Nothing
                 'Unión entre campos
-                miCampo = New clsCampoGrid("SEPARADOR_1", GetType(System.Exception).FullName, 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid("SEPARADOR_1", GetType(System.Exception).FullName, 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Ancho = 2
@@ -594,7 +594,7 @@ Partial Public Module funGrafoMuni
                             cNom = miArco.Nombre
                             ' The three columns of a pumping arc share its name with the suffixes
                             ' _P, _T and _C. The row loop writes to these exact names.
-                            miCampo = New clsCampoGrid(cNom & "_P", "System.Single", 19, 5, "", False, False, "")
+                            miCampo = New braraZo.clsCampoGrid(cNom & "_P", "System.Single", 19, 5, "", False, False, "")
                             miCampo.SeSuma = True
                             miCampo.TipoTotalizacion = 1
                             miCampo.ParaDatos = True ' pa dades
@@ -607,7 +607,7 @@ Partial Public Module funGrafoMuni
                             miCampo = Nothing
                             'Campo: Coste Imposición Impuest (dato)
                             cNom = miArco.Nombre
-                            miCampo = New clsCampoGrid(cNom & "_T", "System.Single", 19, 5, "", False, False, "")
+                            miCampo = New braraZo.clsCampoGrid(cNom & "_T", "System.Single", 19, 5, "", False, False, "")
                             miCampo.SeSuma = True
                             miCampo.TipoTotalizacion = 1
                             miCampo.ParaDatos = True ' pa dades
@@ -620,7 +620,7 @@ Partial Public Module funGrafoMuni
                             miCampo = Nothing
                             'Campo: Coste Canon de Control de Verti (dato)
                             cNom = miArco.Nombre
-                            miCampo = New clsCampoGrid(cNom & "_C", "System.Single", 19, 5, "", False, False, "")
+                            miCampo = New braraZo.clsCampoGrid(cNom & "_C", "System.Single", 19, 5, "", False, False, "")
                             miCampo.SeSuma = True
                             miCampo.TipoTotalizacion = 1
                             miCampo.ParaDatos = True ' pa dades
@@ -632,7 +632,7 @@ Partial Public Module funGrafoMuni
                             miTabla.addCampo(miCampo)
                             miCampo = Nothing
                             j += 1
-                            miCampo = New clsCampoGrid("SEPARADOR_" & j.ToString, GetType(System.Exception).FullName, 7, 0, "")
+                            miCampo = New braraZo.clsCampoGrid("SEPARADOR_" & j.ToString, GetType(System.Exception).FullName, 7, 0, "")
                             miCampo.PermiteNulo = True
                             miCampo.Titulo = ""
                             miCampo.Ancho = 2
@@ -642,7 +642,7 @@ Partial Public Module funGrafoMuni
                             'Campo: Coste Volumétrico (dato)
                             cNom = miArco.Nombre
                             ' A volumetric-cost arc keeps its bare name as the column name.
-                            miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                            miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                             miCampo.SeSuma = True
                             miCampo.TipoTotalizacion = 1
                             miCampo.ParaDatos = True ' pa dades
@@ -657,7 +657,7 @@ Partial Public Module funGrafoMuni
                     End If
                 Next miArco
                 'Campo 3 (dato)
-                miCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
+                miCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5, "", False, False, "")
                 miCampo.SeSuma = True
                 miCampo.TipoTotalizacion = 1   're
                 miCampo.ParaDatos = True
@@ -762,7 +762,7 @@ Partial Public Module funGrafoMuni
                 miTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "2", .misUnidades = "horas"}
                 miTabla.Contenido = Nothing
                 'Campo 1 (fecha)
-                miCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.Titulo = ""
                 miCampo.Alineacion = HorizontalAlignment.Right
@@ -771,7 +771,7 @@ Partial Public Module funGrafoMuni
                 miCampo = Nothing
                 '
                 'Campo 2 (Fecha en eje temporal)
-                miCampo = New clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
+                miCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7, 0, "") 'donde formatino = ""
                 miCampo.PermiteNulo = True
                 miCampo.ParaEjeTemporal = True
                 miCampo.Alineacion = HorizontalAlignment.Center
@@ -789,7 +789,7 @@ Partial Public Module funGrafoMuni
                             If CType(miArco.Tag, clsGrafoEleArco).Variable(0) = 1 Then 'es bombeo
                                 cNom = miArco.Nombre
                                 'Campos (dato)
-                                miCampo = New clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
+                                miCampo = New braraZo.clsCampoGrid(cNom, "System.Single", 19, 5, "", False, False, "")
                                 miCampo.SeSuma = True
                                 miCampo.TipoTotalizacion = 1
                                 miCampo.ParaDatos = True ' pa dades

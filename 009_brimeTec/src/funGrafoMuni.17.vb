@@ -19,7 +19,7 @@ Partial Public Module funGrafoMuni
                              ByVal AUX21(,) As Single, ByVal AUX23_1(,) As Single, ByVal AUX23_2(,) As Single, _
                              ByVal AUX15(,) As Double) As Boolean
         Dim numArco As Integer, elMinuto As Integer, laHora As Integer, residuo As Integer
-        Dim laTabla As clsTabla, elCampo As clsCampoGrid, miFila As DataRow
+        Dim laTabla As clsTabla, elCampo As braraZo.clsCampoGrid, miFila As DataRow
         Dim sNomColu As String
         Dim elArco As clsGrafoEleArco, elNodo As clsGrafoEleNodo, elNodo2 As clsGrafoEleNodo
         Dim laOrden As Integer
@@ -57,7 +57,7 @@ Partial Public Module funGrafoMuni
 
         ' First column holds the step number Inde and is the x-axis column. The TOTAL rows leave
         ' it empty.
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -69,7 +69,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo Minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -83,7 +83,7 @@ Partial Public Module funGrafoMuni
         For Each elNodo In _miGrafo.ListaNodos
             If Not elNodo.soyAlmacen Then Continue For
             sNomColu = elNodo.Nombre     'sTitulo
-            elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
+            elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
             With elCampo
                 .SeSuma = True
                 .TipoTotalizacion = 1
@@ -139,7 +139,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "€/m3"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -151,7 +151,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo Minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -166,7 +166,7 @@ Partial Public Module funGrafoMuni
             ' Only inflow (Aportacion) and aquifer (Acuifero) nodes have a cost column.
             If elNodo.TipoNodo <> TipoNodos.Aportacion And elNodo.TipoNodo <> TipoNodos.Acuifero Then Continue For
             sNomColu = elNodo.Nombre     'sTitulo
-            elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
+            elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
             With elCampo
                 .MiAlias = elNodo.Texto
                 .SeSuma = True
@@ -238,7 +238,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "mg/l"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -250,7 +250,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -266,7 +266,7 @@ Partial Public Module funGrafoMuni
             ' this filter.
             If Not elNodo.bSeRepresenta Or elNodo.TipoNodo = TipoNodos.Nodo_final Then Continue For
             sNomColu = elNodo.Nombre     'sTitulo
-            elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)       'longitud
+            elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)       'longitud
             With elCampo
                 .PermiteNulo = True
                 .SeSuma = True
@@ -335,7 +335,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "mg/l"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -347,7 +347,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -361,7 +361,7 @@ Partial Public Module funGrafoMuni
         For Each elNodo In _miGrafo.ListaNodos
             If Not elNodo.bSeRepresenta Or elNodo.TipoNodo = TipoNodos.Nodo_final Then Continue For
             sNomColu = elNodo.Nombre     'sTitulo
-            elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)       'longitud
+            elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)       'longitud
             With elCampo
                 .PermiteNulo = True
                 .SeSuma = True
@@ -431,7 +431,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "m3"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -443,7 +443,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo Minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -457,7 +457,7 @@ Partial Public Module funGrafoMuni
         For Each elArco In _miGrafo.ListaArcos
             If Not elArco.bSeRepresenta Then Continue For
             sNomColu = elArco.Nombre     'sTitulo
-            elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
+            elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
             With elCampo
                 .SeSuma = True
                 .TipoTotalizacion = 1
@@ -529,7 +529,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "€"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -541,7 +541,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo Minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -554,7 +554,7 @@ Partial Public Module funGrafoMuni
 
         ' Narrow spacer column that no row ever writes to. Its name must stay unique within the
         ' table.
-        elCampo = New clsCampoGrid("SEPARADOR_1", "System.Exception", 7)   'longitud
+        elCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception", 7)   'longitud
         With elCampo
             .PermiteNulo = True
             .Titulo = ""
@@ -574,7 +574,7 @@ Partial Public Module funGrafoMuni
             ' do not exist.
             If elArco.TipoArco = TipoArcos.Conduccion And elArco.Variable(5) > 0.0! Then
                 sNomColu = elArco.Nombre     'sTitulo
-                elCampo = New clsCampoGrid(sNomColu & "_P", "System.Single", 19, 5)   'longitud
+                elCampo = New braraZo.clsCampoGrid(sNomColu & "_P", "System.Single", 19, 5)   'longitud
                 With elCampo
                     .SeSuma = True
                     .TipoTotalizacion = 1
@@ -588,7 +588,7 @@ Partial Public Module funGrafoMuni
                 laTabla.addCampo(elCampo)
                 elCampo = Nothing
                 sNomColu = elArco.Nombre     'sTitulo
-                elCampo = New clsCampoGrid(sNomColu & "_T", "System.Single", 19, 5)   'longitud
+                elCampo = New braraZo.clsCampoGrid(sNomColu & "_T", "System.Single", 19, 5)   'longitud
                 With elCampo
                     .SeSuma = True
                     .TipoTotalizacion = 1
@@ -602,7 +602,7 @@ Partial Public Module funGrafoMuni
                 laTabla.addCampo(elCampo)
                 elCampo = Nothing
                 sNomColu = elArco.Nombre     'sTitulo
-                elCampo = New clsCampoGrid(sNomColu & "_C", "System.Single", 19, 5)   'longitud
+                elCampo = New braraZo.clsCampoGrid(sNomColu & "_C", "System.Single", 19, 5)   'longitud
                 With elCampo
                     .SeSuma = True
                     .TipoTotalizacion = 1
@@ -619,7 +619,7 @@ Partial Public Module funGrafoMuni
                 ' Incremented before use, so spacers after each conduction arc are named
                 ' SEPARADOR_2, SEPARADOR_3 and so on, never clashing with SEPARADOR_1.
                 laOrden2 = laOrden2 + 1
-                elCampo = New clsCampoGrid("SEPARADOR_" & laOrden2.ToString, "System.Exception", 7)   'longitud
+                elCampo = New braraZo.clsCampoGrid("SEPARADOR_" & laOrden2.ToString, "System.Exception", 7)   'longitud
                 With elCampo
                     .PermiteNulo = True
                     .Titulo = ""
@@ -629,7 +629,7 @@ Partial Public Module funGrafoMuni
                 elCampo = Nothing
             ElseIf elArco.Variable(10) > 0.0! Then
                 sNomColu = elArco.Nombre     'sTitulo
-                elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
+                elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
                 With elCampo
                     .SeSuma = True
                     .TipoTotalizacion = 1
@@ -647,7 +647,7 @@ Partial Public Module funGrafoMuni
 
         ' Added after all arc columns so it is the last column. Resaltado marks it apart from the
         ' per-arc columns.
-        elCampo = New clsCampoGrid("TOTAL", "System.Single", 19, 5)   'longitud
+        elCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19, 5)   'longitud
         With elCampo
             .SeSuma = True
             .TipoTotalizacion = 1
@@ -750,7 +750,7 @@ Partial Public Module funGrafoMuni
         laTabla.Contenido = Nothing
         laTabla.Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "6", .misUnidades = "horas"}
 
-        elCampo = New clsCampoGrid(sCampo1, "System.Int32", 11, 0)
+        elCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11, 0)
         With elCampo
             .PermiteNulo = True
             .ParaEjeX = True
@@ -762,7 +762,7 @@ Partial Public Module funGrafoMuni
         elCampo = Nothing
 
         '---- campo Minuto
-        elCampo = New clsCampoGrid("Minuto", "System.String", 7)
+        elCampo = New braraZo.clsCampoGrid("Minuto", "System.String", 7)
         With elCampo
             .PermiteNulo = True
             .Titulo = "Minuto/Hora"
@@ -781,7 +781,7 @@ Partial Public Module funGrafoMuni
             If elArco.Tag IsNot Nothing AndAlso TypeOf elArco.Tag Is clsGrafoEleArco Then
                 If CType(elArco.Tag, clsGrafoEleArco).Variable(0) = 1.0! Then
                     sNomColu = elArco.Nombre     'sTitulo
-                    elCampo = New clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
+                    elCampo = New braraZo.clsCampoGrid(sNomColu, "System.Single", 19, 5)   'longitud
                     With elCampo
                         .SeSuma = True
                         .TipoTotalizacion = 1

@@ -129,7 +129,7 @@ Partial Public Module funGrafos
                 Dim uTipoNodo As TipoNodos
                 Dim uTipoArco As TipoArcos
                 Dim elNodoAux As clsGrafoEle
-                Dim miSimbolo As clsSimbolo
+                Dim miSimbolo As funGDI.clsSimbolo
                 Dim lasCondiciones As laCondicion
                 Dim miX As Integer
                 Dim miY As Integer
@@ -532,7 +532,7 @@ L1:
         ' Positive values are 1-based positions in miLista and pair the number with that element's
         ' text. Zero returns oAccNor and negatives return oAccPen.
         If nnn > 0 Then
-            itemLista = New funGene.funDeclara.vTipoDuplo(nnn, CType(miLista(nnn - 1), brimeTec.clsGrafoEle).Texto)
+            itemLista = New funGene.funDeclara.vTipoDuplo(nnn, CType(miLista(nnn - 1), clsGrafoEle).Texto)
         ElseIf nnn = 0 Then
             itemLista = oAccNor
         Else

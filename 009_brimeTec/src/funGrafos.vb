@@ -86,7 +86,7 @@ Partial Public Module funGrafos
         nVal = 0
         For Each miColumna As DataColumn In miDataTable.Columns
             ' Columns with no matching field get no column style.
-            Dim miCampo As clsCampoGrid = CType(miTabla.buscaCampo(miColumna.ColumnName), clsCampoGrid)
+            Dim miCampo As braraZo.clsCampoGrid = CType(miTabla.buscaCampo(miColumna.ColumnName), braraZo.clsCampoGrid)
             If miCampo IsNot Nothing Then
 
                 Dim ts1 As ctlDataGridTextBoxColumn
@@ -544,7 +544,7 @@ Partial Public Module funGrafos
             .Index = nIndex
 
             .BackgroundImageLayout = ImageLayout.Center
-            .Gradiente = tipoGradiente.Sin_Relleno
+            .Gradiente = tipoGradiente.Ninguno
 
         End With
 
