@@ -751,6 +751,16 @@ Partial Public Class clsCapaGrafo
             esGrafiTxt.yMax = esGrafiTxt.yMin + nHH
         End If
     End Function
+    ''' <summary>Shows or hides the element's label, leaving its text and place as they are.</summary>
+    Public Function ActivaTxt(ByVal eseEle As clsGrafoEle, ByVal bMeSeVe As Boolean) As Boolean
+        For Each esGrafiTxt As clsGrafiTexto In Me.aGraficosTxt
+            If CType(esGrafiTxt.Tag, clsGrafoEle).Nombre Is eseEle.Nombre Then
+                esGrafiTxt.Visible = bMeSeVe
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     Public Overloads Function Add(ByVal eseElemento As clsGrafoEle, ByVal AddCondAux As Boolean) As Boolean
         Dim eseArco As clsGrafoEleArco
@@ -1439,7 +1449,7 @@ Partial Public Class clsCapaGrafo
                 miEscritor.Formatting = Formatting.Indented
                 miEscritor.Indentation = 4
                 miEscritor.WriteStartDocument()
-                If Me.serializaMe(miEscritor) Then
+                If Me.serializaCapa(miEscritor) Then
                     eseArchivo.Nombre = Me.Nombre
                     eseArchivo.Descripcion = Me.Descripcion
                     eseArchivo.Filtro = Me.Filtro

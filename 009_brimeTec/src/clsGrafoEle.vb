@@ -665,7 +665,7 @@ Public MustInherit Class clsGrafoEle
         End Get
         Set(ByVal value As Integer)
             MyBase.IDE = value
-            Me.Simbolo.IDE = value
+            Me.Simbolo.nIDE = value
         End Set
     End Property
 
@@ -678,7 +678,7 @@ Public MustInherit Class clsGrafoEle
             ' The name is built from the current type, e.g. a Presa with index 4 becomes
             ' "EMBALSE_4". The type must be set before the index, because changing the type later
             ' does not rename the symbol.
-            Me.miSimbolo.Nombre = Me.NombreSegunTipo & "_" & Me._index
+            Me.miSimbolo.sNombre = Me.NombreSegunTipo & "_" & Me._index
             ' Si el texto está en blanco, creo que siempre es coherente hacerle el mismo texto que el Nombre.
             If Me.Texto = "" Then
                 Me.Texto = Me.Nombre
@@ -700,7 +700,7 @@ Public MustInherit Class clsGrafoEle
     ''' </summary>
     Public ReadOnly Property Nombre() As String
         Get
-            Return Me.miSimbolo.Nombre
+            Return Me.miSimbolo.sNombre
         End Get
     End Property
 

@@ -711,7 +711,7 @@ Public Class clsGrafoEleArco
         miPoli = creaPolilinea(Me.IDE, aVertex.ToArray)
         misColl = BufferPolilinea(miPoli, nDist)
         miPolig = DirectCast(misColl(0), clsShapePoligono)
-        miPolig.dibujar(draw, areaLienzo, areaReal, miPen, Nothing, simbolo)
+        miPolig.dibujar(draw, areaLienzo, areaReal, miPen, Nothing, simbolo, 0)
         ' In edit mode the bend points are marked but not the ends. Otherwise bRecuadros marks the
         ' midpoint.
         If bEnEdicion Then
@@ -719,14 +719,14 @@ Public Class clsGrafoEleArco
                 misSimbo = simboloVertice()
                 For i = 1 To aVertex.Count - 2
                     miPunto = New clsShapePunto(aVertex(i).X, aVertex(i).Y)
-                    miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misSimbo)
+                    miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misSimbo, 0)
                 Next
             End If
         ElseIf bRecuadros Then
             Dim misimb As New clsSimbolo(0, "", 0, miColor.ToArgb, 6)
             Dim miPtoMed As PointF = PuntoMedio()
             miPunto = New clsShapePunto(miPtoMed.X, miPtoMed.Y)
-            miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misimb)
+            miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misimb, 0)
         End If
     End Sub
     ''' <summary>

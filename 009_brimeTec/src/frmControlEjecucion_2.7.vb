@@ -154,7 +154,7 @@ Partial Public Class frmControlEjecucion_2
 
                 If nOpcion = 4 Then ' Clicar en cualquier punto y arrastrar => mover mapa
                     ' Option 4 needs this object in MouseMove, so it must be created at the press.
-                    oGrafico = New clsGrafico(picMapa)
+                    oGrafico = New funGDI.clsGrafico(picMapa)
                 End If
 
                 bTracking = bTracking Or nOpcion = 1 Or nOpcion = 2 Or nOpcion = 4

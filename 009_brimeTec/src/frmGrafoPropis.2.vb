@@ -119,7 +119,7 @@ Partial Public Class frmGrafoPropis
                     DataGridViewContentAlignment.MiddleCenter
         ' The date format follows the graph's temporal treatment, so it must be set after _miGrafo
         ' is assigned.
-        Columna.DefaultCellStyle.Format = formatoFecha(_miGrafo.TratamientoTemporal)
+        Columna.DefaultCellStyle.Format = funTrasero.funTrasero.formatoFecha(_miGrafo.TratamientoTemporal)
         Columna.HeaderText = APLI_TRASERO_ITEM_FECHA.ToUpperFirst
         Columna.ReadOnly = True
         Columna.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -146,7 +146,7 @@ Partial Public Class frmGrafoPropis
                     ' The units go on a second header line, e.g. name "Caudal" with units "l/s"
                     ' gives "Caudal" over " (l/s)"; blank units leave the second line empty.
                     Columna.HeaderText = mEstacion.Nombre & vbCrLf & nDescrip
-                    Columna.ToolTipText = EnumToString(mEstacion.TipoSerieTemporal).ToUpperFirst
+                    Columna.ToolTipText = funTrasero.funDeclara.EnumToString(mEstacion.TipoSerieTemporal).ToUpperFirst
 
                     ' Municipal graphs use each field's own format; other graph types show three
                     ' decimals, e.g. 2.5 as "2.500", or whole numbers when the field has no
@@ -239,7 +239,7 @@ Partial Public Class frmGrafoPropis
         cont = cont + 1
 
         'para puntos
-        Grid.Columns(cont).HeaderText = EnumToString(Tipo_Representacion.puntos).ToUpperFirst
+        Grid.Columns(cont).HeaderText = funTrasero.funDeclara.EnumToString(Tipo_Representacion.puntos).ToUpperFirst
     End Sub
 
     ''' <summary>

@@ -759,7 +759,7 @@ Partial Public Class frmProEleNodo_1
         If Not ocGrid Is Nothing Then
             With ocGrid.TablaEx
                 ' Tables without data are not exported.
-                If .NotNull Then tabla2Excel(ocGrid.TablaEx, .Titulo, False, False)
+                If .Filas > 0 Then tabla2Excel(ocGrid.TablaEx, .Titulo, False, False)
             End With
 
         End If

@@ -153,7 +153,7 @@ Partial Public Class frmProEleNodo_2
             ' object.
             oGrid.TablaEx = Nothing
             oGrid.TablaEx = oTabla
-            dt = oGrid.TablaEx.todaLaTabla
+            dt = oGrid.TablaEx.todaLaTabla(False)
         End If
 
         If dt IsNot Nothing Then
@@ -188,7 +188,7 @@ Partial Public Class frmProEleNodo_2
 
         dt = Nothing
         If oGrid.TablaEx IsNot Nothing Then
-            dt = oGrid.TablaEx.todaLaTabla
+            dt = oGrid.TablaEx.todaLaTabla(False)
         End If
 
         If dt IsNot Nothing Then

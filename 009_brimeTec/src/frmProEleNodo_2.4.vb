@@ -442,7 +442,7 @@ Partial Public Class frmProEleNodo_2
 			cmbDatos_3.Enabled = (cmbDatos_3.Items.Count > 0)
 			' This selects the first combo node that is among the node's associated elements.
 			If cmbDatos_3.Items.Count > 0 And _miNodo.MisElementosAsociados.Count > 0 Then
-				nodos = From nodo In cmbDatos_3.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).Indice) Select nodo
+				nodos = From nodo In cmbDatos_3.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).nIDE) Select nodo
 				If nodos.Count > 0 Then
 					cmbDatos_3.SelectedItem = nodos(0)
 				End If
@@ -454,7 +454,7 @@ Partial Public Class frmProEleNodo_2
 			' This second association combo requires at least two associated elements. It selects
 			' the first listed node found among them.
 			If cmbDatos_4.Items.Count > 0 And _miNodo.MisElementosAsociados.Count > 1 Then
-				nodos = From nodo In cmbDatos_4.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).Indice) Select nodo
+				nodos = From nodo In cmbDatos_4.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).nIDE) Select nodo
 				If nodos.Count > 0 Then
 					cmbDatos_4.SelectedItem = nodos(0)
 				End If

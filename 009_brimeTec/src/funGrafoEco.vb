@@ -98,11 +98,11 @@ Public Module funGrafoEco
 
   nEle += 1
   miNumero = eseEle.ElementoInicial
-  numero = _miGrafo.Item(miNumero - 1).Orden
+  numero = CType(_miGrafo.Item(miNumero - 1), clsGrafoEle).Orden
   Matriz(numero, nEle) = 1
   CONARCO(nEle, 1) = numero
   miNumero = eseEle.ElementoFinal
-  numero = _miGrafo.Item(miNumero - 1).Orden
+  numero = CType(_miGrafo.Item(miNumero - 1), clsGrafoEle).Orden
   Matriz(numero, nEle) = -1
   CONARCO(nEle, 2) = numero
   meteArco = nEle
@@ -277,7 +277,7 @@ Public Module funGrafoEco
       prioArco(i2) = 98
      Case TipoArcos.Conduccion_obligatoria
       nAux = miArco.ElementoInicial
-      If _miGrafo.Item(nAux - 1).TipoBase = funCapas.TipoFormas.Puntos Then
+      If CType(_miGrafo.Item(nAux - 1), clsGrafoEle).TipoBase = funCapas.TipoFormas.Puntos Then
        prioArco(i2) = 99
       Else
        prioArco(i2) = 100
@@ -387,7 +387,7 @@ Public Module funGrafoEco
   For i1 = 1 To nIndarco4 - 1
    miArco = _miGrafo.OrdenArco(i1)
    nAux = miArco.ElementoInicial
-   If _miGrafo.Item(nAux - 1).TipoBase = funCapas.TipoFormas.Puntos AndAlso _
+   If CType(_miGrafo.Item(nAux - 1), clsGrafoEle).TipoBase = funCapas.TipoFormas.Puntos AndAlso _
    (CType(_miGrafo.Item(nAux - 1), clsGrafoEleNodo).TipoNodo = TipoNodos.Aportacion Or _
    CType(_miGrafo.Item(nAux - 1), clsGrafoEleNodo).TipoNodo = TipoNodos.Evaporacion) Then
     ARCO1 = i1
@@ -1745,7 +1745,7 @@ Public Module funGrafoEco
   For Each miArco In _miGrafo.ListaArcos
    If miArco.TipoArco = TipoArcos.Conduccion_obligatoria Then
     nuNo = miArco.ElementoInicial
-    If _miGrafo.Item(nuNo - 1).TipoBase = funCapas.TipoFormas.Puntos Then
+    If CType(_miGrafo.Item(nuNo - 1), clsGrafoEle).TipoBase = funCapas.TipoFormas.Puntos Then
      Ind = meteArco(miArco, Ind)
      miArco.Orden = Ind
      IndOblig += 1
@@ -1835,18 +1835,18 @@ Public Module funGrafoEco
    If miArco.TipoArco = TipoArcos.Conduccion_obligatoria Then
 
     nuNo = miArco.ElementoInicial
-    If _miGrafo.Item(nuNo - 1).TipoBase = funCapas.TipoFormas.Lineas Then
+    If CType(_miGrafo.Item(nuNo - 1), clsGrafoEle).TipoBase = funCapas.TipoFormas.Lineas Then
 
      nuNo = CType(_miGrafo.Item(nuNo - 1), clsGrafoEleArco).ElementoInicial
      Ind += 1
      miArco.Orden = Ind
      IndOblig += 1
      miArco.Index = IndOblig
-     Ord = _miGrafo.Item(nuNo - 1).Orden
+     Ord = CType(_miGrafo.Item(nuNo - 1), clsGrafoEle).Orden
      Matriz(Ord, Ind) = 1
      CONARCO(Ind, 1) = Ord
      nuNo = miArco.ElementoFinal
-     Ord = _miGrafo.Item(nuNo - 1).Orden
+     Ord = CType(_miGrafo.Item(nuNo - 1), clsGrafoEle).Orden
      Matriz(Ord, Ind) = -1
      CONARCO(Ind, 2) = Ord
     End If

@@ -102,7 +102,7 @@ Partial Public Module funGrafoMuni
                     .Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "4", .misUnidades = "m3"}
                 End With
 
-                eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32")
+                eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11)
                 With eseCampo
                     .PermiteNulo = True
                     .Titulo = ""
@@ -111,7 +111,7 @@ Partial Public Module funGrafoMuni
                 End With
                 esaTabla.addCampo(eseCampo)
                 eseCampo = Nothing
-                eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String")
+                eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7)
                 With eseCampo
                     .PermiteNulo = True
                     .ParaEjeTemporal = True
@@ -147,7 +147,7 @@ Partial Public Module funGrafoMuni
                             End If
                         End If
 
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -164,7 +164,7 @@ Partial Public Module funGrafoMuni
                         eseCampo = Nothing
                     Next i_elem
                 End If
-                eseCampo = New braraZo.clsCampoGrid("TOTAL_E", "System.Single")
+                eseCampo = New braraZo.clsCampoGrid("TOTAL_E", "System.Single", 19)
                 eseCampo.SeSuma = True
                 eseCampo.ParaDatos = True
                 With eseCampo
@@ -177,7 +177,7 @@ Partial Public Module funGrafoMuni
                 esaTabla.addCampo(eseCampo)
                 eseCampo = Nothing
 
-                eseCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception")
+                eseCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception", 7)
                 With eseCampo
                     .PermiteNulo = True
                     .Titulo = ""
@@ -206,7 +206,7 @@ Partial Public Module funGrafoMuni
                                 deNodo = haciaApadr.Tag
                             End If
                         End If
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -223,7 +223,7 @@ Partial Public Module funGrafoMuni
                         eseCampo = Nothing
                     Next i_elem
                 End If
-                eseCampo = New braraZo.clsCampoGrid("TOTAL_S", "System.Single")
+                eseCampo = New braraZo.clsCampoGrid("TOTAL_S", "System.Single", 19)
                 eseCampo.SeSuma = True
                 eseCampo.TipoTotalizacion = 1
                 eseCampo.ParaDatos = True
@@ -247,7 +247,7 @@ Partial Public Module funGrafoMuni
                             miNodo.TipoNodo = TipoNodos.Arqueta Or
                             miNodo.TipoNodo = TipoNodos.Humedal Or
                             miNodo.soyDemanda Then
-                    eseCampo = New braraZo.clsCampoGrid("SEPARADOR_2", "System.Exception")
+                    eseCampo = New braraZo.clsCampoGrid("SEPARADOR_2", "System.Exception", 7)
                     With eseCampo
                         .PermiteNulo = True
                         .Titulo = ""
@@ -262,7 +262,7 @@ Partial Public Module funGrafoMuni
                     miNodo.TipoNodo = TipoNodos.Deposito Or
                     miNodo.TipoNodo = TipoNodos.Arqueta Or
                             miNodo.TipoNodo = TipoNodos.Humedal Then
-                    eseCampo = New braraZo.clsCampoGrid("ALMACEN", "System.Single")
+                    eseCampo = New braraZo.clsCampoGrid("ALMACEN", "System.Single", 19)
                     eseCampo.PermiteNulo = True
                     ' ALMACEN has no SeSuma, so the total row skips it. Its title carries the
                     ' starting volume.
@@ -291,7 +291,7 @@ Partial Public Module funGrafoMuni
                     esaTabla.addCampo(eseCampo)
                     eseCampo = Nothing
                 ElseIf miNodo.soyDemanda Then
-                    eseCampo = New braraZo.clsCampoGrid("DEMANDA", "System.Single")
+                    eseCampo = New braraZo.clsCampoGrid("DEMANDA", "System.Single", 19)
                     With eseCampo
                         .PermiteNulo = True
                         .SeSuma = True
@@ -303,7 +303,7 @@ Partial Public Module funGrafoMuni
                     End With
                     esaTabla.addCampo(eseCampo)
                     eseCampo = Nothing
-                    eseCampo = New braraZo.clsCampoGrid("C_SATIS", "System.Int32")
+                    eseCampo = New braraZo.clsCampoGrid("C_SATIS", "System.Int32", 11)
                     With eseCampo
                         .PermiteNulo = True
                         .SeSuma = True
@@ -479,7 +479,7 @@ Partial Public Module funGrafoMuni
                 .Tag = New TomoMiTempo(_miGrafo) With {.miTipo = "4", .misUnidades = "m3"}
             End With
 
-            eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32")
+            eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11)
             With eseCampo
                 .PermiteNulo = True
                 .Titulo = ""
@@ -488,7 +488,7 @@ Partial Public Module funGrafoMuni
             End With
             eseTabla.addCampo(eseCampo)
             eseCampo = Nothing
-            eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String")
+            eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7)
             With eseCampo
                 .PermiteNulo = True
                 .ParaEjeTemporal = True
@@ -506,7 +506,7 @@ Partial Public Module funGrafoMuni
                     miNodo.TipoNodo = TipoNodos.Evaporacion Then
                     If susNodos(miNodo.Orden) Then
                         miNombre = miNodo.Nombre
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -524,7 +524,7 @@ Partial Public Module funGrafoMuni
                     End If
                 End If
             Next miNodo
-            eseCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single")
+            eseCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19)
             eseCampo.SeSuma = True
             eseCampo.TipoTotalizacion = 1
             eseCampo.ParaDatos = True
@@ -628,7 +628,7 @@ Partial Public Module funGrafoMuni
                                                           .Intervalo = 1,
                                                           .FormatoFecha = "MM/yyyy"}
                 End With
-                eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32")
+                eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11)
                 With eseCampo
                     .PermiteNulo = True
                     .Titulo = ""
@@ -637,7 +637,7 @@ Partial Public Module funGrafoMuni
                 End With
                 esaTabla.addCampo(eseCampo)
                 eseCampo = Nothing
-                eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String")
+                eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7)
                 With eseCampo
                     .PermiteNulo = True
                     .ParaEjeTemporal = True
@@ -665,7 +665,7 @@ Partial Public Module funGrafoMuni
                                 deNodo = haciaNodo.Tag
                             End If
                         End If
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -682,7 +682,7 @@ Partial Public Module funGrafoMuni
                         eseCampo = Nothing
                     Next i_elem
                 End If
-                eseCampo = New braraZo.clsCampoGrid("TOTAL_E", "System.Single")
+                eseCampo = New braraZo.clsCampoGrid("TOTAL_E", "System.Single", 19)
                 eseCampo.SeSuma = True
                 eseCampo.ParaDatos = True
                 With eseCampo
@@ -695,7 +695,7 @@ Partial Public Module funGrafoMuni
                 esaTabla.addCampo(eseCampo)
                 eseCampo = Nothing
 
-                eseCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception")
+                eseCampo = New braraZo.clsCampoGrid("SEPARADOR_1", "System.Exception", 7)
                 With eseCampo
                     .PermiteNulo = True
                     .Titulo = ""
@@ -722,7 +722,7 @@ Partial Public Module funGrafoMuni
                                 deNodo = haciaApadr.Tag
                             End If
                         End If
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -739,7 +739,7 @@ Partial Public Module funGrafoMuni
                         eseCampo = Nothing
                     Next i_elem
                 End If
-                eseCampo = New braraZo.clsCampoGrid("TOTAL_S", "System.Single")
+                eseCampo = New braraZo.clsCampoGrid("TOTAL_S", "System.Single", 19)
                 eseCampo.SeSuma = True
                 eseCampo.TipoTotalizacion = 1
                 eseCampo.ParaDatos = True
@@ -761,7 +761,7 @@ Partial Public Module funGrafoMuni
                             miNodo.TipoNodo = TipoNodos.Arqueta Or
                             miNodo.TipoNodo = TipoNodos.Humedal Or
                             miNodo.soyDemanda Then
-                    eseCampo = New braraZo.clsCampoGrid("SEPARADOR_2", "System.Exception")
+                    eseCampo = New braraZo.clsCampoGrid("SEPARADOR_2", "System.Exception", 7)
                     With eseCampo
                         .PermiteNulo = True
                         .Titulo = ""
@@ -776,7 +776,7 @@ Partial Public Module funGrafoMuni
                             miNodo.TipoNodo = TipoNodos.Deposito Or
                             miNodo.TipoNodo = TipoNodos.Arqueta Or
                             miNodo.TipoNodo = TipoNodos.Humedal Then
-                    eseCampo = New braraZo.clsCampoGrid("ALMACEN", "System.Single")
+                    eseCampo = New braraZo.clsCampoGrid("ALMACEN", "System.Single", 19)
                     eseCampo.PermiteNulo = True
                     eseCampo.TipoTotalizacion = 2
                     eseCampo.ParaDatos = True
@@ -799,7 +799,7 @@ Partial Public Module funGrafoMuni
                     esaTabla.addCampo(eseCampo)
                     eseCampo = Nothing
                 ElseIf miNodo.soyDemanda Then
-                    eseCampo = New braraZo.clsCampoGrid("DEMANDA", "System.Single")
+                    eseCampo = New braraZo.clsCampoGrid("DEMANDA", "System.Single", 19)
                     With eseCampo
                         .PermiteNulo = True
                         .SeSuma = True
@@ -811,7 +811,7 @@ Partial Public Module funGrafoMuni
                     End With
                     esaTabla.addCampo(eseCampo)
                     eseCampo = Nothing
-                    eseCampo = New braraZo.clsCampoGrid("C_SATIS", "System.Int32")
+                    eseCampo = New braraZo.clsCampoGrid("C_SATIS", "System.Int32", 11)
                     With eseCampo
                         .PermiteNulo = True
                         .SeSuma = True
@@ -969,7 +969,7 @@ Partial Public Module funGrafoMuni
                                                       .Intervalo = 1,
                                                       .FormatoFecha = "MM/yyyy"}
             End With
-            eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32")
+            eseCampo = New braraZo.clsCampoGrid(sCampo1, "System.Int32", 11)
             With eseCampo
                 .PermiteNulo = True
                 .Titulo = ""
@@ -978,7 +978,7 @@ Partial Public Module funGrafoMuni
             End With
             eseTabla.addCampo(eseCampo)
             eseCampo = Nothing
-            eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String")
+            eseCampo = New braraZo.clsCampoGrid(sCampo2, "System.String", 7)
             With eseCampo
                 .PermiteNulo = True
                 .ParaEjeTemporal = True
@@ -992,7 +992,7 @@ Partial Public Module funGrafoMuni
                     miNodo.TipoNodo = TipoNodos.Evaporacion Then
                     If susNodos(miNodo.Orden) Then
                         miNombre = miNodo.Nombre
-                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single")
+                        eseCampo = New braraZo.clsCampoGrid(miNombre, "System.Single", 19)
                         eseCampo.SeSuma = True
                         eseCampo.TipoTotalizacion = 1
                         eseCampo.ParaDatos = True
@@ -1008,7 +1008,7 @@ Partial Public Module funGrafoMuni
                     End If
                 End If
             Next miNodo
-            eseCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single")
+            eseCampo = New braraZo.clsCampoGrid("TOTAL", "System.Single", 19)
             eseCampo.SeSuma = True
             eseCampo.TipoTotalizacion = 1
             eseCampo.ParaDatos = True

@@ -212,7 +212,7 @@ Partial Public Module funGrafoMuni
         ' The totals row puts the "TOTAL" label in the date column and leaves the month number
         ' empty, which PermiteNulo allows.
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 ' A Nothing result leaves the total cell empty. Otherwise the total is converted
                 ' to Single and rounded like the monthly values. The concentration tables pass
@@ -312,7 +312,7 @@ Partial Public Module funGrafoMuni
         'fila total
         miRow = miTabla.nuevaFila
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 ' Concentration columns may hold empty cells from the -9999 check, which the other
                 ' tables never leave.
@@ -408,7 +408,7 @@ Partial Public Module funGrafoMuni
         'fila total
         miRow = miTabla.nuevaFila
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 elemento = miTabla.totalColu(miCampo, True)
                 If elemento IsNot Nothing Then
@@ -503,7 +503,7 @@ Partial Public Module funGrafoMuni
         'fila total
         miRow = miTabla.nuevaFila
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 elemento = miTabla.totalColu(miCampo, False)
                 If elemento IsNot Nothing Then
@@ -708,7 +708,7 @@ Partial Public Module funGrafoMuni
         'fila total
         miRow = miTabla.nuevaFila
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 elemento = miTabla.totalColu(miCampo, False)
                 If elemento IsNot Nothing Then
@@ -806,7 +806,7 @@ Partial Public Module funGrafoMuni
         'fila total
         miRow = miTabla.nuevaFila
         miRow(funGrafos.sCampo2) = "TOTAL"
-        For Each miCampo In miTabla.camposTabla
+        For Each miCampo In miTabla.camposTabla(False)
             If miCampo.SeSuma Then
                 elemento = miTabla.totalColu(miCampo, False)
                 If elemento IsNot Nothing Then

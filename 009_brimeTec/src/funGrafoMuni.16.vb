@@ -236,7 +236,7 @@ Partial Public Module funGrafoMuni
                 nRec(sCampo2) = "TOTAL"
                 ' Only fields with SeSuma are totalled, so the two date columns stay out of the
                 ' totals row. The "TOTAL" text goes into the date-text column instead.
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         objCele = miTabla.totalColu(miCampo, False, totalColu)
                         If objCele IsNot Nothing Then
@@ -337,7 +337,7 @@ Partial Public Module funGrafoMuni
                 'TOTAL DIARIO
                 nRec = miTabla.nuevaFila
                 nRec(sCampo2) = "TOTAL"
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         ' The quality tables pass True to totalColu, while the volume, cost and
                         ' hours tables pass False. The quality tables also use TipoTotalizacion 2,
@@ -434,7 +434,7 @@ Partial Public Module funGrafoMuni
                 'TOTAL DIARIO
                 nRec = miTabla.nuevaFila
                 nRec(sCampo2) = "TOTAL"
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         objCele = miTabla.totalColu(miCampo, True, totalColu)
                         If objCele IsNot Nothing Then
@@ -533,7 +533,7 @@ Partial Public Module funGrafoMuni
                 'TOTAL DIARIO
                 nRec = miTabla.nuevaFila
                 nRec(sCampo2) = "TOTAL"
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         objCele = miTabla.totalColu(miCampo, False, totalColu)
                         If objCele IsNot Nothing Then
@@ -740,7 +740,7 @@ Partial Public Module funGrafoMuni
                 'TOTAL DIARIO
                 nRec = miTabla.nuevaFila
                 nRec(sCampo2) = "TOTAL"
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         objCele = miTabla.totalColu(miCampo, False, totalColu)
                         If objCele IsNot Nothing Then
@@ -841,7 +841,7 @@ Partial Public Module funGrafoMuni
                 'TOTAL DIARIO
                 nRec = miTabla.nuevaFila
                 nRec(sCampo2) = "TOTAL"
-                For Each miCampo In miTabla.camposTabla()
+                For Each miCampo In miTabla.camposTabla(False)
                     If miCampo.SeSuma Then
                         objCele = miTabla.totalColu(miCampo, False, totalColu)
                         If objCele IsNot Nothing Then

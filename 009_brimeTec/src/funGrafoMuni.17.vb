@@ -208,10 +208,10 @@ Partial Public Module funGrafoMuni
         ' label.
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
                 ' When totalColu returns Nothing, the cell stays empty instead of showing zero.
-                valor = laTabla.totalColu(elCampo, , residuo)
+                valor = laTabla.totalColu(elCampo, residuo)
                 If valor IsNot Nothing Then
                     ' The total is converted to Single before rounding to numDec (4) decimals,
                     ' like the per-step values.
@@ -310,7 +310,7 @@ Partial Public Module funGrafoMuni
 
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
                 ' Quality tables pass True as the second argument of totalColu, while the volume
                 ' and cost tables leave it at its default.
@@ -404,7 +404,7 @@ Partial Public Module funGrafoMuni
 
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
                 valor = laTabla.totalColu(elCampo, True, residuo)
                 If valor IsNot Nothing Then
@@ -504,9 +504,9 @@ Partial Public Module funGrafoMuni
 
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
-                valor = laTabla.totalColu(elCampo, , residuo)
+                valor = laTabla.totalColu(elCampo, residuo)
                 If valor IsNot Nothing Then
                     totalColu = Math.Round(CType(valor, Single), numDec)
                     miFila.Item(elCampo.Nombre) = totalColu
@@ -726,9 +726,9 @@ Partial Public Module funGrafoMuni
 
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
-                valor = laTabla.totalColu(elCampo, , residuo)
+                valor = laTabla.totalColu(elCampo, residuo)
                 If valor IsNot Nothing Then
                     totalColu = Math.Round(CType(valor, Single), numDec)
                     miFila.Item(elCampo.Nombre) = totalColu
@@ -830,9 +830,9 @@ Partial Public Module funGrafoMuni
 
         miFila = laTabla.nuevaFila
         miFila.Item("Minuto") = "TOTAL"
-        For Each elCampo In laTabla.camposTabla()
+        For Each elCampo In laTabla.camposTabla(False)
             If elCampo.SeSuma Then
-                valor = laTabla.totalColu(elCampo, , residuo)
+                valor = laTabla.totalColu(elCampo, residuo)
                 If valor IsNot Nothing Then
                     totalColu = Math.Round(CType(valor, Single), numDec)
                     miFila.Item(elCampo.Nombre) = totalColu

@@ -313,7 +313,7 @@ Partial Public Module funGrafoMuni
         ' A run needs at least one time interval. Print-only mode goes on without any.
         If numIntervalos = 0 And Not bSoloImpres Then GoTo Salida
 
-        Dim clisi As List(Of funTrasero.clsSerieDatosTempo) = _miGrafo.SeriesTemporalesSegunTipo(funDeclara.TipoID.ID_Nodo_Demanda)
+        Dim clisi As List(Of funTrasero.clsSerieDatosTempo) = _miGrafo.SeriesTemporalesSegunTipo(3) ' 3: demand series
         Dim eseHid As funTrasero.clsSerieDatosTempo
         If clisi.Count > 0 Then
             If numIntervalos <> clisi(0).NumeroDatos Then
