@@ -110,10 +110,10 @@ Partial Public Module brimeTec
             nPosi = InStr(sCadena, ":")
             sCod = Trim(Mid(sCadena, 1, nPosi - 1))
             sQuitarComas = """"
-            sCod = QuitaChar(sCod, sQuitarComas)
+            sCod = QuitaCaracter(sCod, sQuitarComas)
             sValor = Trim(Mid(sCadena, nPosi + 1))
             sQuitarComas = """"
-            sValor = QuitaChar(sValor, sQuitarComas)
+            sValor = QuitaCaracter(sValor, sQuitarComas)
 
             Select Case sCod
                 Case "Vista"
@@ -238,10 +238,10 @@ Partial Public Module brimeTec
             nPosi = InStr(sCadena, ":")
             sCod = Trim(Mid(sCadena, 1, nPosi - 1))
             sQuitarComas = """"
-            sCod = QuitaChar(sCod, sQuitarComas)
+            sCod = QuitaCaracter(sCod, sQuitarComas)
             sValor = Trim(Mid(sCadena, nPosi + 1))
             sQuitarComas = """"
-            sValor = QuitaChar(sValor, sQuitarComas)
+            sValor = QuitaCaracter(sValor, sQuitarComas)
 
             Select Case sCod
                 Case "Capa"
@@ -287,10 +287,10 @@ Partial Public Module brimeTec
                 nPosi = InStr(sCadena, ":")
                 sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                 sQuitarComas = """"
-                sCod = QuitaChar(sCod, sQuitarComas)
+                sCod = QuitaCaracter(sCod, sQuitarComas)
                 sValor = Trim(Mid(sCadena, nPosi + 1))
                 sQuitarComas = """"
-                sValor = QuitaChar(sValor, sQuitarComas)
+                sValor = QuitaCaracter(sValor, sQuitarComas)
                 Select Case sCod
                     Case "IDE"
                         maLey.sIde = sValor
@@ -370,10 +370,10 @@ Partial Public Module brimeTec
                 nPosi = InStr(sCadena, ":")
                 sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                 sQuitarComas = """"
-                sCod = QuitaChar(sCod, sQuitarComas)
+                sCod = QuitaCaracter(sCod, sQuitarComas)
                 sValor = Trim(Mid(sCadena, nPosi + 1))
                 sQuitarComas = """"
-                sValor = QuitaChar(sValor, sQuitarComas)
+                sValor = QuitaCaracter(sValor, sQuitarComas)
 
                 Select Case sCod
                     Case "Capa"
@@ -418,10 +418,10 @@ Partial Public Module brimeTec
                     nPosi = InStr(sCadena, ":")
                     sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                     sQuitarComas = """"
-                    sCod = QuitaChar(sCod, sQuitarComas)
+                    sCod = QuitaCaracter(sCod, sQuitarComas)
                     sValor = Trim(Mid(sCadena, nPosi + 1))
                     sQuitarComas = """"
-                    sValor = QuitaChar(sValor, sQuitarComas)
+                    sValor = QuitaCaracter(sValor, sQuitarComas)
                     nDesde = nDesde + 1
 
                     Select Case sCod
@@ -449,10 +449,10 @@ Partial Public Module brimeTec
                                         nPosi = InStr(sCadena, ":")
                                         sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                                         sQuitarComas = """"
-                                        sCod = QuitaChar(sCod, sQuitarComas)
+                                        sCod = QuitaCaracter(sCod, sQuitarComas)
                                         sValor = Trim(Mid(sCadena, nPosi + 1))
                                         sQuitarComas = """"
-                                        sValor = QuitaChar(sValor, sQuitarComas)
+                                        sValor = QuitaCaracter(sValor, sQuitarComas)
 
                                         Select Case sCod
                                             Case "Texto"
@@ -509,10 +509,10 @@ Partial Public Module brimeTec
                 nPosi = InStr(sCadena, ":")
                 sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                 sQuitarComas = """"
-                sCod = QuitaChar(sCod, sQuitarComas)
+                sCod = QuitaCaracter(sCod, sQuitarComas)
                 sValor = Trim(Mid(sCadena, nPosi + 1))
                 sQuitarComas = """"
-                sValor = QuitaChar(sValor, sQuitarComas)
+                sValor = QuitaCaracter(sValor, sQuitarComas)
 
                 Select Case sCod
                     Case "Capa"
@@ -546,10 +546,10 @@ Partial Public Module brimeTec
                     nPosi = InStr(sCadena, ":")
                     sCod = Trim(Mid(sCadena, 1, nPosi - 1))
                     sQuitarComas = """"
-                    sCod = QuitaChar(sCod, sQuitarComas)
+                    sCod = QuitaCaracter(sCod, sQuitarComas)
                     sValor = Trim(Mid(sCadena, nPosi + 1))
                     sQuitarComas = """"
-                    sValor = QuitaChar(sValor, sQuitarComas)
+                    sValor = QuitaCaracter(sValor, sQuitarComas)
 
                     Select Case sCod
                         Case "Nombre"

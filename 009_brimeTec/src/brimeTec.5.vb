@@ -87,10 +87,10 @@ Partial Public Module brimeTec
             For i = 2 To UBound(vTroz)
                 sNombreVar = vTroz(i)
                 sValorVar = Trim(UnTrozo(1, sNombreVar, ":"))
-                sValorVar = QuitaChar(sValorVar, Chr(34))
+                sValorVar = QuitaCaracter(sValorVar, Chr(34))
 
                 sContenidoVar = Trim(UnTrozo(2, sNombreVar, ":"))
-                sContenidoVar = QuitaChar(sContenidoVar, Chr(34))
+                sContenidoVar = QuitaCaracter(sContenidoVar, Chr(34))
 
                 Select Case sValorVar
                     ' CInt throws on a non-numeric value, and nothing here catches it.
@@ -123,10 +123,10 @@ Partial Public Module brimeTec
             For i = 2 To UBound(vTroz)
                 sNombreVar = vTroz(i)
                 sValorVar = Trim(UnTrozo(1, sNombreVar, ":"))
-                sValorVar = QuitaChar(sValorVar, Chr(34))
+                sValorVar = QuitaCaracter(sValorVar, Chr(34))
 
                 sContenidoVar = Trim(UnTrozo(2, sNombreVar, ":"))
-                sContenidoVar = QuitaChar(sContenidoVar, Chr(34))
+                sContenidoVar = QuitaCaracter(sContenidoVar, Chr(34))
 
                 Select Case sValorVar
                     ' A different owner returns Nothing at once, but bOpen keeps any value an
@@ -164,10 +164,10 @@ LimpiaMemoria:
             For i = 2 To UBound(vTroz)
                 sNombreVar = vTroz(i)
                 sValorVar = Trim(UnTrozo(1, sNombreVar, ":"))
-                sValorVar = QuitaChar(sValorVar, Chr(34))
+                sValorVar = QuitaCaracter(sValorVar, Chr(34))
 
                 sContenidoVar = Trim(UnTrozo(2, sNombreVar, ":"))
-                sContenidoVar = QuitaChar(sContenidoVar, Chr(34))
+                sContenidoVar = QuitaCaracter(sContenidoVar, Chr(34))
 
                 Select Case sValorVar
                     Case "Nombre" : nombreFuente = sContenidoVar
@@ -204,10 +204,10 @@ LimpiaMemoria:
             For i = 2 To UBound(vTroz)
                 sNombreVar = vTroz(i)
                 sValorVar = Trim(UnTrozo(1, sNombreVar, ":"))
-                sValorVar = QuitaChar(sValorVar, Chr(34))
+                sValorVar = QuitaCaracter(sValorVar, Chr(34))
 
                 sContenidoVar = Trim(UnTrozo(2, sNombreVar, ":"))
-                sContenidoVar = QuitaChar(sContenidoVar, Chr(34))
+                sContenidoVar = QuitaCaracter(sContenidoVar, Chr(34))
 
                 Select Case sValorVar
                     ' A different owner returns False, yet any edges read before Owner have

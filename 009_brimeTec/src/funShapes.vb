@@ -942,9 +942,9 @@ ERR_handel:
               'BLnSym: 17 #dónde esta definida la simbología de cada uno de los rangos
               For i = 2 To UBound(aMatri)
                 ftNam = aMatri(i) : cToken = Trim(UnTrozo(1, ftNam, ":"))
-                cToken = QuitaChar(cToken, Chr(34)) : cToken = QuitaChar(cToken, vbTab)
-                azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaChar(azStr, Chr(34))
-                azStr = QuitaChar(azStr, vbTab)
+                cToken = QuitaCaracter(cToken, Chr(34)) : cToken = QuitaCaracter(cToken, vbTab)
+                azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaCaracter(azStr, Chr(34))
+                azStr = QuitaCaracter(azStr, vbTab)
                 Select Case cToken
                   Case "SymType"
                   Case "LegType"
@@ -988,9 +988,9 @@ ERR_handel:
         ' hence the - 1 on each lookup.
         For i = 2 To UBound(aMatri)
           ftNam = aMatri(i) : cToken = Trim(UnTrozo(1, ftNam, ":"))
-          cToken = QuitaChar(cToken, Chr(34)) : cToken = QuitaChar(cToken, vbTab)
-          azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaChar(azStr, Chr(34))
-          azStr = QuitaChar(azStr, vbTab)
+          cToken = QuitaCaracter(cToken, Chr(34)) : cToken = QuitaCaracter(cToken, vbTab)
+          azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaCaracter(azStr, Chr(34))
+          azStr = QuitaCaracter(azStr, vbTab)
           ' The legend field is the value of the first "S" token.
           If UCase(cToken) = "S" Then
             sCampoAvl = azStr : Exit For
@@ -1008,9 +1008,9 @@ ERR_handel:
         ftNam = aListaN.Item(nSymT - 1) : aMatri = TrozosEnMatriz(ftNam, "|")
         For i = 2 To UBound(aMatri)
           ftNam = aMatri(i) : cToken = Trim(UnTrozo(1, ftNam, ":"))
-          cToken = QuitaChar(cToken, Chr(34)) : cToken = QuitaChar(cToken, vbTab)
-          azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaChar(azStr, Chr(34))
-          azStr = QuitaChar(azStr, vbTab)
+          cToken = QuitaCaracter(cToken, Chr(34)) : cToken = QuitaCaracter(cToken, vbTab)
+          azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaCaracter(azStr, Chr(34))
+          azStr = QuitaCaracter(azStr, vbTab)
           Select Case cToken
             Case "Child"
               nCla = nCla + 1 : nCBund(nCla) = CInt(azStr)
@@ -1029,9 +1029,9 @@ ERR_handel:
           If cToken = "BLnSym" Then
             For nCBundL = 2 To UBound(aMatri)
               ftNam = aMatri(nCBundL) : cToken = Trim(UnTrozo(1, ftNam, ":"))
-              cToken = QuitaChar(cToken, Chr(34)) : cToken = QuitaChar(cToken, vbTab)
-              azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaChar(azStr, Chr(34))
-              azStr = QuitaChar(azStr, vbTab)
+              cToken = QuitaCaracter(cToken, Chr(34)) : cToken = QuitaCaracter(cToken, vbTab)
+              azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaCaracter(azStr, Chr(34))
+              azStr = QuitaCaracter(azStr, vbTab)
               Select Case cToken
                 Case "Color"
                   ' The Color value is the line number of a TClr line, which leeColor decodes.
@@ -1052,9 +1052,9 @@ ERR_handel:
             bLClass = True
             For nCBundL = 2 To UBound(aMatri)
               ftNam = aMatri(nCBundL) : cToken = Trim(UnTrozo(1, ftNam, ":"))
-              cToken = QuitaChar(cToken, Chr(34)) : cToken = QuitaChar(cToken, vbTab)
-              azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaChar(azStr, Chr(34))
-              azStr = QuitaChar(azStr, vbTab)
+              cToken = QuitaCaracter(cToken, Chr(34)) : cToken = QuitaCaracter(cToken, vbTab)
+              azStr = Trim(UnTrozo(2, ftNam, ":")) : azStr = QuitaCaracter(azStr, Chr(34))
+              azStr = QuitaCaracter(azStr, vbTab)
               Select Case cToken
                 Case "IsNoData"
                   ' A class marked IsNoData gets no symbol.
@@ -1114,11 +1114,11 @@ ERR_handel:
     If c2ken = "TClr" Then
       For k = 2 To UBound(tokens)
         sRtoCol = tokens(k)
-        c2ken = Trim(UnTrozo(1, sRtoCol, ":")) : c2ken = QuitaChar(c2ken, Chr(34))
-        c2ken = QuitaChar(c2ken, vbTab)
-        sRes = Trim(UnTrozo(2, sRtoCol, ":")) : sRes = QuitaChar(sRes, Chr(34))
-        sRes = Trim(UnTrozo(2, sRes, "x")) : sRes = QuitaChar(sRes, Chr(34))
-        sRes = QuitaChar(sRes, vbTab)
+        c2ken = Trim(UnTrozo(1, sRtoCol, ":")) : c2ken = QuitaCaracter(c2ken, Chr(34))
+        c2ken = QuitaCaracter(c2ken, vbTab)
+        sRes = Trim(UnTrozo(2, sRtoCol, ":")) : sRes = QuitaCaracter(sRes, Chr(34))
+        sRes = Trim(UnTrozo(2, sRes, "x")) : sRes = QuitaCaracter(sRes, Chr(34))
+        sRes = QuitaCaracter(sRes, vbTab)
         Select Case UCase(c2ken)
           ' Scales a 16-bit channel to 8 bits. 0xFFFF = 65535 gives 65535 / 256 - 1 = 254.996,
           ' rounded to 255; 0x8000 gives 127; 0 gives -1, clamped to 0 below.
