@@ -113,7 +113,7 @@ Public Class clsMapa
     ' Tipo: Desolver en un iDibujable
     Public ReadOnly Property Tipo As funGene.funDeclara.eTiposForm Implements funGene.funDeclara.IDibujable.Tipo
         Get
-            Return funDeclara.eTiposForm.Mapa
+            Return funGene.funDeclara.eTiposForm.Composicion
         End Get
     End Property
     Public Property Top As Integer Implements funGene.funDeclara.IDibujable.Top

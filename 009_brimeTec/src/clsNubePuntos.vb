@@ -160,7 +160,7 @@ Public Class clsNubePuntos
     Public Function nubeDePuntosToMalla() As clsMallaSingle
         ' Square cells of PasoMin on both axes. With fewer than two distinct x or y values,
         ' PasoMin is Integer.MaxValue.
-        Dim miMa As New brimeTec.clsMallaSingle(xMin, yMin, xMax, yMax, PasoMin, PasoMin, ValorNulo)
+        Dim miMa As New clsMallaSingle(xMin, yMin, xMax, yMax, PasoMin, PasoMin, ValorNulo)
 
         miMa.Nombre = Nombre
         miMa.HusoUTM = HusoUTM

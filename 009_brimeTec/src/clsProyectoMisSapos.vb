@@ -101,7 +101,7 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
     End Property
     ReadOnly Property Tipo() As funGene.funDeclara.eTiposForm Implements funGene.funDeclara.IProyectoDocu.Tipo
         Get
-            Return funGene.funDeclara.eTiposForm.hProyecto
+            Return funGene.funDeclara.eTiposForm.Proyecto
         End Get
     End Property
     Property Top() As Integer Implements funGene.funDeclara.IProyectoDocu.Top
@@ -481,7 +481,7 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
     Function esUnMapa(ByVal numOrden As Integer) As Boolean
         Dim uno As funGene.funDeclara.IProyectoDocu
         uno = CType(FEstado.Item(numOrden), funGene.funDeclara.IProyectoDocu)
-        Return (uno.Tipo = funGene.funDeclara.eTiposForm.hMapa)
+        Return (uno.Tipo = funGene.funDeclara.eTiposForm.Composicion)
     End Function
     ''' <summary>
     ''' An out-of-range index shows a message and returns Nothing.
@@ -533,7 +533,7 @@ errores:
     Function esUnaVista(ByVal numOrden As Integer) As Boolean
         Dim uno As funGene.funDeclara.IProyectoDocu
         uno = CType(FEstado.Item(numOrden), funGene.funDeclara.IProyectoDocu)
-        Return (uno.Tipo = funGene.funDeclara.eTiposForm.hVista)
+        Return (uno.Tipo = funGene.funDeclara.eTiposForm.Vista)
     End Function
     ''' <summary>
     ''' An out-of-range index shows a message and returns Nothing.

@@ -211,7 +211,7 @@ Partial Class frmCambiaCoordena
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Cilindro_Horizontal
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCambiaCoordena"

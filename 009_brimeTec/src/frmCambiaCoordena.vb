@@ -225,9 +225,9 @@ Public Class frmCambiaCoordena
         If nColu <= 0 Then Exit Sub
 
         If oGrid Is DataGridView_1 Then
-            e = limitaTeclas(sender, e, RestriccionTeclas.Numericos, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
         Else
-            e = limitaTeclas(sender, e, RestriccionTeclas.Alfanumericos, "")
+            e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_y_letras, "")
         End If
     End Sub
 

@@ -193,7 +193,7 @@ Partial Class frmCamposTabla
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Simple_3D
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCamposTabla"

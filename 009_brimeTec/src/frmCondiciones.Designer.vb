@@ -252,7 +252,7 @@ Partial Class frmCondiciones
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.RadialInvertido
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCondiciones"

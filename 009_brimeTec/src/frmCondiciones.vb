@@ -331,7 +331,7 @@ Public Class frmCondiciones
     End Sub
 
     Private Sub txtDatos_0_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_0.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumero, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_0_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_0.LostFocus

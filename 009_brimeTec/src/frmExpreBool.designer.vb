@@ -147,7 +147,7 @@ Partial Class frmExpreBool
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.gCentroHoriz
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmExpreBool"

@@ -188,7 +188,7 @@ Public Class frmGeorreferencia
             Handles txtDatos_12.KeyPress, txtDatos_11.KeyPress, txtDatos_15.KeyPress, txtDatos_14.KeyPress
 
 
-        e = limitaTeclas(sender, e, RestriccionTeclas.Numerica, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
 
 
     End Sub

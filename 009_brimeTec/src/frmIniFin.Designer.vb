@@ -159,7 +159,7 @@ Partial Class frmIniFin
             Me.Controls.Add(Me.panBot)
             Me.Controls.Add(Me.panTop)
             Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-            Me.Gradiente = funGDI.funRelleno.tipoGradiente.ArribaAbajo
+            Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
             Me.MaximizeBox = False
             Me.MinimizeBox = False
             Me.Name = "frmIniFin"

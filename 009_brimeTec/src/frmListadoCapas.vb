@@ -848,7 +848,7 @@ FINAL:
             elIndex = Me.itemActivo
             If elIndex > 0 Then
                 Dim resAnswer As System.Windows.Forms.DialogResult
-                Dim esInfCapa As brimeTec.clsInfoCapa = Me.miListaCapas.LasCapas.Item(elIndex - 1)
+                Dim esInfCapa As clsInfoCapa = Me.miListaCapas.LasCapas.Item(elIndex - 1)
                 Dim lMsg As String
 
                 lMsg = funGene.funDeclara.APLI_GENE_AVISO204 & ": " & esInfCapa.Nombre
@@ -1119,7 +1119,7 @@ FINAL:
 
     Private Sub txtDatos_5_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_5.KeyPress
         ' Scale accepts only numeric keys.
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numerico, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.GotFocus,

@@ -263,7 +263,7 @@ Partial Class frmProCapa
         Me.btnHerramienta.BorderHover = True
         Me.btnHerramienta.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.btnHerramienta.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.btnHerramienta.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Toggle
+        Me.btnHerramienta.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Check
         Me.btnHerramienta.ClickColor1 = System.Drawing.SystemColors.Highlight
         Me.btnHerramienta.ClickColor2 = System.Drawing.SystemColors.Window
         Me.btnHerramienta.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
@@ -271,7 +271,7 @@ Partial Class frmProCapa
         Me.btnHerramienta.HoverColor2 = System.Drawing.SystemColors.Highlight
         Me.btnHerramienta.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.btnHerramienta.Name = "btnHerramienta"
-        Me.btnHerramienta.Relleno = funGDI.funRelleno.tipoGradiente.CILINDRO_Y_DEG_CENTROB
+        Me.btnHerramienta.Relleno = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.btnHerramienta.SelectedColor1 = System.Drawing.Color.Khaki
         Me.btnHerramienta.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.btnHerramienta.SelectedForeColor = System.Drawing.SystemColors.ControlText

@@ -701,7 +701,7 @@ Public Class frmProCapa
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress, txtDatos_4.KeyPress, txtDatos_5.KeyPress, txtDatos_15.KeyPress, txtDatos_12.KeyPress, txtDatos_14.KeyPress, txtDatos_11.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_negativos_con_punto, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtDatos_11.LostFocus, txtDatos_12.LostFocus, txtDatos_14.LostFocus, txtDatos_15.LostFocus
         Dim Indice As Int32

@@ -1030,7 +1030,7 @@ Public Class frmProCapa_2
         Dim keyCode As Integer = AscW(e.KeyChar)
 
         If keyCode >= 32 Then
-            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numeros, "")
+            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
         End If
     End Sub
 
@@ -1075,7 +1075,7 @@ Public Class frmProCapa_2
         Dim keyCode As Integer = AscW(e.KeyChar)
 
         If keyCode >= 32 Then
-            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numeros, "")
+            e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
         End If
     End Sub
 

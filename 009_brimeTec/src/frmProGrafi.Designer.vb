@@ -352,7 +352,7 @@ Partial Class frmProGrafi
         Me.Controls.Add(Me.txtDatos_2)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.picAceptar)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Ver_001
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmProGrafi"
         Me.Text = "Propiedades del gráfico"

@@ -251,7 +251,7 @@ Partial Class frmProProyecto
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Relleno_dGris
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmProProyecto"

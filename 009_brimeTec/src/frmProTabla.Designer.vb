@@ -96,7 +96,7 @@ Partial Class frmProTabla
         Me.DataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.DataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.DataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Gradiente_Vertical
+        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'frmProTabla
         '
@@ -106,7 +106,7 @@ Partial Class frmProTabla
         Me.ClientSize = New System.Drawing.Size(412, 273)
         Me.Controls.Add(Me.DataGrid1)
         Me.Controls.Add(Me.picAceptar)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Gradiente_Circular
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -165,7 +165,7 @@ salir:
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_12.KeyPress, txtDatos_11.KeyPress, txtDatos_22.KeyPress, txtDatos_21.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeroPositivos, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 
     End Sub
 

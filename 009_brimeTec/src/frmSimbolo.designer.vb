@@ -377,7 +377,7 @@ Partial Class frmSimbolo
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.PictureBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Gradiente1
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

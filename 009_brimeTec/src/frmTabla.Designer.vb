@@ -195,7 +195,7 @@ Partial Public Class frmTabla
         Me.DataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.DataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.DataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Arriba
+        Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'frmTabla
         '
@@ -205,7 +205,7 @@ Partial Public Class frmTabla
         Me.ClientSize = New System.Drawing.Size(471, 203)
         Me.Controls.Add(Me.DataGrid1)
         Me.Controls.Add(Me.ToolStrip1)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Centro
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Menu = Me.MainMenu1
         Me.Name = "frmTabla"

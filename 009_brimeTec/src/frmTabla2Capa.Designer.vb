@@ -427,7 +427,7 @@ Partial Class frmTabla2Capa
         Me.CtlBotonBouncingHover_1.ClickColor1 = System.Drawing.Color.LightSeaGreen
         Me.CtlBotonBouncingHover_1.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.CtlBotonBouncingHover_1.DrawBorder = True
-        Me.CtlBotonBouncingHover_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.flat
+        Me.CtlBotonBouncingHover_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover_1.HoverColor1 = System.Drawing.SystemColors.Window
         Me.CtlBotonBouncingHover_1.HoverColor2 = System.Drawing.Color.MediumSeaGreen
         Me.CtlBotonBouncingHover_1.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -607,7 +607,7 @@ Partial Class frmTabla2Capa
         Me.CtlBotonBouncingHover_2.ClickColor1 = System.Drawing.Color.LightSeaGreen
         Me.CtlBotonBouncingHover_2.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.CtlBotonBouncingHover_2.DrawBorder = True
-        Me.CtlBotonBouncingHover_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.flat
+        Me.CtlBotonBouncingHover_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover_2.HoverColor1 = System.Drawing.SystemColors.Window
         Me.CtlBotonBouncingHover_2.HoverColor2 = System.Drawing.Color.MediumSeaGreen
         Me.CtlBotonBouncingHover_2.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -810,7 +810,7 @@ Partial Class frmTabla2Capa
         Me.CtlBotonBouncingHover_3.ClickColor1 = System.Drawing.Color.LightSeaGreen
         Me.CtlBotonBouncingHover_3.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.CtlBotonBouncingHover_3.DrawBorder = True
-        Me.CtlBotonBouncingHover_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.flat
+        Me.CtlBotonBouncingHover_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover_3.HoverColor1 = System.Drawing.SystemColors.Window
         Me.CtlBotonBouncingHover_3.HoverColor2 = System.Drawing.Color.MediumSeaGreen
         Me.CtlBotonBouncingHover_3.HoverForeColor = System.Drawing.SystemColors.ControlText

@@ -308,7 +308,7 @@ Partial Class frmTabla_2
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.VerticalInvertido
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MinimizeBox = False
         Me.Name = "frmTabla_2"
         Me.panTop.ResumeLayout(False)

@@ -365,9 +365,9 @@ Public Class frmTabla_2
             ' positive integers otherwise.
             If funGene.funDataBase.TipoOleDB2TipoDBF(oCampo.TipoOleDB) = "N" Then
                 If oCampo.Decimales > 0 Then
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Decimal_Positivo)
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal)
                 Else
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Entero_Positivo)
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros)
                 End If
             End If
         End If

@@ -159,7 +159,7 @@ Public Class frmTransformSerie
                 txtDatos_7.KeyPress
 
         ' Restricts keystrokes to numeric input.
-        e = LimitaTeclas(sender, e, RestriccionTeclas.Numeros, "")
+        e = LimitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_7_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _

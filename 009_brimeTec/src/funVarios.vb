@@ -57,8 +57,8 @@ Public Module funVarios
                     ' The cases are checked in order, so only values below 50 other than 0 and 1
                     ' reach this one. The offset maps style 2 to hatch style 0.
                     Case Is < 50 : miBrocha = New Drawing2D.HatchBrush(miSimbolo.nStyle - 2, nColor, miSimbolo.ColorFondo)
-                    Case 101 : miBrocha = funGDI.funRelleno.devuelveBrocha(funGDI.funRelleno.tipoGradiente.Dos_colores, nColor, miSimbolo.ColorFondo, nEscala)
-                    Case 110 : miBrocha = funGDI.funRelleno.devuelveBrocha(funGDI.funRelleno.tipoGradiente.Difuminado, nColor, miSimbolo.ColorFondo, nEscala)
+                    Case 101 : miBrocha = funGDI.funRelleno.devuelveBrocha(funGDI.funRelleno.tipoGradiente.Vertical, nColor, miSimbolo.ColorFondo, nEscala)
+                    Case 110 : miBrocha = funGDI.funRelleno.devuelveBrocha(funGDI.funRelleno.tipoGradiente.Vertical, nColor, miSimbolo.ColorFondo, nEscala)
                     ' Values 50–159 other than 101 and 110 land here. Any value not listed inside
                     ' maps to code 600.
                     Case Is < 160

@@ -399,7 +399,7 @@ Public Module funVistas
                 ' if one was chosen, otherwise the last file. The test below then fails, and the
                 ' files are loaded directly.
                 For Each elArchi In lArchivos
-                    If elArchi.NombreArchivoExtension.ToLower = brimeTec.sArchivoListaCapas.ToLower Then Exit For
+                    If elArchi.NombreArchivoExtension.ToLower = sArchivoListaCapas.ToLower Then Exit For
                 Next
 
                 If elArchi.NombreArchivoExtension.ToLower = sArchivoListaCapas.ToLower Then
