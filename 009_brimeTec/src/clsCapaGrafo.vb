@@ -1574,7 +1574,7 @@ Partial Public Class clsCapaGrafo
                 Else
                     nTol = nDistancia * 2
                 End If
-                If puntoDentro(nXX, nYY, elEle(nTol)) Then
+                If funGene.funTopo.puntoDentro(nXX, nYY, elEle(nTol)) Then
                     nDistNEL = CType(elEle, clsGrafoEle).identifica(nXX, nYY, nTol)
                     If nDistNEL < nDistMen And nDistNEL >= 0 Then
                         nDistMen = nDistNEL

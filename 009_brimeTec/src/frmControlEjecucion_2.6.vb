@@ -221,11 +221,11 @@ Partial Public Class frmControlEjecucion_2
                     miGrafico.EjeX.TopeZoom = False
                     miGrafico.EjeX.EscalaFija = True
                     miGrafico.EjeX.ZoomMin = 0
-                    miGrafico.EjeX.ZoomMax = ajusta(1, CDbl(kmfin + 1), 10)
+                    miGrafico.EjeX.ZoomMax = ajusta(CByte(1), CDbl(kmfin + 1), 10)
 
                     miGrafico.EjeY.EscalaFija = False
-                    miGrafico.EjeY.ZoomMin = ajusta(2, CDbl(giini - 1), 10)
-                    miGrafico.EjeY.ZoomMax = ajusta(1, CDbl(gifin + 1), 10)
+                    miGrafico.EjeY.ZoomMin = ajusta(CByte(2), CDbl(giini - 1), 10)
+                    miGrafico.EjeY.ZoomMax = ajusta(CByte(1), CDbl(gifin + 1), 10)
 
                     miGrafico.pintaCuadricula = True
                 End If

@@ -178,7 +178,7 @@ Partial Class frmHerraGrafo
         Me.Grid0.Controls.Add(Me.ctlBoton_0)
         Me.Grid0.GlowColor = System.Drawing.Color.Empty
         Me.Grid0.GlowStartPoint = New System.Drawing.Point(0, 0)
-        Me.Grid0.GlowStyle = braraZo.Grid.GlowStyles.Nulo
+        Me.Grid0.GlowStyle = braraZo.Grid.GlowStyles.Ninguno
         Me.Grid0.Location = New System.Drawing.Point(0, 0)
         Me.Grid0.Margen = 3
         Me.Grid0.Name = "Grid0"

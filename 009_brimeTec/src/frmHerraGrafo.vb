@@ -149,7 +149,7 @@ Public Class frmHerraGrafo
         nIndex = oBoton.Index
         oMalla.GlowColor = Color.YellowGreen
         oMalla.GlowStartPoint = New Point(oBoton.Location.X, oBoton.Location.Y)
-        oMalla.GlowStyle = braraZo.Grid.GlowStyles.Pulsado
+        oMalla.GlowStyle = braraZo.Grid.GlowStyles.DesdePunto
     End Sub
 
     Private Sub ctlBoton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -159,7 +159,7 @@ Public Class frmHerraGrafo
         oBoton = CType(sender, ctlBotonPer)
         If oBoton.Name = "" Then Exit Sub
         nIndex = oBoton.Index
-        oMalla.GlowStyle = braraZo.Grid.GlowStyles.Nulo
+        oMalla.GlowStyle = braraZo.Grid.GlowStyles.Ninguno
     End Sub
 
 #End Region

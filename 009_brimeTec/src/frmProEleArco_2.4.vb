@@ -386,14 +386,14 @@ Partial Public Class frmProEleArco_2
 		Dim nCtl As Integer = oCtl.Index
 		Grid0.GlowColor = Color.YellowGreen
 		Grid0.GlowStartPoint = New Point(oCtl.Location.X, oCtl.Location.Y)
-		Grid0.GlowStyle = Grid.GlowStyles.HorizontalRightLeft
+		Grid0.GlowStyle = Grid.GlowStyles.ReflexionLinealCentral_Vertical
 	End Sub
 
 	Private Sub btnAlin_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
 		Dim oCtl As ctlBotonPer = sender
 		If oCtl.Name = "" Then Exit Sub
 		Dim nCtl As Integer = oCtl.Index
-		Grid0.GlowStyle = Grid.GlowStyles.None
+		Grid0.GlowStyle = Grid.GlowStyles.Ninguno
 	End Sub
 
 	Private Sub btnCerrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCerrar.Click

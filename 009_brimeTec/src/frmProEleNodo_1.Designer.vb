@@ -300,7 +300,7 @@ Partial Class frmProEleNodo_1
     Me.Grid0.Controls.Add(Me.btnAlin_0)
     Me.Grid0.GlowColor = System.Drawing.Color.Empty
     Me.Grid0.GlowStartPoint = New System.Drawing.Point(0, 0)
-    Me.Grid0.GlowStyle = braraZo.Grid.GlowStyles.Inner
+    Me.Grid0.GlowStyle = braraZo.Grid.GlowStyles.DesdePunto
     Me.Grid0.Location = New System.Drawing.Point(8, 32)
     Me.Grid0.Margen = 2
     Me.Grid0.Name = "Grid0"

@@ -459,7 +459,7 @@ Salida:
         nBoton = miBoton.Index
         Grid0.GlowColor = Color.YellowGreen
         Grid0.GlowStartPoint = New System.Drawing.Point(miBoton.Location.X, miBoton.Location.Y)
-        Grid0.GlowStyle = braraZo.Grid.GlowStyles.Center
+        Grid0.GlowStyle = braraZo.Grid.GlowStyles.DesdePunto
 
     End Sub
 
@@ -468,7 +468,7 @@ Salida:
         Dim miBoton As braraZo.ctlBotonPer = DirectCast(sender, braraZo.ctlBotonPer)
         If miBoton.Name = "" Then Exit Sub
         nBoton = miBoton.Index
-        Grid0.GlowStyle = braraZo.Grid.GlowStyles.None
+        Grid0.GlowStyle = braraZo.Grid.GlowStyles.Ninguno
     End Sub
 
 
