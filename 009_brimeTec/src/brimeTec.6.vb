@@ -63,7 +63,7 @@ Public Module brimeTec
         ' A project is loaded only when no view with layers was passed in. ByRef miVista hands the
         ' loaded view back, and the connection overload relies on that to save it.
         If miVista Is Nothing OrElse Not miVista.HayCapas Then
-            Dim miProyecto As New clsProyectoMisSapos
+            Dim miProyecto As clsProyectoMisSapos
             ' Only mpr and mpr_xml files, in any letter case, load from the file. Anything else
             ' builds the project from nParticularización.
             If eseArchiMPR IsNot Nothing AndAlso (eseArchiMPR.ExtensionArchivo.ToLower = "mpr" Or eseArchiMPR.ExtensionArchivo.ToLower = "mpr_xml".ToLower) Then
@@ -101,7 +101,7 @@ Public Module brimeTec
 
             'dibuja
             Dim bmp As Bitmap = New Bitmap(miVista.Lienzo.Width, miVista.Lienzo.Height)
-            Dim g As Graphics = preparaLienzo(bmp)
+            Dim g As Graphics = preparaLienzo(bmp, True)
             g.Clear(miVista.Lienzo.BackColor)
             elRect = New Rectangle(0, 0, miVista.Lienzo.Width, miVista.Lienzo.Height)
             miVista.dibujarClase(g, elRect, True, Color.PaleGreen.ToArgb)

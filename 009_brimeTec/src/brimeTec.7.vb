@@ -41,7 +41,7 @@ Partial Public Module brimeTec
         numSimbolo = 0
         ' This project item is created before nnn is checked, so an unknown nnn still leaves
         ' it in the project when False is returned.
-        vale = eseProyecto.nuevoItem(eseProyecto, "Proyecto personalizado", True, New clsGeoRectangulo())
+        vale = eseProyecto.nuevoItem(eseProyecto, "Proyecto personalizado", True, New clsGeoRectangulo()) IsNot Nothing
         eseProyecto.DocumentoActivo = 1
 
         Select Case nnn
@@ -168,7 +168,7 @@ Partial Public Module brimeTec
 
                 ' The view joins the project only after all its layers are in place. It takes
                 ' its item name from the connection.
-                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo())
+                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo()) IsNot Nothing
                 vista = Nothing
 
             Case 103
@@ -258,7 +258,7 @@ Partial Public Module brimeTec
                 vale = vista.AddCapa(TipoCapa.tipoShape, fichero, capa)
                 capa = Nothing
 
-                vale = eseProyecto.nuevoItem(vista, "Presas seleccionadas", True, New clsGeoRectangulo())
+                vale = eseProyecto.nuevoItem(vista, "Presas seleccionadas", True, New clsGeoRectangulo()) IsNot Nothing
                 vista = Nothing
 
             ' Cases 104 and 105 build one view from whatever the external connection supplies,
@@ -387,7 +387,7 @@ Partial Public Module brimeTec
                 End If
 
 
-                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo())
+                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo()) IsNot Nothing
                 vista = Nothing
 
             Case 111
@@ -489,7 +489,7 @@ Partial Public Module brimeTec
                 vale = vista.AddCapa(TipoCapa.tipoShape, fichero, capa)
                 capa = Nothing
 
-                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo())
+                vale = eseProyecto.nuevoItem(vista, cnxExterna.ext_Nombre, True, New clsGeoRectangulo()) IsNot Nothing
                 vista = Nothing
 
             ' No project name, view or layers are set for an unknown nnn.

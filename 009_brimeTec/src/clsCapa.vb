@@ -560,7 +560,7 @@ Public MustInherit Class clsCapa
         miFuente = New System.Drawing.Font("Arial", 11)
         nEscala = 0
         nColor = Color.Black.ToArgb
-        sCenter = funGDI.funGDI.AlineacionesTexto.MiddleCenter
+        sCenter = funGDI.funGDI.AlineacionesTexto.CC
 
         lasSobrecargas = New ArrayList
         bDibujarSobres = False

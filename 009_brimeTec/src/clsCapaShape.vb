@@ -475,10 +475,10 @@ Public Class clsCapaShape
                     Dim eShape As clsShape = leeShape(igeo)
                     If IsNothing(eShape) = False Then
                         If miTablaDBF.CamposFijos >= 3 Then
-                            miTablaDBF.Item(i, miTablaDBF.campoArea) = Math.Round(eShape.Area, 2)
+                            miTablaDBF.valor(i, miTablaDBF.campoArea) = Math.Round(eShape.Area, 2)
                         End If
                         If miTablaDBF.CamposFijos >= 2 Then
-                            miTablaDBF.Item(i, miTablaDBF.campoLongitud) = Math.Round(eShape.Perimetro, 2)
+                            miTablaDBF.valor(i, miTablaDBF.campoLongitud) = Math.Round(eShape.Perimetro, 2)
                         End If
                     End If
                 End If
@@ -612,7 +612,7 @@ Public Class clsCapaShape
 
                             If eseEle.Visible Then
                                 ' misSimbols maps an element position to its legend index.
-                                miSimbolo = aLeyen.Item(misSimbols.Item(mElem))
+                                miSimbolo = aLeyen.Item(misSimbols(mElem))
 
                                 If miSimbolo.Visible Then
                                     MiPluma = defineLapiz(miSimbolo, Tipo_Elemento, False, 0)
@@ -633,7 +633,7 @@ Public Class clsCapaShape
                                         npCom += 1
                                         aPoint(npCom) = mElem
                                         npCom += 1
-                                        aPoint(npCom) = misSimbols.Item(mElem)
+                                        aPoint(npCom) = misSimbols(mElem)
                                     End If
                                 End If
                             End If
@@ -676,12 +676,12 @@ Public Class clsCapaShape
                                 If nReflTextos > 2 Then
                                     nReflTextos = fMax(1.0F, fMin(nReflTextos, nPixelTex))
 
-                                    miMiniTex = New clsTexto(0, 0, "", New Font(LabelFuente.Name, nReflTextos, LabelFuente.Style), Color.FromArgb(LabelColor), AlineacionesTexto.centro, 0)
+                                    miMiniTex = New clsTexto(0, 0, "", New Font(LabelFuente.Name, nReflTextos, LabelFuente.Style), Color.FromArgb(LabelColor), AlineacionesTexto.CC, 0)
                                 Else
                                     bHayTextos = False
                                 End If
                             Else
-                                miMiniTex = New clsTexto(0, 0, "", LabelFuente, Color.FromArgb(LabelColor), AlineacionesTexto.centro, 0)
+                                miMiniTex = New clsTexto(0, 0, "", LabelFuente, Color.FromArgb(LabelColor), AlineacionesTexto.CC, 0)
                             End If
                             If bHayTextos And IsNothing(miMiniTex) = False Then
 
@@ -694,7 +694,7 @@ Public Class clsCapaShape
                                     Dim eseEle As clsGeoRectanguloConOffset = misElementos.Item(mElem)
 
                                     If eseEle.Visible Then
-                                        miSimbolo = aLeyen.Item(misSimbols.Item(mElem))
+                                        miSimbolo = aLeyen.Item(misSimbols(mElem))
                                         If miSimbolo.Visible Then
                                             ' The label text is read from row mElem, so the label
                                             ' table rows must be in the same order as
@@ -741,7 +741,7 @@ Public Class clsCapaShape
         ' Elements outside the view are never read. A non-point element whose height and width are
         ' both at most 0.00001 of the view's is skipped; in a view 100000 units across, anything
         ' under 1 unit both ways. Points are always drawn.
-        If interSect(eseEle, areaReal) Then
+        If funGene.funTopo.interSect(eseEle, areaReal) Then
             If Tipo_Elemento <> funCapas.TipoFormas.Puntos Then
                 If eseEle.Alto / areaReal.Alto > 0.00001F OrElse _
                    eseEle.Ancho / areaReal.Ancho > 0.00001F Then
@@ -1061,7 +1061,7 @@ Public Class clsCapaShape
                         ' This is a cheap pre-filter: the element must meet the view and hold the
                         ' point within its extent grown by nDistancia. Only then is its shape read
                         ' from the file and measured exactly.
-                        If interSect(miItem, areaReal) AndAlso puntoDentro(nXX, nYY, miItem.ExtentPlus(nDistancia)) Then
+                        If funGene.funTopo.interSect(miItem, areaReal) AndAlso funGene.funTopo.puntoDentro(nXX, nYY, miItem.ExtentPlus(nDistancia)) Then
                             Dim miShape As clsShape = leeShape(miItem)
                             If IsNothing(miShape) = False Then
                                 Dim nNewDis As Single = miShape.identifica(nXX, nYY)
@@ -1166,7 +1166,7 @@ Public Class clsCapaShape
                         Dim contItem As Integer = 0
                         For Each miItem As clsGeoRectanguloConOffset In misElementos
                             If miItem.Visible Then 'Solo contamos los visibles.
-                                If interSect(miItem, areaReal) AndAlso puntoDentro(nNewXX, nNewYY, miItem.ExtentPlus(nDistancia)) Then
+                                If funGene.funTopo.interSect(miItem, areaReal) AndAlso funGene.funTopo.puntoDentro(nNewXX, nNewYY, miItem.ExtentPlus(nDistancia)) Then
                                     eShape = leeShape(miItem)
                                     If IsNothing(eShape) = False Then
                                         nNewDis = eShape.identifica(nNewXX, nNewYY)

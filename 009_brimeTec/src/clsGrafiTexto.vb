@@ -77,7 +77,7 @@ Public Class clsGrafiTexto
     ''' </summary>
     Public Sub New()
         iniciaClase()
-        Me.Tipo = TipoGrafico.Texto
+        Me.Tipo = clsMapa.TipoGrafico.Texto
     End Sub
 
     ''' <summary>
@@ -90,7 +90,7 @@ Public Class clsGrafiTexto
 
     Public Sub New(ByVal _XX As Integer, ByVal _YY As Integer, ByVal Texto As String, ByVal FuenteLetras As Font, ByVal _Color As Color, Optional ByVal _Alin As AlineacionesTexto = AlineacionesTexto.LL, Optional ByVal _Rota As Single = 0)
         ' The frame size passed here is replaced by the first dibujar.
-        MyBase.New(_XX, _YY, 0, 0, TipoGrafico.Texto)
+        MyBase.New(_XX, _YY, 0, 0, clsMapa.TipoGrafico.Texto)
         iniciaClase()
         Me.Texto = Texto
         miTexto.Font = FuenteLetras
@@ -238,7 +238,7 @@ Public Class clsGrafiTexto
             If bCurva Then
                 reti = pintaTextoQ(draw, nXXX, nYYY, miTexto.Texto, miTexto.Font, miTexto.ColorFont, miTexto.Alineacion, miTexto.Rotacion, True)
             Else
-                reti = pintaTexto(draw, nXXX, nYYY, miTexto.Texto, miTexto.Font, miTexto.ColorFont, miTexto.Alineacion, miTexto.Rotacion, True)
+                reti = funGDI.funGDI.pintaTexto(draw, nXXX, nYYY, miTexto.Texto, miTexto.Font, miTexto.ColorFont, miTexto.Alineacion, miTexto.Rotacion, True)
             End If
             ' Paper units per canvas pixel. This is the inverse of the scale above, used to
             ' turn the measured rectangle back into the frame.

@@ -370,7 +370,7 @@ fallo:
         Else
             sDirOri = Me.Archivo.PathArchivo()
         End If
-        oArchivo = funGene.buscaArchivo(False, funDeclara.APLI_GENE_ITEM_GUARDAR & " " & funDeclara.APLI_GENE_ITEM_ARCHIVO & " " & funDeclara.APLI_GENE_ITEM_PREPOSI_COMO & "...", sDirOri, Me.Nombre, funInfoMeta.sExtensionInfo, funInfoMeta.sFiltroLista, 1, False)(0)
+        oArchivo = funGene.buscaArchivo(False, funGene.funDeclara.APLI_GENE_ITEM_GUARDAR & " " & funGene.funDeclara.APLI_GENE_ITEM_ARCHIVO & " " & funGene.funDeclara.APLI_GENE_ITEM_PREPOSI_COMO & "...", sDirOri, Me.Nombre, funInfoMeta.sExtensionInfo, funInfoMeta.sFiltroLista, 1, False)(0)
         ' An empty name means no file was chosen in the dialog, so nothing is written.
         If Not (oArchivo.NombreCompleto = "") Then
             'ahora escribo el fichero

@@ -58,6 +58,26 @@ Public Class clsMallaSingle
     End Function
 
     ''' <summary>
+    ''' Recalcula ValorMin y ValorMax con las celdas interiores (1 a Filas, 1 a Colus) que no
+    ''' tienen el valor nulo. Sin ninguna, los deja en 0.
+    ''' </summary>
+    Public Sub actualizaParametros()
+        Dim nMin As Single = Single.MaxValue, nMax As Single = Single.MinValue
+        For II As Integer = 1 To Filas
+            For JJ As Integer = 1 To Colus
+                Dim nV As Single = Matriz(II, JJ)
+                If nV <> ValorNulo Then
+                    If nV < nMin Then nMin = nV
+                    If nV > nMax Then nMax = nV
+                End If
+            Next
+        Next
+        If nMin > nMax Then nMin = 0 : nMax = 0
+        ValorMin = nMin
+        ValorMax = nMax
+    End Sub
+
+    ''' <summary>
     ''' Searches square rings of radius 1 up to nOrdenMax around (i, j) for a cell that is at least
     ''' nCota, is surrounded and borders a lower cell. If nothing is found, (i, j) is returned with
     ''' bbb False.

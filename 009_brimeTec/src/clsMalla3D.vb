@@ -297,7 +297,7 @@ Public Class clsMalla3D
       ii = misRasters.numColu(nXx)
       jj = misRasters.numFila(nYy)
       nE = Val(misRasters.Nombre) ' Espesor
-      nC = misRasters.Item(jj, ii)
+      nC = misRasters.valor(jj, ii)
       If nE > 0 AndAlso nC <> -9999 Then misMuros.Add(New Point(nE, nC))
     Next
     Dim consulta = From murosC In misMuros _

@@ -72,7 +72,7 @@ Public Class clsMallaDiv
 
         Dim elBitMapa As Bitmap
         Dim paleta As ColorPalette
-        Dim codColor As Integer = Colors.LightGray.ToArgb
+        Dim codColor As Integer = Color.LightGray.ToArgb
 
         ImagenColores = Nothing
 
@@ -81,7 +81,7 @@ Public Class clsMallaDiv
         elBitMapa = New Bitmap(1, 1, PixelFormat.Format8bppIndexed)
         paleta = elBitMapa.Palette
 
-        paleta.Entries(0) = Color.FromArgb(Colors.Transparent.ToArgb)
+        paleta.Entries(0) = Color.FromArgb(Color.Transparent.ToArgb)
         paleta.Entries(1) = Color.FromArgb(codColor)
 
         ImagenColores = paleta

@@ -259,7 +259,7 @@ Err_:       Err.Source = "clsShapePoligono::Remove"
                         Next
                         ' A line needs at least two points.
                         If Punteros.Length > 1 Then
-                            pintaLinea(draw, Punteros, miLapiz, ConFlecha, FlechaIzq, FlechaDer, grosor)
+                            funGDI.funGDI.pintaLinea(draw, Punteros, miLapiz, ConFlecha, FlechaIzq, FlechaDer, grosor)
                         End If
                     End If
                 End If

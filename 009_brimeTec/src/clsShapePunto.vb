@@ -104,7 +104,7 @@ Public Class clsShapePunto
         Dim xPix As Single, yPix As Single
         Dim dxy As Single, jy As Single
         dxy = areaLienzo.Left : jy = areaLienzo.Top
-        If interSect(xMin, yMin, areaReal) Then
+        If funGene.funTopo.puntoDentro(xMin, yMin, areaReal) Then
             ' Skips drawing when the enlarged extent is under a millionth of the visible
             ' window's area.
             If ExtentPlus(10000).Area / areaReal.Area > 0.000001F Then
@@ -114,7 +114,7 @@ Public Class clsShapePunto
                 ' downward.
                 xPix = dxy + CInt((xxF - areaReal.xMin) * areaLienzo.Width / (areaReal.xMax - areaReal.xMin))
                 yPix = jy + CInt(areaLienzo.Height - (yyF - areaReal.yMin) * areaLienzo.Height / (areaReal.yMax - areaReal.yMin))
-                pintaPunto(draw, xPix, yPix, miLapiz, miBrocha, miSimbolo, nModo)
+                funGDI.funGDI.pintaPunto(draw, xPix, yPix, miLapiz, miBrocha, miSimbolo, nModo)
             End If
         End If
     End Sub

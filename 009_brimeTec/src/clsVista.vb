@@ -479,7 +479,7 @@ Leave_Function:
     ''' Si no, la deja en NOTHING.</returns>
     ''' <remarks>Dependiendo de la Extension del Archivo, llamamos a uno de los
     ''' metodos "FACTORIA" cargaCapaDXF(Archi), cargaCapaGrafo(Archi),cargaCapaShape(archi)</remarks>
-    Public Function AddCapa(ByVal nTipoCapa As TipoCapa, ByVal oArchivo As clsArchivo, ByVal miCapaExt As clsCapa, Optional ByVal misCampos As ArrayList = Nothing) As Boolean
+    Public Function AddCapa(ByVal nTipoCapa As TipoCapa, ByVal oArchivo As clsArchivo, Optional ByVal miCapaExt As clsCapa = Nothing, Optional ByVal misCampos As ArrayList = Nothing) As Boolean
         Dim miCapa As clsCapa
         Dim originalCursor As Cursor = Cursor.Current
         Dim DirCapas As String = ""

@@ -317,9 +317,9 @@ Public Class frmCambiaCoordena
                 dxu1 = CDbl(oFila.Item(0))
                 ' Inputs are clamped before conversion: X to 100000..999999 and Y to
                 ' 1000000..9999999. For example, X = 50000 is converted as 100000.
-                dxu1 = fMax(100000, fMin(dxu1, 999999))
+                dxu1 = CDbl(fMax(100000, fMin(dxu1, 999999)))
                 dyu1 = CDbl(oFila.Item(1))
-                dyu1 = fMax(1000000, fMin(dyu1, 9999999))
+                dyu1 = CDbl(fMax(1000000, fMin(dyu1, 9999999)))
                 miclsCoorde.Utm2Utm(nHusoOri, dxu1, dyu1, nHusoDes, dxu2, dyu2, "N")
 
                 oRFila = miTabla2.NewRow
@@ -385,9 +385,9 @@ Public Class frmCambiaCoordena
                     fValor = If(IsNumeric(snew), CDbl(snew), 0)
 
                     If nColu = 0 Then
-                        fValor = fMax(100000, fMin(fValor, 999999))
+                        fValor = CDbl(fMax(100000, fMin(fValor, 999999)))
                     ElseIf nColu = 1 Then
-                        fValor = fMax(1000000, fMin(fValor, 9999999))
+                        fValor = CDbl(fMax(1000000, fMin(fValor, 9999999)))
                     End If
 
                     miTabla1.Rows(nFila)(nColu) = fValor

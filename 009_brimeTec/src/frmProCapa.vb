@@ -194,7 +194,7 @@ Public Class frmProCapa
         If simbo.Visible Then
             Select Case _miCapa.Tipo_Elemento
                 Case TipoFormas.Puntos
-                    pintaPunto(myGraph, MyPicWidth \ 2, MyPicHeight \ 2, laPluma, laBrocha, simbo, 0)
+                    funGDI.funGDI.pintaPunto(myGraph, MyPicWidth \ 2, MyPicHeight \ 2, laPluma, laBrocha, simbo, 0)
                 Case TipoFormas.Lineas
                     myGraph.DrawBezier(laPluma, 6, MyPicHeight - 12, 6, 6, MyPicWidth - 12, MyPicHeight - 12, MyPicWidth - 12, 6)
                 Case TipoFormas.Poligonos

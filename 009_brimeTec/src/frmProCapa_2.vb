@@ -148,7 +148,7 @@ Public Class frmProCapa_2
             Case funCapas.TipoCapa.tipoShape
                 _miCapa = New clsCapaShape(esaCapa, False)
                 _miTabla = esaCapa.TablaCapa
-                CType(_miTabla, funGene.clsTablaDBF).DBFrecarga()
+                CType(_miTabla, clsTablaDBF).DBFrecarga()
             Case funCapas.TipoCapa.tipoDXF
                 _miCapa = New clsCapaDxf(esaCapa, False)
                 _miTabla = Nothing
@@ -815,7 +815,7 @@ Public Class frmProCapa_2
             If _miCapa.Tipo_Capa = funCapas.TipoCapa.tipoShape Then
                 ' This unloads the table that the constructor reloaded, and only when the form
                 ' really closes.
-                CType(_miTabla, funGene.clsTablaDBF).DBFdescarga()
+                CType(_miTabla, clsTablaDBF).DBFdescarga()
             End If
         End If
 

@@ -46,7 +46,7 @@ Public Class frmSimbolo
             Select Case eseTipo
                 Case TipoFormas.Puntos
                     ' Integer division centres the point; a 100x58 box gives (50, 29).
-                    pintaPunto(miGrafico, CDbl(ancho \ 2), CDbl(alto \ 2), miLapiz, miBrocha, oSimbolo, 0)
+                    funGDI.funGDI.pintaPunto(miGrafico, CDbl(ancho \ 2), CDbl(alto \ 2), miLapiz, miBrocha, oSimbolo, 0)
                 Case TipoFormas.Lineas
                     miGrafico.DrawBezier(miLapiz, 6, alto - 12, 6, 6, ancho - 12, alto - 12, ancho - 12, 6)
                 Case TipoFormas.Poligonos

@@ -66,10 +66,10 @@ Public Class frmTabla_2
                     If TypeOf (_miCapa) Is clsCapaShape Then
                         DirectCast(_miCapa, clsCapaShape).capaDBFRecarga()
                     End If
-                    If TypeOf (_miCapa.TablaCapa()) Is funGene.clsTablaDBF Then
+                    If TypeOf (_miCapa.TablaCapa()) Is clsTablaDBF Then
                         ' Edits go to this clone. The layer only receives them when Accept calls
                         ' cambiaTabla, so Cancel discards them.
-                        _miTablaCapa = DirectCast(_miCapa.TablaCapa(), funGene.clsTablaDBF).clonaClase()
+                        _miTablaCapa = DirectCast(_miCapa.TablaCapa(), clsTablaDBF).clonaClase()
                     Else
                         _miTablaCapa = _miCapa.TablaCapa().clonaClase()
                     End If
@@ -441,9 +441,9 @@ Public Class frmTabla_2
                 Dim bDBFEstaDescargado As Boolean = False
                 ' A DBF table holding only its header is loaded in full for the join and released
                 ' again afterwards. The flag records that this method did the reload.
-                If TypeOf (_miTablaCapa) Is funGene.clsTablaDBF AndAlso _
-                    DirectCast(_miTablaCapa, funGene.clsTablaDBF).SoloEstaLaCabecera Then
-                    If DirectCast(_miTablaCapa, funGene.clsTablaDBF).DBFrecarga() Then
+                If TypeOf (_miTablaCapa) Is clsTablaDBF AndAlso _
+                    DirectCast(_miTablaCapa, clsTablaDBF).SoloEstaLaCabecera Then
+                    If DirectCast(_miTablaCapa, clsTablaDBF).DBFrecarga() Then
                         bDBFEstaDescargado = True
                     End If
                 End If
@@ -464,7 +464,7 @@ Public Class frmTabla_2
                 miForm2Tablas_2.Dispose()
 
                 If bDBFEstaDescargado Then
-                    DirectCast(_miTablaCapa, funGene.clsTablaDBF).DBFdescarga()
+                    DirectCast(_miTablaCapa, clsTablaDBF).DBFdescarga()
                 End If
             Case 13
                 ' The export works on a clone so the added coordinate fields never reach the
@@ -479,14 +479,14 @@ Public Class frmTabla_2
                     ' Row nRow is paired with element nRow, so table rows and elements must be in
                     ' the same order.
                     For nRow As Integer = 0 To oT.Filas - 1
-                        oT.set_valor(nRow, oCampo.Nombre, DirectCast(_miCapa, funCapas.IConElementos).Item(nRow).xMin)
+                        oT.valor(nRow, oCampo.Nombre) = DirectCast(_miCapa, funCapas.IConElementos).Item(nRow).xMin
                     Next
                     oCampo = Nothing
                     oCampo = _
                         New funGene.clsCampo("__YYY__", "System.Int32", 11, 0, "Y_UTM")
                     oT.addCampo(oCampo)
                     For nRow As Integer = 0 To oT.Filas - 1
-                        oT.set_valor(nRow, oCampo.Nombre, DirectCast(_miCapa, funCapas.IConElementos).Item(nRow).yMin)
+                        oT.valor(nRow, oCampo.Nombre) = DirectCast(_miCapa, funCapas.IConElementos).Item(nRow).yMin
                     Next
                     oCampo = Nothing
                 End If
@@ -551,7 +551,7 @@ Public Class frmTabla_2
                 oCampo = DirectCast(misCampos.Item(nColu - 1), funGene.clsCampo)
                 ' The element index is the ID minus 1, and the field is misCampos(nColu - 1) per
                 ' the column layout. The value is passed as the text shown in the cell.
-                _miTablaCapa.set_valor(nId - 1, oCampo.Nombre, sValor)
+                _miTablaCapa.valor(nId - 1, oCampo.Nombre) = sValor
                 bHayCambios = True
                 DaButi()
             End If

@@ -462,7 +462,7 @@ Public Class frmVistaSimple
 
             elRecu = miVista.RecuadroActual
             pen1 = New Pen(Color.DarkBlue, 1)
-            texto = New clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.DarkBlue, AlineacionesTexto.TopCenter, 0)
+            texto = New clsTexto(0, 0, "", New Font("Microsoft Sans Serif", 9, FontStyle.Bold), Color.DarkBlue, AlineacionesTexto.UC, 0)
 
             bm2 = New Bitmap(pan_abajo.Width, pan_abajo.Height)
             bm1 = New Bitmap(pan_izda.Width, pan_izda.Height)
@@ -559,7 +559,7 @@ Public Class frmVistaSimple
             ' On the vertical ruler every second division is labelled.
             nKeNumerosX = 2
             textWdt = 0
-            texto.Alineacion = AlineacionesTexto.TopRight
+            texto.Alineacion = AlineacionesTexto.UR
             For zz = 0 To UBound(divisiones)
                 unophpt = divisiones(zz)
                 ' The y axis is flipped: yMin maps to the bottom pixel and yMax to 0. With a
@@ -756,7 +756,7 @@ Public Class frmVistaSimple
                         alto = alto + 20 + nSize / 2
                         miLapiz = funVarios.defineLapiz(miSimbolo, miCapa.Tipo_Elemento, False, 0)
                         miBrocha = funVarios.defineBrocha(miSimbolo, miCapa.Tipo_Elemento, False, 0)
-                        pintaPunto(elGrafico, ancho, alto, miLapiz, miBrocha, sTooltip, nSize)
+                        funGDI.funGDI.pintaPunto(elGrafico, ancho, alto, miLapiz, miBrocha, sTooltip, nSize)
                         alto = alto - nSize / 2
                         ancho = ancho + nSize + 2
                         textoEnPicPic(elGrafico, picLeyenda.Font, Color.Black, ancho, alto, miSimbolo.sIde, picLeyenda.Width - ancho, 1, puntitos)

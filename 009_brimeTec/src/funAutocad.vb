@@ -737,13 +737,13 @@ Public Class clsGrafiEscala
     ''' constructor depends on copia to bring it over.
     ''' </summary>
     Public Sub New()
-        Tipo = funTrasero.clsMapa.TipoGrafico.Escala
+        Tipo = clsMapa.TipoGrafico.Escala
     End Sub
     Public Sub New(ByVal miGrafiOri As clsGrafiEscala)
         Me.copia(miGrafiOri)
     End Sub
     Public Sub New(ByVal _X1 As Integer, ByVal _Y1 As Integer, ByVal _Ancho As Integer, ByVal _Alto As Integer, ByVal miGrafiV As clsGrafiVista, ByVal nTipoEscala As Byte, ByVal FuenteLetras As Font)
-        MyBase.New(_X1, _Y1, _Ancho, _Alto, funTrasero.clsMapa.TipoGrafico.Escala)
+        MyBase.New(_X1, _Y1, _Ancho, _Alto, clsMapa.TipoGrafico.Escala)
         Me.miVistaG = miGrafiV
         TipoEscala = nTipoEscala
         Me.cambiaFuente(FuenteLetras)

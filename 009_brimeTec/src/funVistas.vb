@@ -54,7 +54,7 @@ Public Module funVistas
             recVista = esaVista.GetRecuadroMapa(recLienzo, TipoRecuadroVista.Actual)
             If recVista IsNot Nothing Then
                 recCapa = esaCapa.BND
-                If interSect(recCapa, recVista) Then
+                If funGene.funTopo.interSect(recCapa, recVista) Then
                     bAfecta = True
                 End If
             End If
@@ -76,7 +76,7 @@ Public Module funVistas
             recVista = esaVista.GetRecuadroMapa(recLienzo, TipoRecuadroVista.Actual)
             If recVista IsNot Nothing Then
                 recCapa = esaCapa.BND
-                If interSect(recCapa, recVista) Then
+                If funGene.funTopo.interSect(recCapa, recVista) Then
                     bAfecta = True
                 End If
             End If
