@@ -215,7 +215,7 @@ Public Class AgregarCurvaLlenadoForm
             cadena_conex = "Provider = Microsoft.JET.OLEDB.4.0;Data Source = " & archi & ";"
             Dim cnx As OleDb.OleDbConnection
 
-            cnx = openConnection(cadena_conex, 2)
+            cnx = openConnection(cadena_conex, 2S)
 
             Dim myqueryalt As String
             myqueryalt = "select * from INFO "

@@ -241,7 +241,7 @@ Partial Class frmAcaroConf
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ZAbajoZAbajo
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
         Me.MaximizeBox = False

@@ -122,7 +122,7 @@ Partial Class frmAcuiferos
         Me.Controls.Add(Me.lblDatos_0)
         Me.DegradadoCentral = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical_D_3
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -188,7 +188,7 @@ Partial Class frmCuencasConf
         Me.Controls.Add(Me.lblDatos_0)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.BtoTLR
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -211,7 +211,7 @@ Partial Class frmCurvaLlenado
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Gradiente2
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MinimizeBox = False
         Me.Name = "frmCurvaLlenado"
         Me.ShowInTaskbar = False

@@ -36,7 +36,7 @@ Public Class frmCurvaLlenado
     ''' WithEvents rewires the dibujaLienzo and refrescaLienzo handlers each time generaGrafico
     ''' assigns a new instance.
     ''' </summary>
-    Protected WithEvents miGrafico As clsGrafico
+    Protected WithEvents miGrafico As funTrasero.clsGrafico
 
     Private bVerResto As Boolean = False
 
@@ -869,7 +869,7 @@ Public Class frmCurvaLlenado
         elToolTip = New ToolTip
 
         ' The language must be known before Establecer_Idioma runs.
-        sIdioma = IdiomaDeLaLibreria
+        sIdioma = funGene.funDeclara.IdiomaDeLaLibreria
 
         Call Establecer_Idioma()
 

@@ -120,7 +120,7 @@ Public Class frmDepPiezometria
             Exit Sub
         End If
 
-        Dim sDeExpr As New clsGrafico(sAcui, listaSeries.Item(0))
+        Dim sDeExpr As New funTrasero.clsGrafico(sAcui, listaSeries.Item(0))
 
         With sDeExpr
 
@@ -148,7 +148,7 @@ Public Class frmDepPiezometria
 
             For Each CBL As clsSerieDatosTempo In listaSeries
 
-                TipoRepre = Tipo_Representacion.PuntosLinea
+                TipoRepre = Tipo_Representacion.Lineas
                 Color = colorAleatorio(False)
 
                 sDeExpr.AddSerie(CBL, TipoRepre, Color, 3, True, 1)
@@ -162,7 +162,7 @@ Public Class frmDepPiezometria
                         Series.Nombre = CBL.Nombre & " (" & nVarMax.ToString & " %)"
                         Series.Tag = CBL.Tag
 
-                        TipoRepre = Tipo_Representacion.BarraAbajo
+                        TipoRepre = Tipo_Representacion.Barras
                         Color = colorAleatorio(False)
                         sDeExpr.AddSerie(Series, TipoRepre, Color, 3, True, 1)
 
@@ -180,7 +180,7 @@ Public Class frmDepPiezometria
             Dim fechaMin As Date = Date.MaxValue
             Dim fechaMax As Date
 
-            TipoRepre = Tipo_Representacion.BarraAbajo
+            TipoRepre = Tipo_Representacion.Barras
 
             For Each CBL As clsSerieDatosTempo In listaSeries
 
@@ -219,7 +219,7 @@ Public Class frmDepPiezometria
                 Dim listaTotales As New clsSerieDatosTempo
 
                 With listaTotales
-                    .TipoSerieTemporal = Tipo_Serie_Temporal.TotalMensualVars
+                    .TipoSerieTemporal = Tipo_Serie_Temporal.Otra
                     .TipoValor = 1
                     .TratamientoTemporal = Tratamiento_Temporal.Mensual
                     .Intervalo = 1
@@ -244,7 +244,7 @@ Public Class frmDepPiezometria
                     fDesde = fDesde.AddMonths(nnIntervalo)
                 Loop
 
-                TipoRepre = Tipo_Representacion.LineaDiscontinua
+                TipoRepre = Tipo_Representacion.Lineas
                 Color = colorAleatorio(False)
                 sDeExpr.AddSerie(listaTotales, TipoRepre, Color, 1, True, 1)
 
@@ -332,7 +332,7 @@ MyBase.FormClosing
 
         elToolTip = New ToolTip
 
-        sIdioma = IdiomaDeLaLibreria
+        sIdioma = funGene.funDeclara.IdiomaDeLaLibreria
         Call Establecer_Idioma()
 
         ' Only Location is applied, so the zero width and height are ignored and the dialog is
@@ -370,7 +370,7 @@ ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs
             If KeyAscii >= 32 Then
                 Select Case Index
                     Case 1
-                        e = limitaTeclas(sender, e, RestriccionTeclas.EnterosPositivos, "")
+                        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
                 End Select
             End If
 

@@ -268,7 +268,7 @@ Public Class frmEvolTemp
         Dim CadenaConex_Acces As String = "Provider = Microsoft.JET.OLEDB.4.0;" _
         + "Data Source = " & str_ruta & ";"
 
-        conn = funADO.openConnection(CadenaConex_Acces, 2)
+        conn = funADO.openConnection(CadenaConex_Acces, 2S)
 
         Dim datos As New Data.DataSet
         Dim dataapater As New OleDb.OleDbDataAdapter(consultaSQL, conn)
@@ -469,7 +469,7 @@ Public Class frmEvolTemp
         Dim CadenaConex_Acces As String = "Provider = Microsoft.JET.OLEDB.4.0;" _
         + "Data Source = " & str_ruta & ";"
 
-        conn = funADO.openConnection(CadenaConex_Acces, 2)
+        conn = funADO.openConnection(CadenaConex_Acces, 2S)
 
         '*******************************************
         Dim cm As CurrencyManager = CType(DataGridView1.BindingContext(dv), _
@@ -590,7 +590,7 @@ Public Class frmEvolTemp
             Dim CadenaConex_Acces As String = "Provider = Microsoft.JET.OLEDB.4.0;" _
                    & "Data Source = " & str_ruta & ";"
 
-            conn = funADO.openConnection(CadenaConex_Acces, 2)
+            conn = funADO.openConnection(CadenaConex_Acces, 2S)
 
             Dim cerrada As ConnectionState = ConnectionState.Closed
 

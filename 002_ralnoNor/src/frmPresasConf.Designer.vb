@@ -207,7 +207,7 @@ Partial Class frmPresasConf
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.picDesde_0)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Mitad
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

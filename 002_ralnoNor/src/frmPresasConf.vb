@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports funGene.funGene
-Imports funGene.Declarac
+Imports funGene.funApi
 Imports funGene.funMisce
 Imports funGene.funConver
 

@@ -526,7 +526,7 @@ Partial Class frmTablasLlenado
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.AProfundidad
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = false
         Me.MinimizeBox = false
         Me.Name = "frmTablasLlenado"

@@ -715,10 +715,10 @@ Public Class frmTablasLlenado
             Select Case nIndex
                 ' txtDatos_3 accepts decimals and txtDatos_4 accepts only integers.
                 Case 3
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.TeclaNumeroFlotante, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
                 Case 4
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.TeclaNumeroEntero, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
 
             End Select
 

@@ -429,7 +429,7 @@ Public Class frmUsoCurvaLlenado
         'APERTURA DE CONEXIÓN Y QUERY
         Dim result_string As String = funAcaro.oArchiLlena.NombreCompleto 'ruta fichero
         Dim conexion As String = "Provider = Microsoft.JET.OLEDB.4.0;Data Source = " & result_string & ";"
-        Dim connection As OleDbConnection = CType(funGene.funADO.openConnection(conexion, 2), OleDbConnection)
+        Dim connection As OleDbConnection = CType(funGene.funADO.openConnection(conexion, 2S), OleDbConnection)
 
         'rellena dataset
         Me.midataset = New DataSet
@@ -625,7 +625,7 @@ Public Class frmUsoCurvaLlenado
 
         Dim result_string As String = funAcaro.oArchiLlena.NombreCompleto 'ruta fichero
         Dim conexion As String = "Provider = Microsoft.JET.OLEDB.4.0;Data Source = " & result_string & ";"
-        Dim connection As OleDbConnection = CType(funGene.funADO.openConnection(conexion, 2), OleDbConnection)
+        Dim connection As OleDbConnection = CType(funGene.funADO.openConnection(conexion, 2S), OleDbConnection)
 
         Dim consult_string As String = "select * from AJUSTE "
         Dim dataadapter As New OleDbDataAdapter(consult_string, connection)

@@ -68,7 +68,7 @@ Public Class frmVerGraficos
         ' 2: crear el gráfico para esa serie
         miGrafico = New funTrasero.clsGrafico
         With miGrafico
-            .TipoDeSeries = Serie_Datos
+            .TipoDeSeries = Tipo_Serie.Temporal
             .Nombre = esaSerie.Nombre
             .ClaseTemporal = esaSerie
         End With
@@ -89,7 +89,7 @@ Public Class frmVerGraficos
         ' 3b: añadir la serie al gráfico
         laeColor = Color.Blue
 
-        miGrafico.AddSerie(esaSerie, tpRepresentacion_LineasPlot, laeColor, 1, True, 1)
+        miGrafico.AddSerie(esaSerie, Tipo_Representacion.Lineas, laeColor, 1, True, 1)
 
         ' 4: visualizar
         If DaButi() Then
@@ -216,7 +216,7 @@ Salir:
         laFECHA = laCaja.Value
         ' Only the start picker (index 1) passes True to redondeaFecha, so the two ends are
         ' rounded to the month differently.
-        laCaja.Value = redondeaFecha(laFECHA, fMes, ID = 1)
+        laCaja.Value = redondeaFecha(laFECHA, Tratamiento_Temporal.mensual, ID = 1)
         DaButi()
     End Sub
 
@@ -241,9 +241,9 @@ Salir:
         ' ==============================================================
 
         DateTimePicker_1.Format = DateTimePickerFormat.Custom
-        DateTimePicker_1.CustomFormat = funTrasero.funTrasero.formatoFecha(fMes)
+        DateTimePicker_1.CustomFormat = funTrasero.funTrasero.formatoFecha(Tratamiento_Temporal.mensual)
         DateTimePicker_2.Format = DateTimePickerFormat.Custom
-        DateTimePicker_2.CustomFormat = funTrasero.funTrasero.formatoFecha(fMes)
+        DateTimePicker_2.CustomFormat = funTrasero.funTrasero.formatoFecha(Tratamiento_Temporal.mensual)
 
         ' bMeMeto enables Resize and radio handling. bSiDibujo must already be True before
         ' cargaSeries, because selecting item 0 runs cambiaSerie and draws the first chart.

@@ -291,7 +291,7 @@ Public Module funAcaro
                         .TipoSerieTemporal = 31
                         .TipoValor = 2
                         .TratamientoTemporal = 1
-                        .FormatoFecha = formatoFecha(1)
+                        .FormatoFecha = funTrasero.funTrasero.formatoFecha(1)
                         .Intervalo = 1
 
                         .Nombre = nombre
