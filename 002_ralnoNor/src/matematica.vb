@@ -1,4 +1,4 @@
-Imports funGene
+﻿Imports funGene
 
 Module matematica
     ''' <summary>
@@ -155,8 +155,9 @@ Module matematica
                                     ByVal ht As Single, ByVal S As Single) As Single
         Dim hp As Single
         Dim klt = Kl(st, sm, e, hm, ht)
-        ' hp falls linearly with Hi - hm at rate klt; at Hi = hm it gives VAL = st.
-        hp = System.Math.Sqrt(st) / System.Math.Sqrt(e) - klt * (Hi - hm)
+        ' hp grows linearly from the bottom length at hm to the top length at ht, so VAL runs
+        ' from sm at Hi = hm to st at Hi = ht.
+        hp = System.Math.Sqrt(sm) / System.Math.Sqrt(e) - klt * (Hi - hm)
         Dim VAL = hp * hp * e
         ' Has the frustum form h/3*(A1 + A2 + sqrt(A1*A2)) with end areas sm and VAL and height Hi
         ' - hm, scaled by S. The result is zero at Hi = hm.
