@@ -11,4 +11,10 @@ Partial Public Module funCadenas
         Return aTrozos(nTrozo - 1)
     End Function
 
+    ''' <summary>Veces que sBusca aparece en sCadena, sin solaparse ("1#2#3#", "#" da 3).</summary>
+    Public Function numRepes(ByVal sCadena As String, ByVal sBusca As String) As Integer
+        If String.IsNullOrEmpty(sCadena) OrElse String.IsNullOrEmpty(sBusca) Then Return 0
+        Return (sCadena.Length - sCadena.Replace(sBusca, "").Length) \ sBusca.Length
+    End Function
+
 End Module

@@ -95,6 +95,13 @@ Partial Public Module funTopo
             End Get
         End Property
 
+        ''' <summary>Recuadro del segmento</summary>
+        Public ReadOnly Property Extent As clsGeoRectangulo
+            Get
+                Return New clsGeoRectangulo(Math.Min(Xini, Xfin), Math.Min(Yini, Yfin), Math.Max(Xini, Xfin), Math.Max(Yini, Yfin))
+            End Get
+        End Property
+
         Public Function Clone() As clsLinea
             Dim ret As clsLinea = CType(Me.MemberwiseClone(), clsLinea)
             ret.PuntoIni = PuntoIni.Clone
@@ -171,6 +178,24 @@ Partial Public Module funTopo
     ''' </summary>
     Public Function productoVectorial(ByVal pA As PointF, ByVal pB As PointF, ByVal pH As PointF) As Double
         Return (CDbl(pB.X) - pA.X) * (CDbl(pH.Y) - pA.Y) - (CDbl(pB.Y) - pA.Y) * (CDbl(pH.X) - pA.X)
+    End Function
+
+    ''' <summary>
+    ''' Doble del área con signo del triángulo a, b, c: positivo si c queda a la izquierda de
+    ''' a→b, negativo a la derecha, 0 si están alineados.
+    ''' </summary>
+    Public Function SignoArea(ByVal a As PointF, ByVal b As PointF, ByVal c As PointF) As Double
+        Return productoVectorial(a, b, c)
+    End Function
+
+    ''' <summary>Distancia del punto p al segmento a-b (a sus extremos si cae fuera).</summary>
+    Public Function distPuntoSegmento(ByVal p As PointF, ByVal a As PointF, ByVal b As PointF) As Double
+        Dim dx As Double = CDbl(b.X) - a.X, dy As Double = CDbl(b.Y) - a.Y
+        Dim nL2 As Double = dx * dx + dy * dy
+        If nL2 = 0 Then Return distPuntoPunto(p, a)
+        Dim t As Double = ((CDbl(p.X) - a.X) * dx + (CDbl(p.Y) - a.Y) * dy) / nL2
+        t = Math.Max(0.0, Math.Min(1.0, t))
+        Return distPuntoPunto(p.X, p.Y, a.X + t * dx, a.Y + t * dy)
     End Function
 
     ''' <summary>True si (x, y) está dentro del recuadro o en su borde.</summary>

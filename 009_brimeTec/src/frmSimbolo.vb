@@ -137,7 +137,7 @@ Public Class frmSimbolo
         Dim lVentry As DictionaryEntry
         Dim lVtipo As vTipoDuplo
         Select Case _miSimbolo.Tipo
-            Case TiposSimbolo.Puntual
+            Case TipoSimbolo.Punto
                 ' Points allow an outline but no fill colour; the point panel stays disabled for
                 ' every type.
                 panPoli.Enabled = True
@@ -155,7 +155,7 @@ Public Class frmSimbolo
                 chkDatos_1.Checked = _miSimbolo.bOutLine
                 panDatos_1.BackColor = CType(_miSimbolo.ColorContorno, Color)
 
-            Case TiposSimbolo.Lineal
+            Case TipoSimbolo.Linea
                 panPoli.Enabled = False
                 panPunto.Enabled = False
 
@@ -167,7 +167,7 @@ Public Class frmSimbolo
 
                 miLista = miListaLineas
 
-            Case TiposSimbolo.Poligono
+            Case TipoSimbolo.Poligono
                 panPoli.Enabled = True
                 panPunto.Enabled = False
 

@@ -578,7 +578,7 @@ Public Module funCapas
         sFiltro = strShape & "|" & strDXF & "|" & strECW & "|" & _
                   strMDT & "|" & strDir & "|" & strImage & "|" & strSapCH
 
-        miListaArchi = buscaArchivo(True, APLI_SAPOS_AVISO3, sMiDir_PrimerCapa, "", "shp", sFiltro)
+        miListaArchi = buscaArchivo(True, APLI_SAPOS_AVISO3, sMiDir_PrimerCapa, "", "shp", sFiltro, 1)
         ' The first list entry is the chosen file, and an empty NombreCompleto means no file was
         ' chosen.
         ficheroCapa = miListaArchi(0)

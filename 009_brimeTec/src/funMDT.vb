@@ -2528,7 +2528,7 @@ Public Module funMDT
                     ' cleared. An outline that does not contain the seed cell's centre is dropped,
                     ' and its region is left True.
                     If miLista.Count > 10 Then
-                        miPoli = funShapes.creaPoligono(ShapeTypeConstants.shpPolygon, miLista)
+                        miPoli = funShapes.creaPoligono(funShapes.SHAPEFILETYPE.typePolygon, miLista)
                         If funTopoPlus.puntoDentro(aBOOL.X_UTM(jj), aBOOL.Y_UTM(ii), miPoli) Then
                         Else
                             miPoli = Nothing

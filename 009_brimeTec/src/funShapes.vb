@@ -1565,7 +1565,7 @@ ERR_handel:
     ErrorEscritura = -2147220970
   End Enum
 
-  Private Enum SHAPEFILETYPE As Integer
+  Friend Enum SHAPEFILETYPE As Integer
     typeNullShape = 0
     ' Valores diferentes a 0 para el main file header
     typePoint = 1

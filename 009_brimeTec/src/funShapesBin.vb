@@ -188,7 +188,7 @@ salir:
 					Next
 				End If
 				laCapa.FileClose()
-				laTablaCapa = New clsTablaDBF(laCapa.TablaCapa.Archivo, IITABLAALMA)
+				laTablaCapa = New clsTablaDBF(laCapa.TablaCapa.Archivo, laCapa.TablaCapa.CamposFijos)
 			Else
 				_misShapes = laCapa.misShapes
 				laTablaCapa = laCapa.TablaCapa.clonaClase

@@ -163,7 +163,7 @@ Public Module funVistas
         cambiaPropiedadesCapa = False
 
         Select Case laCapa.Tipo_Capa
-            Case TipoCapa.tipoShape, TipoCapa.tipoDXF, TipoCapa.tipoRaster, TipoCapa.tipoMDT, TipoCapa.tipoImagen, TipoCapa.tipoDirectorio
+            Case TipoCapa.tipoShape, TipoCapa.tipoDXF, TipoCapa.tipoRaster, TipoCapa.tipoImagen, TipoCapa.tipoDirectorio
                 Dim cProCapa As New frmProCapa_2(laCapa)
                 ' The dialog edits its own MiCapa, which is copied back only on OK, so Cancel
                 ' leaves the layer untouched. MDT layers reach Case Else and use the base
@@ -534,7 +534,7 @@ Public Module funVistas
 
         ' The bar is placed in map units, offset by 1/25 of the extent height from the lower-left
         ' corner. Its ends are converted to pixels, so its length follows the current scale.
-        nAltoEscala = Rec_Real_Act.Alto / 25
+        nAltoEscala = CSng(Rec_Real_Act.Alto / 25)
         ixOri = CInt(Rec_Real_Act.xMin + nAltoEscala) : iyOri = CInt(Rec_Real_Act.yMin + nAltoEscala)
         nSignaX = ixOri + nHastaCuantos : iy2 = iyOri
 
@@ -689,7 +689,7 @@ Public Module funVistas
         ' Passing Height - 1 as the first bound flips the axis, because screen Y grows downward
         ' while map Y grows upward.
         Yyy = CalUtmXY(CSng(nY), picPic.Height - 1, 0, CInt(recReal.yMin), CInt(recReal.yMax))
-        pPto = New clsPunto(Xxx, Yyy)
+        pPto = New clsPunto(CSng(Xxx), CSng(Yyy))
         fPunto2UTM = pPto
     End Function
 
