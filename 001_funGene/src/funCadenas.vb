@@ -87,7 +87,8 @@ Public Module funCadenas
     ''' nAncho characters.
     ''' </summary>
     Public Function AlinDerecha(ByVal oValor As Object, ByVal nAncho As Integer) As String
-        Dim sCadena As String = If(oValor Is Nothing, "", oValor.ToString)
+        ' CStr writes an enum as its number, which is how the record writers store codes.
+        Dim sCadena As String = CStr(oValor)
         If nAncho <= 0 Then Return ""
         If sCadena.Length > nAncho Then Return sCadena.Substring(sCadena.Length - nAncho)
         Return sCadena.PadLeft(nAncho)
