@@ -98,7 +98,7 @@ Public Class clsInterpreta
         End Set
     End Property
 
-    Public Property IDE() As Integer Implements IConNombre_Guarda.IDE
+    Public Property IDE() As Integer
         Get
             Return numID
         End Get
@@ -424,7 +424,7 @@ Public Class clsInterpreta
     ''' <summary>
     ''' Always reports success.
     ''' </summary>
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements IConNombre_Guarda.guardar
 
         Guardar = True
     End Function

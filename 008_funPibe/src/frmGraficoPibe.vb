@@ -47,8 +47,10 @@ Partial Public Class frmGraficoPibe
     Private Shared ChildInstance As frmGraficoPibe = Nothing 'Declare local instance of form
     Protected WithEvents miGrafico As funTrasero.clsGrafico
 
-    Private miSerieCopia As clsSerie = Nothing
+    Private miSerieCopia As funTrasero.clsRepresentaSerie = Nothing
     Private bHayAlgo As Boolean = False
+    Private nID As Integer
+    Private sNombre As String
 
     Private WithEvents fNotas As braraZo.frmNotas
     Private sNotasInterpreta As String = ""
@@ -72,7 +74,7 @@ Partial Public Class frmGraficoPibe
         Get
             Return esaInterpreta
         End Get
-        Set(ByVal value As funTrasero.funDeclara.clsInterpreta)
+        Set(ByVal value As clsInterpreta)
             esaInterpreta = value
             ' Setting the interpretation applies it at once.
             cambiaInterpreta()
