@@ -56,7 +56,7 @@ Public Class clsPozoCroquis
         End Set
     End Property
 
-    Public Property HayCambios() As Boolean
+    Public Property HayCambios() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.HayCambios
         Get
             Return bHayCambios
         End Get
@@ -319,7 +319,7 @@ Public Class clsPozoCroquis
         End Try
     End Function
 
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements funGene.funDeclara.IConNombre_Guarda.guardar
         ' The third argument is True while IDE is still 0, the same flag AddCroquis passes for a
         ' sketch without an id.
         guardar = meteCroquisBD(_miProyecto, Me, (MyBase.IDE = 0))

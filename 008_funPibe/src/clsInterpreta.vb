@@ -98,7 +98,7 @@ Public Class clsInterpreta
         End Set
     End Property
 
-    Public Property IDE() As Integer
+    Public Property IDE() As Integer Implements IConNombre_Guarda.IDE
         Get
             Return numID
         End Get
@@ -454,7 +454,7 @@ Public Class clsInterpreta
         End If
     End Function
 
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements IConNombre_Guarda.sePuedeCerrar
         Dim bCloseOK As Boolean = False
 
         bCloseOK = HayCambios
