@@ -243,11 +243,11 @@ Partial Public Class clsPintaCroquis
 
                 ' A pattern of 0 or less, or 999999, means no fill. The pattern must also exist in
                 ' the loaded list.
-                If nTramaAnu > 0 AndAlso nTramaAnu <> 999999 AndAlso listaTramasAcondicionamiento.Exists(Function(x) x.IDE = nTramaAnu) Then
+                If nTramaAnu > 0 AndAlso nTramaAnu <> 999999 AndAlso listaTramasAcondicionamiento.Exists(Function(x) x.nIDE = nTramaAnu) Then
                     nTop = oAnulares.nDesde : nBot = oAnulares.nHasta
                     nDimExt1 = buscaDiametroPerforacion(oAnulares.nDesde, eseCroquis.ListaDiametrosPerforacion)
                     nDimExt2 = buscaDiametroPerforacion(oAnulares.nHasta, eseCroquis.ListaDiametrosPerforacion)
-                    osimbolo = listaTramasAcondicionamiento.Find(Function(x) x.IDE = nTramaAnu)
+                    osimbolo = listaTramasAcondicionamiento.Find(Function(x) x.nIDE = nTramaAnu)
 
                     If osimbolo.Trama = "000000000000000000000000000000000000" Then
                         ' For this pattern string, only the first section (nVuelta = 0) is
@@ -334,8 +334,8 @@ Partial Public Class clsPintaCroquis
                 oTubo = eseCroquis.ListaDiametrosEntubacion.Find(Function(x) x.Id = oEntu.nNumTubos)
                 nTramaFil = oTubo.nTipo
 
-                If nTramaFil > 0 AndAlso nTramaFil <> 999999 AndAlso listaTubosFiltros.Exists(Function(x) x.IDE = nTramaFil) Then
-                    sTrama = listaTubosFiltros.Find(Function(x) x.IDE = nTramaFil).Trama
+                If nTramaFil > 0 AndAlso nTramaFil <> 999999 AndAlso listaTubosFiltros.Exists(Function(x) x.nIDE = nTramaFil) Then
+                    sTrama = listaTubosFiltros.Find(Function(x) x.nIDE = nTramaFil).Trama
                     oTrama = New clsTrama(nTramaFil, sTrama)
                     dibuTrama(G, nDimLeftIni, nDimFilt1, nDimDiam, nDimInt, oTrama)
 
@@ -361,7 +361,7 @@ Partial Public Class clsPintaCroquis
         Dim nVuelta As Integer
         Dim nDimMin As Single, nDimTop As Single, nDimTop1 As Single, nDimWid As Single, nTotAlto As Single, strLineas As String
         Dim oRectan As System.Drawing.RectangleF
-        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Italic), Color.DarkBlue, clsTexto.centro, 0)
+        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Italic), Color.DarkBlue, AlineacionesTexto.CC, 0)
 
         ' 999999 means no level. The level is drawn only when the well reaches below it.
         If miProyecto.RepresentaNivelPiezo > 1 AndAlso eseCroquis.NivelPiezometrico <> 999999 AndAlso eseCroquis.ProfundidadPozo > eseCroquis.NivelPiezometrico Then
@@ -428,7 +428,7 @@ Partial Public Class clsPintaCroquis
 
                                 nTotAlto = isoTop + xy - nDimTop1
                                 oRectan = New RectangleF(nDimMin, nDimTop1, nDimWid, nTotAlto)
-                                objBrush = devuelveBrocha(oRectan, tipoGradiente.way1, miColor, xColor, , 20)
+                                objBrush = devuelveBrocha(oRectan, tipoGradiente.Vertical, miColor, xColor, False, 20)
 
                                 pintaPoligono(G, nPuntos, Nothing, objBrush)
                                 objBrush.Dispose() : pintaLinea(G, nDimMin, nDimTop1, nDimMin + nDimWid, nDimTop1, miPen)
@@ -443,10 +443,10 @@ Partial Public Class clsPintaCroquis
                     strLineas = eseCroquis.NivelPiezometrico.ToString
                     If nTotaVuel = 1 Then
                         nDimMin = measureDi - 1.5 * nMM : nDimTop = isoTop
-                        oStrTex.Alineacion = clsTexto.derecha
+                        oStrTex.Alineacion = AlineacionesTexto.CL
                     Else
                         nDimMin = nDimMin1 - 2 * nMM : nDimTop = isoTop - 0.25 * nMM
-                        oStrTex.Alineacion = clsTexto.derecha : strLineas = "m " & strLineas
+                        oStrTex.Alineacion = AlineacionesTexto.CL : strLineas = "m " & strLineas
                     End If
                     oStrTex.Texto = strLineas : oRectan = oStrTex.escribeMe(G, nDimMin, nDimTop)
                     ' Storing the text rectangle in aRotus(0) with bPrior lets the depth labels
@@ -459,10 +459,10 @@ Partial Public Class clsPintaCroquis
                     strLineas = Format(eseCroquis.FechaCroquis, "dd/MM/yyyy") : nDimTop = isoTop
                     If nTotaVuel = 1 Then
                         nDimMin = measureDi + 1.5 * nMM : nDimTop = isoTop
-                        oStrTex.Alineacion = clsTexto.izquierda
+                        oStrTex.Alineacion = AlineacionesTexto.CR
                     Else
                         nDimMin = nDimMin1 - 2 * nMM : nDimTop = isoTop + 0.25 * nMM
-                        oStrTex.Alineacion = clsTexto.superiorDer
+                        oStrTex.Alineacion = AlineacionesTexto.LL
                     End If
                     oStrTex.Texto = strLineas : oStrTex.escribeMe(G, nDimMin, nDimTop)
                 End If
@@ -478,7 +478,7 @@ Partial Public Class clsPintaCroquis
         Dim y As Single, miPen As New Pen(Color.Maroon, nTamLin), left As Single, n As Integer, nLineasTextoPue As Integer
         Dim yy As Single, inicio As Integer = 200, top As Single, izqui As Single, nAltoText As Single, nAnchoText As Integer
         Dim strLineas As String
-        Dim xTexto1 As clsTexto = New clsTexto(0, 0, "", New Font("Arial", nTamTexto, FontStyle.Italic), Color.Maroon, clsTexto.centro, 0)
+        Dim xTexto1 As clsTexto = New clsTexto(0, 0, "", New Font("Arial", nTamTexto, FontStyle.Italic), Color.Maroon, AlineacionesTexto.CC, 0)
 
         xTexto1.Font.Size = nTamTexto * 0.75
         nAnchoText = Int(miAreaDibu.Right - wX2b - 17.5 * nMM)
@@ -511,7 +511,7 @@ Partial Public Class clsPintaCroquis
         arusAAux.Add(aRotus(0))
         Dim strTexto As String, nDimExt As Single, nDimExt1 As Single
         Dim nDimInt As Single, nTopRo As Single, RalTAKL As Single, top As Single, vuelta As Integer
-        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Regular), Color.Black, clsTexto.superior)
+        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Regular), Color.Black, AlineacionesTexto.LC)
         Dim miPen As New Pen(Color.Black, nTamLin)
 
         ' The first pass collects entries with bPrior = True and the second those without, so
@@ -588,7 +588,7 @@ Partial Public Class clsPintaCroquis
         Dim oRotus As vRotus, n As Integer, j As Integer
 
         Dim pene As Color, strCota As String, miPen As New Pen(Color.Black, nTamLin)
-        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Regular), Color.Black, clsTexto.centro)
+        Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Regular), Color.Black, AlineacionesTexto.CC)
         Dim y As Single, x As Single, minY As Single, nVuel As Integer
         Dim nDimMin As Single, nDimTop As Single
 

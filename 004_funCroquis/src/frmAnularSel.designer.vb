@@ -178,7 +178,7 @@ Partial Class frmAnularSel
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Gradiente_Tres_Colores
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmAnularSel"

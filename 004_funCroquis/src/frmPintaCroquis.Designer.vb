@@ -146,7 +146,7 @@ Partial Class frmPintaCroquis
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.PUENTE
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmPintaCroquis"

@@ -5,7 +5,7 @@ Public Class frmPintaCroquis
     Inherits braraZo.ctlFormRelleno
 #Region "Rutinas y funciones propias"
     Private Shared ChildInstance As frmPintaCroquis = Nothing
-    Private miProyecto As funCroquis.clsProyectoCroquis
+    Private miProyecto As clsProyectoCroquis
     Private eseCroquis As clsPozoCroquis = Nothing
     Private WithEvents miGrafico As clsPintaCroquis
     Private PageSettingsImagen As Printing.PageSettings

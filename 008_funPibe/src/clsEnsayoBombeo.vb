@@ -1,5 +1,6 @@
 Imports funGene
 Imports funGene.funDeclara
+Imports funHidro
 
 ''' <summary>
 ''' Un ensayo de bombeo: el pozo de bombeo (primer punto de misPuntos), los piezómetros, el
