@@ -158,14 +158,14 @@ Public Class frmCurvaCarac
     ''' Load. The same result enables the option that copies values into the interpretation.
     ''' </summary>
     Function DaButi() As Boolean
-        Me.DaButi = False
+        DaButi = False
         If miTabla.Rows.Count > 1 AndAlso hagoChequeoFila(0) Then
             ' Assigning 1 to a Boolean gives True.
-            Me.DaButi = 1
+            DaButi = 1
         End If
-        Me.DaButi = Me.DaButi And bHayCambios
-        Me.BAceptar_1.Enabled = Me.DaButi
-        chkAccion_3.Enabled = Me.DaButi
+        DaButi = DaButi And bHayCambios
+        Me.BAceptar_1.Enabled = DaButi
+        chkAccion_3.Enabled = DaButi
     End Function
     Private Function hagoChequeoFila(ByVal nFila As Integer) As Boolean
         hagoChequeoFila = False
@@ -223,9 +223,9 @@ Public Class frmCurvaCarac
             Case 1
                 ' Caudal accepts only unsigned decimals, while Depresion allows a sign, in line
                 ' with the ranges applied in CellEndEdit.
-                e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosDec, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             Case 2
-                e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosConSigno, "")
+                e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
         End Select
 
     End Sub
@@ -568,7 +568,7 @@ Public Class frmCurvaCarac
     End Sub
     Private Sub txtDatos_3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
         Handles txtDatos_3.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumerosDec, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
     Private Sub txtDatos_3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles txtDatos_3.LostFocus

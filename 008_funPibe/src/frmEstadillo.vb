@@ -1183,7 +1183,7 @@ Public Class frmEstadillo
 		' Decimal-only keys are applied to columns 3 and 4 for nOpcion 0 and to columns 2 and 3
 		' otherwise.
 		If ((nOpcion = 0 And (nCodigo = 3 Or nCodigo = 4)) Or (nOpcion = 1 And (nCodigo = 2 Or nCodigo = 3))) Then
-			e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Decimales, "")
+			e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 		End If
 	End Sub
 	Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK_0.Click, cmdOK_1.Click

@@ -320,7 +320,7 @@ Partial Public Class frmGraficoPibe
         actualizaMenu()
         bMeMeto = True
     End Sub
-    Public Function devuelveNumControl(nYY As Integer) As Integer Implements IConGrafico.devuelveNumControl
+    Public Function devuelveNumControl(nYY As Integer) As Integer
         For Each vr As vControlPlus In colCheks
             ' The first control whose vertical span holds nYY wins if spans overlap.
             If InterAbierto(vr.nArri, nYY, vr.nArri + vr.nAlto) Then
@@ -332,9 +332,9 @@ Partial Public Class frmGraficoPibe
         Return 0
     End Function
     ''' <summary>
-    ''' Required by IConGrafico; this window draws nothing extra.
+    ''' This window draws nothing extra.
     ''' </summary>
-    Private Sub dibujarResto(G As Graphics) Implements IConGrafico.dibujarResto
+    Private Sub dibujarResto(G As Graphics)
     End Sub
     Private Sub Establecer_Idioma()
         '

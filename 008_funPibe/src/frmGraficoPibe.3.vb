@@ -613,7 +613,7 @@ Partial Public Class frmGraficoPibe
         Me.RefresBarEstado()
     End Sub
 
-    Public Sub Mapex2Vista(ByVal nnn As Integer)
+    Public Sub Mapex2Vista(ByVal nnn As Integer) Implements funTrasero.funDeclara.IConGrafico.Mapex2Vista
         ' aMapex slot 0 is never filled, and the history lives in 1..UBound.
         Dim nMax As Integer = UBound(aMapex)
         If nMax > 0 Then
@@ -641,7 +641,7 @@ Partial Public Class frmGraficoPibe
         End If
     End Sub
 
-    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True)
+    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True) Implements funTrasero.funDeclara.IConGrafico.Vista2Mapex
         Dim BancarLaMapex As Boolean = False
         ' An entry equal to the current axes is not stored twice. Passing bCompruebo = False
         ' always appends.

@@ -259,7 +259,7 @@ Partial Public Class frmGraficoPibe
 		' that case.
 		If miGrafico.NumeroSerieActiva > 0 Then
 			' This cast assumes the active series' data is a clsGeoPunto.
-			sNomElemA = CType(miGrafico.serieActiva.SerieDatos, clsGeoPunto).Nombre
+			sNomElemA = CType(miGrafico.serieActiva.SerieDatos, funGene.clsGeoPunto).Nombre
 		End If
 
 		RefrescaPanel(0, "Elemento Activo: " & sNomElemA, "")

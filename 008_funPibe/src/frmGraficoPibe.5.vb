@@ -128,7 +128,7 @@ Partial Public Class frmGraficoPibe
 
         ' Notes open only when the plotted series is found and its interpretation series has data.
         If Not miSerie Is Nothing AndAlso miSerieOK.NumeroDatos > 0 Then
-            miVentana = New Ventana(5, 50, 325, 400)
+            miVentana = New Ventana(New Rectangle(5, 50, 325, 400))
             miVentana.Visible = True
             miGrafico.SituacionNotas = miVentana
             sTexto = rolleteSerie(miSerieOK, sTexto)
@@ -732,14 +732,14 @@ Partial Public Class frmGraficoPibe
         Else
             bMeMeto = False
             Select Case j
-                ' Boxes 12 and 13 accept whole numbers only. Boxes 1 and 11 use the str_tiponum
+                ' Boxes 12 and 13 accept whole numbers only. Boxes 1 and 11 also take an exponent (E)
                 ' restriction, and the rest accept numbers.
                 Case 1, 11
-                    e = limitaTeclas(sender, e, RestriccionTeclas.str_tiponum, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos_E, "")
                 Case 12, 13
-                    e = limitaTeclas(sender, e, RestriccionTeclas.str_entero, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
                 Case Else
-                    e = limitaTeclas(sender, e, RestriccionTeclas.str_numero, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
             End Select
         End If
     End Sub

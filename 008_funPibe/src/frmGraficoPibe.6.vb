@@ -116,7 +116,7 @@ Partial Public Class frmGraficoPibe
     End Sub
 
     Private Sub txtInc_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtInc_3.KeyPress, txtInc_2.KeyPress, txtInc_1.KeyPress, txtInc_0.KeyPress, txtInc_6.KeyPress, txtInc_5.KeyPress, txtInc_4.KeyPress, txtInc_8.KeyPress, txtInc_7.KeyPress, txtInc_9.KeyPress, txtInc_11.KeyPress, txtInc_10.KeyPress, txtInc_13.KeyPress, txtInc_12.KeyPress, txtInc_15.KeyPress, txtInc_14.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.Enteros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtInc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInc_3.LostFocus, txtInc_2.LostFocus, txtInc_1.LostFocus, txtInc_0.LostFocus, txtInc_6.LostFocus, txtInc_5.LostFocus, txtInc_4.LostFocus, txtInc_8.LostFocus, txtInc_7.LostFocus, txtInc_9.LostFocus, txtInc_11.LostFocus, txtInc_10.LostFocus, txtInc_13.LostFocus, txtInc_12.LostFocus, txtInc_15.LostFocus, txtInc_14.LostFocus

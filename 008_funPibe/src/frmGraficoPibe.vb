@@ -232,7 +232,7 @@ adios:
 
     End Function
 
-    Public Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean
+    Public Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean Implements funTrasero.funDeclara.IConGrafico.refrescar
 
         ' dibujar receives bVerResto here. bRedibujaEleGr only reaches refresEleGraf.
         dibujar(bRedibujaVista, bVerResto)

@@ -14,6 +14,7 @@ Imports funGDI.funRecDibujo
 Imports funSuiteCH
 Imports funSuiteCH.funSuiteCH
 Imports funTrasero
+Imports clsGrafico = funTrasero.clsGrafico
 Imports funTrasero.funDeclara
 Imports funTrasero.funGraficos
 Imports funCroquis.funCroquis

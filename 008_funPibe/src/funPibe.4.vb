@@ -409,7 +409,7 @@ FinFor:
         ' Nothing before the wait notice is shown.
         Do Until bHayConex
 
-            conexionBDA(esaConexion, True, bLaUltima, False, False)
+            conexionBDA(esaConexion, True)
             nVersion = numVersion(esaConexion.Conexion)
             bHayConex = nVersion > 0
             If Not bHayConex Then

@@ -249,7 +249,7 @@ Partial Public Module funPibe
                                 If bManantial Then
                                     oPunto.Tipo = funHidro.funDeclara.tipo_captacion.manantial
                                 Else
-                                    oPunto.Tipo = funHidro.funDeclara.tipo_captacion.perforación
+                                    oPunto.Tipo = funHidro.funDeclara.tipo_captacion.Sondeo
                                 End If
                                 ' Only observation piezometers go through AddPunto. The pumping
                                 ' well stays in PozoBombeo and a spring is kept apart in
