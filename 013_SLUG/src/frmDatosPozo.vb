@@ -20,7 +20,7 @@ Imports funTrasero
 ''' object, and the test list in the grid mirrors the well's LosEnsayos.
 ''' </summary>
 Friend Class frmDatosPozo
-    Implements funGene.funDeclara.IFormuPop, IFormuChildSlug
+    Implements funGene.funDeclara.IFormuPop, funGene.funDeclara.IFormuChild
 
     Public Event HeCambiado As IFormuChild.HeCambiadoEventHandler Implements IFormuChild.HeCambiado
     Public Event CambiaNombre()
@@ -45,7 +45,7 @@ Friend Class frmDatosPozo
     Private nOrden As Integer
 
     Private bHayCambios As Boolean
-    Public Property HayCambios As Boolean Implements IFormuPop.HayCambios
+    Public Property HayCambios As Boolean Implements IFormuChild.HayCambios
         Get
             Return bHayCambios
         End Get
@@ -59,7 +59,7 @@ Friend Class frmDatosPozo
     Private nOpcion As Integer
     Private pAquiEstoy As Point
 
-    Public Property Index() As Integer Implements IFormuPop.Index
+    Public Property Index() As Integer Implements IFormuChild.Index
         Get
             Return nIndice
         End Get
@@ -67,7 +67,7 @@ Friend Class frmDatosPozo
             nIndice = Value
         End Set
     End Property
-    Public Property LocaPorDefecto As Point Implements IFormuPop.LocaPorDefecto
+    Public Property LocaPorDefecto As Point Implements IFormuChild.LocaPorDefecto
         Get
             Return pAquiEstoy
         End Get
@@ -75,7 +75,7 @@ Friend Class frmDatosPozo
             pAquiEstoy = value
         End Set
     End Property
-    Public Property MeMeto() As Boolean Implements IFormuChildSlug.MeMeto
+    Public Property MeMeto() As Boolean Implements funGene.funDeclara.IFormuChild.MeMeto
         Get
             Return bMeMeto
         End Get
@@ -83,7 +83,7 @@ Friend Class frmDatosPozo
             bMeMeto = value
         End Set
     End Property
-    Public Property Orden() As Integer Implements IFormuPop.Orden
+    Public Property Orden() As Integer Implements IFormuChild.Orden
         Get
             Return nOrden
         End Get
@@ -101,20 +101,20 @@ Friend Class frmDatosPozo
             meteDatos(value)
         End Set
     End Property
-    Public ReadOnly Property Proyecto() As clsProyecto Implements IFormuChildSlug.Proyecto
+    Public ReadOnly Property Proyecto() As clsProyecto Implements funGene.funDeclara.IFormuChild.Proyecto
         Get
             Return eseProyecto
         End Get
     End Property
 
-    Public Property Nombre As String Implements IFormuChildSlug.Nombre
-    Public Property Texto As String Implements IFormuChildSlug.Texto
+    Public Property Nombre As String Implements funGene.funDeclara.IFormuChild.Nombre
+    Public Property Texto As String Implements funGene.funDeclara.IFormuChild.Texto
 
     Private colorCeldaFija As Color
     Private sTexto As String
 
     Private bCerrarForm As Boolean
-    Public Sub cambiaIdioma()
+    Public Sub cambiaIdioma() Implements IFormuChild.cambiaIdioma
         Try
             Dim manejador As New Resources.ResourceManager(GetType(frmDatosPozo))
             Dim nPos As Integer
@@ -180,7 +180,7 @@ Friend Class frmDatosPozo
         End Try
     End Sub
 
-    Public Sub cerrarMe() Implements IFormuPop.cerrarMe
+    Public Sub cerrarMe() Implements IFormuChild.cerrarMe
         Try
             bCerrarForm = True
             Me.Close()
@@ -188,16 +188,16 @@ Friend Class frmDatosPozo
         End Try
     End Sub
 
-    Public Function comprobar() As Boolean
+    Public Function comprobar() As Boolean Implements IFormuChild.comprobar
 
         Return True
     End Function
 
-    Public Sub habilitaMe(ByVal bSi As Boolean) Implements IFormuPop.habilitaMe
+    Public Sub habilitaMe(ByVal bSi As Boolean) Implements IFormuChild.habilitaMe
         Me.Enabled = bSi
     End Sub
 
-    Public Sub iniFormu()
+    Public Sub iniFormu() Implements IFormuChild.iniFormu
         Dim miQuery As String
 
         ' Map sheet is 4 digits, octant 1 and point 4. Easting is 6 digits, northing 7 and zone 2.
@@ -224,7 +224,7 @@ Friend Class frmDatosPozo
         bHayCambios = False
     End Sub
 
-    Public Function meteDatos(ByVal miProyecto As clsProyecto) As Boolean Implements IFormuChildSlug.meteDatos
+    Public Function meteDatos(ByVal miProyecto As clsProyecto) As Boolean Implements funGene.funDeclara.IFormuChild.meteDatos
         eseProyecto = miProyecto
 
         ' Only the project's first well is edited, so the project must hold at least one well.
@@ -321,7 +321,7 @@ Friend Class frmDatosPozo
         Return True
     End Function
 
-    Public Function sacaDatos() As funGene.clsProyecto Implements IFormuChildSlug.sacaDatos
+    Public Function sacaDatos() As funGene.clsProyecto Implements funGene.funDeclara.IFormuChild.sacaDatos
         ' The form's flag is merged with Or so a pending project change is never cleared here.
         ' Only the form's own flag is reset.
         eseProyecto.HayCambios = eseProyecto.HayCambios Or bHayCambios
@@ -329,7 +329,7 @@ Friend Class frmDatosPozo
         Return eseProyecto
     End Function
 
-    Public Function validar() As Boolean Implements IFormuChildSlug.validar
+    Public Function validar() As Boolean Implements funGene.funDeclara.IFormuChild.validar
 
         Return True
     End Function

@@ -188,7 +188,7 @@ Partial Public Class frmSlug
     End Function
     Public Function mePuedoCerrar() As Boolean
 
-        Dim fChild As funDeclara.IFormuChildSlug
+        Dim fChild As funGene.funDeclara.IFormuChild
         Dim bSal As Boolean
 
         ' Returns True with nothing checked when there is no project or when
@@ -359,11 +359,11 @@ Partial Public Class frmSlug
 
         ' Margin and window size depend on the MODO of the interpretation shown in fDatInter,
         ' not on elTexto, so the text passed in should belong to that interpretation.
-        If fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.MANUAL Then
-            ' en Un Pote por defecto, margen izquierda para los bullets
+        If fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.Cooper Then
+            ' Cooper and high-conductivity reports list their iterations: larger windows, small margin
             fNotas.MargenIzda = 2
             fNotas.Ventana = New Rectangle(10, 10, 675, 500)
-        ElseIf fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.IHIT_THREE_MATERIAL Then
+        ElseIf fDatInter.Interpretacion.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
             fNotas.MargenIzda = 2
             fNotas.Ventana = New Rectangle(10, 10, 650, 350)
         Else
@@ -447,7 +447,7 @@ Partial Public Class frmSlug
     End Sub
     Private Sub sacaDatos()
 
-        Dim fChild As funDeclara.IFormuChildSlug
+        Dim fChild As funGene.funDeclara.IFormuChild
 
         For Each fChild In misFormus
             fChild.sacaDatos()
@@ -610,7 +610,7 @@ Partial Public Class frmSlug
         actualizaPanel(1)
 
     End Sub
-    Private Sub fDatProyec_HeCambiado()
+    Private Sub fDatProyec_HeCambiado() Handles fDatProyec.HeCambiado
 
         fDatProyec.sacaDatos()
 
@@ -710,7 +710,7 @@ Partial Public Class frmSlug
         fDatProyec.cambiaItemLista(eseItem)
 
     End Sub
-    Private Sub fDatPozo_HeCambiado()
+    Private Sub fDatPozo_HeCambiado() Handles fDatPozo.HeCambiado
 
         fDatPozo.sacaDatos()
 
@@ -811,7 +811,7 @@ Partial Public Class frmSlug
         End If
 
     End Sub
-    Private Sub fDatEnsayo_HeCambiado()
+    Private Sub fDatEnsayo_HeCambiado() Handles fDatEnsayo.HeCambiado
 
         fDatEnsayo.sacaDatos()
 
