@@ -425,10 +425,10 @@ Partial Public Class frmGraficoPibe
                     Case Tipo_Representacion.Barras
                         pGrafico.FillRectangle(miBrocha, X + 1, ymin, 13, 10)
                         pGrafico.DrawRectangle(miLapiz, X + 1, ymin, 13, 10)
-                    Case Tipo_Representacion.Circulos
+                    Case Tipo_Representacion.Circunferencias
                         pGrafico.FillEllipse(miBrocha, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
                         pGrafico.DrawEllipse(miLapiz, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
-                    Case Tipo_Representacion.Rombos
+                    Case Tipo_Representacion.Puntos
                         pGrafico.DrawEllipse(miLapiz, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
                 End Select
                 X = X + 20
@@ -444,7 +444,7 @@ Partial Public Class frmGraficoPibe
 
     End Sub
 
-    Public Function propiedadesSerie() As Boolean
+    Public Function propiedadesSerie() As Boolean Implements funTrasero.funDeclara.IConGrafico.propiedadesSerie
         Dim ss As clsRepresentaSerie = miGrafico.serieActiva
         Dim fProSeri As New frmProRepreSerie(miGrafico, ss)
 

@@ -1,3 +1,4 @@
+Imports funTrasero
 Imports funTrasero.funDeclara
 Imports funTrasero.clsSerieDatos
 Imports funTrasero.frmProRepreSerie
@@ -288,7 +289,7 @@ Partial Public Class frmGraficoPibe
 			
 		
 	
-		If miGrafico.TipoDeSeries = Tipo_Serie.tSeAgrupa Then
+		If miGrafico.TipoDeSeries = Tipo_Serie.Temporal Then
 			mnuSerNue.Enabled = True
 			mnuSerEli.Enabled = True
 		Else
@@ -318,7 +319,7 @@ Partial Public Class frmGraficoPibe
 	
 		Me.Text = miGrafico.Nombre
 		
-		If miGrafico.TipoDeSeries = Tipo_Serie.tSeAgrupa Then
+		If miGrafico.TipoDeSeries = Tipo_Serie.Temporal Then
 			' Choose is 1-based, so TratamientoTemporal 0 picks the empty unit, 1 days, 2 months,
 			' and 3 or 4 years.
 			Me.Text = Me.Text + " - " & APLI_TRASERO_ITEM_TRATAMIENTO & " : " & EnumToString(miGrafico.TratamientoTemporal) & _
@@ -623,7 +624,7 @@ Partial Public Class frmGraficoPibe
 	''' Manejador del evento DibujaLienzo del objeto Gráfico
 	''' </summary>
 	''' <param name="bRedibujaVista">TRUE si se quiere que vuelva a dibujar también el gráfico base. Suele ser necesario si hay cambios en los ejes.</param>
-	''' <param name="bRedibujaEleGr">TRUE si quieres que redibuje las bases (horizontal vertical) de la ventana gráfica. FALSE para no tocar nada q tenga que ver con elementos gráficos que NO tengan que ver con Tipo_Serie.tSeAgrupa</param>
+	''' <param name="bRedibujaEleGr">TRUE si quieres que redibuje las bases (horizontal vertical) de la ventana gráfica. FALSE para no tocar nada q tenga que ver con elementos gráficos que NO tengan que ver con Tipo_Serie.Temporal</param>
 	''' <remarks></remarks>
 	Private Sub miGrafico_DibujaLienzo(ByVal bRedibujaVista As Boolean, ByVal bRedibujaEleGr As Boolean) Handles miGrafico.dibujaLienzo
 		dibujar(bRedibujaVista, bVerResto, False, True)
@@ -633,7 +634,7 @@ Partial Public Class frmGraficoPibe
 	''' Manejador del evento RefrescaLienzo del objeto Gráfico
 	''' </summary>
 	''' <param name="bRedibujaVista">TRUE si se quiere que vuelva a dibujar también el gráfico base. Suele ser necesario si hay cambios en los ejes.</param>
-	''' <param name="bRedibujaEleGr">TRUE si quieres que redibuje las bases (horizontal vertical) de la ventana gráfica. FALSE para no tocar nada q tenga que ver con elementos gráficos que NO tengan que ver con Tipo_Serie.tSeAgrupa</param>
+	''' <param name="bRedibujaEleGr">TRUE si quieres que redibuje las bases (horizontal vertical) de la ventana gráfica. FALSE para no tocar nada q tenga que ver con elementos gráficos que NO tengan que ver con Tipo_Serie.Temporal</param>
 	''' <remarks></remarks>
 	Private Sub miGrafico_refrescaLienzo(ByVal bRedibujaVista As Boolean, ByVal bRedibujaEleGr As Boolean) Handles miGrafico.refrescaLienzo
 		refrescar(bRedibujaVista, bRedibujaEleGr)

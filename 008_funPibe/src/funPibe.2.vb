@@ -82,7 +82,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Blue
             miSerieDibu.Grosor = 2
             ' bSeriecaudal is False, so the pumping rate is hidden unless bTodasVisibles is set.
@@ -119,7 +119,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.MultiSimbolo
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Puntos
             miSerieDibu.miColor = Color.Green
             miSerieDibu.Grosor = 3
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -160,7 +160,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.DarkBlue
             miSerieDibu.Grosor = 1
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -187,7 +187,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.DarkKhaki
             miSerieDibu.Grosor = 1
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -214,7 +214,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Green
             miSerieDibu.Grosor = 2
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -255,8 +255,8 @@ Partial Public Module funPibe
             .EjeY.TopeZoom = False
             .EjeY.EscalaFija = True
 
-            .EjeY.ZoomMin = ajusta(2, MinY_h, 100)
-            .EjeY.ZoomMax = ajusta(1, MaxY_h, 100)
+            .EjeY.ZoomMin = ajusta(CByte(2), MinY_h, 100)
+            .EjeY.ZoomMax = ajusta(CByte(1), MaxY_h, 100)
 
             ' ----------------  PRIMER EJE VERTICAL
 
@@ -331,7 +331,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Blue
             miSerieDibu.Grosor = 2
             miSerieDibu.Visible = bSeriecaudal Or bTodasVisibles
@@ -365,7 +365,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.MultiSimbolo
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Puntos
             miSerieDibu.miColor = Color.Green
             miSerieDibu.Grosor = 2
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -408,7 +408,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Maroon
             miSerieDibu.Grosor = 1
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
@@ -490,7 +490,7 @@ Partial Public Module funPibe
 
         ' ================================= ESTILO DE LA SERIE X1 ======================
         miSerieDibu = New clsRepresentaSerie(miSerie)
-        miSerieDibu.TipoRepresentacion = Tipo_Representacion.MultiSimbolo
+        miSerieDibu.TipoRepresentacion = Tipo_Representacion.Puntos
         miSerieDibu.miColor = Color.Blue
         miSerieDibu.Grosor = 4
         miSerieDibu.Visible = bSerieDepr Or bTodasVisibles
@@ -542,7 +542,7 @@ Partial Public Module funPibe
 
             ' ================================= ESTILO DE LA SERIE X1 ======================
             miSerieDibu = New clsRepresentaSerie(miSerie)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Maroon
             miSerieDibu.Grosor = 1
             miSerieDibu.Visible = bSerieDepr Or bTodasVisibles
@@ -582,7 +582,7 @@ Partial Public Module funPibe
                 .EjeX.TopeZoom = False
                 .EjeX.EscalaFija = True
                 .EjeX.ZoomMin = MinX_f
-                .EjeX.ZoomMax = ajusta(1, MaxX_f, 100)
+                .EjeX.ZoomMax = ajusta(CByte(1), MaxX_f, 100)
             End If
             ' rango inicial
             ' ----------------  EJE HORIZONTAL
@@ -594,7 +594,7 @@ Partial Public Module funPibe
             .EjeY.EscalaFija = True
 
             .EjeY.ZoomMin = MinY_h
-            .EjeY.ZoomMax = ajusta(1, MaxY_h, 10)
+            .EjeY.ZoomMax = ajusta(CByte(1), MaxY_h, 10)
             ' formato de los ejes
             ' ----------------  PRIMER EJE VERTICAL
 

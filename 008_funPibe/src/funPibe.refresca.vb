@@ -79,7 +79,7 @@ Partial Public Module funPibe
         Dim miSerieDibu As clsRepresentaSerie = buscaSeriePorTag(miGrafi, sSerieCurvaSimulada)
         If miSerieDibu Is Nothing Then
             miSerieDibu = New clsRepresentaSerie(esaInterpretacion.SerieCurvaSimulada)
-            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Tuberia
+            miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
             miSerieDibu.miColor = Color.Maroon
             miSerieDibu.Grosor = 1
             miSerieDibu.Visible = True
