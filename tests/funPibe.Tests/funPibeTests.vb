@@ -95,6 +95,34 @@ Public Class EnsayoTests
     End Sub
 
     <Fact>
+    Public Sub EstadilloLlevaElCaudalDeCadaEscalon()
+        Dim oEnsayo = ensayoConEscalones(60, 5, 120, 8)
+        Dim laTabla As New Data.DataTable
+        For Each c In {"Nivel", "Descenso", "Fecha", "Hora", "Caudal", "Observa"}
+            laTabla.Columns.Add(c, GetType(String))
+        Next
+        laTabla.Columns.Add("SN", GetType(Boolean)) : laTabla.Columns.Add("Minuto", GetType(Single))
+        Dim lasMedidas As New ArrayList From {medida(0, 10), medida(61, 11), medida(130, Nothing)}
+        cargaMedidasEnTabla(0, oEnsayo, lasMedidas, laTabla)
+        Assert.Equal(New String() {"5", "8", "0"}, laTabla.Rows.Cast(Of Data.DataRow).Select(Function(r) r("Caudal").ToString).ToArray())
+        Assert.Equal("1", laTabla.Rows(1)("Descenso"))
+        Assert.False(CBool(laTabla.Rows(2)("SN")))
+    End Sub
+
+    <Fact>
+    Public Sub GraficoSeRefrescaConElNuevoBombeo()
+        Dim oEnsayo = ensayoConEscalones(60, 5)
+        Dim oInter As New clsInterpreta(oEnsayo)
+        Dim elGrafico As funTrasero.clsGrafico = creaGrafico(oEnsayo, oInter, True)
+        Dim serieCaudal = funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerieCaudal)
+        Assert.Equal(60.0F, CType(serieCaudal.SerieDatos, funTrasero.clsSerieDatosXY).X_max)
+        oEnsayo.aBombeo.Add(New funGene.funDeclara.vDatos With {.nDesde = 60, .nHasta = 200, .nDatoS = 2})
+        Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
+        serieCaudal = funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerieCaudal)
+        Assert.Equal(200.0F, CType(serieCaudal.SerieDatos, funTrasero.clsSerieDatosXY).X_max)
+    End Sub
+
+    <Fact>
     Public Sub MatrizSeRecortaAlFinDelBombeo()
         Dim lasMedidas As New ArrayList From {medida(1, 0), medida(5, 0), medida(10, 0), medida(30, 0)}
         preparaMatriz(ensayoConEscalones(20, 5), lasMedidas)
