@@ -286,7 +286,7 @@ Partial Public Class frmGraficoSlug
     ''' never restored. The position is clamped, so extra presses at either end stay on the first or
     ''' last view.
     ''' </summary>
-    Public Sub Mapex2Vista(ByVal nnn As Integer)
+    Public Sub Mapex2Vista(ByVal nnn As Integer) Implements funTrasero.funDeclara.IConGrafico.Mapex2Vista
 
         'Separo ZoomMin, ZoomMax y el tipo de Escala del mapex
         'Tengo que poner ZoomMin y ZoomMax
@@ -324,7 +324,7 @@ Partial Public Class frmGraficoSlug
     ''' Pushes the current axis state onto the zoom history, unless it equals the entry at numExt.
     ''' Passing bCompruebo = False always pushes.
     ''' </summary>
-    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True)
+    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True) Implements funTrasero.funDeclara.IConGrafico.Vista2Mapex
         Dim bYaEsta As Boolean
         bYaEsta = False
         If numExt > 0 And bCompruebo Then

@@ -254,7 +254,7 @@ Partial Public Class frmGraficoSlug
 
     End Function
 
-    Public Function generaImagen(ByVal nPintaEscala As Byte) As System.Drawing.Image
+    Public Function generaImagen(ByVal nPintaEscala As Byte) As System.Drawing.Image Implements IConGrafico.generaImagen
         ' Forces a draw through the guard so the image reflects the current state, with the extra
         ' elements only when bVerResto is set.
         dibujar(True, bVerResto, True, True)
@@ -262,7 +262,7 @@ Partial Public Class frmGraficoSlug
     End Function
 
     Public Function refrescar(Optional ByVal bRedibujaVista As Boolean = True, _
-   Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean
+   Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean Implements IConGrafico.refrescar
 
         ' The extra elements follow bVerResto, not bRedibujaEleGr, which only reaches
         ' refresEleGraf; without bMeCuelo this draw is skipped while the guard is down.
