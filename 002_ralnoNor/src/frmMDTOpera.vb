@@ -21,7 +21,6 @@ Imports brimeTec.funCapas
 Imports brimeTec.clsVista
 Imports brimeTec.clsCapa
 Imports brimeTec.funMDT
-Imports brimeTec.clsMalla
 Imports brimeTec.clsMallaSingle
 Imports brimeTec.clsCapaShape
 Imports brimeTec.clsShape

@@ -13,7 +13,6 @@ Partial Public Class frmTablaPresas
     '        4-> Arroyos; 5-> Vertidos; 6-> Autorizaciones de Toma (aACH, 2001); 7-> Arroyos 2;  8-> Depuradoras
     '        9-> Centrales Hidroeléctricas (?)
 
-    Private sWhere As String
 
     Private Sub DataGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.DoubleClick
     End Sub
