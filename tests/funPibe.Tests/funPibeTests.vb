@@ -1,4 +1,5 @@
 Imports funPibe
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Datos
     Function medida(nMinu As Single, nNivel As Single?) As oMedida
