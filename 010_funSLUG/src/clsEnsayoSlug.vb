@@ -211,6 +211,23 @@ Imports System.Xml
 
     End Sub
 
+    Private Sub iniciaClase()
+        ' Valores por defecto de un ensayo nuevo; el pozo no se toca.
+        numID = 0
+        sNombre = APLI_SLUG_ITEM_ENSAYO.ToUpperFirst
+        _tipo = tipo_ensayo.None
+        _fechaInicio = Now
+        nDuracion = 0 : sObserva = ""
+        NivelIni = 0 : H = 0 : H0 = 0
+        RC = 0 : RW = 0 : LI = 0 : LW = 0 : QQ = 0
+        NUEMP = 0 : bSoyLibre = False
+        nIniTramo = 0 : nFinTramo = 0
+        decimales_tiempo = 0
+        misMedidas = New ArrayList
+        misInterpreta = New List(Of clsInterpretaSlug)
+        bHayCambios = False
+    End Sub
+
     'xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx Overrides
 
     Private bHayCambios As Boolean

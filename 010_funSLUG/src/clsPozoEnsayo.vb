@@ -127,7 +127,7 @@ Public Class clsPozoEnsayo
 	Protected Overrides Sub iniciaClase()
 		MyBase.iniciaClase()
 
-		Tipo = tipo_captacion.CONSTRUIDO
+		Tipo = tipo_captacion.Sondeo
 		bEngravillado = False
 		nDiamPerMin = 0
 		nDiamPerMax = 0

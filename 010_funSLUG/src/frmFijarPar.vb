@@ -217,7 +217,7 @@ Public Class frmFijarPar
                 Case Else
                     GoTo salir
             End Select
-            e = LimitaTeclas(sender, e, RestriccionTeclas.soloNumeros, "")
+            e = LimitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End If
         '
 salir:

@@ -319,7 +319,7 @@ Partial Public Class frmGraficoSlug
             ' Removing the frame from the previous active row is best effort. Any error, for
             ' example when no series is active, is ignored.
             pepito = colCheks.Item(miGrafico.Count - miGrafico.serieActiva.IDE)
-            recuadraEleLeye(picLeyenda, pepito, entraEncuadre.Desencuadra_)
+            recuadraEleLeye(picLeyenda, pepito, EstiloLeyenda.Borrar)
         Catch ex As Exception
         End Try
 
@@ -328,7 +328,7 @@ Partial Public Class frmGraficoSlug
         miGrafico.NumeroSerieActiva = nnn
         ' Maps the 1-based series number to its legend row (Count - nnn).
         pepito = colCheks.Item(miGrafico.Count - nnn)
-        recuadraEleLeye(picLeyenda, pepito, entraEncuadre.Encuadra_)
+        recuadraEleLeye(picLeyenda, pepito, EstiloLeyenda.Resaltar)
 
     End Sub
 
@@ -344,7 +344,7 @@ Partial Public Class frmGraficoSlug
             ' disagree without an out-of-range error.
             nIndice = fMax(0, fMin(nIndice, colCheks.Count - 1))
             pepito = colCheks.Item(nIndice)
-            recuadraEleLeye(picLeyenda, pepito, entraEncuadre.Encuadra_)
+            recuadraEleLeye(picLeyenda, pepito, EstiloLeyenda.Resaltar)
         End If
     End Sub
 
@@ -667,7 +667,7 @@ Partial Public Class frmGraficoSlug
         miGrafico.Lienzo = picMapa
         ' Choose is 1-based, so treatment 0 adds no unit, 1 days, 2 months, and both 3 and 4
         ' years.
-        Me.Text = miGrafico.Nombre & " - " & APLI_TRASERO_ITEM_TRATAMIENTO & " : " & EnumToString(miGrafico.TratamientoTemporal) & " (x " & miGrafico.Intervalo.ToString() & " " & Choose(miGrafico.TratamientoTemporal + 1, "", APLI_TRASERO_UNIS_DIAS, APLI_TRASERO_UNIS_MESES, APLI_TRASERO_UNIS_AGNUS, APLI_TRASERO_UNIS_AGNUS).ToString() & " )"
+        Me.Text = miGrafico.Nombre & " - " & APLI_TRASERO_ITEM_TRATAMIENTO & " : " & funTrasero.funDeclara.EnumToString(miGrafico.TratamientoTemporal) & " (x " & miGrafico.Intervalo.ToString() & " " & Choose(miGrafico.TratamientoTemporal + 1, "", APLI_TRASERO_UNIS_DIAS, APLI_TRASERO_UNIS_MESES, APLI_TRASERO_UNIS_AGNUS, APLI_TRASERO_UNIS_AGNUS).ToString() & " )"
         esaListaSeries.Clear()
         bMeMeto = False
         ' bMeMeto stays off while the legend and the chart are rebuilt for the new graph.

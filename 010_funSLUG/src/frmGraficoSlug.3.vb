@@ -52,16 +52,16 @@ Partial Public Class frmGraficoSlug
                 oBrocha = New SolidBrush(oSerie.miColor)
                 nX = 15
                 Select Case oSerie.TipoRepresentacion
-                    Case Tipo_Representacion.Linea
+                    Case Tipo_Representacion.Lineas
                         oLapiz.Width = oSerie.Grosor
                         oGraf.DrawLines(oLapiz, New PointF() {New PointF(nX, nY + 10), New PointF(nX + 5, nY), New PointF(nX + 10, nY + 10), New PointF(nX + 15, nY)})
-                    Case Tipo_Representacion.Barra
+                    Case Tipo_Representacion.Barras
                         oGraf.FillRectangle(oBrocha, nX + 1, nY, 13, 10)
                         oGraf.DrawRectangle(oLapiz, nX + 1, nY, 13, 10)
-                    Case Tipo_Representacion.Punto
+                    Case Tipo_Representacion.Puntos
                         oGraf.FillEllipse(oBrocha, nX + 7, nY + 5, CInt(oSerie.Grosor), CInt(oSerie.Grosor))
                         oGraf.DrawEllipse(oLapiz, nX + 7, nY + 5, CInt(oSerie.Grosor), CInt(oSerie.Grosor))
-                    Case Tipo_Representacion.Circulo
+                    Case Tipo_Representacion.Circunferencias
                         oGraf.DrawEllipse(oLapiz, nX + 7, nY + 5, CInt(oSerie.Grosor), CInt(oSerie.Grosor))
                 End Select
                 nX += 20
@@ -551,7 +551,7 @@ Partial Public Class frmGraficoSlug
 
 
         'Vamos a saco
-        If miGrafico.TipoDeSeries = Tipo_Serie.Regular Then
+        If miGrafico.TipoDeSeries = Tipo_Serie.Temporal Then
             mnuSerNue.Enabled = True
             mnuSerEli.Enabled = True
         Else
@@ -573,7 +573,7 @@ Partial Public Class frmGraficoSlug
         mnuHerExc_0.Enabled = bHayExcel
         Me.Text = miGrafico.Nombre
         ' Choose is 1-based, hence TratamientoTemporal + 1. The first choice is an empty unit.
-        If miGrafico.TipoDeSeries = Tipo_Serie.Regular Then Me.Text = Me.Text & " - " & APLI_TRASERO_ITEM_TRATAMIENTO & " : " & EnumToString(miGrafico.TratamientoTemporal) & " (x " & miGrafico.Intervalo.ToString & " " & Choose(CInt(miGrafico.TratamientoTemporal) + 1, "", APLI_TRASERO_UNIS_DIAS, APLI_TRASERO_UNIS_MESES, APLI_TRASERO_UNIS_AGNUS, APLI_TRASERO_UNIS_AGNUS).ToString & " )"
+        If miGrafico.TipoDeSeries = Tipo_Serie.Temporal Then Me.Text = Me.Text & " - " & APLI_TRASERO_ITEM_TRATAMIENTO & " : " & funTrasero.funDeclara.EnumToString(miGrafico.TratamientoTemporal) & " (x " & miGrafico.Intervalo.ToString & " " & Choose(CInt(miGrafico.TratamientoTemporal) + 1, "", APLI_TRASERO_UNIS_DIAS, APLI_TRASERO_UNIS_MESES, APLI_TRASERO_UNIS_AGNUS, APLI_TRASERO_UNIS_AGNUS).ToString & " )"
 
 
         '************************

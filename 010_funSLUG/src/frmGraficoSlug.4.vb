@@ -109,7 +109,7 @@ Partial Public Class frmGraficoSlug
     Private Sub imgSplitter_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles imgSplitter.Resize
         With getGraphicsObject(imgSplitter)
             .Clear(imgSplitter.BackColor)
-            Dim br As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Lineal, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
+            Dim br As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
             .FillRectangle(br, imgSplitter.ClientRectangle)
             .Dispose()
         End With
@@ -342,7 +342,7 @@ Partial Public Class frmGraficoSlug
         ' the command does nothing.
         If miGraf IsNot Nothing Then
             If esaSer.NumeroDatos > 0 Then
-                Dim sitNotas As Ventana = New Ventana(5, 50, 325, 400)
+                Dim sitNotas As Ventana = New Ventana(New Rectangle(5, 50, 325, 400))
                 sitNotas.Visible = True
                 miGrafico.SituacionNotas = sitNotas
                 If iTipo = 1 Then
@@ -700,7 +700,7 @@ Salida:
                     bDobleClick = False
                     ' A new drawing object is made on each left press. Tool 4 uses it while
                     ' dragging.
-                    oGrafico = New clsGrafico(picMapa)
+                    oGrafico = New funGDI.clsGrafico(picMapa)
 
                     ' Tool 3 starts no tracking. Every other tool does.
                     Select Case nOpcion

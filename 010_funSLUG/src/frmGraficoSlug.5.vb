@@ -240,9 +240,9 @@ Partial Public Class frmGraficoSlug
         ' Boxes 0 and 1 take signed decimals, box 2 takes integers and box 3 takes positive
         ' decimals.
         Select Case nIndex
-            Case 0, 1 : e = limitaTeclas(sender, e, RestriccionTeclas.soloFloat, "")
-            Case 2 : e = limitaTeclas(sender, e, RestriccionTeclas.soloEnteros, "")
-            Case 3 : e = limitaTeclas(sender, e, RestriccionTeclas.soloFloatPositivos, "")
+            Case 0, 1 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
+            Case 2 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
+            Case 3 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
         End Select
     End Sub
 
@@ -293,7 +293,7 @@ Partial Public Class frmGraficoSlug
 
     Private Sub txtInc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
     txtInc_0.KeyPress, txtInc_1.KeyPress, txtInc_2.KeyPress, txtInc_3.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.soloUnDigito, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtInc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _

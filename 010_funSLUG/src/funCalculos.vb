@@ -237,7 +237,7 @@ Public Module funCalculos
             If esaInterpreta.TMAX <= 0 Then
                 ' Estimates TMAX from the last useful time, XX(i - 1), which assumes the
                 ' measurements come in ascending time order.
-                TMAX = ajusta(1, XX(i - 1), 10)  'ESTIMACION DEL DIVISOR DE TIEMPOS REQUERIDO PARA ESCALAR LA VARIABLE T1 ORIGINAL 
+                TMAX = ajusta(CByte(1), XX(i - 1), 10)  'ESTIMACION DEL DIVISOR DE TIEMPOS REQUERIDO PARA ESCALAR LA VARIABLE T1 ORIGINAL 
             Else
                 TMAX = esaInterpreta.TMAX
             End If

@@ -14,6 +14,14 @@ Public Enum tipo_ensayo
     NivelVar
     NivelCte
 End Enum
+''' <summary>
+''' Grupo de límites de controlValorCampo (nFormu) para cada parámetro leído del proyecto:
+''' transmisividad y almacenamiento toman los mismos que los campos 0 y 1 del gráfico (700, 701).
+''' </summary>
+Public Enum rango_Slug
+    TT = 5
+    SS = 5
+End Enum
 
 ''' <summary>
 ''' This extension must match the "*.pst" pattern inside APLI_SLUG_FILTROPROYECTO in both languages.

@@ -86,7 +86,7 @@ Partial Module funSlug
             Dim HMAXI As Single = 1
             Dim sCabeceZ As String
 
-            eGrafi = New funTrasero.clsGrafico With {.TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.IRREGULAR_MEDI, .Nombre = eseEnsayo.Nombre & " (" & Format(eseEnsayo.FechaInicio, "dd/MM/yyyy") & ")"}
+            eGrafi = New funTrasero.clsGrafico With {.TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.XY, .Nombre = eseEnsayo.Nombre & " (" & Format(eseEnsayo.FechaInicio, "dd/MM/yyyy") & ")"}
             sCabece = APLI_PIBE_AVISO211 & " " & EnumToString(esaInterpretacion.MODO)
             sCabeceZ = CType(esaInterpretacion.PuntoObserva, funGene.clsGeoPunto).ToString
             eGrafi.TituloGrafico.Texto = sCabeceZ & "  " & sCabece
@@ -95,7 +95,7 @@ Partial Module funSlug
 
             If esaInterpretacion.hayDatos Then
                 eserie = .SerieMedidasCorregidas
-                eserieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.PUNTO, .miColor = Drawing.Color.Blue, .Grosor = 5, .Visible = (bVisible Or bTodasVisibles), .bMultiSimbol = True, .Tag = sSerieDescensoReal}
+                eserieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.Puntos, .miColor = Drawing.Color.Blue, .Grosor = 5, .Visible = (bVisible Or bTodasVisibles), .bMultiSimbol = True, .Tag = sSerieDescensoReal}
 
                 'creativo!!!
                 ReDim eserieCash.aColor(1)
@@ -125,7 +125,7 @@ Partial Module funSlug
 
             If esaInterpretacion.SerieCurvaSimulada.NumeroDatosBuenos > 5 Then
                 eserie = esaInterpretacion.SerieCurvaSimulada
-                eserieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.LINEA, .miColor = Drawing.Color.Maroon, .Grosor = 1, .Visible = (bVisible Or bTodasVisibles), .Tag = sSerieCurvaSimulada}
+                eserieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.Lineas, .miColor = Drawing.Color.Maroon, .Grosor = 1, .Visible = (bVisible Or bTodasVisibles), .Tag = sSerieCurvaSimulada}
 
                 eGrafi.AddSerie(eserieCash)
                 eserieCash = Nothing
@@ -198,7 +198,7 @@ Partial Module funSlug
                     If eSerieCash IsNot Nothing Then
                         eSerieCash.SerieDatos = eserie
                     Else
-                        eSerieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.LINEA, .miColor = Drawing.Color.Maroon, .Grosor = 1, .Visible = True, .Tag = funPibe.sSerieCurvaSimulada}
+                        eSerieCash = New clsRepresentaSerie(eserie) With {.TipoRepresentacion = funTrasero.funDeclara.Tipo_Representacion.Lineas, .miColor = Drawing.Color.Maroon, .Grosor = 1, .Visible = True, .Tag = funPibe.sSerieCurvaSimulada}
                         miGrafi.AddSerie(eSerieCash)
                         eSerieCash = Nothing
                     End If
