@@ -1,6 +1,6 @@
 Imports funGene.funDeclara
 
-Partial Module funSlug
+Partial Public Module funSlug
     Friend Function confirCerrar(ByRef esaClase As IConNombre_Guarda, ByRef bHayCambios As Boolean, ByVal sMensaje As String) As Boolean
         Dim bRetu As Boolean = True
 

@@ -954,11 +954,11 @@ Friend Class frmDatosEnsayo
         If KeyAscii >= 32 Then 'Las teclas de control pasan
             Select Case nItem
                 Case 14, 15, 16, 17, 18, 19, 24, 25, 26
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Numericos, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
                 Case 22
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Rutas, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras_mas_lista, "")
                 Case 23
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Letras, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
             End Select
         End If
 
@@ -1036,6 +1036,17 @@ Friend Class frmDatosEnsayo
                 bHayCambios = bHayCambios Or bMeMeto
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Panel hijo de la ventana principal (miPapa), en la posición miOrden y situado en andeAndo.
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point)
+        InitializeComponent()
+        MdiParent = miPapa
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
     End Sub
 
 End Class

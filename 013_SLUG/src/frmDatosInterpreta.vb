@@ -648,11 +648,11 @@ Friend Class frmDatosInterpreta
 
                 Select Case nIndex
                     Case 1, 2, 3
-                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.SoloReales, "")
+                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
                     Case 4, 6, 7
-                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.SoloEnteros, "")
+                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
                     Case 8
-                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Porcentaje, "")
+                        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
                 End Select
 
@@ -722,5 +722,16 @@ Friend Class frmDatosInterpreta
         End If
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Panel hijo de la ventana principal (miPapa), en la posición miOrden y situado en andeAndo.
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point)
+        InitializeComponent()
+        MdiParent = miPapa
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
+    End Sub
 
 End Class

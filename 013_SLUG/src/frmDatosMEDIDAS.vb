@@ -1008,9 +1008,9 @@ Partial Friend Class frmDatosMedidas
         If AscII >= 32 Then
             Select Case nColu
                 Case 1
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.formaNumerica, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
                 Case 2
-                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.formaNumericaPositiva, "")
+                    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
             End Select
         End If
@@ -1564,6 +1564,17 @@ Partial Friend Class frmDatosMedidas
         bHayCambios = True
         RaiseEvent HeCambiado(Me)
 
+    End Sub
+
+    ''' <summary>
+    ''' Panel hijo de la ventana principal (miPapa), en la posición miOrden y situado en andeAndo.
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point)
+        InitializeComponent()
+        MdiParent = miPapa
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
     End Sub
 
 End Class

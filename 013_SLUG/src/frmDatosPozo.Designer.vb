@@ -617,7 +617,7 @@ Partial Class frmDatosPozo
         Me.Controls.Add(Me.panTitulo)
         Me.Controls.Add(Me.grpTabla)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.uno
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.MaximizeBox = False
         Me.Name = "frmDatosPozo"
         Me.grpDatos.ResumeLayout(False)

@@ -167,7 +167,7 @@ Friend Class frmDatosPozo
             Dim meVal As metodo_perforacion
             Dim eseItem As vTipoDuplo
             For Each meVal In System.Enum.GetValues(GetType(metodo_perforacion))
-                eseItem = New vTipoDuplo(meVal, EnumToString(meVal))
+                eseItem = New vTipoDuplo(meVal, funHidro.funDeclara.EnumToString(meVal))
                 cmbDatos_3.Items.Add(eseItem)
             Next
 
@@ -287,7 +287,7 @@ Friend Class frmDatosPozo
             End If
         End If
         If cmbDatos_3.Items.Count > 0 Then
-            Dim item As New vTipoDuplo(esePozo.MetodoPerforacion, EnumToString(esePozo.MetodoPerforacion))
+            Dim item As New vTipoDuplo(esePozo.MetodoPerforacion, funHidro.funDeclara.EnumToString(esePozo.MetodoPerforacion))
             ' A new instance is selected, so an entry is found only if vTipoDuplo compares equal
             ' by value.
             cmbDatos_3.SelectedItem = item
@@ -858,12 +858,12 @@ Friend Class frmDatosPozo
         If nChar >= 32 Then
             Select Case nIndex
                 Case 1, 4 'numero + un separador decimal
-                    e = limitaTeclas(sender, e, RestriccionTeclas.NumerosConUnSeparadorDecimal, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
                 Case 2, 3, 5, 6, 7, 8, 9, 21
-                    e = limitaTeclas(sender, e, RestriccionTeclas.SoloNumeros, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
 
                 Case 20, 22
-                    e = limitaTeclasSolo(sender, e, RestriccionTeclas.SoloNumeros, "")
+                    e = limitaTeclasSolo(sender, e, RestriccionTeclas.Solo_numeros, "")
 
             End Select
         End If
@@ -977,5 +977,16 @@ Friend Class frmDatosPozo
         lblActivo.ForeColor = Color.DarkBlue
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Panel hijo de la ventana principal (miPapa), en la posición miOrden y situado en andeAndo.
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point)
+        InitializeComponent()
+        MdiParent = miPapa
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
+    End Sub
 
 End Class

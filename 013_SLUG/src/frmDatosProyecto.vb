@@ -694,7 +694,7 @@ Friend Class frmDatosProyecto
         If iTecla >= 32 Then
             Select Case nIndex
                 Case IFormuChild.tnCamposTexto.nFecha_Month, IFormuChild.tnCamposTexto.nFecha_Year
-                    e = limitaTeclas(sender, e, RestriccionTeclas.nCaracNumer, "")
+                    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
             End Select
         End If
 
@@ -776,5 +776,16 @@ Friend Class frmDatosProyecto
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Panel hijo de la ventana principal (miPapa), en la posición miOrden y situado en andeAndo.
+    ''' </summary>
+    Public Sub New(ByVal miPapa As Form, ByVal miOrden As Integer, ByVal andeAndo As System.Drawing.Point)
+        InitializeComponent()
+        MdiParent = miPapa
+        nIndice = miOrden
+        nOrden = miOrden
+        pAquiEstoy = andeAndo
+    End Sub
 
 End Class

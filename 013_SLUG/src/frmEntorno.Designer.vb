@@ -199,7 +199,7 @@ Partial Class frmEntorno
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Diagonal
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.ForwardDiagonal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmEntorno"

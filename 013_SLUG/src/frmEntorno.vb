@@ -142,7 +142,7 @@ Public Class frmEntorno
     End Sub
 
     Private Sub txtDatos_1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.soloEnteros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
@@ -155,7 +155,7 @@ Public Class frmEntorno
     End Sub
 
     Private Sub txtDatos_2_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_2.KeyPress, txtDatos_3.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.menorQueUno, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
     Private Sub txtDatos_2_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDatos_2.LostFocus, txtDatos_3.LostFocus
         Dim oDato As TextBox = CType(sender, TextBox)

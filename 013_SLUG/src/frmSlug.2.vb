@@ -90,7 +90,7 @@ Partial Public Class frmSlug
                     If fPozoEnsayo.X_UTM > 0 And fPozoEnsayo.Y_UTM > 0 Then
                         Dim fPunto As New brimeTec.clsShapePunto(CSng(fPozoEnsayo.X_UTM), CSng(fPozoEnsayo.Y_UTM))
                         ' Records are numbered from 1, one above the current count.
-                        .Add(fPunto, .Count + 1, "P1", fPozoEnsayo.ToString, fPozoEnsayo.Cota.ToString)
+                        .Add(fPunto, New Object() {.Count + 1, "P1", fPozoEnsayo.ToString, fPozoEnsayo.Cota.ToString})
                         fPunto = Nothing
                     End If
                 Next

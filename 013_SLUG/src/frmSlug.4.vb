@@ -278,14 +278,14 @@ Partial Public Class frmSlug
 
         ' como cambia la ruta del archivo-capa, se cambia el NOmbre interno de la capa
         oCapaPun.ModoEdicion = False
-        ' If writing fails the layer is still added to the view, only without Fuente,
+        ' If writing fails the layer is still added to the view, only without Archivo,
         ' bParaBorrar and the cleared change flag.
         If oCapaPun.ficheroCapaEscribe(oFC) Then
             oFC.Nombre = oCapaPun.Nombre
             oFC.Descripcion = oCapaPun.Descripcion
             oFC.Filtro = oCapaPun.Filtro
             oFC.Fecha = Now
-            oCapaPun.Fuente = oFC
+            oCapaPun.Archivo = oFC
             oCapaPun.bParaBorrar = True
             oCapaPun.HayCambios = False
         End If

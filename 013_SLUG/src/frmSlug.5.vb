@@ -503,11 +503,11 @@ Private Sub lbl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Form
             Case 1
                 ' Pressing a label switches its own panel's gradient. Indexes outside 1 to 3
                 ' change nothing.
-                Me.prPan_1.Gradiente = tipoGradiente.cBltT
+                Me.prPan_1.Gradiente = tipoGradiente.Vertical
             Case 2
-                Me.prPan_2.Gradiente = tipoGradiente.cBltT
+                Me.prPan_2.Gradiente = tipoGradiente.Vertical
             Case 3
-                Me.prPan_3.Gradiente = tipoGradiente.cBltT
+                Me.prPan_3.Gradiente = tipoGradiente.Vertical
         End Select
     End If
 
@@ -538,11 +538,11 @@ Private Sub lbl_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.
         Select Case Nind
             Case 1
                 ' Releasing the label restores the panel's gradient.
-                Me.prPan_1.Gradiente = tipoGradiente.cBlttBo
+                Me.prPan_1.Gradiente = tipoGradiente.Vertical
             Case 2
-                Me.prPan_2.Gradiente = tipoGradiente.cBlttBo
+                Me.prPan_2.Gradiente = tipoGradiente.Vertical
             Case 3
-                Me.prPan_3.Gradiente = tipoGradiente.cBlttBo
+                Me.prPan_3.Gradiente = tipoGradiente.Vertical
         End Select
 
     End If
@@ -604,7 +604,7 @@ Private Sub imgSplitter_Resize(ByVal sender As Object, ByVal e As System.EventAr
 
     g.Clear(imgSplitter.BackColor)
 
-    Dim miPincel As Brush = devuelveBrocha(imgSplitter.ClientRectangle, cBltT, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
+    Dim miPincel As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
 
     g.FillRectangle(miPincel, imgSplitter.ClientRectangle)
     g.Dispose()
