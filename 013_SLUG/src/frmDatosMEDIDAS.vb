@@ -198,7 +198,7 @@ Partial Friend Class frmDatosMedidas
 
         eseProyecto = miProyecto
         ' This loads the first test of the first well, so the project needs at least one of each.
-        Call meteDatos(eseProyecto.LosPozos(0).LosEnsayos(0))
+        Call meteDatos(CType(eseProyecto.LosPozos(0).LosEnsayos(0), clsEnsayoSlug))
 
         bHayCambios = False
 
