@@ -224,8 +224,9 @@ Imports System.Xml
         nIniTramo = 0 : nFinTramo = 0
         decimales_tiempo = 0
         misMedidas = New ArrayList
-        ' Y con la medida del instante 0 (el nivel inicial), primera fila de la tabla de medidas.
-        misMedidas.Add(New oMedida With {.Minu = 0, .Nivel = NivelIni, .Observa = "", .Util = True})
+        ' Y con la medida del instante 0 (el nivel inicial), primera fila de la tabla de medidas;
+        ' no entra en el ajuste, que toma solo las medidas útiles.
+        misMedidas.Add(New oMedida With {.Minu = 0, .Nivel = NivelIni, .Observa = "", .Util = False})
         misInterpreta = New List(Of clsInterpretaSlug)
         ' Todo ensayo nuevo empieza con una interpretación por defecto.
         misInterpreta.Add(New clsInterpretaSlug(Me) With {.IDE = 1})
