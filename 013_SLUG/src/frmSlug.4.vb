@@ -532,23 +532,27 @@ Partial Public Class frmSlug
 
         fDatPozo.Visible = True
         fDatPozo.BringToFront()
+        fDatPozo.Activate()
 
     End Sub
     Private Sub verEnsayo(ByVal eseEnsayo As funSLUG.clsEnsayoSlug)
 
         fDatEnsayo.Visible = True
         fDatEnsayo.BringToFront()
+        fDatEnsayo.Activate()
 
     End Sub
     Private Sub verMedidas(ByVal eseEnsayo As funSLUG.clsEnsayoSlug)
         fDatMedida.Ensayo = eseEnsayo
         fDatMedida.Visible = True
         fDatMedida.BringToFront()
+        fDatMedida.Activate()
     End Sub
     Private Sub verInterpreta(ByVal esaInterpreta As funSLUG.clsInterpretaSlug)
 
         fDatInter.Visible = True
         fDatInter.BringToFront()
+        fDatInter.Activate()
 
     End Sub
     Public Sub cmdBoton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _

@@ -24,6 +24,8 @@ Public Module funMain
         '' Iniciar-mensaje
         If bVerAcercaDe Then
             fSplash = New frmPresenta
+            ' Set before the window exists: changing it later rebuilds the window, and under Mono the first one stays on screen.
+            fSplash.ShowInTaskbar = False
             fSplash.Show()
             fSplash.Refresh()
         End If
