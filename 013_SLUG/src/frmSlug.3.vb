@@ -133,6 +133,7 @@ Partial Public Class frmSlug
                 Me.creaBotonesGlass(eseItem)
 
                 Me.fDatProyec.BringToFront()
+                Me.soloVisible(Me.fDatProyec)
                 Me.fDatProyec.Activate()
             Case 2
                 funDeclara.elToolTip.SetToolTip(Me.lbl_2, Me.fDatPozo.Pozo.Nombre)

@@ -528,10 +528,21 @@ Partial Public Class frmSlug
         bHayProyecto = True
 
     End Sub
+    ''' <summary>
+    ''' Leaves only this data panel shown; under Mono, BringToFront alone does not change which docked
+    ''' MDI child is on top.
+    ''' </summary>
+    Private Sub soloVisible(ByVal esaForm As Form)
+        esaForm.Visible = True
+        For Each oForm As Form In misFormus
+            If Not oForm Is esaForm Then oForm.Visible = False
+        Next
+    End Sub
     Private Sub verPozo(ByVal esePozo As funSLUG.clsPozoEnsayo)
 
         fDatPozo.Visible = True
         fDatPozo.BringToFront()
+        soloVisible(fDatPozo)
         fDatPozo.Activate()
 
     End Sub
@@ -539,6 +550,7 @@ Partial Public Class frmSlug
 
         fDatEnsayo.Visible = True
         fDatEnsayo.BringToFront()
+        soloVisible(fDatEnsayo)
         fDatEnsayo.Activate()
 
     End Sub
@@ -546,12 +558,14 @@ Partial Public Class frmSlug
         fDatMedida.Ensayo = eseEnsayo
         fDatMedida.Visible = True
         fDatMedida.BringToFront()
+        soloVisible(fDatMedida)
         fDatMedida.Activate()
     End Sub
     Private Sub verInterpreta(ByVal esaInterpreta As funSLUG.clsInterpretaSlug)
 
         fDatInter.Visible = True
         fDatInter.BringToFront()
+        soloVisible(fDatInter)
         fDatInter.Activate()
 
     End Sub
