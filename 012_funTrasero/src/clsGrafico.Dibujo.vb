@@ -26,6 +26,14 @@ Partial Public Class clsGrafico
                 End If
             Next
 
+            ' An axis with TopeZoom set zooms to the whole range of its data (the scale button
+            ' turns it on and asks for a redraw).
+            For Each eje As clsEje In {oEjeX, oEjeY, oEjeY_2}
+                If eje.TopeZoom AndAlso eje.ValorMin <= eje.ValorMax Then
+                    eje.ZoomMin = eje.ValorMin : eje.ZoomMax = eje.ValorMax
+                End If
+            Next
+
             Dim lapiz As New Pen(Color.Black, 1)
             oEjeX.dibujaMe(G, Me.TratamientoTemporal, CInt(miAreaDibu.Left), CInt(miAreaDibu.Right), CInt(miAreaDibu.Bottom), CInt(miAreaDibu.Top),
                            numSeriesBar > 0, 5, pintaCuadricula, True, lapiz, Not oEjeX.SoyTemporal, pintaCuadricula)
