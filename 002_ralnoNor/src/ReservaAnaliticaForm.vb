@@ -78,7 +78,7 @@ Public Class ReservaAnaliticaForm
     End Sub
 
     Private Sub NumericUpDown_KeyPress(sender As Object, e As KeyPressEventArgs) Handles smNumericUpDown2.KeyPress, stNumericUpDown1.KeyPress, sNumericUpDown3.KeyPress, LNumericUpDown4.KeyPress, INumericUpDown5.KeyPress
-        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.DecimalSignado, "")
+        e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
 
 End Class

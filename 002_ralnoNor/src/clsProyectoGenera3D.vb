@@ -490,13 +490,13 @@ Public Class clsProyectoGenera3D
         Select Case nIndex
             Case 1
                 _miCapa1 = laCapa
-                nombreCapa1 = If(laCapa Is Nothing, "", laCapa.Fuente.NombreCompleto)
+                nombreCapa1 = If(laCapa Is Nothing, "", laCapa.Archivo.NombreCompleto)
             Case 2
                 _miCapa2 = laCapa
-                nombreCapa2 = If(laCapa Is Nothing, "", laCapa.Fuente.NombreCompleto)
+                nombreCapa2 = If(laCapa Is Nothing, "", laCapa.Archivo.NombreCompleto)
             Case 3
                 _miCapa3 = laCapa
-                ArchiCuerpos = If(laCapa Is Nothing, "", laCapa.Fuente.NombreCompleto)
+                ArchiCuerpos = If(laCapa Is Nothing, "", laCapa.Archivo.NombreCompleto)
         End Select
     End Function
     ''' <summary>

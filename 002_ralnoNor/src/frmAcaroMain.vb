@@ -66,7 +66,7 @@ Public Class frmAcaroMain
                 ' Crear la serie suma
                 '
                 Dim nuevaSerie As New funTrasero.clsSerieDatosTempo
-                nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Serie_Temporal
+                nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Otra
                 nuevaSerie.TipoValor = TipoValorSerie.VALOR_TIPO_Reserva
                 nuevaSerie.TratamientoTemporal = Tratamiento_Temporal.Mensual
                 nuevaSerie.Intervalo = 1
@@ -153,11 +153,11 @@ Public Class frmAcaroMain
         nBoton = funGene.funMisce.getIndex(elBoton.Name)
         '---------
         laCapa = _miFormularioVista.capaActiva
-        ' AndAlso keeps the cast to clsCapaShape from running on layers that are not polygons.
-        If laCapa.Tipo_Capa = funCapas.TipoCapa.Poligonos AndAlso Not laCapa.ModoEdicion AndAlso CType(laCapa, clsCapaShape).FileOpen Then
+        ' AndAlso keeps the cast to clsCapaShape from running on layers that are not shapefiles.
+        If laCapa.Tipo_Capa = funCapas.TipoCapa.tipoShape AndAlso Not laCapa.ModoEdicion AndAlso CType(laCapa, clsCapaShape).FileOpen Then
             With CType(laCapa, clsCapaShape)
-                If UCase(laCapa.Fuente.NombreArchivo) = "ALI_ACUI" AndAlso fDirec.comboSelect = "Acuífero" Then
-                    elTema = fDirec.get_linSelect("Acuífero", False)
+                If UCase(laCapa.Archivo.NombreArchivo) = "ALI_ACUI" AndAlso fDirec.comboSelect = "Acuífero" Then
+                    elTema = fDirec.linSelect("Acuífero", False)
                     If Not elTema Is Nothing Then
                         If Not funDeclara.controlConexionBD Then
                             Exit Sub
@@ -588,7 +588,7 @@ Public Class frmAcaroMain
                 ' y almacenarlas en el objeto adecuado
                 '
                 esaSerieReser = New clsSerieDatosTempo
-                esaSerieReser.TipoSerieTemporal = Tipo_Serie_Temporal.Serie_Piezometrica
+                esaSerieReser.TipoSerieTemporal = Tipo_Serie_Temporal.Piezometría
                 esaSerieReser.TipoValor = TipoValorSerie.VALOR_TIPO_Cota
                 esaSerieReser.TratamientoTemporal = Tratamiento_Temporal.Diario
                 esaSerieReser.Intervalo = 1
@@ -653,7 +653,7 @@ Public Class frmAcaroMain
                     '
                     Dim valSuma As Single
                     Dim nuevaSerie As New funTrasero.clsSerieDatosTempo
-                    nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Serie_Temporal
+                    nuevaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Otra
                     nuevaSerie.TipoValor = TipoValorSerie.VALOR_TIPO_Reserva
                     nuevaSerie.TratamientoTemporal = Tratamiento_Temporal.Mensual
                     nuevaSerie.Intervalo = 1
@@ -718,7 +718,7 @@ Public Class frmAcaroMain
         ' Usarla para realizar series temporales de reservas
         '
         esaReserTempoTotal = New clsSerieDatosTempo
-        esaReserTempoTotal.TipoSerieTemporal = Tipo_Serie_Temporal.Serie_Temporal
+        esaReserTempoTotal.TipoSerieTemporal = Tipo_Serie_Temporal.Otra
         esaReserTempoTotal.TipoValor = TipoValorSerie.VALOR_TIPO_Reserva
         esaReserTempoTotal.TratamientoTemporal = seriePiezo.TratamientoTemporal
         esaReserTempoTotal.Intervalo = seriePiezo.Intervalo
@@ -962,7 +962,7 @@ Public Class frmAcaroMain
                 ' Crear serie temporal para las reservas
                 '
                 esaReserTempoTotal = New clsSerieDatosTempo
-                esaReserTempoTotal.TipoSerieTemporal = Tipo_Serie_Temporal.Serie_Temporal
+                esaReserTempoTotal.TipoSerieTemporal = Tipo_Serie_Temporal.Otra
                 esaReserTempoTotal.TipoValor = TipoValorSerie.VALOR_TIPO_Reserva
                 esaReserTempoTotal.TratamientoTemporal = Tratamiento_Temporal.Mensual
                 esaReserTempoTotal.Intervalo = 1

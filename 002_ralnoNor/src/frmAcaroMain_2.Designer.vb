@@ -128,7 +128,7 @@ Partial Class frmAcaroMain_2
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Radial
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.DesdeCentro
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmAcaroMain_2"

@@ -132,9 +132,9 @@ Public Class frmAcaroMain_2
 
                 serieFinal = New funTrasero.clsSerieDatosTempo
                 With serieFinal
-                    .TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.AGREGADA_MENSUAL
-                    .TipoValor = funTrasero.funDeclara.Tipo_Valor.MEDIOS_TOTALES
-                    .TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.ITERPOLADOR
+                    .TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Otra
+                    .TipoValor = funTrasero.funDeclara.TipoValorSerie.VALOR_TIPO_Reserva
+                    .TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.mensual
                     .Intervalo = 1
                     .Nombre = sNombreTabla
                     .FechaInicio = dFecha
@@ -326,8 +326,8 @@ Public Class frmAcaroMain_2
                                                 'interpolado
                                                 If Not serieCota Is Nothing AndAlso _
                                                             serieCota.NumeroDatosBuenos > 0 AndAlso _
-                                                            serieCota.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.AGREGADA AndAlso _
-                                                            serieCota.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.ITERPOLADOR Then
+                                                            serieCota.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Piezometría AndAlso _
+                                                            serieCota.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.diario Then
 
                                                     ' Sector series are named TE_<code>_<sector>: code
                                                     ' A1 and sector 2 give TE_A1_2. These names become
@@ -419,8 +419,8 @@ Public Class frmAcaroMain_2
                                         'interpolado
                                         If Not serieCota Is Nothing AndAlso _
                                                     serieCota.NumeroDatosBuenos > 0 AndAlso _
-                                                    serieCota.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.AGREGADA AndAlso _
-                                                    serieCota.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.ITERPOLADOR Then
+                                                    serieCota.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Piezometría AndAlso _
+                                                    serieCota.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.diario Then
 
                                             serieCota.Nombre = sNombreSerieCota
                                             serieCota.Tag = oRegInfo

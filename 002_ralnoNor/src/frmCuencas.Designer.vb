@@ -158,7 +158,7 @@ Partial Class frmCuencas
     Me.CtlDataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
     Me.CtlDataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
     Me.CtlDataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-    Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Declive_Central
+    Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.DesdeCentro
     '
     'Label4
     '

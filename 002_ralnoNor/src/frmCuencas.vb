@@ -380,7 +380,7 @@ Public Class frmCuencas
           misGeometrias.Clear()
           misGeometrias.Add(miGeometria)
 
-          miNuevaCapa = funShapes.creaCapaShape(funCapas.TipoFormas.Cuenca, "Cuenca vertiente", _
+          miNuevaCapa = funShapes.creaCapaShape(funCapas.TipoFormas.Poligonos, "Cuenca vertiente", _
                                         miCamposSHP, misGeometrias, miValores)
 
           ' Dividing the polygon area by 1,000,000 turns square metres into km², e.g. 25,000,000
@@ -434,7 +434,7 @@ Public Class frmCuencas
   End Sub
 
   Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-    e = limitaTeclas(sender, e, RestriccionTeclas.Flotantes, "")
+    e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 
   End Sub
 

@@ -113,7 +113,7 @@ Public Class frmListaAcuiferos
             BoundsSpecified.X Or BoundsSpecified.Y)
 
         ' This is set first so idiomaError reports the language that failed.
-        sIdioma = IdiomaDeLaLibreria
+        sIdioma = funGene.funDeclara.IdiomaDeLaLibreria
         Establecer_Idioma()
 
         Me.Text = _titulo

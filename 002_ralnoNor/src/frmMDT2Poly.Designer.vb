@@ -661,7 +661,7 @@ Partial Class frmMDT2Poly
         Me.ctlDataGrid_2.Titulo_Color1 = System.Drawing.Color.Silver
         Me.ctlDataGrid_2.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.ctlDataGrid_2.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.ctlDataGrid_2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Backward_Diagonal
+        Me.ctlDataGrid_2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.BackwardDiagonal
         '
         'frmMDT2Poly
         '

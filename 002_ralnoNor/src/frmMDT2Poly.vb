@@ -192,7 +192,7 @@ Public Class frmMDT2Poly
                         Next
                         'aquí se crea la capa de polígonos
                         If aPuntos.Count > 0 Then
-                            aCapa = creaCapaShape(TipoFormas.PoligonoShape, txtDatos_0.Text, _
+                            aCapa = creaCapaShape(TipoFormas.Poligonos, txtDatos_0.Text, _
                                               desdeAcumu, aPuntos, desCodigos)
                         End If
                     End If
@@ -727,7 +727,7 @@ Public Class frmMDT2Poly
     End Sub
 
     Private Sub txtDatos_1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.SoloEnteros, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
@@ -740,7 +740,7 @@ Public Class frmMDT2Poly
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_11.KeyPress, _
                         txtDatos_21.KeyPress, txtDatos_12.KeyPress, txtDatos_22.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.SinRestricciones, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Ninguna, "")
 
     End Sub
 

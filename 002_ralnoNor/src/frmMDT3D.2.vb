@@ -232,7 +232,7 @@ Partial Public Class frmMDT3D
             For Each oCap3d In cmbDatos_1.Items
                 Dim nVTDO As funGene.funDeclara.vTipoDuploObjeto = oCap3d
                 Dim olas = CType(nVTDO.oDato, clsCapaShape)
-                If (olas.Fuente.NombreCompleto = ElProyecto3D.nombreCapa1) Then
+                If (olas.Archivo.NombreCompleto = ElProyecto3D.nombreCapa1) Then
                     cmbDatos_1.SelectedItem = oCap3d
                     ElProyecto3D.meteCapa(1, olas)
                 End If
@@ -244,7 +244,7 @@ Partial Public Class frmMDT3D
             For Each oCap3d In cmbDatos_2.Items
                 Dim nVTDO As funGene.funDeclara.vTipoDuploObjeto = oCap3d
                 Dim olas = CType(nVTDO.oDato, clsCapaShape)
-                If (olas.Fuente.NombreCompleto = ElProyecto3D.nombreCapa2) Then
+                If (olas.Archivo.NombreCompleto = ElProyecto3D.nombreCapa2) Then
                     cmbDatos_2.SelectedItem = oCap3d
                     ElProyecto3D.meteCapa(2, olas)
                 End If
@@ -334,7 +334,7 @@ Partial Public Class frmMDT3D
                 ' Each profile expects its database in Archivos under the same base name, e.g.
                 ' "P1.shp" pairs with "Archivos\P1.mdb". The file is not checked here.
                 oPerf.ArchiMDB = New clsArchivo(ElProyecto3D.oDirZona & "Archivos\" & OArchi.NombreArchivo & ".mdb", "", "", "")
-                .Add(New funDeclara.vTipoDuploObjeto(oPerf, OArchi.NombreArchivoExtension), Color.DarkRed)
+                .Add(New funGene.funDeclara.vTipoDuploObjeto(oPerf, OArchi.NombreArchivoExtension), Color.DarkRed)
                 oPerf = Nothing
                 OArchi = Nothing
             Next

@@ -50,7 +50,7 @@ Partial Public Class frmMDT3D
         picEstado_1.BackgroundImage = My.Resources.gear_time
         '
         If ElProyecto3D.CapaLin.ModoEdicion = False Then
-            If ElProyecto3D.CapaLin.Tipo_Elemento = funCapas.TipoFormas.SISTEMAcontactoPOLILINEA Then
+            If ElProyecto3D.CapaLin.Tipo_Elemento = funCapas.TipoFormas.Lineas Then
                 If ElProyecto3D.CapaLin.FileOpen Then
                     ' The form stays disabled while DoEvents runs in the loops below, so only
                     ' the progress window's cancel can act. The form is enabled again on every
@@ -303,7 +303,7 @@ SigoCorta3:
         Dim miCapaNue As clsCapaShape
         Dim misCampos As ArrayList, misRegis As ArrayList, misIDEs As ArrayList
         Dim miDato, lista1, losDatos As DataRow
-        Dim tipoCuerpo As TipoFormas = TipoFormas.SISTEMAcuerpoLITOLOGICO
+        Dim tipoCuerpo As TipoFormas = TipoFormas.Poligonos
         Dim miQuad As clsGeoRectangulo
         Dim lista2() As Object
 
@@ -382,7 +382,7 @@ SigoCorta3:
                         If miCapaNue IsNot Nothing Then
                             If miCapaNue.Nombre <> "" Then
                                 If miCapaNue.ficheroCapaEscribe(New clsArchivo(ElProyecto3D.ArchiCuerpos, "", "", "")) Then
-                                    If _miVista.AddCapa(miCapaNue.Tipo_Capa, miCapaNue.Fuente, miCapaNue) Then
+                                    If _miVista.AddCapa(miCapaNue.Tipo_Capa, miCapaNue.Archivo, miCapaNue) Then
                                         _miVista.actualizaMapa(miCapaNue)
                                         aEstado(2) = True
                                     End If
@@ -494,10 +494,10 @@ SigoCorta3:
         For Each miCapa In _miVista.Enumera
             If TypeOf miCapa Is clsCapaShape Then
                 esaCapa = miCapa
-                If esaCapa.Tipo_Elemento = TipoFormas.SISTEMAcontactoPOLILINEA Then
+                If esaCapa.Tipo_Elemento = TipoFormas.Lineas Then
                     cmbDatos_1.Items.Add(New vTipoDuploObjeto(esaCapa, esaCapa.Nombre))
                 End If
-                If esaCapa.Tipo_Elemento = TipoFormas.SISTEMAcuerpoLITOLOGICO Then
+                If esaCapa.Tipo_Elemento = TipoFormas.Poligonos Then
                     cmbDatos_2.Items.Add(New vTipoDuploObjeto(esaCapa, esaCapa.Nombre))
                 End If
             End If
@@ -524,7 +524,7 @@ SigoCorta3:
         aEstado(1) = False
         aEstado(2) = False
         txtDatos_0.Text = "Delimitación de cuerpos"
-        ElProyecto3D.miRect = _miVista.GetRecuadroMapa(TipoRecuadroVista.TOTAL)
+        ElProyecto3D.miRect = _miVista.GetRecuadroMapa(TipoRecuadroVista.Maximo)
         cargaDatosPro3D()
         ' Cleared after cargaDatosPro3D so that the freshly loaded state starts as unchanged.
         ElProyecto3D.HayCambios = False

@@ -47,7 +47,7 @@ Partial Public Class frmMDT3D
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         '' Toma las polilineas de perfiles y las mete en la tabla
         If ElProyecto3D.CapaLin IsNot Nothing Then
-            If ElProyecto3D.CapaLin.Tipo_Elemento = TipoFormas.Polilinea Then
+            If ElProyecto3D.CapaLin.Tipo_Elemento = TipoFormas.Lineas Then
                 '' abrimos solo lectura
                 If Not ElProyecto3D.CapaLin.ModoEdicion Then
                     If ElProyecto3D.CapaLin.FileOpen Then
@@ -410,7 +410,7 @@ Partial Public Class frmMDT3D
 
             If miLitRa.Count > 0 Then
                 Dim otraLista As clsCapaShape
-                otraLista = creaCapaShape(TipoFormas.Punto, "Delimitación de cuerpos (puntos)", miCampos, miLitRa, misPntos)
+                otraLista = creaCapaShape(TipoFormas.Puntos, "Delimitación de cuerpos (puntos)", miCampos, miLitRa, misPntos)
                 If otraLista IsNot Nothing Then
                     If otraLista.Nombre <> "" Then
                         ' The layer is handed on only when it was created with a name.
@@ -453,7 +453,7 @@ Partial Public Class frmMDT3D
         Dim laRefer As ArrayList
         laRefer = New ArrayList
         laRefer.Add(laRefe)
-        newMarco = creaCapaShape(TipoFormas.Polilinea, "Marco " + ElProyecto3D.Nombre, losCampos, misShapes, laRefer)
+        newMarco = creaCapaShape(TipoFormas.Lineas, "Marco " + ElProyecto3D.Nombre, losCampos, misShapes, laRefer)
 
         If newMarco IsNot Nothing Then
             If newMarco.Nombre <> "" Then
@@ -473,7 +473,7 @@ Partial Public Class frmMDT3D
                 Dim miMallaPoli As clsMallaPoly
 
                 miArchi = New clsArchivo(ElProyecto3D.ArchiCuerpos, "", "", "")
-                miCapa = CType(cargaCapaDesdeArchi(TipoCapa.Poligono, miArchi), clsCapaShape)
+                miCapa = CType(cargaCapaDesdeArchi(TipoCapa.tipoShape, miArchi), clsCapaShape)
                 Dim lasShapes As ArrayList
                 lasShapes = devuelveElementosDeCapa(miCapa)
 

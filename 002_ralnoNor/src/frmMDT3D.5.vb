@@ -379,7 +379,7 @@ Partial Public Class frmMDT3D
 #Region "Textos"
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_22.KeyPress, txtDatos_21.KeyPress, txtDatos_12.KeyPress, txtDatos_11.KeyPress
         ' Only whole numbers can be typed into the four coordinate boxes.
-        e = limitaTeclas(sender, e, RestriccionTeclas.NumerosEnteros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_22.LostFocus, txtDatos_21.LostFocus, txtDatos_12.LostFocus, txtDatos_11.LostFocus

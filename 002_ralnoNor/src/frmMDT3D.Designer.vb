@@ -797,7 +797,7 @@ Partial Class frmMDT3D
         Me.ctlDataGrid_1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.ctlDataGrid_1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.ctlDataGrid_1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Horizontal_Simetrico_Abajo
+        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'GroupBox7
         '
@@ -852,7 +852,7 @@ Partial Class frmMDT3D
         Me.ctlDataGrid_2.Titulo_Color1 = System.Drawing.Color.Silver
         Me.ctlDataGrid_2.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.ctlDataGrid_2.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.ctlDataGrid_2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Horizontal_Simetrico_Abajo
+        Me.ctlDataGrid_2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'Button12
         '
@@ -1077,7 +1077,7 @@ Partial Class frmMDT3D
         Me.CtlDataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.CtlDataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.CtlDataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Horizontal_Simetrico_Abajo
+        Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'Button11
         '

@@ -66,6 +66,10 @@ Partial Public Class frmMDT3D
     ''' This starts at 0 until it is set.
     ''' </summary>
     Private nOperacion As Integer
+    ''' <summary>Values of nOperacion: the index of ComboBox_1 (0 is the contacts layer to points in the database).</summary>
+    Private Enum PendienteOperacion
+        RECORDOnuevo = 0
+    End Enum
 
     ''' <summary>
     ''' RaiseEvent does nothing when no handler is attached, so raising this event is harmless if

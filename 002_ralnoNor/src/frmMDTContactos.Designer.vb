@@ -254,7 +254,7 @@ Partial Class frmMDTContactos
         Me.ctlDataGrid_1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.ctlDataGrid_1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.ctlDataGrid_1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.n
+        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Vertical
         '
         'Label5
         '

@@ -30,7 +30,7 @@ Public Class frmMDTContactos
         _miVista = oVista
         ' Only a layer whose Tipo_Elemento is Poligono is kept. Any other layer leaves the form
         ' with no active layer, and DaButi keeps Button2 disabled.
-        If laCapa IsNot Nothing AndAlso laCapa.Tipo_Elemento = TipoFormas.Poligono Then
+        If laCapa IsNot Nothing AndAlso laCapa.Tipo_Elemento = TipoFormas.Poligonos Then
             _miCapa = laCapa
             sTitu2 = "Capa activa: " & Me._miCapa.Nombre
         Else
@@ -335,7 +335,7 @@ Public Class frmMDTContactos
         ' A layer in edit mode is left untouched and nothing is produced.
         If _miCapa.ModoEdicion Then Exit Sub
 
-        If CType(_miCapa, clsCapa).Tipo_Elemento = TipoFormas.Poligono Then
+        If CType(_miCapa, clsCapa).Tipo_Elemento = TipoFormas.Poligonos Then
             If _miCapa.FileOpen() Then
                 Dim registrosTotales, nReg As Integer
                 Dim nRecno As Integer
@@ -634,7 +634,7 @@ Public Class frmMDTContactos
     End Sub
 
     Private Sub txtDatosX_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatosX.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Enteros, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub txtDatosX_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatosX.LostFocus
         DaButi()

@@ -163,7 +163,7 @@ Partial Public Class frmMDTCorteDeSondeos
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim puntero As Cursor = Cursor.Current
         If _miVista.Count > 0 Then
-            miRect = _miVista.GetRecuadroMapa(TipoRecuadroVista.VistaEnTrabajo)
+            miRect = _miVista.GetRecuadroMapa(TipoRecuadroVista.Actual)
             Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
             Label5.Text = "Min: " & Format(miRect.xMin, "###,###") & " - " & Format(miRect.yMin, "#,###,###") & Space(5) & "Max: " & Format(miRect.xMax, "###,###") & " - " & Format(miRect.yMax, "#,###,###")
 
@@ -205,10 +205,10 @@ Partial Public Class frmMDTCorteDeSondeos
         If DaButi() Then
             shpPerfil = miPerfil.ArchiSHP
             ArchiMDB = miPerfil.ArchiMDB
-            miCapa = cargaCapaDesdeArchi(TipoCapa.CapaShapefile, shpPerfil)
+            miCapa = cargaCapaDesdeArchi(TipoCapa.tipoShape, shpPerfil)
             If Not miCapa Is Nothing Then
                 ' Only polyline shapefiles are processed. Any other layer produces no output.
-                If miCapa.Tipo_Capa = TipoCapa.CapaShapefile AndAlso miCapa.Tipo_Elemento = TipoFormas.Polilinea Then
+                If miCapa.Tipo_Capa = TipoCapa.tipoShape AndAlso miCapa.Tipo_Elemento = TipoFormas.Lineas Then
                     If CType(miCapa, clsCapaShape).FileOpen Then
                         miCapaShape = CType(miCapa, clsCapaShape)
                         lasPoli = New ArrayList
@@ -419,7 +419,7 @@ Partial Public Class frmMDTCorteDeSondeos
     End Sub
 
     Private Sub txtDatos_10_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_30.KeyPress, txtDatos_20.KeyPress, txtDatos_10.KeyPress, txtDatos_40.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.No_Enteros, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
     Private Sub txtDatos_10_LostFocus(sender As Object, e As System.EventArgs) Handles txtDatos_30.LostFocus, txtDatos_20.LostFocus, txtDatos_10.LostFocus, txtDatos_40.LostFocus
         Dim tBox As TextBox
@@ -446,7 +446,7 @@ Partial Public Class frmMDTCorteDeSondeos
         DaButi()
     End Sub
     Private Sub txtDatos_11_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_22.KeyPress, txtDatos_21.KeyPress, txtDatos_12.KeyPress, txtDatos_11.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.No_Enteros_Negativos, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
     Private Sub txtDatos_11_LostFocus(sender As Object, e As System.EventArgs) Handles txtDatos_22.LostFocus, txtDatos_21.LostFocus, txtDatos_12.LostFocus, txtDatos_11.LostFocus
         Dim tBox As TextBox
@@ -479,7 +479,7 @@ Partial Public Class frmMDTCorteDeSondeos
     End Sub
 
     Private Sub txtDatos_31_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_41.KeyPress, txtDatos_31.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.No_Enteros_Negativos, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
     Private Sub txtDatos_31_LostFocus(sender As Object, e As System.EventArgs) Handles txtDatos_41.LostFocus, txtDatos_31.LostFocus
         Dim tBox As TextBox

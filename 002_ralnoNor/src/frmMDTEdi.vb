@@ -88,14 +88,14 @@ Partial Public Class frmMDTEdi
     End Sub
 
     Private Sub txtDatos_1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Letras, "")
+        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_12.KeyPress, txtDatos_11.KeyPress
-        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.DobleNumero, "")
+        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_12.LostFocus, txtDatos_11.LostFocus

@@ -151,7 +151,7 @@ Public Class frmMDTOpera
                 Dim miMalla As clsMallaSingle
 
                 If Not laCapaPoly Is Nothing Then
-                    If laCapaPoly.Tipo_Elemento = TipoFormas.Poligono Then
+                    If laCapaPoly.Tipo_Elemento = TipoFormas.Poligonos Then
                         If laCapaPoly.FileOpen() Then
                             Dim nValor As Integer
                             nValor = NumericUpDown_0.Value
@@ -181,7 +181,7 @@ Public Class frmMDTOpera
             Case -1
                 'Para generar MDT con elementos de base de datos
                 If Not laCapaPoly Is Nothing Then
-                    If laCapaPoly.Tipo_Elemento = TipoFormas.Poligono Then
+                    If laCapaPoly.Tipo_Elemento = TipoFormas.Poligonos Then
 
                         Dim consulta As String
                         Dim path As String
@@ -207,7 +207,7 @@ Public Class frmMDTOpera
                             nValor = NumericUpDown_0.Value
                             miMalla = New clsMallaSingle(laCapaPoly.xMin, laCapaPoly.yMin, laCapaPoly.xMax, laCapaPoly.yMax, nValor, nValor, -1, True)
 
-                            laCapaPoly.TablaCapa.abreDBF()
+                            CType(laCapaPoly.TablaCapa, clsTablaDBF).abreDBF()
                             Dim nIDE As Integer
 
                             Dim fila As DataRow
@@ -251,7 +251,7 @@ Public Class frmMDTOpera
                                 ' to devuelveFila.
                                 nRow += 1
                             Next
-                            laCapaPoly.TablaCapa.cierraDBF()
+                            CType(laCapaPoly.TablaCapa, clsTablaDBF).cierraDBF()
                             laCapaPoly.FileClose()
                             funMDT.grabaMalla(miMalla)
                         End If
@@ -510,7 +510,7 @@ Public Class frmMDTOpera
             ' Only shape layers of polygon type are offered.
             If TypeOf eseCapa Is clsCapaShape Then
                 esaCapaShape = eseCapa
-                If eseCapa.Tipo_Elemento = TipoFormas.Poligono Then
+                If eseCapa.Tipo_Elemento = TipoFormas.Poligonos Then
 
                     Me.cmbDatos_0.Items.Add( _
                         New vTipoDuploObjeto(esaCapaShape, _
@@ -547,7 +547,7 @@ Public Class frmMDTOpera
     End Sub
 
     Private Sub txtDatos_1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = limitaTeclas(sender, e, TiposDecimal, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
@@ -563,7 +563,7 @@ Public Class frmMDTOpera
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_11.KeyPress, txtDatos_12.KeyPress, txtDatos_21.KeyPress, txtDatos_22.KeyPress
-        e = limitaTeclas(sender, e, TiposNumerico, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
 
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_11.LostFocus, txtDatos_12.LostFocus, txtDatos_21.LostFocus, txtDatos_22.LostFocus

@@ -26,7 +26,7 @@ Public Class frmMDTPerfil
         ' _miCapaA is set only for a vector active layer. Otherwise it stays Nothing, which keeps
         ' Button2 disabled.
         If _miVista.Count > 0 AndAlso _
-            _miVista.capaActiva.Tipo_Capa = funCapas.TipoCapa.cwCapaVectorial Then
+            _miVista.capaActiva.Tipo_Capa = funCapas.TipoCapa.tipoShape Then
             _miCapaA = CType(_miVista.capaActiva, clsCapaShape)
         Else
             _miCapaA = Nothing
@@ -219,7 +219,7 @@ Public Class frmMDTPerfil
             End If
 
             '---- se han creado los puntos sobre una recta. Ahora saco el MapInfo
-            If _miCapaA.Tipo_Elemento = TipoFormas.cwLinea Then
+            If _miCapaA.Tipo_Elemento = TipoFormas.Lineas Then
                 MisDatosDeCampo = _miCapaA.identificaFilas(CType(aPuntos.ToArray(GetType(PointF)), PointF()), _
                                 0.1F, _miVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.Actual))
             Else
@@ -320,7 +320,7 @@ Public Class frmMDTPerfil
             miSerie2.insertarDatosVector(aX, aCotas, -1, -1)
 
             miGrafi = New clsGrafico
-            miGrafi.TipoDeSeries = Tipo_Serie.Tipo_XY
+            miGrafi.TipoDeSeries = Tipo_Serie.XY
             miGrafi.Nombre = "Perfil topográfico"
 
             miGrafi.EjeX.Obliga0 = True
@@ -345,11 +345,11 @@ Public Class frmMDTPerfil
             Dim miColor As System.Drawing.Color
             Dim eTipoRepre As Tipo_Representacion
 
-            eTipoRepre = Tipo_Representacion.repreLinea
+            eTipoRepre = Tipo_Representacion.Lineas
             miColor = System.Drawing.Color.Red
             miGrafi.AddSerie(miSerie, eTipoRepre, miColor, 1, True, 1)
 
-            eTipoRepre = Tipo_Representacion.repreValoresPuntos
+            eTipoRepre = Tipo_Representacion.Puntos
             miColor = Color.Blue
             miGrafi.AddSerie(miSerie2, eTipoRepre, miColor, 1, True, 1)
 
@@ -386,7 +386,7 @@ Public Class frmMDTPerfil
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_11.KeyPress, txtDatos_12.KeyPress, txtDatos_21.KeyPress, txtDatos_22.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.Numerico, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
 
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_11.LostFocus, txtDatos_12.LostFocus, txtDatos_21.LostFocus, txtDatos_22.LostFocus

@@ -18,7 +18,7 @@ Public Class frmMDTPerfilLito
     ' Only a point shape layer is kept. Any other layer leaves _miCapaA as Nothing, which keeps
     ' DaButi false for the life of the form.
     If _miVista.Count > 0 Then
-      If _miVista.capaActiva.Tipo_Capa = brimeTec.funCapas.TipoCapa.GrupoPuntosShape Then
+      If _miVista.capaActiva.Tipo_Capa = brimeTec.funCapas.TipoCapa.tipoShape Then
         _miCapaA = _miVista.capaActiva
       Else
         _miCapaA = Nothing
@@ -318,7 +318,7 @@ Public Class frmMDTPerfilLito
 
       miGrafi = New funTrasero.clsGrafico
       With miGrafi
-        .TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.Perfiles
+        .TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.XY
         .Nombre = "Perfil topográfico"
         With .EjeX
           .Obliga0 = True
@@ -344,7 +344,7 @@ Public Class frmMDTPerfilLito
         .bordeIzquierdo = 35
 
         .pintaCuadricula = pintaCuadricula
-        Dim eseTipo As funTrasero.funDeclara.Tipo_Representacion = funTrasero.funDeclara.Tipo_Representacion.LineDots
+        Dim eseTipo As funTrasero.funDeclara.Tipo_Representacion = funTrasero.funDeclara.Tipo_Representacion.Lineas
 
         eseColor = Color.Blue
         .AddSerie(serieMDT, eseTipo, eseColor, 1, True, 1)
@@ -418,7 +418,7 @@ Public Class frmMDTPerfilLito
 
   Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_12.KeyPress, txtDatos_11.KeyPress, txtDatos_22.KeyPress, txtDatos_21.KeyPress
     'REAL
-    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Real, "")
+    e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
   End Sub
 
   Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_21.LostFocus, txtDatos_22.LostFocus, txtDatos_12.LostFocus, txtDatos_11.LostFocus

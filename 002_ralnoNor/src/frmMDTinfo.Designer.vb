@@ -140,7 +140,7 @@ Partial Class frmMDTinfo
     Me.CtlBotonBouncingHover2.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
     Me.CtlBotonBouncingHover2.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
     Me.CtlBotonBouncingHover2.DrawBorder = True
-    Me.CtlBotonBouncingHover2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.BotonFlat
+    Me.CtlBotonBouncingHover2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
     Me.CtlBotonBouncingHover2.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
     Me.CtlBotonBouncingHover2.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
     Me.CtlBotonBouncingHover2.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -149,7 +149,7 @@ Partial Class frmMDTinfo
     Me.CtlBotonBouncingHover2.Imagen2 = CType(resources.GetObject("CtlBotonBouncingHover2.Imagen2"), System.Drawing.Image)
     Me.CtlBotonBouncingHover2.Location = New System.Drawing.Point(175, 102)
     Me.CtlBotonBouncingHover2.Name = "CtlBotonBouncingHover2"
-    Me.CtlBotonBouncingHover2.Relleno = funGDI.funRelleno.tipoGradiente.ArribaAbajo
+    Me.CtlBotonBouncingHover2.Relleno = funGDI.funRelleno.tipoGradiente.Vertical
     Me.CtlBotonBouncingHover2.SelectedColor1 = System.Drawing.Color.Khaki
     Me.CtlBotonBouncingHover2.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
     Me.CtlBotonBouncingHover2.SelectedForeColor = System.Drawing.SystemColors.ControlText

@@ -69,7 +69,7 @@ Public Class frmMDTinfo
     ' With an empty view nothing is read, and any model loaded earlier stays in use.
     If _miVista.Count > 0 Then
       ' Only visible items set the extent. The same rectangle is kept for the double-click zoom.
-      miRect = _miVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.SoloVisibles)
+      miRect = _miVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.Maximo)
       Cursor.Current = Cursors.WaitCursor
       ' The bounds are shown before the read starts. The format drops decimals, so 727221.4 shows
       ' as 727,221, with the group separator taken from the current culture.
@@ -94,7 +94,7 @@ Public Class frmMDTinfo
 
   Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress, txtDatos_2.KeyPress
     ' Only the X and Y boxes are limited to real-number keys; the MDT box is not.
-    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Real, "")
+    e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
   End Sub
 
   Private Sub chapuzaECW()

@@ -82,7 +82,7 @@ Public Class frmOperMDT
 
         ' Does nothing unless the switch button is on and the shape is a polygon. The labels are
         ' still cleared first, so a refused call leaves every label empty.
-        If Not eseEle Is Nothing AndAlso eseEle.Tipo = brimeTec.funCapas.TipoFormas.cPoligono And Me.CheckBox3.Checked Then
+        If Not eseEle Is Nothing AndAlso eseEle.Tipo = brimeTec.funCapas.TipoFormas.Poligonos And Me.CheckBox3.Checked Then
 
             _miElemento = eseEle
 

@@ -100,7 +100,7 @@ Public Class frmPrecipita
             ' Clears the results first so that any early exit leaves the boxes empty.
             iniciaControles()
 
-            If eseEle IsNot Nothing AndAlso eseEle.Tipo = funCapas.TipoFormas.I1poligono Then
+            If eseEle IsNot Nothing AndAlso eseEle.Tipo = funCapas.TipoFormas.Poligonos Then
                 If CheckBox3.Checked Then
                     '1.-guarda el elemento que se ha seleccionado
                     _miElemento = eseEle

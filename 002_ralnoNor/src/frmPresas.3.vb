@@ -14,7 +14,7 @@ Partial Public Class frmPresas
         ' aPresas(1) holds the dam height set in the parameters panel. With no element 1, the
         ' click is ignored without a message.
         If UBound(aPresas) > 0 Then
-            If UCase(_miFormularioVista.capaActiva.Fuente.NombreArchivo) = "ALI_CUEN" Then
+            If UCase(_miFormularioVista.capaActiva.Archivo.NombreArchivo) = "ALI_CUEN" Then
                 ' The search tolerance grows with the view scale but never drops below 5. A scale
                 ' of 10000 gives 20, and a scale of 1000 gives 2, which is raised to 5.
                 wTablaCuenca = _miFormularioVista.DoBusca(nXX, nYY, funGene.funMates.fMax(Of Single)(5, CSng(_miFormularioVista.EscalaVista / 500)), wRect, 0)
@@ -80,7 +80,7 @@ Partial Public Class frmPresas
                         nT = CInt(TextBox3.Text)
                         If nT > 1000 Then _miFormularioVista.EscalaVista = nT
                     ElseIf bRecuadroEstudio Then
-                        _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Estudio), True, True, True, False)
+                        _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.ZonaEstudio), True, True, True, False)
                     Else
                         _miFormularioVista.RefrescaEstaVista(True, True)
                     End If
@@ -91,7 +91,7 @@ Partial Public Class frmPresas
                     ' of the loaded dam.
                     RaiseEvent CambioEnTabla(miPresa.nItem.ToString, nXX, nYY, nAlto)
                 ElseIf bRecuadroEstudio Then
-                    _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Estudio), True, True, True, False)
+                    _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.ZonaEstudio), True, True, True, False)
                 End If
             End If
         End If
@@ -320,7 +320,7 @@ Partial Public Class frmPresas
                     For i = 0 To wTablaPresas.Rows.Count - 1
                         nXI1 = wTablaPresas.Rows(i).Item("X_PUNTO")
                         nYI1 = wTablaPresas.Rows(i).Item("Y_PUNTO")
-                        If funGene.funTopo.puntoDentro(nXI1, nYI1, _miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Recorrer)) Then
+                        If funGene.funTopo.puntoDentro(nXI1, nYI1, _miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Actual)) Then
                             brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sIdentif, nXI1, nYI1, 0, 10, True, miPen, miBrush)
                         End If
                     Next

@@ -47,7 +47,7 @@ Partial Public Class frmPresas
             lstCampos.Add(aVals.ToArray)
             aVals = Nothing
         Next
-        miCapa = brimeTec.funShapes.creaCapaShape(brimeTec.funCapas.TipoFormas.Poligono, "Presas calculadas", aCampos, lstPresas, lstCampos)
+        miCapa = brimeTec.funShapes.creaCapaShape(brimeTec.funCapas.TipoFormas.Poligonos, "Presas calculadas", aCampos, lstPresas, lstCampos)
         RaiseEvent TengoUnSapo(miCapa)
     End Sub
     Private Sub DataGrid1_CurrentCellChanged(sender As Object, e As System.EventArgs) Handles DataGrid1.CurrentCellChanged
@@ -198,7 +198,7 @@ Partial Public Class frmPresas
         End Select
     End Sub
     Private Sub TextBox3_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Enteros, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub TextBox3_LostFocus(sender As Object, e As System.EventArgs) Handles TextBox3.LostFocus
         ' Keeps the limit within 1000..1000000; an empty or non-numeric text reads as 0 and
@@ -207,7 +207,7 @@ Partial Public Class frmPresas
         If Val(TextBox3.Text) > 1000000 Then TextBox3.Text = "1000000"
     End Sub
     Private Sub txtEle_1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtEle_1.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Enteros, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub txtEle_1_LostFocus(sender As Object, e As System.EventArgs) Handles txtEle_1.LostFocus
         Dim TextoVale, TopeMax, TopeMin As Single

@@ -53,7 +53,7 @@ Partial Class frmProcesoLargoPresas
         Me.barProg1.ColorText = System.Drawing.Color.LightYellow
         Me.barProg1.DegradadoCentral = True
         Me.barProg1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.barProg1.GradientStyle = funGDI.funRelleno.tipoGradiente.Personalizado
+        Me.barProg1.GradientStyle = funGDI.funRelleno.tipoGradiente.Vertical
         Me.barProg1.Location = New System.Drawing.Point(0, 93)
         Me.barProg1.Name = "barProg1"
         Me.barProg1.Position = 50

@@ -320,7 +320,7 @@ Partial Public Class frmTablaPresas
 
         ' Needs at least two dam entries, since the upper bound must be above zero.
         If UBound(aPresas) > 0 Then
-            If UCase(_miFormularioVista.capaActiva.Fuente.NombreArchivo()) = "ALI_CUEN" Then
+            If UCase(_miFormularioVista.capaActiva.Archivo.NombreArchivo()) = "ALI_CUEN" Then
                 ' The search tolerance grows with scale, e.g. scale 25000 gives 50, and it never
                 ' drops below 5.
                 oro = _miFormularioVista.DoBusca(nXX, nYY, fMax(5.0F, CSng(_miFormularioVista.EscalaVista / 500.0)), area, 0)
@@ -384,7 +384,7 @@ Partial Public Class frmTablaPresas
                     End If
                 Else
                     If bRecuadroEstudio Then
-                        _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.estudio), True, True, True, False)
+                        _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.ZonaEstudio), True, True, True, False)
                     Else
                         _miFormularioVista.RefrescaEstaVista(True, True)
                     End If
@@ -398,7 +398,7 @@ Partial Public Class frmTablaPresas
 
             Else
                 If bRecuadroEstudio Then
-                    _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.estudio), True, True, True, False)
+                    _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(funVistas.TipoRecuadroVista.ZonaEstudio), True, True, True, False)
                 End If
             End If
 

@@ -297,17 +297,17 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover5.BackColor2 = System.Drawing.SystemColors.Control
         Me.CtlBotonBouncingHover5.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover5.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.CtlBotonBouncingHover5.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.CtlBotonBouncingHover5.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.CtlBotonBouncingHover5.ClickColor1 = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover5.ClickColor2 = System.Drawing.SystemColors.Window
-        Me.CtlBotonBouncingHover5.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.CtlBotonBouncingHover5.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover5.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CtlBotonBouncingHover5.HoverColor1 = System.Drawing.SystemColors.Window
         Me.CtlBotonBouncingHover5.HoverColor2 = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover5.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.CtlBotonBouncingHover5.Location = New System.Drawing.Point(101, 8)
         Me.CtlBotonBouncingHover5.Name = "CtlBotonBouncingHover5"
-        Me.CtlBotonBouncingHover5.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.CtlBotonBouncingHover5.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.CtlBotonBouncingHover5.SelectedColor1 = System.Drawing.Color.Khaki
         Me.CtlBotonBouncingHover5.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.CtlBotonBouncingHover5.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1300,7 +1300,7 @@ Partial Class frmTablaPresas
         Me.CtlPanelRelleno5.Controls.Add(Me.optBoton_3)
         Me.CtlPanelRelleno5.Controls.Add(Me.optBoton_2)
         Me.CtlPanelRelleno5.DegradadoCentral = True
-        Me.CtlPanelRelleno5.Gradiente = funGDI.funRelleno.tipoGradiente.gradenteC2NormalHorizontal
+        Me.CtlPanelRelleno5.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.CtlPanelRelleno5.Location = New System.Drawing.Point(30, 350)
         Me.CtlPanelRelleno5.Name = "CtlPanelRelleno5"
         Me.CtlPanelRelleno5.Size = New System.Drawing.Size(143, 45)
@@ -1315,18 +1315,18 @@ Partial Class frmTablaPresas
         Me.optBoton_3.BorderHover = True
         Me.optBoton_3.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.optBoton_3.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.optBoton_3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Toggle
+        Me.optBoton_3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Check
         Me.optBoton_3.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_3.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_3.DrawBorder = True
-        Me.optBoton_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.optBoton_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.optBoton_3.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_3.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_3.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.optBoton_3.Image = CType(resources.GetObject("optBoton_3.Image"), System.Drawing.Image)
         Me.optBoton_3.Location = New System.Drawing.Point(38, 2)
         Me.optBoton_3.Name = "optBoton_3"
-        Me.optBoton_3.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.optBoton_3.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.optBoton_3.SelectedColor1 = System.Drawing.Color.Khaki
         Me.optBoton_3.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.optBoton_3.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1345,18 +1345,18 @@ Partial Class frmTablaPresas
         Me.optBoton_2.BorderHover = True
         Me.optBoton_2.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.optBoton_2.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.optBoton_2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.optBoton_2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.optBoton_2.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_2.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_2.DrawBorder = True
-        Me.optBoton_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.optBoton_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.optBoton_2.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_2.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_2.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.optBoton_2.Image = CType(resources.GetObject("optBoton_2.Image"), System.Drawing.Image)
         Me.optBoton_2.Location = New System.Drawing.Point(2, 2)
         Me.optBoton_2.Name = "optBoton_2"
-        Me.optBoton_2.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.optBoton_2.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.optBoton_2.SelectedColor1 = System.Drawing.Color.Khaki
         Me.optBoton_2.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.optBoton_2.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1379,7 +1379,7 @@ Partial Class frmTablaPresas
         Me.CtlPanelRelleno4.Controls.Add(Me.picEle_0)
         Me.CtlPanelRelleno4.Controls.Add(Me.picTitulo_1)
         Me.CtlPanelRelleno4.DegradadoCentral = True
-        Me.CtlPanelRelleno4.Gradiente = funGDI.funRelleno.tipoGradiente.gradenteC2X2Centrado_HorizonalHacia_Arriba
+        Me.CtlPanelRelleno4.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.CtlPanelRelleno4.Location = New System.Drawing.Point(30, 408)
         Me.CtlPanelRelleno4.Name = "CtlPanelRelleno4"
         Me.CtlPanelRelleno4.Size = New System.Drawing.Size(165, 92)
@@ -1487,11 +1487,11 @@ Partial Class frmTablaPresas
         Me.btnEle_4.BorderHover = True
         Me.btnEle_4.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.btnEle_4.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.btnEle_4.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.btnEle_4.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.btnEle_4.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_4.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_4.DrawBorder = True
-        Me.btnEle_4.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.btnEle_4.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.btnEle_4.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_4.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_4.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1500,7 +1500,7 @@ Partial Class frmTablaPresas
         Me.btnEle_4.Imagen2 = CType(resources.GetObject("btnEle_4.Imagen2"), System.Drawing.Image)
         Me.btnEle_4.Location = New System.Drawing.Point(0, -1)
         Me.btnEle_4.Name = "btnEle_4"
-        Me.btnEle_4.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.btnEle_4.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.btnEle_4.SelectedColor1 = System.Drawing.Color.Khaki
         Me.btnEle_4.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.btnEle_4.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1550,11 +1550,11 @@ Partial Class frmTablaPresas
         Me.btnEle_3.BorderHover = True
         Me.btnEle_3.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.btnEle_3.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.btnEle_3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.btnEle_3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.btnEle_3.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_3.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_3.DrawBorder = True
-        Me.btnEle_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.btnEle_3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.btnEle_3.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_3.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_3.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1563,7 +1563,7 @@ Partial Class frmTablaPresas
         Me.btnEle_3.Imagen2 = CType(resources.GetObject("btnEle_3.Imagen2"), System.Drawing.Image)
         Me.btnEle_3.Location = New System.Drawing.Point(0, -1)
         Me.btnEle_3.Name = "btnEle_3"
-        Me.btnEle_3.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.btnEle_3.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.btnEle_3.SelectedColor1 = System.Drawing.Color.Khaki
         Me.btnEle_3.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.btnEle_3.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1613,11 +1613,11 @@ Partial Class frmTablaPresas
         Me.btnEle_2.BorderHover = True
         Me.btnEle_2.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.btnEle_2.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.btnEle_2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.btnEle_2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.btnEle_2.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_2.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_2.DrawBorder = True
-        Me.btnEle_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.btnEle_2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.btnEle_2.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_2.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_2.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1626,7 +1626,7 @@ Partial Class frmTablaPresas
         Me.btnEle_2.Imagen2 = CType(resources.GetObject("btnEle_2.Imagen2"), System.Drawing.Image)
         Me.btnEle_2.Location = New System.Drawing.Point(0, -1)
         Me.btnEle_2.Name = "btnEle_2"
-        Me.btnEle_2.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.btnEle_2.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.btnEle_2.SelectedColor1 = System.Drawing.Color.Khaki
         Me.btnEle_2.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.btnEle_2.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1677,11 +1677,11 @@ Partial Class frmTablaPresas
         Me.btnEle_1.BorderHover = True
         Me.btnEle_1.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.btnEle_1.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.btnEle_1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.btnEle_1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.btnEle_1.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_1.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_1.DrawBorder = True
-        Me.btnEle_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.btnEle_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.btnEle_1.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.btnEle_1.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.btnEle_1.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1690,7 +1690,7 @@ Partial Class frmTablaPresas
         Me.btnEle_1.Imagen2 = CType(resources.GetObject("btnEle_1.Imagen2"), System.Drawing.Image)
         Me.btnEle_1.Location = New System.Drawing.Point(0, -1)
         Me.btnEle_1.Name = "btnEle_1"
-        Me.btnEle_1.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.btnEle_1.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.btnEle_1.SelectedColor1 = System.Drawing.Color.Khaki
         Me.btnEle_1.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.btnEle_1.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1741,7 +1741,7 @@ Partial Class frmTablaPresas
         Me.CtlPanelRelleno3.Controls.Add(Me.CheckBox3)
         Me.CtlPanelRelleno3.Controls.Add(Me.CheckBox2)
         Me.CtlPanelRelleno3.DegradadoCentral = False
-        Me.CtlPanelRelleno3.Gradiente = funGDI.funRelleno.tipoGradiente.gradenteC2NormalVertical
+        Me.CtlPanelRelleno3.Gradiente = funGDI.funRelleno.tipoGradiente.Vertical
         Me.CtlPanelRelleno3.Location = New System.Drawing.Point(0, 175)
         Me.CtlPanelRelleno3.Name = "CtlPanelRelleno3"
         Me.CtlPanelRelleno3.Size = New System.Drawing.Size(216, 36)
@@ -1781,7 +1781,7 @@ Partial Class frmTablaPresas
         Me.CtlPanelRelleno1.Controls.Add(Me.CtlBotonBouncingHover2)
         Me.CtlPanelRelleno1.Controls.Add(Me.CtlBotonBouncingHover1)
         Me.CtlPanelRelleno1.DegradadoCentral = True
-        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.gradenteC2NormalHorizontal
+        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.CtlPanelRelleno1.Location = New System.Drawing.Point(0, 0)
         Me.CtlPanelRelleno1.Name = "CtlPanelRelleno1"
         Me.CtlPanelRelleno1.Size = New System.Drawing.Size(218, 45)
@@ -1796,7 +1796,7 @@ Partial Class frmTablaPresas
         Me.CtlPanelRelleno2.Controls.Add(Me.optBoton_1)
         Me.CtlPanelRelleno2.Controls.Add(Me.optBoton_0)
         Me.CtlPanelRelleno2.DegradadoCentral = True
-        Me.CtlPanelRelleno2.Gradiente = funGDI.funRelleno.tipoGradiente.gradenteC2NormalHorizontal
+        Me.CtlPanelRelleno2.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.CtlPanelRelleno2.Location = New System.Drawing.Point(40, 0)
         Me.CtlPanelRelleno2.Name = "CtlPanelRelleno2"
         Me.CtlPanelRelleno2.Size = New System.Drawing.Size(143, 45)
@@ -1810,18 +1810,18 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover4.BorderHover = True
         Me.CtlBotonBouncingHover4.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover4.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.CtlBotonBouncingHover4.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.CtlBotonBouncingHover4.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.CtlBotonBouncingHover4.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover4.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover4.DrawBorder = True
-        Me.CtlBotonBouncingHover4.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.CtlBotonBouncingHover4.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover4.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover4.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover4.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.CtlBotonBouncingHover4.Image = CType(resources.GetObject("CtlBotonBouncingHover4.Image"), System.Drawing.Image)
         Me.CtlBotonBouncingHover4.Location = New System.Drawing.Point(107, 2)
         Me.CtlBotonBouncingHover4.Name = "CtlBotonBouncingHover4"
-        Me.CtlBotonBouncingHover4.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.CtlBotonBouncingHover4.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.CtlBotonBouncingHover4.SelectedColor1 = System.Drawing.Color.Khaki
         Me.CtlBotonBouncingHover4.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.CtlBotonBouncingHover4.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1840,18 +1840,18 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover3.BorderHover = True
         Me.CtlBotonBouncingHover3.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover3.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.CtlBotonBouncingHover3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.CtlBotonBouncingHover3.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.CtlBotonBouncingHover3.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover3.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover3.DrawBorder = True
-        Me.CtlBotonBouncingHover3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.CtlBotonBouncingHover3.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover3.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover3.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover3.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.CtlBotonBouncingHover3.Image = CType(resources.GetObject("CtlBotonBouncingHover3.Image"), System.Drawing.Image)
         Me.CtlBotonBouncingHover3.Location = New System.Drawing.Point(72, 2)
         Me.CtlBotonBouncingHover3.Name = "CtlBotonBouncingHover3"
-        Me.CtlBotonBouncingHover3.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.CtlBotonBouncingHover3.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.CtlBotonBouncingHover3.SelectedColor1 = System.Drawing.Color.Khaki
         Me.CtlBotonBouncingHover3.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.CtlBotonBouncingHover3.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1870,18 +1870,18 @@ Partial Class frmTablaPresas
         Me.optBoton_1.BorderHover = True
         Me.optBoton_1.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.optBoton_1.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.optBoton_1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.RadioButton
+        Me.optBoton_1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Alternative
         Me.optBoton_1.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_1.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_1.DrawBorder = True
-        Me.optBoton_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.optBoton_1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.optBoton_1.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_1.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_1.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.optBoton_1.Image = CType(resources.GetObject("optBoton_1.Image"), System.Drawing.Image)
         Me.optBoton_1.Location = New System.Drawing.Point(37, 2)
         Me.optBoton_1.Name = "optBoton_1"
-        Me.optBoton_1.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.optBoton_1.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.optBoton_1.SelectedColor1 = System.Drawing.Color.Khaki
         Me.optBoton_1.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.optBoton_1.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1900,18 +1900,18 @@ Partial Class frmTablaPresas
         Me.optBoton_0.BorderHover = True
         Me.optBoton_0.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.optBoton_0.BorderNormalColor = System.Drawing.SystemColors.ControlDark
-        Me.optBoton_0.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.RadioButton
+        Me.optBoton_0.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Alternative
         Me.optBoton_0.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_0.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_0.DrawBorder = True
-        Me.optBoton_0.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.optBoton_0.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.optBoton_0.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.optBoton_0.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.optBoton_0.HoverForeColor = System.Drawing.SystemColors.ControlText
         Me.optBoton_0.Image = CType(resources.GetObject("optBoton_0.Image"), System.Drawing.Image)
         Me.optBoton_0.Location = New System.Drawing.Point(2, 2)
         Me.optBoton_0.Name = "optBoton_0"
-        Me.optBoton_0.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.optBoton_0.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.optBoton_0.Selected = True
         Me.optBoton_0.SelectedColor1 = System.Drawing.Color.Khaki
         Me.optBoton_0.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
@@ -1931,11 +1931,11 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover2.BorderHover = True
         Me.CtlBotonBouncingHover2.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover2.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.CtlBotonBouncingHover2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.CtlBotonBouncingHover2.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.CtlBotonBouncingHover2.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover2.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover2.DrawBorder = True
-        Me.CtlBotonBouncingHover2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.CtlBotonBouncingHover2.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover2.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover2.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover2.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1944,7 +1944,7 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover2.Imagen2 = CType(resources.GetObject("CtlBotonBouncingHover2.Imagen2"), System.Drawing.Image)
         Me.CtlBotonBouncingHover2.Location = New System.Drawing.Point(193, 8)
         Me.CtlBotonBouncingHover2.Name = "CtlBotonBouncingHover2"
-        Me.CtlBotonBouncingHover2.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.CtlBotonBouncingHover2.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.CtlBotonBouncingHover2.SelectedColor1 = System.Drawing.Color.Khaki
         Me.CtlBotonBouncingHover2.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.CtlBotonBouncingHover2.SelectedForeColor = System.Drawing.SystemColors.ControlText
@@ -1963,11 +1963,11 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover1.BorderHover = True
         Me.CtlBotonBouncingHover1.BorderHoverColor = System.Drawing.SystemColors.Highlight
         Me.CtlBotonBouncingHover1.BorderNormalColor = System.Drawing.SystemColors.Control
-        Me.CtlBotonBouncingHover1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.NormalButton
+        Me.CtlBotonBouncingHover1.ButtonType = braraZo.ctlBotonBouncingHover.BouncingHoverButtonType.Normal
         Me.CtlBotonBouncingHover1.ClickColor1 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover1.ClickColor2 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover1.DrawBorder = True
-        Me.CtlBotonBouncingHover1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Buttom
+        Me.CtlBotonBouncingHover1.FlatStyle = braraZo.ctlBotonBouncingHover.FltStyle.Standard
         Me.CtlBotonBouncingHover1.HoverColor1 = System.Drawing.Color.FromArgb(CType(CType(152, Byte), Integer), CType(CType(168, Byte), Integer), CType(CType(216, Byte), Integer))
         Me.CtlBotonBouncingHover1.HoverColor2 = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(96, Byte), Integer), CType(CType(184, Byte), Integer))
         Me.CtlBotonBouncingHover1.HoverForeColor = System.Drawing.SystemColors.ControlText
@@ -1977,7 +1977,7 @@ Partial Class frmTablaPresas
         Me.CtlBotonBouncingHover1.Imagen3 = CType(resources.GetObject("CtlBotonBouncingHover1.Imagen3"), System.Drawing.Image)
         Me.CtlBotonBouncingHover1.Location = New System.Drawing.Point(2, 2)
         Me.CtlBotonBouncingHover1.Name = "CtlBotonBouncingHover1"
-        Me.CtlBotonBouncingHover1.Relleno = funGDI.funRelleno.tipoGradiente.Solido
+        Me.CtlBotonBouncingHover1.Relleno = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.CtlBotonBouncingHover1.SelectedColor1 = System.Drawing.Color.Khaki
         Me.CtlBotonBouncingHover1.SelectedColor2 = System.Drawing.Color.DarkGoldenrod
         Me.CtlBotonBouncingHover1.SelectedForeColor = System.Drawing.SystemColors.ControlText

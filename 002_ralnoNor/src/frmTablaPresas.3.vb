@@ -196,7 +196,7 @@ Partial Public Class frmTablaPresas
             x = wTablaPresas.Rows(i).Item("X_PUNTO")
             y = wTablaPresas.Rows(i).Item("Y_PUNTO")
 
-            If funTopo.puntoDentro(x, y, _miFormularioVista.GetRecuadroMapa(PROYECTO.funVistas.TipoRecuadroVista.vista)) = True Then
+            If funTopo.puntoDentro(x, y, _miFormularioVista.GetRecuadroMapa(PROYECTO.funVistas.TipoRecuadroVista.Actual)) = True Then
                 brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sDepo, x, y, 0, 10, True, pluma, brocha)
             End If
         Next

@@ -291,7 +291,7 @@ Partial Public Class frmTablaPresas
                 ' polygon. objetCampos and objetridades are shared by both layers.
                 objetRegistro.Clear()
                 objetRegistro.Add(objetShape)
-                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligono, "Presa " & nIdPresa, objetCampos, objetRegistro, objetridades)
+                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligonos, "Presa " & nIdPresa, objetCampos, objetRegistro, objetridades)
                 ' The "_3_" infix keeps these files apart from the Presa_<ID>.shp and
                 ' Cuenca_<ID>.shp written by chapuzaCostes2.
                 sArchi = dirTrabajoPresas & "Presa_3_" & (nIdPresa) & ".shp"
@@ -302,7 +302,7 @@ Partial Public Class frmTablaPresas
             If objetShape.Count > 0 Then
                 objetRegistro.Clear()
                 objetRegistro.Add(objetShape)
-                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligono, "Cuenca vertiente " & nIdPresa, objetCampos, objetRegistro, objetridades)
+                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligonos, "Cuenca vertiente " & nIdPresa, objetCampos, objetRegistro, objetridades)
                 sArchi = dirTrabajoPresas & "Cuenca_3_" & (nIdPresa) & ".shp"
                 objetCapa.ficheroCapaEscribe(New clsArchivo(sArchi, "", "", ""))
             End If
@@ -555,7 +555,7 @@ SIGUIENTE:
             If objetShape.Count > 0 Then
                 objetRegistro.Clear()
                 objetRegistro.Add(objetShape)
-                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligono, "Presa " & nIdPresa, objetCampos, objetRegistro, objetridades)
+                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligonos, "Presa " & nIdPresa, objetCampos, objetRegistro, objetridades)
                 ' The names carry no infix, so these layers are separate from the "_3_" files.
                 sArchi = dirTrabajoPresas & "Presa_" & (nIdPresa) & ".shp"
 
@@ -565,7 +565,7 @@ SIGUIENTE:
             If objetShape.Count > 0 Then
                 objetRegistro.Clear()
                 objetRegistro.Add(objetShape)
-                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligono, "Cuenca vertiente " & nIdPresa, objetCampos, objetRegistro, objetridades)
+                objetCapa = BrimeTec.funShapes.creaCapaShape(BrimeTec.funCapas.TipoFormas.Poligonos, "Cuenca vertiente " & nIdPresa, objetCampos, objetRegistro, objetridades)
                 sArchi = dirTrabajoPresas & "Cuenca_" & (nIdPresa) & ".shp"
                 objetCapa.ficheroCapaEscribe(New clsArchivo(sArchi, "", "", ""))
             End If

@@ -145,7 +145,7 @@ Partial Public Class frmTablaPresas
                 arrayRegistros.Clear()
                 arrayRegistros.Add(shapeTemp)
 
-                capaTemp = funShapes.creaCapaShape(funCapas.TipoFormas.POLIGONO, "Cuenca vertiente " & sNombre, arrayCampos, arrayRegistros, arrayRegistrosInsertar)
+                capaTemp = funShapes.creaCapaShape(funCapas.TipoFormas.Poligonos, "Cuenca vertiente " & sNombre, arrayCampos, arrayRegistros, arrayRegistrosInsertar)
 
                 ' dirTrabajoPresas is joined with no separator, so it must end in a backslash. For
                 ' "TIBI" the file is ...CapasPresas\Cuenca_TIBI.shp.
@@ -341,7 +341,7 @@ Partial Public Class frmTablaPresas
             If shapeTemp.Count > 0 Then
                 arrayRegistros.Clear()
                 arrayRegistros.Add(shapeTemp)
-                capaTemp = funShapes.creaCapaShape(funCapas.TipoFormas.POLIGONO, "Cuenca vertiente " & sNombre, arrayCampos, arrayRegistros, arrayRegistrosInsertar)
+                capaTemp = funShapes.creaCapaShape(funCapas.TipoFormas.Poligonos, "Cuenca vertiente " & sNombre, arrayCampos, arrayRegistros, arrayRegistrosInsertar)
 
                 ' With the "Presa_" prefix, site "16" is written as Cuenca_Presa_16.shp. Names in
                 ' chapuCalculaEmbalses have no such prefix, so the two routines never produce the

@@ -127,7 +127,7 @@ Partial Class frmUneCapas
         Me.ctlDataGrid_1.Titulo_Color1 = System.Drawing.Color.Silver
         Me.ctlDataGrid_1.Titulo_Color2 = System.Drawing.SystemColors.Control
         Me.ctlDataGrid_1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Inclinacion_Izda
+        Me.ctlDataGrid_1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.BackwardDiagonal
         '
         'GroupBox1
         '

@@ -220,7 +220,7 @@ Public Class frmUneCapas
         ' line runs afterwards, so the form always starts as desconocido until the user picks a
         ' type.
         Me.ComboBox_1.SelectedIndex = 0
-        tipoDeElementos = brimeTec.funCapas.TipoFormas.desconocido
+        tipoDeElementos = brimeTec.funCapas.TipoFormas.Ninguna
 
     End Sub
 
@@ -364,7 +364,7 @@ Public Class frmUneCapas
                 oArchivoTemp.NombreCompleto = MiFila("Path").ToString
                 If oArchivoTemp.NombreArchivo <> "" And oArchivoTemp.ExtensionArchivo.ToLower = "shp" Then
                     Dim oLayerChapuzas As brimeTec.clsCapaShape
-                    oLayerChapuzas = brimeTec.funCapas.cargaCapaDesdeArchi(brimeTec.funCapas.TipoCapa.FicheroShapeFile, oArchivoTemp)
+                    oLayerChapuzas = brimeTec.funCapas.cargaCapaDesdeArchi(brimeTec.funCapas.TipoCapa.tipoShape, oArchivoTemp)
                     If Not oLayerChapuzas Is Nothing Then
 
                         ' Files whose geometry type differs from the selected one are skipped
@@ -432,7 +432,7 @@ Public Class frmUneCapas
                         If miCapaFinal.ficheroCapaEscribe(oArchivoSHP) Then
                             ' The layer is added to the view only if the file was written, and the
                             ' map is refreshed only if the add succeeded.
-                            If _miVista.AddCapa(miCapaFinal.Tipo_Capa, miCapaFinal.Fuente, miCapaFinal) Then
+                            If _miVista.AddCapa(miCapaFinal.Tipo_Capa, miCapaFinal.Archivo, miCapaFinal) Then
                                 _miVista.actualizaMapa(miCapaFinal)
                             End If
                         End If

@@ -303,7 +303,7 @@ Partial Public Module funPresas
                                     ' "Cuenca_Presa_2001.shp", which later messages and CUENCA_SHP
                                     ' use.
                                     sNomPre = "Cuenca_" + sNomPre + ".shp"
-                                    miCapa = creaCapaShape(TipoFormas.poligono, "Cuenca vertiente " + sNomPre, miCamp, miColPo, misRegi)
+                                    miCapa = creaCapaShape(TipoFormas.Poligonos, "Cuenca vertiente " + sNomPre, miCamp, miColPo, misRegi)
 
                                     Dim sCapa As String
                                     ' Files go into a Cuencas subfolder next to the database.

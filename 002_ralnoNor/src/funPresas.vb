@@ -1,4 +1,4 @@
-Imports System.Drawing
+﻿Imports System.Drawing
 Imports funGene
 Imports funGene.funTopo
 Imports brimeTec
@@ -493,7 +493,8 @@ TalMaNoSale:
                 If Not misPoligonos Is Nothing AndAlso misPoligonos.Count > 0 Then
 
                     For Each miAnular In misPoligonos
-                        Call miPoligono.Add(miAnular, vUTMMasc.vX_Y)
+                        ' Mode 2 stores each hole counter-clockwise.
+                        Call miPoligono.Add(miAnular, 2)
                     Next
 
                     Call miPoligono.calculos()
@@ -627,8 +628,8 @@ TalMaNoSale:
                                     miDistanciaMin = miDistancia1
 
                                     nIiPun = nIte
-                                    pPuntoI_Ii = New clsPunto(miPunto)
-                                    pPuntoI_Ip = New clsPunto(miPuntoCorte)
+                                    pPuntoI_Ii = New clsPunto(miPunto.X, miPunto.Y)
+                                    pPuntoI_Ip = New clsPunto(miPuntoCorte.X, miPuntoCorte.Y)
                                     nIpCurvaI = miPunto.Linea2.IdePuntoIni
                                     nIiCadenaF = miPunto.Linea2.IdePuntoFin
                                     nIiCadenaI = miPuntoCorte.Linea2.IdePuntoIni

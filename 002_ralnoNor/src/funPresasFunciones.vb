@@ -242,7 +242,7 @@ Partial Public Module funPresas
                                     ' Cuenca_Presa_Def_12.shp.
                                     nombPresa = "Cuenca_" & nombPresa & ".shp"
 
-                                    Dim oCapa As brimeTec.clsCapa = brimeTec.funShapes.creaCapaShape(brimeTec.funCapas.TipoFormas.Poligono, "Cuenca vertiente " & nombPresa, aCampos, aListaCuencas, aListas2)
+                                    Dim oCapa As brimeTec.clsCapa = brimeTec.funShapes.creaCapaShape(brimeTec.funCapas.TipoFormas.Poligonos, "Cuenca vertiente " & nombPresa, aCampos, aListaCuencas, aListas2)
 
                                     'Guardo las capas...
                                     '===================

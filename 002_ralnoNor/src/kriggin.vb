@@ -91,7 +91,7 @@ Public Class kriggin
                 ' Only mask values 1 and 2 are estimated; every other cell gets the -9999 no-data
                 ' value.
                 If (valoraca2 <> 1 And valoraca2 <> 2) Then
-                    rasterz.set_valor(yd, xd, -9999)
+                    rasterz.valor(yd, xd) = -9999
                     cnord += 1 : Continue For
                 End If
 
@@ -151,7 +151,7 @@ Public Class kriggin
                     valoraca += B(i) * nube.getpoint(disp(i)).z
                 Next
 
-                rasterz.set_valor(yd, xd, valoraca)
+                rasterz.valor(yd, xd) = valoraca
                 cnord += 1
             Next
         Next
@@ -211,7 +211,7 @@ Public Class kriggin
         contador = 1
         For cont = 1 To MalladeTrabajoCini.Filas
             For conte = 1 To MalladeTrabajoCini.Colus
-                MalladeTrabajoCini.set_valor(cont, conte, mraster_z.getpoint(contador).z)
+                MalladeTrabajoCini.valor(cont, conte) = mraster_z.getpoint(contador).z
                 contador += 1
             Next
         Next
