@@ -10,7 +10,8 @@ Partial Public Module funPresas
     ''' <summary>
     ''' Dam of height nAlto at the grid cell of (nXX, nYY), on the grids aMDT, aORI and aBOOL
     ''' already loaded. The crest level is the cell's elevation plus nAlto. The contour at that
-    ''' level, traced within 1000 units of the point, is closed by the shortest chord through the
+    ''' level, traced within 1000 units of the point from the first cell east of the point on its
+    ''' row whose ground reaches the crest, is closed by the shortest chord through the
     ''' point (calculaCerrada): its ends are the dam's left and right points and its length the
     ''' width. The cells on the chord at or below the crest that do not drain downstream seed the
     ''' reservoir, grown upstream below the crest (calculaSuper). Surface in square units and
@@ -36,10 +37,16 @@ Partial Public Module funPresas
         nCota = aMDT.valor(nIi, nJj) + nAlto
         miPresa.nCota = nCota
 
-        '-- curva de nivel de la coronación alrededor del punto
+        '-- curva de nivel de la coronación alrededor del punto: se traza desde la primera celda
+        '-- de la fila de la presa, hacia el este, cuyo terreno alcanza la coronación
+        Dim nJjCurva As Integer = nJj
+        Do While nJjCurva < aMDT.Colus AndAlso aMDT.valor(nIi, nJjCurva) < nCota
+            nJjCurva += 1
+        Loop
+        If aMDT.valor(nIi, nJjCurva) < nCota Then Return miPresa
         nVentana = CInt(1000 / aMDT.PasoMallaX) + 1
         aBOOL.iniMatriz(False)
-        Dim miCurva As ArrayList = calculaCurvaNivel(nIi, nJj, nCota,
+        Dim miCurva As ArrayList = calculaCurvaNivel(nIi, nJjCurva, nCota,
                                                      Math.Max(1, nIi - nVentana), Math.Max(1, nJj - nVentana),
                                                      Math.Min(aMDT.Filas, nIi + nVentana), Math.Min(aMDT.Colus, nJj + nVentana),
                                                      aBOOL, aMDT)
