@@ -274,8 +274,8 @@ Public Class clsTarifa
                             Dim sF = devuelveElementos(nCad)
                             If sF.Count >= 3 Then
                                 aCostRea(i).nDesde = sF(0)
-                                aCostRea(i).nHasta = sF(1)
-                                aCostRea(i).nDatoS = sF(2)
+                                aCostRea(i).nHasta = CSng(sF(1))
+                                aCostRea(i).nDatoS = CSng(sF(2))
                             End If
                         End If
                     End If
