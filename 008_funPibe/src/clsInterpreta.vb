@@ -424,7 +424,7 @@ Public Class clsInterpreta
     ''' <summary>
     ''' Always reports success.
     ''' </summary>
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements IConNombre_Guarda.guardar
 
         Guardar = True
     End Function
@@ -454,7 +454,7 @@ Public Class clsInterpreta
         End If
     End Function
 
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements IConNombre_Guarda.sePuedeCerrar
         Dim bCloseOK As Boolean = False
 
         bCloseOK = HayCambios

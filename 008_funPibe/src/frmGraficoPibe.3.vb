@@ -425,10 +425,10 @@ Partial Public Class frmGraficoPibe
                     Case Tipo_Representacion.Barras
                         pGrafico.FillRectangle(miBrocha, X + 1, ymin, 13, 10)
                         pGrafico.DrawRectangle(miLapiz, X + 1, ymin, 13, 10)
-                    Case Tipo_Representacion.Circulos
+                    Case Tipo_Representacion.Circunferencias
                         pGrafico.FillEllipse(miBrocha, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
                         pGrafico.DrawEllipse(miLapiz, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
-                    Case Tipo_Representacion.Rombos
+                    Case Tipo_Representacion.Puntos
                         pGrafico.DrawEllipse(miLapiz, X + 7, ymin + 5, CInt(uSerie.Grosor), CInt(uSerie.Grosor))
                 End Select
                 X = X + 20
@@ -444,7 +444,7 @@ Partial Public Class frmGraficoPibe
 
     End Sub
 
-    Public Function propiedadesSerie() As Boolean
+    Public Function propiedadesSerie() As Boolean Implements funTrasero.funDeclara.IConGrafico.propiedadesSerie
         Dim ss As clsRepresentaSerie = miGrafico.serieActiva
         Dim fProSeri As New frmProRepreSerie(miGrafico, ss)
 
@@ -613,7 +613,7 @@ Partial Public Class frmGraficoPibe
         Me.RefresBarEstado()
     End Sub
 
-    Public Sub Mapex2Vista(ByVal nnn As Integer)
+    Public Sub Mapex2Vista(ByVal nnn As Integer) Implements funTrasero.funDeclara.IConGrafico.Mapex2Vista
         ' aMapex slot 0 is never filled, and the history lives in 1..UBound.
         Dim nMax As Integer = UBound(aMapex)
         If nMax > 0 Then
@@ -641,7 +641,7 @@ Partial Public Class frmGraficoPibe
         End If
     End Sub
 
-    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True)
+    Public Sub Vista2Mapex(Optional ByVal bCompruebo As Boolean = True) Implements funTrasero.funDeclara.IConGrafico.Vista2Mapex
         Dim BancarLaMapex As Boolean = False
         ' An entry equal to the current axes is not stored twice. Passing bCompruebo = False
         ' always appends.

@@ -20,7 +20,7 @@ Imports System.Xml
 Partial Public Class clsCapaGrafo
     Inherits clsCapa
     Implements IConElementos
-    Implements ITratamientoTempo
+    Implements IFuentesDatos
     ''' <summary>
     ''' The layer keeps aElementos with every node and arc in insertion order, plus aArcos and
     ''' aNodos as per-kind views of the same objects. aGraficosTxt holds one hidden label per
@@ -197,38 +197,38 @@ Partial Public Class clsCapaGrafo
         Return funTrasero.funTrasero.fechaUltimoDato(CType(Me, ITratamientoTempo))
     End Function
 
-    Public ReadOnly Property SeriesTemporales() As List(Of clsSerieDatosTempo) Implements ITratamientoTempo.SeriesTemporales
+    Public ReadOnly Property SeriesTemporales() As List(Of clsSerieDatosTempo) Implements IFuentesDatos.SeriesTemporales
         Get
             Return misSeriesTemp
         End Get
     End Property
 
-    Public ReadOnly Property SeriesCalibracion() As List(Of clsSerieDatosTempo) Implements ITratamientoTempo.SeriesCalibracion
+    Public ReadOnly Property SeriesCalibracion() As List(Of clsSerieDatosTempo) Implements IFuentesDatos.SeriesCalibracion
         Get
             Return misSeriesCali
         End Get
     End Property
 
-    Public Function AddSerieTempo(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.AddSerie
+    Public Function AddSerieTempo(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.AddSerie
         ' Only inflow, evaporation and demand series are accepted, and the matching counter
         ' goes up with each one. Any other type returns False and the series is not stored.
-        If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then
+        If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Or esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then
             misSeriesTemp.Add(esaSerie)
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Then numSerAport += 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Then numSerEvapo += 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then numSerDeman += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then numSerAport += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then numSerEvapo += 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then numSerDeman += 1
 
             Return True
         End If
         Return False
     End Function
 
-    Public Function AddSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.AddSerieCali
+    Public Function AddSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.AddSerieCali
         misSeriesCali.Add(esaSerie)
         Return True
     End Function
 
-    Public Function IndexSerCali(ByVal nIDE As Integer) As clsSerieDatosTempo Implements ITratamientoTempo.IndexSerCali
+    Public Function IndexSerCali(ByVal nIDE As Integer) As clsSerieDatosTempo Implements IFuentesDatos.IndexSerCali
         ' Only IDs from 1 to the number of calibration series are looked up. Anything else
         ' returns Nothing.
         If InterCerrado(1, nIDE, misSeriesCali.Count) Then
@@ -244,7 +244,7 @@ Partial Public Class clsCapaGrafo
         Return Nothing
     End Function
 
-    Public Function IndexSerTempo(ByVal TipoSer As funTrasero.funDeclara.Tipo_Serie_Temporal, ByVal nIDE As Integer) As funTrasero.clsSerieDatosTempo Implements ITratamientoTempo.IndexSerTempo
+    Public Function IndexSerTempo(ByVal TipoSer As funTrasero.funDeclara.Tipo_Serie_Temporal, ByVal nIDE As Integer) As funTrasero.clsSerieDatosTempo Implements IFuentesDatos.IndexSerTempo
         For Each esaSerie As clsSerieDatosTempo In misSeriesTemp
             ' A series is identified by both its type and its IDE, so the same IDE may appear
             ' once per type.
@@ -255,7 +255,7 @@ Partial Public Class clsCapaGrafo
         Return Nothing
     End Function
 
-    Public Sub iniciaSeries() Implements ITratamientoTempo.iniciaSeries
+    Public Sub iniciaSeries() Implements IFuentesDatos.iniciaSeries
         misSeriesTemp = New List(Of clsSerieDatosTempo)
         misSeriesCali = New List(Of clsSerieDatosTempo)
         numSerAport = 0
@@ -263,13 +263,13 @@ Partial Public Class clsCapaGrafo
         numSerEvapo = 0
     End Sub
 
-    Public Function numeroSeriesPorTipo(ByVal eseTipo As funTrasero.funDeclara.Tipo_Serie_Temporal) As Integer Implements ITratamientoTempo.numeroSeriesPorTipo
+    Public Function numeroSeriesPorTipo(ByVal eseTipo As funTrasero.funDeclara.Tipo_Serie_Temporal) As Integer Implements IFuentesDatos.numeroSeriesPorTipo
         Select Case eseTipo
-            Case Tipo_Serie_Temporal.Aportacion
+            Case Tipo_Serie_Temporal.Aportaciones
                 Return numSerAport
-            Case Tipo_Serie_Temporal.Demanda
+            Case Tipo_Serie_Temporal.Demandas
                 Return numSerDeman
-            Case Tipo_Serie_Temporal.Evaporacion
+            Case Tipo_Serie_Temporal.Evapotranspiración
                 Return numSerEvapo
             ' Calibration and any other types are not counted here and give 0.
             Case Else
@@ -294,33 +294,33 @@ Partial Public Class clsCapaGrafo
             ' an empty list.
             Select Case nOpc
                 Case 0
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion AndAlso laSerie.Unidades = "hm3" Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones AndAlso laSerie.Unidades = "hm3" Then lasSeries.Add(laSerie)
                 Case 1
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones Then lasSeries.Add(laSerie)
                 Case 2
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evaporacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración Then lasSeries.Add(laSerie)
                 Case 3
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Demanda Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Demandas Then lasSeries.Add(laSerie)
                 Case 12
-                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportacion Or laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evaporacion Then lasSeries.Add(laSerie)
+                    If laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones Or laSerie.TipoSerieTemporal = funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración Then lasSeries.Add(laSerie)
             End Select
         Next
         Return lasSeries
     End Function
 
-    Public Function RemoveSerieTemp(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.RemoveSerieTemp
+    Public Function RemoveSerieTemp(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.RemoveSerieTemp
         ' The counter is decremented only when the series was actually in the list, which
         ' keeps it equal to the list contents.
         If misSeriesTemp.IndexOf(esaSerie) >= 0 Then
             misSeriesTemp.Remove(esaSerie)
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportacion Then numSerAport -= 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evaporacion Then numSerEvapo -= 1
-            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demanda Then numSerDeman -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then numSerAport -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Evapotranspiración Then numSerEvapo -= 1
+            If esaSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then numSerDeman -= 1
             Return True
         End If
         Return False
     End Function
-    Public Function RemoveSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements ITratamientoTempo.RemoveSerieCali
+    Public Function RemoveSerieCali(ByVal esaSerie As clsSerieDatosTempo) As Boolean Implements IFuentesDatos.RemoveSerieCali
         If misSeriesCali.IndexOf(esaSerie) >= 0 Then
             misSeriesCali.Remove(esaSerie)
             Return True
@@ -331,7 +331,7 @@ Partial Public Class clsCapaGrafo
     ''' <summary>
     ''' This overload scans only the calibration series. It returns 0 when there are none.
     ''' </summary>
-    Public Function ultimoIDESegunTipo() As Integer Implements ITratamientoTempo.ultimoIDESegunTipo
+    Public Function ultimoIDESegunTipo() As Integer Implements IFuentesDatos.ultimoIDESegunTipo
         Dim nMaxID As Integer = 0
         For Each laSerie As clsSerieDatosTempo In misSeriesCali
             nMaxID = fMax(nMaxID, laSerie.IDE)
@@ -343,7 +343,7 @@ Partial Public Class clsCapaGrafo
     ''' Highest IDE among temporal series of the given type, or 0 when there are none. A new
     ''' series would normally take this value + 1.
     ''' </summary>
-    Public Function ultimoIDESegunTipo(ByVal eseTipo As Tipo_Serie_Temporal) As Integer Implements ITratamientoTempo.ultimoIDESegunTipo
+    Public Function ultimoIDESegunTipo(ByVal eseTipo As Tipo_Serie_Temporal) As Integer Implements IFuentesDatos.ultimoIDESegunTipo
         Dim nMaxID As Integer = 0
         For Each laSerie As clsSerieDatosTempo In misSeriesTemp
             If laSerie.TipoSerieTemporal = eseTipo Then
@@ -751,6 +751,16 @@ Partial Public Class clsCapaGrafo
             esGrafiTxt.yMax = esGrafiTxt.yMin + nHH
         End If
     End Function
+    ''' <summary>Shows or hides the element's label, leaving its text and place as they are.</summary>
+    Public Function ActivaTxt(ByVal eseEle As clsGrafoEle, ByVal bMeSeVe As Boolean) As Boolean
+        For Each esGrafiTxt As clsGrafiTexto In Me.aGraficosTxt
+            If CType(esGrafiTxt.Tag, clsGrafoEle).Nombre Is eseEle.Nombre Then
+                esGrafiTxt.Visible = bMeSeVe
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     Public Overloads Function Add(ByVal eseElemento As clsGrafoEle, ByVal AddCondAux As Boolean) As Boolean
         Dim eseArco As clsGrafoEleArco
@@ -778,7 +788,7 @@ Partial Public Class clsCapaGrafo
 
         ' A hidden label is added at the same position as the element, keeping aGraficosTxt
         ' parallel to aElementos for Remove.
-        Dim miGrafiTxt As New clsGrafiTexto(CInt(eseElemento.xMed), CInt(eseElemento.yMed), eseElemento.Texto, New Font("Arial", 11), System.Drawing.Color.Black, funGDI.AlineacionesTexto.Centro, 0)
+        Dim miGrafiTxt As New clsGrafiTexto(CInt(eseElemento.xMed), CInt(eseElemento.yMed), eseElemento.Texto, New Font("Arial", 11), System.Drawing.Color.Black, funGDI.AlineacionesTexto.CC, 0)
         miGrafiTxt.Visible = False
         miGrafiTxt.Tag = eseElemento
         Me.aGraficosTxt.Add(miGrafiTxt)
@@ -1439,7 +1449,7 @@ Partial Public Class clsCapaGrafo
                 miEscritor.Formatting = Formatting.Indented
                 miEscritor.Indentation = 4
                 miEscritor.WriteStartDocument()
-                If Me.serializaMe(miEscritor) Then
+                If Me.serializaCapa(miEscritor) Then
                     eseArchivo.Nombre = Me.Nombre
                     eseArchivo.Descripcion = Me.Descripcion
                     eseArchivo.Filtro = Me.Filtro
@@ -1564,7 +1574,7 @@ Partial Public Class clsCapaGrafo
                 Else
                     nTol = nDistancia * 2
                 End If
-                If puntoDentro(nXX, nYY, elEle(nTol)) Then
+                If funGene.funTopo.puntoDentro(nXX, nYY, elEle(nTol)) Then
                     nDistNEL = CType(elEle, clsGrafoEle).identifica(nXX, nYY, nTol)
                     If nDistNEL < nDistMen And nDistNEL >= 0 Then
                         nDistMen = nDistNEL

@@ -473,9 +473,9 @@ Public Class clsGrafoEleArco
                             miCondi.nCondi = xmlNode.InnerXml.ToString.ToNumber
                         Else
                             If miCondi.SoyDeposito Then
-                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", enuCondiVolDeposito.bocaIzq, enuCondiVolDeposito.bocaDentro)
+                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", TipoCondicionDeposito.Superior, TipoCondicionDeposito.Inferior)
                             Else
-                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", enuCondiVolTramo.solera, enuCondiVolTramo.corona)
+                                miCondi.nCondi = If(elemento = "1" Or elemento.ToLower = "true", TipoCondicionDemanda.Superior, TipoCondicionDemanda.Inferior)
                             End If
                         End If
                     End If
@@ -711,7 +711,7 @@ Public Class clsGrafoEleArco
         miPoli = creaPolilinea(Me.IDE, aVertex.ToArray)
         misColl = BufferPolilinea(miPoli, nDist)
         miPolig = DirectCast(misColl(0), clsShapePoligono)
-        miPolig.dibujar(draw, areaLienzo, areaReal, miPen, Nothing, simbolo)
+        miPolig.dibujar(draw, areaLienzo, areaReal, miPen, Nothing, simbolo, 0)
         ' In edit mode the bend points are marked but not the ends. Otherwise bRecuadros marks the
         ' midpoint.
         If bEnEdicion Then
@@ -719,14 +719,14 @@ Public Class clsGrafoEleArco
                 misSimbo = simboloVertice()
                 For i = 1 To aVertex.Count - 2
                     miPunto = New clsShapePunto(aVertex(i).X, aVertex(i).Y)
-                    miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misSimbo)
+                    miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misSimbo, 0)
                 Next
             End If
         ElseIf bRecuadros Then
             Dim misimb As New clsSimbolo(0, "", 0, miColor.ToArgb, 6)
             Dim miPtoMed As PointF = PuntoMedio()
             miPunto = New clsShapePunto(miPtoMed.X, miPtoMed.Y)
-            miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misimb)
+            miPunto.dibujar(draw, areaLienzo, areaReal, Nothing, Brushes.DarkGreen, misimb, 0)
         End If
     End Sub
     ''' <summary>
@@ -866,4 +866,38 @@ Public Class clsGrafoEleArco
         MyBase.New()
         Call copia(miArcoOri)
     End Sub
+    ''' <summary>
+    ''' Writes the core of what DeSerializaXML reads: type, id, flags, label, both ends as 1-based
+    ''' positions in the layer and every point ("n x y") including both ends.
+    ''' </summary>
+    Public Overrides Function SerializaXML(ByVal _miCapa As clsCapaGrafo, ByRef writer As Xml.XmlTextWriter) As Boolean
+        Try
+            Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+            Dim nIni As Integer = 0, nFin As Integer = 0
+            For i As Integer = 1 To _miCapa.Count
+                Dim otro As clsGrafoEle = DirectCast(_miCapa.Item(i - 1), clsGrafoEle)
+                If otro.IDE = nEleIni Then nIni = i
+                If otro.IDE = nEleFin Then nFin = i
+            Next
+            writer.WriteElementString("tipoElemento", CInt(TipoArco).ToString)
+            writer.WriteElementString("id", IDE.ToString)
+            writer.WriteElementString("activo", If(bActivo, "1", "0"))
+            writer.WriteElementString("auxiliar", If(bAuxiliar, "1", "0"))
+            writer.WriteStartElement("texto")
+            writer.WriteElementString("texto", Texto)
+            writer.WriteElementString("visible", If(VerTexto, "1", "0"))
+            writer.WriteEndElement()
+            writer.WriteElementString("elementoInicial", nIni.ToString)
+            writer.WriteElementString("elementoFinal", nFin.ToString)
+            writer.WriteStartElement("vertices")
+            writer.WriteElementString("numero", aVertex.Count.ToString)
+            For n As Integer = 1 To aVertex.Count
+                writer.WriteElementString("vertice_" & n.ToString, n.ToString & " " & aVertex(n - 1).X.ToString(inv) & " " & aVertex(n - 1).Y.ToString(inv))
+            Next
+            writer.WriteEndElement()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 End Class

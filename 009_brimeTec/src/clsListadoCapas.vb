@@ -352,7 +352,7 @@ fallo:
         End If
         Return bOk
     End Function
-    Public Function guardar() As Boolean
+    Public Function guardar() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.guardar
         ' With no path, or a path that cannot be found, the save-as dialog is used.
         If (Me.Archivo.NombreCompleto = "") OrElse funGene.buscaDir(Me.Archivo.NombreCompleto) = "" Then
             Return Me.guardarComo()
@@ -370,7 +370,7 @@ fallo:
         Else
             sDirOri = Me.Archivo.PathArchivo()
         End If
-        oArchivo = funGene.buscaArchivo(False, funDeclara.APLI_GENE_ITEM_GUARDAR & " " & funDeclara.APLI_GENE_ITEM_ARCHIVO & " " & funDeclara.APLI_GENE_ITEM_PREPOSI_COMO & "...", sDirOri, Me.Nombre, funInfoMeta.sExtensionInfo, funInfoMeta.sFiltroLista, 1, False)(0)
+        oArchivo = funGene.buscaArchivo(False, funGene.funDeclara.APLI_GENE_ITEM_GUARDAR & " " & funGene.funDeclara.APLI_GENE_ITEM_ARCHIVO & " " & funGene.funDeclara.APLI_GENE_ITEM_PREPOSI_COMO & "...", sDirOri, Me.Nombre, funInfoMeta.sExtensionInfo, funInfoMeta.sFiltroLista, 1, False)(0)
         ' An empty name means no file was chosen in the dialog, so nothing is written.
         If Not (oArchivo.NombreCompleto = "") Then
             'ahora escribo el fichero
@@ -381,7 +381,7 @@ fallo:
         ChDir(funGene.dirActual)
         Return bOk
     End Function
-    Public Function sePuedeCerrar() As Boolean
+    Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.sePuedeCerrar
 
     End Function
     Public Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean Implements IConArchivoSerializable.SerializaXML

@@ -194,7 +194,7 @@ Public Class frmProCapa
         If simbo.Visible Then
             Select Case _miCapa.Tipo_Elemento
                 Case TipoFormas.Puntos
-                    pintaPunto(myGraph, MyPicWidth \ 2, MyPicHeight \ 2, laPluma, laBrocha, simbo, 0)
+                    funGDI.funGDI.pintaPunto(myGraph, MyPicWidth \ 2, MyPicHeight \ 2, laPluma, laBrocha, simbo, 0)
                 Case TipoFormas.Lineas
                     myGraph.DrawBezier(laPluma, 6, MyPicHeight - 12, 6, 6, MyPicWidth - 12, MyPicHeight - 12, MyPicWidth - 12, 6)
                 Case TipoFormas.Poligonos
@@ -701,7 +701,7 @@ Public Class frmProCapa
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_3.KeyPress, txtDatos_4.KeyPress, txtDatos_5.KeyPress, txtDatos_15.KeyPress, txtDatos_12.KeyPress, txtDatos_14.KeyPress, txtDatos_11.KeyPress
-        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_negativos_con_punto, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtDatos_11.LostFocus, txtDatos_12.LostFocus, txtDatos_14.LostFocus, txtDatos_15.LostFocus
         Dim Indice As Int32

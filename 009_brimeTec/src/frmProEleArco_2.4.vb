@@ -315,7 +315,7 @@ Partial Public Class frmProEleArco_2
 			' In the tariff grid, column 0 takes any key and the other columns take only numeric
 			' input.
 			If nChar >= Keys.Space And iCol > 0 Then
-				e = limitaTeclas(sender, e, RestriccionTeclas.Numero, "")
+				e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 			End If
 		Else
 			Select Case iCol
@@ -328,7 +328,7 @@ Partial Public Class frmProEleArco_2
 					End If
 				Case 3
 					If nChar >= Keys.Space Then
-						e = limitaTeclas(sender, e, RestriccionTeclas.Numero, "")
+						e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
 					End If
 			End Select
 		End If
@@ -386,14 +386,14 @@ Partial Public Class frmProEleArco_2
 		Dim nCtl As Integer = oCtl.Index
 		Grid0.GlowColor = Color.YellowGreen
 		Grid0.GlowStartPoint = New Point(oCtl.Location.X, oCtl.Location.Y)
-		Grid0.GlowStyle = Grid.GlowStyles.HorizontalRightLeft
+		Grid0.GlowStyle = Grid.GlowStyles.ReflexionLinealCentral_Vertical
 	End Sub
 
 	Private Sub btnAlin_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
 		Dim oCtl As ctlBotonPer = sender
 		If oCtl.Name = "" Then Exit Sub
 		Dim nCtl As Integer = oCtl.Index
-		Grid0.GlowStyle = Grid.GlowStyles.None
+		Grid0.GlowStyle = Grid.GlowStyles.Ninguno
 	End Sub
 
 	Private Sub btnCerrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCerrar.Click

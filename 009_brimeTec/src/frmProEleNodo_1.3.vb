@@ -123,7 +123,7 @@ Partial Public Class frmProEleNodo_1
         cargaCombo(cmbDatos_1, _miGrafo, eTipoSerieHidrica.demanda_consumos)
         cmbDatos_1.Visible = True
 
-        If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.ST_DemandasConsumos) > 0 Then
+        If _miGrafo.numeroSeriesPorTipo(Tipo_Serie_Temporal.Demandas) > 0 Then
             ' If the demand table cannot be loaded, the combo is emptied so no series can be
             ' chosen.
             If cargaTablaEnGrid(DataGrid1, sTxt_2) = False Then
@@ -277,7 +277,7 @@ Partial Public Class frmProEleNodo_1
                 aVar(IE_TIPO_CURVA) = CurvaExponencial
             End If
             For nn = 0 To MAXIMAS_VARIABLES - 1
-                _miNodo.set_Variable(nn, aVar(nn))
+                _miNodo.Variable(nn) = aVar(nn)
             Next
 
             ' The list is cleared first so the filling-curve points replace the stored ones
@@ -759,7 +759,7 @@ Partial Public Class frmProEleNodo_1
         If Not ocGrid Is Nothing Then
             With ocGrid.TablaEx
                 ' Tables without data are not exported.
-                If .NotNull Then tabla2Excel(ocGrid.TablaEx, .Titulo, False, False)
+                If .Filas > 0 Then tabla2Excel(ocGrid.TablaEx, .Titulo, False, False)
             End With
 
         End If

@@ -171,11 +171,11 @@ Partial Public Class frmProEleNodo_2
 		If cmbDatos_1.Items.Count > 0 Then
 			
 			If _miNodo.soyDemanda Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieDemanda, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Demandas, _miGrafo.SeriesTemporales)
 			ElseIf _miNodo.TipoNodo = funGrafos.TipoNodos.Aportacion Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieAportacion, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones, _miGrafo.SeriesTemporales)
 			ElseIf _miNodo.TipoNodo = funGrafos.TipoNodos.Evaporacion Then
-				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.serieEvaporacion, _miGrafo.SeriesTemporales)
+				serie = funGrafos.buscaSeriePorIDE(nColumna, funTrasero.funDeclara.Tipo_Serie_Temporal.Evapotranspiración, _miGrafo.SeriesTemporales)
 			Else
 				serie = funGrafos.buscaSeriePorIDE(nColumna, _miGrafo.SeriesCalibracion)
 			End If
@@ -235,7 +235,7 @@ Partial Public Class frmProEleNodo_2
 		lblCombo_1.Visible = True
 		Call funGrafos.cargaCombo(cmbDatos_1, _miGrafo, idTipo)
 		cmbDatos_1.Visible = True
-		If _miGrafo.numeroSeriesPorTipo(funTrasero.funDeclara.Tipo_Serie_Temporal.serieAportacion) > 0 Then
+		If _miGrafo.numeroSeriesPorTipo(funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones) > 0 Then
 			' If the inflow table fails to load, the combo is emptied so the series selection in
 			' iniciaVariables is skipped.
 			If Not cargaTablaEnGrid(DataGrid1, funGrafos.sTxt_1) Then
@@ -442,7 +442,7 @@ Partial Public Class frmProEleNodo_2
 			cmbDatos_3.Enabled = (cmbDatos_3.Items.Count > 0)
 			' This selects the first combo node that is among the node's associated elements.
 			If cmbDatos_3.Items.Count > 0 And _miNodo.MisElementosAsociados.Count > 0 Then
-				nodos = From nodo In cmbDatos_3.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).Indice) Select nodo
+				nodos = From nodo In cmbDatos_3.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).nIDE) Select nodo
 				If nodos.Count > 0 Then
 					cmbDatos_3.SelectedItem = nodos(0)
 				End If
@@ -454,7 +454,7 @@ Partial Public Class frmProEleNodo_2
 			' This second association combo requires at least two associated elements. It selects
 			' the first listed node found among them.
 			If cmbDatos_4.Items.Count > 0 And _miNodo.MisElementosAsociados.Count > 1 Then
-				nodos = From nodo In cmbDatos_4.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).Indice) Select nodo
+				nodos = From nodo In cmbDatos_4.Items.Cast(Of Object)() Where _miNodo.MisElementosAsociados.Contains(DirectCast(nodo, vTipoDuplo).nIDE) Select nodo
 				If nodos.Count > 0 Then
 					cmbDatos_4.SelectedItem = nodos(0)
 				End If

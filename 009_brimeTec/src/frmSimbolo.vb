@@ -46,7 +46,7 @@ Public Class frmSimbolo
             Select Case eseTipo
                 Case TipoFormas.Puntos
                     ' Integer division centres the point; a 100x58 box gives (50, 29).
-                    pintaPunto(miGrafico, CDbl(ancho \ 2), CDbl(alto \ 2), miLapiz, miBrocha, oSimbolo, 0)
+                    funGDI.funGDI.pintaPunto(miGrafico, CDbl(ancho \ 2), CDbl(alto \ 2), miLapiz, miBrocha, oSimbolo, 0)
                 Case TipoFormas.Lineas
                     miGrafico.DrawBezier(miLapiz, 6, alto - 12, 6, 6, ancho - 12, alto - 12, ancho - 12, 6)
                 Case TipoFormas.Poligonos
@@ -137,7 +137,7 @@ Public Class frmSimbolo
         Dim lVentry As DictionaryEntry
         Dim lVtipo As vTipoDuplo
         Select Case _miSimbolo.Tipo
-            Case TiposSimbolo.Puntual
+            Case TipoSimbolo.Punto
                 ' Points allow an outline but no fill colour; the point panel stays disabled for
                 ' every type.
                 panPoli.Enabled = True
@@ -155,7 +155,7 @@ Public Class frmSimbolo
                 chkDatos_1.Checked = _miSimbolo.bOutLine
                 panDatos_1.BackColor = CType(_miSimbolo.ColorContorno, Color)
 
-            Case TiposSimbolo.Lineal
+            Case TipoSimbolo.Linea
                 panPoli.Enabled = False
                 panPunto.Enabled = False
 
@@ -167,7 +167,7 @@ Public Class frmSimbolo
 
                 miLista = miListaLineas
 
-            Case TiposSimbolo.Poligono
+            Case TipoSimbolo.Poligono
                 panPoli.Enabled = True
                 panPunto.Enabled = False
 
@@ -241,7 +241,7 @@ Public Class frmSimbolo
     End Sub
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
-        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Numeros, "")
+        e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
