@@ -211,6 +211,28 @@ Imports System.Xml
 
     End Sub
 
+    Private Sub iniciaClase()
+        ' Valores por defecto de un ensayo nuevo; el pozo no se toca.
+        numID = 0
+        sNombre = APLI_SLUG_ITEM_ENSAYO.ToUpperFirst
+        _tipo = tipo_ensayo.None
+        _fechaInicio = Now
+        nDuracion = 0 : sObserva = ""
+        NivelIni = 0 : H = 0 : H0 = 0
+        RC = 0 : RW = 0 : LI = 0 : LW = 0 : QQ = 0
+        NUEMP = 0 : bSoyLibre = False
+        nIniTramo = 0 : nFinTramo = 0
+        decimales_tiempo = 0
+        misMedidas = New ArrayList
+        ' Y con la medida del instante 0 (el nivel inicial), primera fila de la tabla de medidas;
+        ' no entra en el ajuste, que toma solo las medidas útiles.
+        misMedidas.Add(New oMedida With {.Minu = 0, .Nivel = NivelIni, .Observa = "", .Util = False})
+        misInterpreta = New List(Of clsInterpretaSlug)
+        ' Todo ensayo nuevo empieza con una interpretación por defecto.
+        misInterpreta.Add(New clsInterpretaSlug(Me) With {.IDE = 1})
+        bHayCambios = False
+    End Sub
+
     'xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx Overrides
 
     Private bHayCambios As Boolean

@@ -1,4 +1,5 @@
 Imports funPibe
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Datos
     Function medida(nMinu As Single, nNivel As Single?) As oMedida
@@ -158,5 +159,19 @@ Public Class DeclaraTests
         funDeclara.IdiomaDeLaLibreria = "fr-FR"
         Assert.Equal("es-ES", funDeclara.IdiomaDeLaLibreria)
         Assert.Equal("segundos", APLI_PIBE_ITEM_SEGUNDOS)
+    End Sub
+End Class
+
+Public Class FormulariosTests
+    <Fact>
+    Public Sub FormulariosLeenSusRecursos()
+        Dim oEnsayo = ensayoConEscalones(60, 5)
+        Dim oInter As New clsInterpreta(oEnsayo)
+        Using fCurva As New frmCurvaCarac(oEnsayo, oInter, False)
+            Assert.Equal("Aceptar", fCurva.BAceptar_1.Text)
+        End Using
+        Using fGrafico As New frmGraficoPibe(creaGrafico(oEnsayo, oInter, True), False, oInter)
+            Assert.Equal("Aceptar", fGrafico.Controls.Find("cmdOK_1", True)(0).Text)
+        End Using
     End Sub
 End Class
