@@ -181,11 +181,11 @@ Partial Public Module funTopo
     End Function
 
     ''' <summary>
-    ''' Doble del área con signo del triángulo a, b, c: positivo si c queda a la izquierda de
-    ''' a→b, negativo a la derecha, 0 si están alineados.
+    ''' Signo del área del triángulo a, b, c: 1 si c queda a la izquierda de a→b, -1 a la
+    ''' derecha, 0 si están alineados.
     ''' </summary>
-    Public Function SignoArea(ByVal a As PointF, ByVal b As PointF, ByVal c As PointF) As Double
-        Return productoVectorial(a, b, c)
+    Public Function SignoArea(ByVal a As PointF, ByVal b As PointF, ByVal c As PointF) As Integer
+        Return Math.Sign(productoVectorial(a, b, c))
     End Function
 
     ''' <summary>Distancia del punto p al segmento a-b (a sus extremos si cae fuera).</summary>

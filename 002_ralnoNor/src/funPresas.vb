@@ -702,7 +702,7 @@ TalMaNoSale:
         ' The side of the mid-curve point relative to A–B sets the orientation. A result of -1
         ' swaps the ends and reverses the traversal. A collinear result stops in the debugger and
         ' leaves.
-        nIiPudo = Math.Sign(SignoArea(pPuntoA, puntoAux, pPuntoB))
+        nIiPudo = SignoArea(pPuntoA, puntoAux, pPuntoB)
 
         Select Case nIiPudo
             Case 1
