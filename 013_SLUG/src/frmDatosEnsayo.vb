@@ -689,9 +689,11 @@ Friend Class frmDatosEnsayo
     Public Sub mnuPop(ByVal nIndex As Integer) Implements funGene.funDeclara.IFormuPop.mnuPop
 
 		Dim nLastFil As Integer = DataGridView_1.Rows.Count
-		' CurrentCell is read only when rows exist. An empty grid yields 0.
-		Dim nCurrFil As Integer = If(nLastFil > 0, DataGridView_1.CurrentCell.RowIndex, 0)
-		Dim nCurrCol As Integer = If(nLastFil > 0, DataGridView_1.CurrentCell.RowIndex, 0)
+		' CurrentCell is read only when it exists. An empty grid, or under Mono a grid filled while
+		' hidden and not yet clicked, yields 0.
+		Dim bHayCelda As Boolean = nLastFil > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing
+		Dim nCurrFil As Integer = If(bHayCelda, DataGridView_1.CurrentCell.RowIndex, 0)
+		Dim nCurrCol As Integer = If(bHayCelda, DataGridView_1.CurrentCell.RowIndex, 0)
 		Dim nCurrCol0 As Integer = 1
 
 		Dim eseItem As funSLUG.clsInterpretaSlug

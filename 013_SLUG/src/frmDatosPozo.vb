@@ -637,8 +637,9 @@ Friend Class frmDatosPozo
         Dim nFil As Integer
 
         nTot = DataGridView_1.Rows.Count()
-        ' CurrentCell is Nothing on an empty grid, so the row index is read only when rows exist.
-        nFil = If(nTot > 0, DataGridView_1.CurrentCell.RowIndex, 0)
+        ' CurrentCell is Nothing on an empty grid, and under Mono also on a grid filled while hidden
+        ' until a cell is clicked; the row index is then 0.
+        nFil = If(nTot > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing, DataGridView_1.CurrentCell.RowIndex, 0)
         nDestino = nFil
         nCol = 1
 
