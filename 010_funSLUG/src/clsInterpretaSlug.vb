@@ -200,7 +200,9 @@ Public Class clsInterpretaSlug
 		KHKV = 1.0
 		FF = 4
 		BB = 1
-		LE = 0
+		' 0.1 m is the least Le that the interpretation panel's field admits (controlValorCampo, field
+		' 507), so a new interpretation holds the Le the panel shows.
+		LE = 0.1
 		' VB arrays take the upper bound, so numFijos = 5 gives six flags, indices 0 to 5.
 		ReDim bFijo(numFijos)
 

@@ -53,4 +53,19 @@ Public Class InterpretaTests
         Assert.True(tinta > 500, "plot area is blank: " & tinta)
     End Sub
 
+    <Fact>
+    Public Sub Alta_conductividad_tras_Hvorslev_ajusta_sin_teclear_Le()
+        ' The user fits Hvorslev, then switches the same interpretation to high conductivity without
+        ' typing Le: the fit starts from the Le the panel shows and gives a finite K.
+        Dim inter As clsInterpretaSlug = Nothing
+        Dim ensayo = TestNuevo(inter)
+        inter.MODO = metodo_interpreta.Hvorslev
+        funCalculos.LlamaCalculos(ensayo, inter, False, False, True, 50, 0.001F, 0.00001F, 0.5)
+        inter.MODO = metodo_interpreta.AltaConduc
+        Dim notas = funCalculos.LlamaCalculos(ensayo, inter, False, False, True, 50, 0.001F, 0.00001F, 0.5)
+        Assert.NotEqual("", notas)
+        Assert.DoesNotContain("NaN", notas)
+        Assert.InRange(inter.nKK, 0.000001F, 0.01F)
+    End Sub
+
 End Class
