@@ -208,67 +208,30 @@ Partial Public Module funDataBase
         Try
             Dim sRuta As String = oArchivo.NombreCompleto
             If Not File.Exists(sRuta) AndAlso Path.GetExtension(sRuta) = "" Then sRuta &= ".dbf"
-            Dim enc As Encoding = Encoding.GetEncoding(1252)
+            ' The fields come from the header reader and each value from devuelveValor, as
+            ' brimeTec's clsTablaDBF reads them.
+            Dim cab As DBFHeader = leeCabeceraDBF(sRuta)
+            If cab.tipo = 0 Then Return False
             Dim dt As New DataTable(Path.GetFileNameWithoutExtension(sRuta))
-            Dim aTipo As New List(Of Char), aLargo As New List(Of Integer), aDeci As New List(Of Integer)
+            For Each oCampo As clsCampo In cab.subrecords
+                Dim dc As New DataColumn(oCampo.Nombre, TipoOleDB2TipoSystem(oCampo.TipoOleDB))
+                If dc.DataType Is GetType(String) Then dc.MaxLength = oCampo.Tamaño
+                dt.Columns.Add(dc)
+            Next
 
             Using fs As New FileStream(sRuta, FileMode.Open, FileAccess.Read, FileShare.Read),
                   br As New BinaryReader(fs)
-                br.ReadBytes(4)
-                Dim nFilas As Integer = br.ReadInt32
-                Dim nLargoCabe As Integer = br.ReadInt16
-                Dim nLargoFila As Integer = br.ReadInt16
-                br.ReadBytes(20)
-                Do While fs.Position < nLargoCabe - 1
-                    Dim aDesc() As Byte = br.ReadBytes(32)
-                    If aDesc.Length < 32 OrElse aDesc(0) = &HD Then Exit Do
-                    Dim nFin As Integer = Array.IndexOf(aDesc, CByte(0))
-                    If nFin < 0 OrElse nFin > 11 Then nFin = 11
-                    Dim sNombre As String = Encoding.ASCII.GetString(aDesc, 0, nFin).Trim
-                    Dim cTipo As Char = Char.ToUpperInvariant(ChrW(aDesc(11)))
-                    Dim nLargo As Integer = aDesc(16)
-                    Dim nDeci As Integer = aDesc(17)
-                    If cTipo = "C"c Then nLargo += 256 * nDeci : nDeci = 0
-                    Dim tTipo As Type
-                    Select Case cTipo
-                        Case "N"c : tTipo = If(nDeci = 0 AndAlso nLargo < 10, GetType(Integer), GetType(Double))
-                        Case "F"c : tTipo = GetType(Double)
-                        Case "L"c : tTipo = GetType(Boolean)
-                        Case "D"c : tTipo = GetType(Date)
-                        Case Else : tTipo = GetType(String)
-                    End Select
-                    Dim dc As New DataColumn(sNombre, tTipo)
-                    If tTipo Is GetType(String) Then dc.MaxLength = nLargo
-                    dt.Columns.Add(dc)
-                    aTipo.Add(cTipo) : aLargo.Add(nLargo) : aDeci.Add(nDeci)
-                Loop
-                fs.Position = nLargoCabe
-
-                Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
-                For n As Integer = 1 To nFilas
-                    Dim aFila() As Byte = br.ReadBytes(nLargoFila)
-                    If aFila.Length < nLargoFila Then Exit For
+                fs.Position = cab.bytestoheader
+                For n As Integer = 1 To cab.numrecords
+                    Dim aFila() As Byte = br.ReadBytes(cab.bytesperrecord)
+                    If aFila.Length < cab.bytesperrecord Then Exit For
                     If aFila(0) = &H2A Then Continue For
                     Dim dr As DataRow = dt.NewRow
-                    Dim nPos As Integer = 1
-                    For i As Integer = 0 To aTipo.Count - 1
-                        Dim s As String = enc.GetString(aFila, nPos, aLargo(i))
-                        nPos += aLargo(i)
-                        Dim st As String = s.Trim
-                        Select Case aTipo(i)
-                            Case "N"c, "F"c
-                                Dim d As Double
-                                If Double.TryParse(st.Replace(","c, "."c), Globalization.NumberStyles.Float, inv, d) Then
-                                    dr(i) = d
-                                End If
-                            Case "L"c
-                                If st <> "" AndAlso st <> "?" Then dr(i) = "TtYySs".Contains(st.Substring(0, 1))
-                            Case "D"c
-                                Dim f As Date
-                                If Date.TryParseExact(st, "yyyyMMdd", inv, Globalization.DateTimeStyles.None, f) Then dr(i) = f
-                            Case Else
-                                dr(i) = s.TrimEnd(" "c, ChrW(0))
-                        End Select
+                    For i As Integer = 0 To cab.subrecords.Length - 1
+                        Dim oCampo As clsCampo = cab.subrecords(i)
+                        Dim aValor(oCampo.Tamaño - 1) As Byte
+                        Array.Copy(aFila, 1 + oCampo.offset, aValor, 0, oCampo.Tamaño)
+                        dr(i) = devuelveValor(aValor, oCampo)
                     Next
                     dt.Rows.Add(dr)
                 Next
