@@ -1,0 +1,4 @@
+Module EjemploFunCroquis
+    Sub Ejecuta()
+    End Sub
+End Module

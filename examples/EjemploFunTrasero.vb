@@ -1,0 +1,31 @@
+' 012_funTrasero: a monthly series: its statistics and an ARIMA forecast printed, then the series in its time-series graph window.
+Imports funTrasero
+Imports funTrasero.funDeclara
+
+Module EjemploFunTrasero
+    Sub Ejecuta()
+        Dim oTempo As New ListadoSeriesTempo With {.FechaInicio = #1/1/2015#, .FechaFinal = #12/1/2019#, .TratamientoTemporal = Tratamiento_Temporal.mensual, .Intervalo = 1}
+        Dim oCampo As New funGene.clsCampo("Caudal", "System.Single", 12, 3) With {.ParaDatos = True}
+        Dim oTabla As New funGene.clsTabla(New ArrayList From {oCampo})
+        For i As Integer = 0 To 59
+            oTabla.addFila(New Object() {20 + 8 * Math.Sin(i * Math.PI / 6) + (i Mod 7) * 0.5})
+        Next
+        Dim oSerie As clsSerieDatosTempo = funSeries.creaSerieTempoDesdeCampoTabla(oTabla, oCampo, oTempo)
+        Dim nMed, nMedAn, nMin, nMax, nRango, nVar, nDesv, nCoef, nAsim, nCurt As Single
+        If funEstadis.calculosIniciales(oSerie, oTempo) AndAlso funEstadis.calculosEstadisticos(oSerie, oTempo, nMed, nMedAn, nMin, nMax, nRango, nVar, nDesv, nCoef, nAsim, nCurt) Then
+            Console.WriteLine(String.Format("Media {0:0.00}  mínimo {1:0.00}  máximo {2:0.00}  desviación típica {3:0.00}  asimetría {4:0.00}", nMed, nMin, nMax, nDesv, nAsim))
+        End If
+        Dim nModOpt() As Integer = Nothing, nAic(,) As Single = Nothing, nEcm(,) As Single = Nothing, nResul(,,) As Single = Nothing
+        funEstadis.arimaPaso1(2, 1, 0, True, oSerie(1), nModOpt, nAic, nEcm, nResul)
+        Dim oPrevision As New clsSerieDatosTempo("Previsión", #1/1/2020#, #12/1/2020#)
+        funEstadis.arimaPaso2(0, 2, 1, nModOpt(0), oSerie(60), True, True, 12, nResul, oPrevision)
+        Console.WriteLine("Modelo ARIMA elegido: " & nModOpt(0) & "; previsión para 2020:")
+        For i As Integer = 1 To 12
+            Console.Write(String.Format(" {0:0.0}", oPrevision(i)))
+        Next
+        Console.WriteLine()
+        Using oForm As New frmGraficoTempo("Caudal mensual", 1, "Fecha", "l/s", oTabla, oTempo)
+            oForm.ShowDialog()
+        End Using
+    End Sub
+End Module
