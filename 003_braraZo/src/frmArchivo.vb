@@ -78,12 +78,12 @@ Public Class frmArchivo
     Private Sub BAceptar_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click
         ' With nothing chosen this returns Abort, which tells the caller to cancel everything.
         ' Once a path is shown it returns a plain Cancel.
+        bCerrarForm = True
         If Trim(txtBuscar(0).Text) = "" Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Abort
         Else
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Close()
     End Sub
     Private Sub BAceptar_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BAceptar_1.Click
@@ -91,6 +91,7 @@ Public Class frmArchivo
 
         ' Cancel is the default, so a missing file or folder, or any exception swallowed below,
         ' still closes the form with Cancel.
+        bCerrarForm = True
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
         Try
@@ -114,7 +115,6 @@ Public Class frmArchivo
 
         End Try
 
-        bCerrarForm = True
         Close()
     End Sub
     Private Sub cmdBuscar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBuscar_0.Click

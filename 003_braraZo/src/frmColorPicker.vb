@@ -235,13 +235,13 @@ Public Class frmColorPicker
     Private Sub BAceptar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BAceptar_0.Click, BAceptar_1.Click
         Dim eSender As System.Windows.Forms.Button = CType(eventSender, System.Windows.Forms.Button), nIndex As Integer = getIndex(eSender.Name)
         ' Only index 1 gives OK; every other index cancels.
+        ' Set here so FormClosing no longer cancels; it is never reset.
+        bCerrarForm = True
         If nIndex = 1 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        ' Set here so FormClosing no longer cancels; it is never reset.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

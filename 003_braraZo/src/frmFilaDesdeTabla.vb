@@ -386,6 +386,9 @@ Public Class frmFilaDesdeTabla
         d = DirectCast(sender, ToolStripButton)
         indice = getIndex(d.Name)
 
+        ' Tells FormClosing to keep the DialogResult set next; any other close is forced to
+        ' Cancel.
+        Me.bCerrarForm = True
         If indice = 0 Then
 
             ' Accept with no current row still ends as Cancel.
@@ -400,9 +403,6 @@ Public Class frmFilaDesdeTabla
         End If
 
 
-        ' Tells FormClosing to keep the DialogResult just set; any other close is forced to
-        ' Cancel.
-        Me.bCerrarForm = True
 
         Me.Hide()
 

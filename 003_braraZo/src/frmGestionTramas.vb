@@ -111,6 +111,7 @@ Public Class frmGestionTramas
                 bBool = DaButi()
 
                 If bBool Then
+                    bCerrarForm = True
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Else
                     bOtraVezNo = True
@@ -137,10 +138,10 @@ Public Class frmGestionTramas
                         Exit Sub
                     End If
                 End If
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End Select
 
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

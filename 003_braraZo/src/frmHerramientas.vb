@@ -65,6 +65,9 @@ Public Class frmHerramientas
         If bAceptar Then
             bSeguir = daButi()
             If bSeguir Then
+                ' Set before DialogResult so that the next FormClosing lets the close through instead
+                ' of coming back here.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 ' A refused close sets bOtraVezNo, so FormClosing cancels the close.
@@ -81,12 +84,10 @@ Public Class frmHerramientas
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before hiding so that the next FormClosing lets the close through instead of coming
-        ' back here.
-        bCerrarForm = True
         Me.Hide()
         RaiseEvent QueMeCierro()
     End Sub

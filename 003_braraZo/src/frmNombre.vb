@@ -78,13 +78,14 @@ Public Class frmNombre
             If Not bSeguir Then
                 Exit Sub
             Else
+                ' Set before DialogResult so that FormClosing does not run the cancel path again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             End If
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Set before hiding so that FormClosing does not run the cancel path again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

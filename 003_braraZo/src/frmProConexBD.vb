@@ -152,13 +152,14 @@ Public Class frmProConexBD
             End If
             ' The automatic flag is stored only on accept.
             miConexion.ConexionAuto = Me.chkDatos_0.Checked
+            ' Set before DialogResult: under Mono that raises FormClosing at once, which would then
+            ' cancel the close.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' This must be set before the handler returns, or FormClosing cancels the close requested
-        ' by DialogResult.
-        bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub cmdAccion_Click(sender As Object, e As EventArgs) Handles cmdAccion.Click

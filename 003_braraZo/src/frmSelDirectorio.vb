@@ -85,14 +85,15 @@ Public Class frmSelDirectorio
                 GoTo SalirdeAcet
             End If
 
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
 
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
         End If
 
-    bCerrarForm = True
 
     Me.Hide()
 SalirdeAcet:

@@ -64,12 +64,13 @@ Public Class frmSelFecha
         If Index = 1 Then
             Cancelar = DaButi()
             If Not Cancelar Then Exit Sub
+            ' Set before DialogResult so that FormClosing does not run the cancel path a second time.
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        ' Set before Hide so that FormClosing does not run the cancel path a second time.
-        bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

@@ -85,6 +85,7 @@ Public Class frmSelListaAnidada
         nBoton = getIndex(Boton.Name)
         bSalir = True
         bOtraVezNo = False
+        bCerrarForm = True
         Select Case nBoton
             Case 1
                 ' Accept with no changes leaves the form open and sets bOtraVezNo so FormClosing
@@ -99,7 +100,6 @@ Public Class frmSelListaAnidada
             Case Else
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        bCerrarForm = True
         ' Hidden, not closed, so the shared instance and its tree survive for the next Instance
         ' call.
         Me.Hide()
