@@ -791,16 +791,16 @@ Public Class ctlDataGrid
         miColumna = Me.TableStyles(0).GridColumnStyles(nCol)
 
         sTexto = Me.ContenidoCelda(miColumna, nFil)
-        nTop = rs.Top + Me.Font.GetHeight(G) / 2 + 6
+        nTop = rs.Top + rs.Height / 2
         Select Case miColumna.Alignment
             Case HorizontalAlignment.Left
-                alinea = funGDI.funGDI.AlineacionesTexto.LL
+                alinea = funGDI.funGDI.AlineacionesTexto.CR
                 nLeft = rs.Left + 3
             Case HorizontalAlignment.Center
-                alinea = funGDI.funGDI.AlineacionesTexto.LC
+                alinea = funGDI.funGDI.AlineacionesTexto.CC
                 nLeft = rs.Left + rs.Width / 2 + 3
             Case Else
-                alinea = funGDI.funGDI.AlineacionesTexto.LR
+                alinea = funGDI.funGDI.AlineacionesTexto.CL
                 nLeft = rs.Left + rs.Width - 3
         End Select
 

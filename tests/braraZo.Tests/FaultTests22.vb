@@ -30,3 +30,40 @@ Public Class DialogosAceptanTests
         End Using
     End Sub
 End Class
+
+Public Class RejillaImpresaTests
+    ' A printed cell's value lies inside its own cell: left-aligned text from the left edge,
+    ' right-aligned text up to the right edge, both within the row's height.
+    <Fact>
+    Public Sub ValoresDentroDeSuCelda()
+        Dim dt As New DataTable("t")
+        dt.Columns.Add("a") : dt.Columns.Add("b")
+        dt.Rows.Add("MMMM", "MMMM")
+        Using g As New ctlDataGrid With {.HeaderForeColor = Color.Black}
+            g.BindingContext = New BindingContext
+            g.DataSource = dt
+            Dim ts As New ctlDataGridTableStyle(g, "t")
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "a") With {.Alignment = HorizontalAlignment.Left})
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "b") With {.Alignment = HorizontalAlignment.Right})
+            g.TableStyles.Add(ts)
+            Using bmp As New Bitmap(400, 100), Gr As Graphics = Graphics.FromImage(bmp)
+                Gr.Clear(Color.White)
+                Dim celdas = {New RectangleF(100, 30, 100, 20), New RectangleF(200, 30, 100, 20)}
+                g.pintaTextoDatos(Gr, celdas(0), 0, 0)
+                g.pintaTextoDatos(Gr, celdas(1), 1, 0)
+                Dim tinta = From x In Enumerable.Range(0, 400), y In Enumerable.Range(0, 100)
+                            Where bmp.GetPixel(x, y).R < 128 Select New Point(x, y)
+                For i As Integer = 0 To 1
+                    Dim c As RectangleF = celdas(i)
+                    Dim enCelda = tinta.Where(Function(p) p.X >= c.Left AndAlso p.X < c.Right).ToList
+                    Assert.NotEmpty(enCelda)
+                    Assert.True(enCelda.Min(Function(p) p.Y) >= c.Top AndAlso enCelda.Max(Function(p) p.Y) < c.Bottom)
+                Next
+                Assert.DoesNotContain(tinta, Function(p) p.X < 100 OrElse p.X >= 300)
+                ' Left text starts near the left edge; right text ends near the right edge.
+                Assert.InRange(tinta.Where(Function(p) p.X < 200).Min(Function(p) p.X), 100, 110)
+                Assert.InRange(tinta.Where(Function(p) p.X >= 200).Max(Function(p) p.X), 290, 299)
+            End Using
+        End Using
+    End Sub
+End Class
