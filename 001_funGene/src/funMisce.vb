@@ -311,7 +311,7 @@ L0:
 	End Function
 	''' <summary>
 	''' Only numeric value names are read, which skips the default value and "Count". The order
-	''' follows GetValueNames.
+	''' is the names' numeric order, oldest first.
 	''' </summary>
 	Public Function DevuelveListaUltimosAccesos(ByVal sProductName As String) As ArrayList
 		Dim sCadena As String
@@ -324,7 +324,7 @@ L0:
 		regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sItem, False)
 		If regKey Is Nothing Then Return DevuelveListaUltimosAccesos
 
-		For Each sCadena In regKey.GetValueNames
+		For Each sCadena In regKey.GetValueNames.OrderBy(Function(sNombre) If(IsNumeric(sNombre), CDbl(sNombre), -1))
 			If IsNumeric(sCadena) Then
 				sValue = regKey.GetValue(sCadena).ToString
 				If sValue.Trim.Length > 0 AndAlso buscaDir(sValue, FileAttribute.Normal) <> "" Then
