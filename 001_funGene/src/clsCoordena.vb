@@ -139,6 +139,9 @@ Public Class clsCoordena
         nXX = ((U1) * nRadioCurv * (1 + (A2 / 3))) + 500000.0#
         'UTM Y
         nYY = ((U2) * nRadioCurv * (1 + (A2))) + A3
+        If (sHemisferio = "S") Then
+            nYY = nYY + 10000000.0#
+        End If
     End Sub
     '-----------------------------------------------------------------------------------------------------------------------------
     '-----------------------------------------------------------------------------------------------------------------------------
@@ -167,7 +170,7 @@ Public Class clsCoordena
         nHuso_ = 6 * nHuso - 183
 
         If (sHemisferio = "S") Then
-            nYY = (10000000.0# + nYY)
+            nYY = (nYY - 10000000.0#)
         End If
 
         'Convert UTM coord to UTM dec degrees
