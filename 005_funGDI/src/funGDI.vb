@@ -199,6 +199,11 @@ Public Module funGDI
 
         If dMin > 0 Then
             oCMYK.K = dMin
+            If dMin < 1 Then
+                oCMYK.C = (oCMYK.C - dMin) / (1 - dMin)
+                oCMYK.M = (oCMYK.M - dMin) / (1 - dMin)
+                oCMYK.Y = (oCMYK.Y - dMin) / (1 - dMin)
+            End If
         End If
 
         RGB_to_CMYK = oCMYK
@@ -218,9 +223,9 @@ Public Module funGDI
         pM = _cmyk.M * (1 - _cmyk.K) + _cmyk.K
         pY = _cmyk.Y * (1 - _cmyk.K) + _cmyk.K
 
-        nR = Math.Round(pC * 255)
-        nG = Math.Round(pM * 255)
-        nB = Math.Round(pY * 255)
+        nR = Math.Round((1 - pC) * 255)
+        nG = Math.Round((1 - pM) * 255)
+        nB = Math.Round((1 - pY) * 255)
 
         CMYK_to_RGB = System.Drawing.Color.FromArgb(nR, nG, nB)
     End Function
@@ -288,6 +293,7 @@ Public Module funGDI
             ' GDI+ multiplies the row (R, G, B, A, 1), with channels scaled to 0..1, by the
             ' matrix, so the fifth row is an offset added to each channel.
             ia.SetColorMatrix(cm)
+            g.CompositingMode = Drawing2D.CompositingMode.SourceCopy
             g.DrawImage(tempBmp, rc, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
             g.Dispose()
 
@@ -410,7 +416,7 @@ Public Module funGDI
                     ' Whatever exceeds 255 goes into both other channels, so bright pixels tend to
                     ' white. Example: (200,100,50) sums to 350 and becomes (255,95,95) for "Red".
                     If nR > 255 Then
-                        nH = nR - 255
+                        nH = fMin(nR - 255, 255)
                         nR = 255
                     Else
                         nH = 0
