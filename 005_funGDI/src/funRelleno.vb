@@ -164,9 +164,9 @@ Public Module funRelleno
 
                 Select Case mGradiente
                     Case tipoGradiente.DesdeCentro
-                        ' Points are built from width and height alone, so this shape starts
-                        ' at (0,0) whatever miRectangulo.X and Y are. Tension 0 keeps the
-                        ' curve's edges straight.
+                        ' Points are built from width and height alone; the path is moved to
+                        ' miRectangulo's corner below. Tension 0 keeps the curve's edges
+                        ' straight.
                         ReDim misPuntos1(3)
                         misPuntos1(0) = New PointF(g * 0, h * 0)
                         misPuntos1(1) = New PointF(g * 1, h * 0)
@@ -199,8 +199,9 @@ Public Module funRelleno
                         misPuntos3(11) = New PointF(g * 0, h * 0.7F)
                         miPath.AddClosedCurve(misPuntos3, 0.5F)
                     Case Else
-                        miPath.AddRectangle(miRectangulo)
+                        miPath.AddRectangle(New RectangleF(0, 0, g, h))
                 End Select
+                miPath.Transform(New Matrix(1, 0, 0, 1, miRectangulo.X, miRectangulo.Y))
 
                 miDegradadoNoLineal = New PathGradientBrush(miPath)
 
