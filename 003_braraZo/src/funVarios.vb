@@ -507,7 +507,7 @@ Public Module funVarios
             End If
 
             ' Mirar Toda el Arbol
-            NombreArchivo = oArchivoX.PathArchivo
+            NombreArchivo = oArchivo.PathArchivo
             Dim sDir As System.IO.DirectoryInfo
             Dim rDir() As System.IO.FileInfo
             sDir = New System.IO.DirectoryInfo(NombreArchivo)

@@ -67,3 +67,24 @@ Public Class RejillaImpresaTests
         End Using
     End Sub
 End Class
+
+Public Class BuscaArchivoTests
+    ' A file moved into a subfolder of its own folder is found there, without asking the user.
+    <Fact>
+    Public Sub SeBuscaBajoLaCarpetaDelArchivo()
+        Dim sCarpeta As String = IO.Path.Combine(IO.Path.GetTempPath(), "braraZoBusca")
+        IO.Directory.CreateDirectory(IO.Path.Combine(sCarpeta, "sub"))
+        IO.File.WriteAllText(IO.Path.Combine(sCarpeta, "sub", "perdido22.txt"), "")
+        Dim oArchi As New clsArchivo(IO.Path.Combine(sCarpeta, "perdido22.txt"))
+        ' Should the search miss, the dialog that asks for the file is cancelled.
+        Dim t As New Timer With {.Interval = 1000}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               CType(Application.OpenForms(0).Controls.Find("BAceptar_0", True)(0), Button).PerformClick()
+                           End Sub
+        t.Start()
+        Assert.Equal(2, CInt(fExisteArchi(oArchi)))
+        t.Dispose()
+        Assert.Equal(IO.Path.Combine(sCarpeta, "sub", "perdido22.txt"), oArchi.NombreCompleto)
+    End Sub
+End Class
