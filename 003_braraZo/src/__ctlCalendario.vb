@@ -448,6 +448,7 @@ Partial Public Class __ctlCalendario
   End Sub
 
   Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+    MyBase.OnPaint(e)
     RaiseEvent pintaMe(e)
   End Sub
 
