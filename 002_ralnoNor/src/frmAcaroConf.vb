@@ -60,8 +60,8 @@ Public Class frmAcaroConf
 
     Private Sub BAceptar_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click
 
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
@@ -82,8 +82,8 @@ Public Class frmAcaroConf
         System.Windows.Forms.Cursor.Current = Cursor
 
         If bTodoOK Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 

@@ -54,8 +54,8 @@ Public Class frmCuencasConf
 	End Sub
 
 	Private Sub BAceptar_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click
-		Me.DialogResult = Windows.Forms.DialogResult.Cancel
 		bCerrarForm = True
+		Me.DialogResult = Windows.Forms.DialogResult.Cancel
 		Me.Close()
 	End Sub
 
@@ -79,8 +79,8 @@ Public Class frmCuencasConf
 		System.Windows.Forms.Cursor.Current = cur
 
 		If bTodoOK Then
-			Me.DialogResult = Windows.Forms.DialogResult.OK
 			bCerrarForm = True
+			Me.DialogResult = Windows.Forms.DialogResult.OK
 			Me.Close()
 		End If
 	End Sub

@@ -761,14 +761,15 @@ Public Class frmCurvaLlenado
             If Not bSale Then
                 Exit Sub
             End If
+            ' Set before anything else so the FormClosing handler does not send the close through
+            ' cancel a second time.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before anything else so the FormClosing handler does not send the close through
-        ' cancel a second time.
-        bCerrarForm = True
         Call cerrarExcel()
 
         ' Hiding instead of closing keeps the instance alive, so Tabla and HayCambios can still be

@@ -64,14 +64,14 @@ Public Class frmListaAcuiferos
         Dim resp As Integer
         resp = getIndex(miBoton.Name)
 
+        ' This must be set before DialogResult, or FormClosing would cancel the close.
+        bCerrarForm = True
         If resp = 1 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This must be set before the form goes away, or FormClosing would cancel the close.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

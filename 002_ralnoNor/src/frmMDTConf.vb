@@ -30,8 +30,8 @@ Public Class frmMDTConf
 
 
     Private Sub BAceptar_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
@@ -52,8 +52,8 @@ Public Class frmMDTConf
         Cursor.Current = cursorAEP
 
         If bTodoOK Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub

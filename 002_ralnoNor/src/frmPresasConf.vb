@@ -113,8 +113,8 @@ Salida:
 
     Private Sub BAceptar_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click
         ' bCerrarForm must be set first, or the Closing handler would cancel the close.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
@@ -136,8 +136,8 @@ Salida:
         System.Windows.Forms.Cursor.Current = TempMousePointer
 
         If bTodoOK = True Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             bCerrarForm = True
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub

@@ -229,12 +229,13 @@ Public Class frmTablasLlenado
         If nIndex = 1 Then
             bTodoOK = Me.DaButi(True)
             If Not bTodoOK Then Exit Sub
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True
 
         Me.Hide()
 
