@@ -232,15 +232,16 @@ Public Class frmAnularSel
                     elGrupoAnular.aAnu(iAnu) = elAnularOut
                 Next
 
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
                 Exit Sub
             End If
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' The form is hidden, not closed, so the caller can still read GrupoAnular and Instance
         ' can reuse it while it is not disposed.
         Me.Hide()

@@ -86,15 +86,15 @@ Public Class frmPintaCroquis
         Dim bMostrarOtraVezNo As Boolean = True
 
         bOtraVezNo = False
+        ' This must be set before DialogResult, Hide and the event, so a close started by the caller
+        ' is not cancelled again by FormClosing.
+        bCerrarForm = True
         If bAceptar Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This must be set before Hide and the event, so a close started by the caller is not
-        ' cancelled again by FormClosing.
-        bCerrarForm = True
         Me.Hide()
         RaiseEvent QueMeCierro()
     End Sub

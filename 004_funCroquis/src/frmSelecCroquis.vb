@@ -554,14 +554,14 @@ Public Class frmSelecCroquis
         Dim elBoton As ToolStripButton = DirectCast(sender, ToolStripButton)
         Dim ind As Integer = getIndex(elBoton.Name)
 
+        ' Set before DialogResult so FormClosing keeps the chosen result.
+        bCerrarForm = True
         If ind = 0 Then '----------------------------------> ACEPTAR
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else '----------------------------------> CANCELAR
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before Close so FormClosing keeps the chosen result.
-        bCerrarForm = True
         Me.Close()
 
     End Sub
