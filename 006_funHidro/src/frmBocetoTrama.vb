@@ -77,6 +77,7 @@ Public Class frmBocetoTrama
 
             bSalir = daButi()
             If bSalir Then
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 ' Accept is refused while there are no changes, and bOtraVezNo makes FormClosing
@@ -98,9 +99,9 @@ Public Class frmBocetoTrama
                 End If
             End If
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
         RaiseEvent QueMeCierro()
 

@@ -140,13 +140,13 @@ Public Class frmCatalogoTramas
 
         bOtraVezNo = False
 
+        bCerrarForm = True
         If bAceptar Then
             DialogResult = Windows.Forms.DialogResult.OK
         Else
             DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True
         Me.Hide()
 
         RaiseEvent QueMeCierro()

@@ -193,6 +193,7 @@ Public Class frmDatosPunto
                         For Each fff In misFormus
                             fff.sacaDatos()
                         Next
+                        bCerrarForm = True
                         DialogResult = System.Windows.Forms.DialogResult.OK
                     End If
                 Else
@@ -217,6 +218,7 @@ Public Class frmDatosPunto
                     End If
                 End If
 
+                bCerrarForm = True
                 DialogResult = System.Windows.Forms.DialogResult.Cancel
         End Select
         bCerrarForm = True

@@ -221,6 +221,7 @@ Public Class frmDibujoTrama
         If bAceptar Then
             Ok = daButi()
             If Ok Then
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -236,9 +237,9 @@ Public Class frmDibujoTrama
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
         RaiseEvent QueMeCierro()
     End Sub

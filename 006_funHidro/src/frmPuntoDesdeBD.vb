@@ -420,13 +420,13 @@ Public Class frmPuntoDesdeBD
         Dim tsb As ToolStripButton = sender
         ntsb = getIndex(tsb.Name)
         ' Only index 0, the accept button, returns OK.
+        Me.bCerrarForm = True
         If ntsb = 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        Me.bCerrarForm = True
         Me.Close()
     End Sub
 

@@ -193,11 +193,12 @@ Partial Public Class frmToma
             miPunto.Provincia = CStr(Me.ComboBox_1.SelectedValue)
             miPunto.Municipio = CStr(Me.ComboBox_2.SelectedValue)
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
 salirAceptar:
     End Sub
