@@ -128,6 +128,8 @@ Public Class __frmCalendario
                 iCont = df2.DayOfYear
                 Me.misTarifas.DiasFestivos(iCont) = True
             Next
+            ' Set before DialogResult so FormClosing does not run the cancel path a second time.
+            Me.bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
             Dim resp As System.Windows.Forms.DialogResult
@@ -142,11 +144,10 @@ Public Class __frmCalendario
                     'me lo pienso
                 End If
             End If
+            Me.bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before the form closes so FormClosing does not run the cancel path a second time.
-        Me.bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub cmdAccion_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAccion_1.Click, cmdAccion_2.Click, _

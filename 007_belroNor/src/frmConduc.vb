@@ -253,11 +253,12 @@ Public Class frmConduc
                 'Tener chivato para cerrar el Evento FormClosing
                 Exit Sub
             End If
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' Material, Diametro, Espesor and Presion read these labels, so they are only valid while
         ' the form is not disposed.
         Me.Hide()

@@ -248,6 +248,9 @@ Public Class frmConducGest
                     End Try
                 End If
                 If bGrabar Then
+                    ' Set this before DialogResult so that FormClosing does not run the cancel path
+                    ' a second time. Failed saves exit earlier and keep the form open.
+                    bCerrarForm = True
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                 Else
                     Exit Sub
@@ -265,11 +268,9 @@ Public Class frmConducGest
                         ejecutaComando(miConexionBD, strSQL)
                     End If
                 End If
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        ' Set this before Hide so that FormClosing does not run the cancel path a second time.
-        ' Failed saves exit earlier and keep the form open.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

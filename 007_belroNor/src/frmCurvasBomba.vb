@@ -906,6 +906,9 @@ Public Class frmCurvasBomba
             '' Doy conformidad a los datos que tengo y me salgo
             bSalir = DaButi()
             If bSalir Then
+                '' Una vez que he maracado que quiero salir lo reflejo en la variable
+                '' de manera que en el formclosing ya me puedo salir directamente
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.OK
             Else
                 '' Hay algun error detectado y no me he salido,
@@ -933,14 +936,12 @@ Public Class frmCurvasBomba
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = DialogResult.Cancel
         End If
-        '' Una vez que he maracado que quiero salir lo reflejo en la variable
-        '' de manera que en el formclosing ya me puedo salir directamente
-        bCerrarForm = True
 
-        ' The modal loop closes the form only after this handler returns. By then bCerrarForm is
-        ' set, so FormClosing lets the close through.
+        ' bCerrarForm was set before DialogResult, which under Mono raises FormClosing at once, so
+        ' FormClosing lets the close through.
         Me.Hide()
 
     End Sub

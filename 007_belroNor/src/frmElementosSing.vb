@@ -201,14 +201,15 @@ Public Class frmElementosSing
             End If
 
             If Not todoOk Then Exit Sub
+            ' Set before DialogResult so FormClosing does not run the cancel path again and
+            ' overwrite the OK result.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before hiding so FormClosing does not run the cancel path again and overwrite the OK
-        ' result.
-        bCerrarForm = True
         Me.Hide()
 
     End Sub

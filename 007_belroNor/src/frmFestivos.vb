@@ -144,6 +144,8 @@ Public Class frmFestivos
 
             cambiaFestivos(Me.misTarifas)
 
+            ' Set before DialogResult, so FormClosing does not run the cancel path a second time.
+            Me.bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
 
@@ -167,11 +169,9 @@ Public Class frmFestivos
 
                 End If
             End If
+            Me.bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Set before the form goes away, so FormClosing does not run the cancel path a second
-        ' time.
-        Me.bCerrarForm = True
         Me.Hide()
 
     End Sub

@@ -104,6 +104,7 @@ Public Class frmSelFecha : Inherits braraZo.ctlFormRelleno
             Case 1 'Aceptar
                 bSalgo = DaButi()
                 If bSalgo = False Then Exit Sub
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.OK
             Case Else
                 If bHayCambios Then
@@ -112,10 +113,10 @@ Public Class frmSelFecha : Inherits braraZo.ctlFormRelleno
                     End If
                 End If
 
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.Cancel
         End Select
 
-        bCerrarForm = True
         Me.Hide()
 
     End Sub

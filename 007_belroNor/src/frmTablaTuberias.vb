@@ -371,11 +371,12 @@ Partial Public Class frmTablaTuberias
                 bNoMeVoy = (DaButi() AndAlso meteTabla())
                 ' On a failed save the form stays open and bCerrarForm stays False.
                 If Not bNoMeVoy Then Exit Sub
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

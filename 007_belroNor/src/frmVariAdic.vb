@@ -139,15 +139,16 @@ Public Class frmVariAdic
             If Not (bTodoOK) Then GoTo Salir
 
             'valor de retorno si quieren capturarlo en el formulario que llame
+            bCerrarForm = True
             DialogResult = Windows.Forms.DialogResult.OK
 
         Else
             'valor de retorno si quieren capturarlo en el formulario que llame
+            bCerrarForm = True
             DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
 
-        bCerrarForm = True
         ' Hide keeps the form alive so the caller can still read misVariables.
         Hide()
         '--
