@@ -290,12 +290,14 @@ Public Class frmCurvaCarac
                     miInterpreta.nBB = nBBCc
                     miInterpreta.nNN = nNNCc
                 End If
+                ' This is set before DialogResult so a later FormClosing does not run the cancel
+                ' path again.
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.OK
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.Cancel
         End Select
-        ' This is set before hiding so a later FormClosing does not run the cancel path again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub chkAccion_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _

@@ -117,12 +117,13 @@ Public Class frmInforme
             Case 1
                 bValor = DaButi()
                 If Not bValor Then Exit Sub
+                ' Set before DialogResult so FormClosing does not run this handler again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        ' Set before hiding so FormClosing does not run this handler again.
-        bCerrarForm = True
         Me.Hide()
 
     End Sub

@@ -626,13 +626,13 @@ elFinal:
         ToolButton = sender
         nBoton = getIndex(ToolButton.Name)
 
+        Me.bCerrarForm = True
         If nBoton = 0 Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
 
-        Me.bCerrarForm = True
         Me.Close()
 
     End Sub
