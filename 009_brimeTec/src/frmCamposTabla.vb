@@ -333,6 +333,9 @@ Public Class frmCamposTabla
                 bDevolver = DaButi()
                 If bDevolver Then
                     Call descargaTabla()
+                    ' Set once a button path closes, before DialogResult, so FormClosing stops
+                    ' rerouting the close through the cancel logic.
+                    bCerrarForm = True
                     Me.DialogResult = DialogResult.OK
                 Else
                     Exit Sub
@@ -359,12 +362,10 @@ Public Class frmCamposTabla
                         Exit Sub
                     End If
                 End If
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.Cancel
         End Select
 
-        ' Set only after a button path completes, so FormClosing stops rerouting the close through
-        ' the cancel logic.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -182,15 +182,16 @@ Public Class frmCondiciones
             bContinua = DaButi()
             If bContinua = False Then Exit Sub
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Else
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
 
         End If
 
-        bCerrarForm = True
         ' Hiding leaves the form undisposed, so Condicion can still be read afterwards.
         Me.Hide()
 

@@ -92,11 +92,12 @@ Public Class frmExpreBool
         If nIndice = 1 Then
             bok = DaButi()
             If Not bok Then Exit Sub
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -623,6 +623,9 @@ Public Class frmListadoCapas
             ' pending changes, at least one row and a successful save. If any of these fails, the
             ' jump to FINAL skips the Hide, so the dialog stays open.
             If nOpcion = 1 OrElse (bRetVal AndAlso miListaCapas.guardar) Then
+                ' The dialog is hidden rather than closed, so the caller can still read losArchivos.
+                ' bCerrarForm tells FormClosing that a button already handled the exit.
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 GoTo FINAL
@@ -643,11 +646,9 @@ Public Class frmListadoCapas
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        ' The dialog is hidden rather than closed, so the caller can still read losArchivos.
-        ' bCerrarForm tells FormClosing that a button already handled the exit.
-        bCerrarForm = True
         Call Me.Hide()
 
 FINAL:
@@ -964,8 +965,8 @@ FINAL:
     Private Sub btnOtras_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOtras.Click
 
         ' Retry lets the caller tell "other layers" apart from OK and Cancel in selection mode.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         bCerrarForm = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         Call Me.Hide()
 
     End Sub

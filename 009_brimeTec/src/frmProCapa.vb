@@ -302,12 +302,12 @@ Public Class frmProCapa
         Pulsado = CType(sender, Button)
         ' Only index 1 (BAceptar_1, captioned Accept) returns OK; every other button cancels.
         Indice = getIndex(Pulsado.Name)
+        bCerrarForm = True
         If Indice = 1 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' Hide keeps the form and its _miCapa alive so the caller can read MiCapa once ShowDialog
         ' returns. bCerrarForm lets a later Close get past FormClosing.
         Me.Hide()

@@ -39,6 +39,8 @@ Public Class frmProGrafi
         i = getIndex(oControl.Name)
         ' Index 1 is Aceptar and 0 is Cancelar. Only text, font and colour wait for Aceptar;
         ' position and size were already written to the graphic as each box lost focus.
+        ' Set on both paths so that FormClosing lets the dialog end.
+        bCerrarForm = True
         If i = 1 Then
 
             'paso los valores de los txtDatos a las propiedades del grafico
@@ -70,8 +72,6 @@ Public Class frmProGrafi
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set on both paths so that FormClosing lets the dialog end.
-        bCerrarForm = True
 
         Me.Hide()
     End Sub

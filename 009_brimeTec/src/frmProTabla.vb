@@ -203,14 +203,14 @@ Public Class frmProTabla
 		End If
 		' OK is reported only if at least one field's visibility or alias changed. Accepting with
 		' no edits returns Cancel.
+		' Must be set before DialogResult so FormClosing does not cancel.
+		bCerrarForm = True
 		If cambiado Then
 			' Guardo el formulario y cierro si estado
 			Me.DialogResult = DialogResult.OK
 		Else
 			Me.DialogResult = DialogResult.Cancel
 		End If
-		' Must be set before hiding so FormClosing does not cancel.
-		bCerrarForm = True
 		Me.Hide()
 	End Sub
 

@@ -304,6 +304,7 @@ Public Class frmSelMarcoUTM
         If cual = 1 Then
             buti = Me.DaButi
             If buti Then
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -333,10 +334,10 @@ Public Class frmSelMarcoUTM
                 End If
             End If
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True
         ' The form is hidden, not closed, so Instance can hand back the same object.
         Me.Hide()
     End Sub

@@ -74,12 +74,12 @@ Public Class frmSimbolo
         nIndex = getIndex(CommandButton.Name)
 
         ' Only index 1 counts as accept; any other button cancels.
+        bCerrarForm = True
         If nIndex = 1 Then    'ACEPTAR
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else    'NO SE PULSO EN ACEPTAR
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' The form is hidden rather than closed, so it stays alive for the caller to read
         ' MiSimbolo after ShowDialog returns.
         Me.Hide()

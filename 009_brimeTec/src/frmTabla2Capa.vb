@@ -163,6 +163,10 @@ Public Class frmTabla2Capa
 
         ' Cancel is set first, so every jump to Final and the Cancelar button both leave Cancel.
         ' Only reaching the end of the Aceptar branch turns it into OK.
+        ' This must be set before DialogResult. FormClosing cancels every close until this flag is
+        ' True, so the form is hidden instead of closed and the caller can still read MiCapa or
+        ' MiTabla.
+        bCerrarForm = True
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         If nIndex = 1 Then
             If tipoUtilidad = 1 Then
@@ -272,9 +276,6 @@ Public Class frmTabla2Capa
 Final:
 
         Me.Cursor = oCursor
-        ' This must be set before Hide(). FormClosing cancels every close until this flag is True,
-        ' so the form is hidden instead of closed and the caller can still read MiCapa or MiTabla.
-        bCerrarForm = True
         Hide()
     End Sub
 

@@ -420,6 +420,10 @@ Public Class frmTabla2Capa_2
                         Return
                     End If
                 End If
+                ' This must be set before DialogResult. Setting DialogResult closes the modal form
+                ' (under Mono at once), and FormClosing would otherwise send the close through the
+                ' cancel path again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -438,13 +442,10 @@ Public Class frmTabla2Capa_2
                     Return
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This must be set before the handler returns. Setting DialogResult closes the modal form
-        ' afterwards, and FormClosing would otherwise send the close through the cancel path
-        ' again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -388,6 +388,9 @@ Public Class frmTabla_2
             If bPuedeSalir Then
                 _miCapa.cambiaTabla(_miTablaCapa)
                 RaiseEvent HeCambiado()
+                ' Must be set before DialogResult so FormClosing lets the close through instead of
+                ' routing it back here.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 Exit Sub
@@ -406,6 +409,7 @@ Public Class frmTabla_2
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
@@ -414,9 +418,6 @@ Public Class frmTabla_2
             DirectCast(_miCapa, clsCapaShape).capaDBFDescarga()
         End If
 
-        ' Must be set before the form really closes so FormClosing lets the close through instead
-        ' of routing it back here.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

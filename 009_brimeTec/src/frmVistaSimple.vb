@@ -1759,9 +1759,9 @@ Public Class frmVistaSimple
     End Sub
 
     Private Sub mnuProFin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuVisFin.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
-        ' Set before Hide so that FormClosing does not repeat the exit handling.
+        ' Set before DialogResult so that FormClosing does not repeat the exit handling.
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 
@@ -1773,13 +1773,13 @@ Public Class frmVistaSimple
 
         Dim I As Integer = funGene.funMisce.getIndex(mnuSave.Name)
 
+        bCerrarForm = True
         If I = 1 Then
             ' Item 1 returns OK and item 2 returns Cancel.
             DialogResult = Windows.Forms.DialogResult.OK
         Else
             DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
 
     End Sub
