@@ -140,15 +140,16 @@ Public Class frmArimaIni
                 nValIn = CType(txtDatos_3.Text.ToNumber, Single)
                 nDifer = CType(NumericUpDown_1.Value, Byte)
 
+                ' This is set before DialogResult so FormClosing does not run the cancel path again.
+                ' The form is hidden rather than closed so the caller can still read the properties.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
 
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
 
-        ' This is set before hiding so FormClosing does not run the cancel path again. The form is
-        ' hidden rather than closed so the caller can still read the properties.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -131,12 +131,13 @@ Public Class frmArma
             nModelo = Me.NumericUpDown_1.Value
             nDifer = Me.NumericUpDown_2.Value
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True
         ' The form is hidden, not disposed, so the caller can still read Modelo, NumDatos and
         ' Diferenciacion afterwards.
         Me.Hide()

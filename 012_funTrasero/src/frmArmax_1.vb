@@ -259,15 +259,16 @@ Public Class frmArmax_1
          nParMovi = Me.NumericUpDown_3.Value
          nValIn = Me.txtDatos_3.Text.ToNumber
 
+         ' Set before DialogResult so that FormClosing does not run the cancel path a second time.
+         ' The caller reads the results from the public properties after the dialog returns.
+         Me.bCerrarForm = True
          Me.DialogResult = DialogResult.OK
 
       Else
 
+         Me.bCerrarForm = True
          Me.DialogResult = DialogResult.Cancel
       End If
-      ' Set before hiding so that FormClosing does not run the cancel path a second time. The
-      ' caller reads the results from the public properties after the dialog returns.
-      Me.bCerrarForm = True
       Me.Hide()
    End Sub
    Private Sub chkInfo_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkInfo_1.CheckedChanged

@@ -144,16 +144,17 @@ Public Class frmArmax_2: Inherits braraZo.ctlFormRelleno
             nParExte = CByte(NumericUpDown_2.Value)
             nParMovi = CByte(NumericUpDown_3.Value)
 
+            ' Marks the close as handled so FormClosing does not run the cancel path again.
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         Else
 
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
         End If
 
-        ' Marks the close as handled so FormClosing does not run the cancel path again.
-        bCerrarForm = True
         Me.Hide()
 
     End Sub
@@ -161,8 +162,8 @@ Public Class frmArmax_2: Inherits braraZo.ctlFormRelleno
     Private Sub btnAtras_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAtras.Click
 
         ' Retry tells the caller to return to the previous step.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         bCerrarForm = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         Me.Hide()
 
     End Sub

@@ -146,13 +146,14 @@ Public Class frmArmax_Sim
             ' constructor.
             nValIn = txtDatos_3.Text.ToNumber()
 
+            ' This is set before DialogResult so FormClosing does not route the close through the
+            ' Cancel path again.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' This is set before hiding so FormClosing does not route the close through the Cancel
-        ' path again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -656,6 +656,9 @@ Partial Public Class frmCalcuETP
                 aCoefi(2) = CSng(ToNumber(txtCoef_2.Text))
                 aCoefi(3) = CSng(ToNumber(txtCoef_3.Text))
 
+                ' Set before DialogResult, so FormClosing does not push the form through the cancel
+                ' path again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 ' A failed check keeps the dialog open with no DialogResult. Series already
@@ -663,11 +666,10 @@ Partial Public Class frmCalcuETP
                 Exit Sub
             End If
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before Hide, so FormClosing does not push the form through the cancel path again.
-        bCerrarForm = True
         ' An empty FileName means no help viewer was started or it has since exited.
         If miProceso.StartInfo.FileName <> "" Then
             'Cerrar el proceso en caso de que esté abierto el manual:

@@ -150,14 +150,15 @@ Public Class frmCalcuINF
             ' The form stays open after a failed check because it exits before bCerrarForm is set.
             If (bAux = False) Then Exit Sub
 
+            ' This flag is set before DialogResult so FormClosing does not run the Cancel path a
+            ' second time.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This flag is set before hiding so FormClosing does not run the Cancel path a second
-        ' time.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -224,6 +224,8 @@ Public Class frmCalcuLLU
       End If
 
       If bReturn Then
+        ' Set before DialogResult so a later FormClosing does not run the cancel path a second time.
+        bCerrarForm = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
       Else
         ' On any failed check the dialog stays open, DialogResult is not set and bCerrarForm stays
@@ -232,11 +234,10 @@ Public Class frmCalcuLLU
       End If
     Else
       'Accion cancelar
+      bCerrarForm = True
       Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End If
 
-    ' Set before hiding so a later FormClosing does not run the cancel path a second time.
-    bCerrarForm = True
 
     ' Hide rather than Close keeps the instance alive so the caller can still read RMIN, RMAX,
     ' SerieP, SerieETP and Observaciones.

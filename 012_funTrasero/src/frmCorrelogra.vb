@@ -173,12 +173,13 @@ Public Class frmCorrelogra
             If Not Hecho Then Exit Sub
 
             nPara = NumericUpDown_2.Value
+            ' Stops FormClosing from running the cancel path a second time.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Stops FormClosing from running the cancel path a second time.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

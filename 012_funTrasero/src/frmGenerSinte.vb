@@ -112,15 +112,17 @@ Public Class frmGenerSinte
                 nValor3 = NumericUpDown_1.Value
                 nValor4 = NumericUpDown_2.Value
 
+                ' Set before DialogResult so the FormClosing handler does not run the cancel path
+                ' again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
 
             Case Else 'DESCARTAR
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
 
         End Select
 
-        ' Set before hiding so the FormClosing handler does not run the cancel path again.
-        bCerrarForm = True
         Me.Hide()
 
     End Sub

@@ -100,6 +100,9 @@ Public Class frmImportarSerie
             'si el boton pulsado es el de aceptar/salvar
             bGrabarOk = DaButi()
             If (bGrabarOk) Then
+                ' bCerrarForm is set before DialogResult, so the FormClosing that follows lets the
+                ' close go through instead of re-entering this routine.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -116,11 +119,9 @@ Public Class frmImportarSerie
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' bCerrarForm is set before hiding, so the FormClosing that follows lets the close go
-        ' through instead of re-entering this routine.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -74,9 +74,9 @@ Public Class frmInfoAlbedo
 
     Private Sub btnAceptar_Click()
 
+        bCerrarForm = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -151,11 +151,12 @@ Public Class frmLapsoFechas
             ' The spinner is read only on accept; cancelling leaves the shared value untouched.
             nVal = CInt(NumericUpDown_1.Value)
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' The form is hidden rather than closed, so SerieOut and Valor can still be read
         ' afterwards.
         Me.Hide()

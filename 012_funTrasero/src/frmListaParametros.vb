@@ -350,6 +350,8 @@ Public Class frmListaParametros
                     End If
                 Next
 
+                ' Marks the hide as intended, so FormClosing lets a later close through.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
 
             Else
@@ -371,11 +373,10 @@ Public Class frmListaParametros
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Marks the hide as intended, so FormClosing lets a later close through.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

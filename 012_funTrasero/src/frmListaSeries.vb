@@ -75,12 +75,12 @@ Public Class frmListaSeries
         Dim bt As Button = CType(sender, Button)
         Dim Index As Integer = getIndex(bt.Name)
 
+        bCerrarForm = True
         If Index = 1 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' Hides rather than closes, so the checked items can still be read through LaLista
         ' afterwards.
         Me.Hide()

@@ -142,12 +142,13 @@ Public Class frmMediasMov
             If Not bSeguir Then Exit Sub
             '
             nVal = Convert.ToInt32(NumericUpDown_1.Value)
+            ' Set before DialogResult so FormClosing does not run the cancel path again.
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
          Else
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
          End If
-         ' Set before hiding so FormClosing does not run the cancel path again.
-         bCerrarForm = True
          ' Hidden, not closed, so the caller can still read Valor.
          Me.Hide()
       End Sub

@@ -453,13 +453,14 @@ Partial Public Class frmNumCurva
                 ' The stored value is parsed with ToNumber, while the test above used Val. Both
                 ' must read the same number from the cell text.
                 nNC = CInt(txtDatos_1.Text.ToNumber)
+                ' This flag stops FormClosing from running the cancel path afterwards and
+                ' overwriting an OK result with Cancel.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        ' This flag stops FormClosing from running the cancel path afterwards and overwriting an
-        ' OK result with Cancel.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -107,12 +107,13 @@ Public Class frmProEje
             _miEje.ZoomMax = nValMax
             _miEje.TopeZoom = False
             _miEje.RotulosDatos = oRotuloDatos
+            ' Set before DialogResult so FormClosing does not run the cancel path a second time.
+            bCerrarForm = True
             DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Set before hiding so FormClosing does not run the cancel path a second time.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

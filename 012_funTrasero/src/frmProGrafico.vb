@@ -163,6 +163,7 @@ Partial Public Class frmProGrafico
                 _miGrafico.EjeX.TituloEje = oEjeX
                 _miGrafico.EjeY.TituloEje = oEjeY
                 _miGrafico.SegundoEjeVertical.TituloEje = oEjeY2
+                bCerrarForm = True
                 DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 ' Leaves before bCerrarForm is set, so the form stays open with the name box shown
@@ -170,9 +171,9 @@ Partial Public Class frmProGrafico
                 Exit Sub
             End If
         Else
+            bCerrarForm = True
             DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -151,18 +151,19 @@ Public Class frmProProyecto
                     ' NumericUpDown.Value is a Decimal. It is converted implicitly because Option
                     ' Strict is Off. The designer caps it at 10.
                     _Proyecto.Intervalo = NumericUpDown1.Value
+                    ' Set before DialogResult on every path that leaves this handler, so FormClosing
+                    ' does not run the cancel branch a second time. The invalid-input path exits
+                    ' above without setting it, which keeps the dialog open.
+                    bCerrarForm = True
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Else
                     Exit Sub
                 End If
             Case 0
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End Select
 
-        ' Set on every path that leaves this handler, so FormClosing does not run the cancel
-        ' branch a second time. The invalid-input path exits above without setting it, which keeps
-        ' the dialog open.
-        bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub DateTimePicker_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker_1.LostFocus, DateTimePicker_2.LostFocus

@@ -89,6 +89,9 @@ Public Class frmProRepreSerie
         Index = funMisce.getIndex(ObjBot.Name)
 
         ' Field values reach the series only here. On Cancel they are discarded.
+        ' The flag is set before DialogResult so FormClosing does not run the cancel path a second
+        ' time. Hiding rather than closing keeps MiSerie readable after ShowDialog returns.
+        bCerrarForm = True
         If Index = 1 Then
             '' Las opciones de aceptar ...
             _miSerie.miColor = miColor
@@ -100,9 +103,6 @@ Public Class frmProRepreSerie
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
 
-        ' The flag is set before hiding so FormClosing does not run the cancel path a second time.
-        ' Hiding rather than closing keeps MiSerie readable after ShowDialog returns.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

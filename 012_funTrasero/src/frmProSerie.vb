@@ -398,16 +398,17 @@ Public Class frmProSerie
 
                 _miSerie.Unidades = txtDatos_1.Text
                 _miSerie.Observaciones = txtDatos_7.Text
+                ' Setting this before DialogResult stops FormClosing from running the cancel path a
+                ' second time. The form is hidden, not closed, so the caller can still read MiSerie.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 Exit Sub
             End If
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Setting this before Hide stops FormClosing from running the cancel path a second time.
-        ' The form is hidden, not closed, so the caller can still read MiSerie.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

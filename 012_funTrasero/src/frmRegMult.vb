@@ -193,18 +193,19 @@ Public Class frmRegMult
       End If
 
       If buena Then
+        ' Set before DialogResult so FormClosing does not run the cancel path again.
+        bCerrarForm = True
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
       Else
         ' Leaves the dialog open with bCerrarForm still False so the user can correct the input.
         Exit Sub
       End If
     Else
+      bCerrarForm = True
       Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     End If
 
 
-    ' Set before hiding so FormClosing does not run the cancel path again.
-    bCerrarForm = True
     Me.Hide()
   End Sub
 

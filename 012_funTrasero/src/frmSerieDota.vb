@@ -137,13 +137,14 @@ Public Class frmSerieDota
 				' With the editing option, the series gets iNC zeros instead of monthly values.
 				_miSerie.iniSerie(iNC, 0.0F)
 			End If
+			' Set before DialogResult so FormClosing does not run the cancel path again. Hiding keeps the
+			' form alive, so the caller can still read MiSerie and HayQueEditar.
+			bCerrarForm = True
 			DialogResult = DialogResult.OK
 		Else
+			bCerrarForm = True
 			DialogResult = DialogResult.Cancel
 		End If
-		' Set before Hide so FormClosing does not run the cancel path again. Hiding keeps the form
-		' alive, so the caller can still read MiSerie and HayQueEditar.
-		bCerrarForm = True
 		Me.Hide()
 	End Sub
 	Private Sub DateTimePicker_LostFocus(ByVal sender As Object, ByVal e As EventArgs) _

@@ -73,6 +73,8 @@ Public Class frmSeriesTempBDA
         Dim boton As System.Windows.Forms.Button
         boton = CType(sender, System.Windows.Forms.Button)
         ' Only index 1 gives OK; any other button gives Cancel.
+        ' Set before DialogResult so FormClosing does not send the close through Cancel again.
+        bCerrarForm = True
         Select Case funGene.funMisce.getIndex(boton.Name)
             Case 1 'Aceptar
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -80,8 +82,6 @@ Public Class frmSeriesTempBDA
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End Select
 
-        ' Set before hiding so FormClosing does not send the close through Cancel again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
     Private Sub frmSeriesTempBDA_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

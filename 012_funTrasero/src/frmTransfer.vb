@@ -476,16 +476,18 @@ Partial Public Class frmTransfer
 
                 nValIn = ToNumber(txtDatos_3.Text)
 
+                bCerrarForm = True 'para que entre por el if correcto cuando pulse la equis
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             End If
 
         Else
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True 'para que entre por el if correcto cuando pulse la equis
         Me.Hide()
 
     End Sub
