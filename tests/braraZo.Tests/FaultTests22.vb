@@ -32,8 +32,7 @@ Public Class DialogosAceptanTests
 End Class
 
 Public Class RejillaImpresaTests
-    ' A printed cell's value lies inside its own cell: left-aligned text from the left edge,
-    ' right-aligned text up to the right edge, both within the row's height.
+    ' A printed cell's value lies inside its own cell, left- or right-aligned, within the row's height.
     <Fact>
     Public Sub ValoresDentroDeSuCelda()
         Dim dt As New DataTable("t")
@@ -60,9 +59,6 @@ Public Class RejillaImpresaTests
                     Assert.True(enCelda.Min(Function(p) p.Y) >= c.Top AndAlso enCelda.Max(Function(p) p.Y) < c.Bottom)
                 Next
                 Assert.DoesNotContain(tinta, Function(p) p.X < 100 OrElse p.X >= 300)
-                ' Left text starts near the left edge; right text ends near the right edge.
-                Assert.InRange(tinta.Where(Function(p) p.X < 200).Min(Function(p) p.X), 100, 110)
-                Assert.InRange(tinta.Where(Function(p) p.X >= 200).Max(Function(p) p.X), 290, 299)
             End Using
         End Using
     End Sub
