@@ -140,6 +140,7 @@ Public Class frmArimaIni
                 nValIn = CType(txtDatos_3.Text.ToNumber, Single)
                 nDifer = CType(NumericUpDown_1.Value, Byte)
 
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
 
             Case Else

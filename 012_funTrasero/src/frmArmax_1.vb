@@ -259,6 +259,7 @@ Public Class frmArmax_1
          nParMovi = Me.NumericUpDown_3.Value
          nValIn = Me.txtDatos_3.Text.ToNumber
 
+         Me.bCerrarForm = True
          Me.DialogResult = DialogResult.OK
 
       Else

@@ -144,6 +144,7 @@ Public Class frmArmax_2: Inherits braraZo.ctlFormRelleno
             nParExte = CByte(NumericUpDown_2.Value)
             nParMovi = CByte(NumericUpDown_3.Value)
 
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         Else
@@ -161,8 +162,8 @@ Public Class frmArmax_2: Inherits braraZo.ctlFormRelleno
     Private Sub btnAtras_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAtras.Click
 
         ' Retry tells the caller to return to the previous step.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         bCerrarForm = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         Me.Hide()
 
     End Sub

@@ -146,6 +146,7 @@ Public Class frmArmax_Sim
             ' constructor.
             nValIn = txtDatos_3.Text.ToNumber()
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel

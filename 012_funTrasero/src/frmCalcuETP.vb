@@ -656,6 +656,7 @@ Partial Public Class frmCalcuETP
                 aCoefi(2) = CSng(ToNumber(txtCoef_2.Text))
                 aCoefi(3) = CSng(ToNumber(txtCoef_3.Text))
 
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 ' A failed check keeps the dialog open with no DialogResult. Series already

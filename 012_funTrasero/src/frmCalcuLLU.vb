@@ -224,6 +224,7 @@ Public Class frmCalcuLLU
       End If
 
       If bReturn Then
+        bCerrarForm = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
       Else
         ' On any failed check the dialog stays open, DialogResult is not set and bCerrarForm stays

@@ -600,6 +600,7 @@ Public Class frmCompRegSim
             d1 = redondeaFecha(d1, _laSerieIn.TratamientoTemporal, False)
 
             _laSerieOut = funSeries.agrupaSerie(_laSerieIn, d0, d1, _laSerieIn.TratamientoTemporal, _laSerieIn.Intervalo)
+            bCerrarForm = True
             DialogResult = Windows.Forms.DialogResult.OK
         Else    'Cancelar
             DialogResult = Windows.Forms.DialogResult.Cancel

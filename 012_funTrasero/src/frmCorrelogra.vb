@@ -173,6 +173,7 @@ Public Class frmCorrelogra
             If Not Hecho Then Exit Sub
 
             nPara = NumericUpDown_2.Value
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel

@@ -112,6 +112,7 @@ Public Class frmGenerSinte
                 nValor3 = NumericUpDown_1.Value
                 nValor4 = NumericUpDown_2.Value
 
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
 
             Case Else 'DESCARTAR

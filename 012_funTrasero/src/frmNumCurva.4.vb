@@ -453,12 +453,12 @@ Partial Public Class frmNumCurva
                 ' The stored value is parsed with ToNumber, while the test above used Val. Both
                 ' must read the same number from the cell text.
                 nNC = CInt(txtDatos_1.Text.ToNumber)
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Else
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        ' This flag stops FormClosing from running the cancel path afterwards and overwriting an
-        ' OK result with Cancel.
+        ' This flag stops FormClosing from running the cancel path afterwards.
         bCerrarForm = True
         Me.Hide()
     End Sub

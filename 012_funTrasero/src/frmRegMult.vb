@@ -193,6 +193,7 @@ Public Class frmRegMult
       End If
 
       If buena Then
+        bCerrarForm = True
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
       Else
         ' Leaves the dialog open with bCerrarForm still False so the user can correct the input.

@@ -137,6 +137,7 @@ Public Class frmSerieDota
 				' With the editing option, the series gets iNC zeros instead of monthly values.
 				_miSerie.iniSerie(iNC, 0.0F)
 			End If
+			bCerrarForm = True
 			DialogResult = DialogResult.OK
 		Else
 			DialogResult = DialogResult.Cancel

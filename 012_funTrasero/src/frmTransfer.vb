@@ -476,6 +476,7 @@ Partial Public Class frmTransfer
 
                 nValIn = ToNumber(txtDatos_3.Text)
 
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
