@@ -1568,7 +1568,7 @@ Partial Public Class clsCapaGrafo
         nDistMen = nDistancia * 10
         For Each elEle In Me.aElementos
             ' nOpcion 0 searches all elements, 1 only arcs and 2 only nodes.
-            If elEle.Visible AndAlso interSect(elEle.BND(), areaReal) AndAlso (nOpcion = 0 Or (nOpcion = 1 And TypeOf elEle Is clsGrafoEleArco) Or (nOpcion = 2 And TypeOf elEle Is clsGrafoEleNodo)) Then
+            If elEle.Visible AndAlso funGene.funTopo.interSect(elEle.BND(), areaReal) AndAlso (nOpcion = 0 Or (nOpcion = 1 And TypeOf elEle Is clsGrafoEleArco) Or (nOpcion = 2 And TypeOf elEle Is clsGrafoEleNodo)) Then
                 If TypeOf elEle Is clsGrafoEleNodo Then
                     nTol = CSng(nTamMult * elEle.Ancho / 5)
                 Else

@@ -676,7 +676,7 @@ salir:
             For Each miPart In POLYG
                 ' Parts whose box misses the view, or covers no more than 1e-5 of its area, are
                 ' skipped. For a 1000 by 1000 view the part box must exceed 10 square units.
-                If interSect(miPart.BND, areaReal) AndAlso miPart.BND.Area / areaReal.Area > 0.00001F Then
+                If funGene.funTopo.interSect(miPart.BND, areaReal) AndAlso miPart.BND.Area / areaReal.Area > 0.00001F Then
                     ReDim arrPoints(miPart.Count - 1)
                     For j = 0 To miPart.Count - 1
                         miPto = miPart.Item(j)
@@ -734,7 +734,7 @@ salir:
         posY = areaLienzo.Top
 
         ' Same visibility test and screen mapping as dibujar, drawn as a single polygon.
-        If interSect(part.BND, areaReal) AndAlso part.BND.Area / areaReal.Area > 0.00001F Then
+        If funGene.funTopo.interSect(part.BND, areaReal) AndAlso part.BND.Area / areaReal.Area > 0.00001F Then
             ReDim arrPoints(part.Count - 1)
             For j = 0 To part.Count - 1
                 miPto = part.Item(j)

@@ -240,7 +240,7 @@ Err_:       Err.Source = "clsShapePoligono::Remove"
         If nModo = 12 Then FlechaIzq = True : FlechaDer = True
         dxy = areaLienzo.Left : jy = areaLienzo.Top
         For Each poliP In POLYL
-            If interSect(poliP.BND, areaReal) Then
+            If funGene.funTopo.interSect(poliP.BND, areaReal) Then
                 ' Skips parts whose extent is under a millionth of the visible window in both
                 ' height and width.
                 If ((poliP.BND.Alto / areaReal.Alto > 0.000001) Or (poliP.BND.Ancho / areaReal.Ancho > 0.000001)) Then

@@ -1407,7 +1407,7 @@ Public Module funMDT
                                         Optional ByVal _PasoY As Integer = 0) As clsMallaSingle
         Dim MiMalla As clsMallaSingle = LecturaCabeceraBinaria(path)
         '
-        If MiMalla Is Nothing OrElse Not interSect(New funGene.clsGeoRectangulo(xMin, yMin, xMax, yMax), New funGene.clsGeoRectangulo(MiMalla.xMin, MiMalla.yMin, MiMalla.xMax, MiMalla.yMax)) Then
+        If MiMalla Is Nothing OrElse Not funGene.funTopo.interSect(New funGene.clsGeoRectangulo(xMin, yMin, xMax, yMax), New funGene.clsGeoRectangulo(MiMalla.xMin, MiMalla.yMin, MiMalla.xMax, MiMalla.yMax)) Then
             Return Nothing
         End If
         xMin = fMax(xMin, MiMalla.xMin)
