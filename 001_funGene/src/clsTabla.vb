@@ -547,6 +547,8 @@ L0:
             'al añadir una fila a la misma section (tabla) hay que darle un ID!!!
             'sino, se va a joder la cosa a base de bien!! 13/02/09
             Dim nomCampo As String
+            If numFijos >= 3 Then nuevaFila(_campoArea) = 0
+            If numFijos >= 2 Then nuevaFila(_campoLargo) = 0
             For Each dColumn As DataColumn In drOri.Table.Columns
                 nomCampo = dColumn.ColumnName
                 ' Values are copied by column name. Every column of the source row's table must

@@ -1300,6 +1300,8 @@ ERR_handel:
           _miCapa.TablaCapa.addFila(eArray)
         End If
       Next
+      '- Longitud del .SHP (en palabras) en su cabecera:
+      _miCapa.oAuxParaShapeFiles.ShpFileWriter.Seek(24, IO.SeekOrigin.Begin) : _miCapa.oAuxParaShapeFiles.ShpFileWriter.Write(Swap_32(offset))
 
       'Escribimos .DBF (BBDD):
       sShape = eseArchi.NombreSinExtension() & ".dbf"
