@@ -28,10 +28,10 @@ Partial Public Class frmGraficoPibe
     Private aMapex() As vMapExtent, numExt As Integer
     Private bRedim As Boolean, bMuevePanta As Boolean
     Private objIzq As Panel, objDer As PictureBox
-    Private colCheks As ArrayList
+    Private colCheks As New ArrayList
     Private bVerLeyenda As Boolean
     Private bVaPaLargo As Boolean
-    Private apicPanel() As PanelEx
+    Private apicPanel(0 To 4) As PanelEx
     ''' <summary>
     ''' The 125 px floor applies to both sides of the splitter.
     ''' </summary>
