@@ -198,7 +198,7 @@ Public Class frmSelecCroquis
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
 
         i += 1

@@ -218,7 +218,7 @@ Public Class frmCurvasBomba
 
     ''' <summary>
     ''' Styles columns by 0-based index, matching the Add order in actualizaGrid. Column 0 (ID for
-    ''' curves, Orden for points) is hidden with zero width in both grids.
+    ''' curves, Orden for points) is hidden, at its least width, in both grids.
     ''' </summary>
     Private Sub agregarEstiloDataGrid(ByVal Grid As DataGridView)
         '******************************
@@ -234,7 +234,7 @@ Public Class frmCurvasBomba
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .ReadOnly = True
-            .Width = 0
+            .Width = .MinimumWidth
             .Visible = False
         End With
 
@@ -246,7 +246,7 @@ Public Class frmCurvasBomba
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .SortMode = DataGridViewColumnSortMode.NotSortable
                 .ReadOnly = True
-                .Width = 0
+                .Width = .MinimumWidth
                 .Visible = False
             End With
 
