@@ -214,7 +214,7 @@ Public Class frmPintaCroquis
         'activo el control de Tooptip For each control
         elToolTip = New ToolTip
         elToolTip.ToolTipIcon = ToolTipIcon.Info
-        elToolTip.BackColor = Color.FromArgb(192, 192, 255, 192)
+        elToolTip.BackColor = Color.FromArgb(192, 255, 192)
         elToolTip.UseFading = True
         elToolTip.UseAnimation = True
         elToolTip.IsBalloon = True

@@ -200,7 +200,7 @@ Public Class frmCatalogoTramas
 
         elToolTip.ToolTipIcon = ToolTipIcon.Info
         elToolTip.ToolTipTitle = sRotuloTipoTrama
-        elToolTip.BackColor = Color.FromArgb(192, 192, 255, 192)
+        elToolTip.BackColor = Color.FromArgb(192, 255, 192)
         elToolTip.UseFading = True
         elToolTip.UseAnimation = True
         elToolTip.IsBalloon = True

@@ -797,7 +797,7 @@ Partial Class frmDatosPunto_1
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackColor = System.Drawing.Color.Transparent
+        Me.BackColor = System.Drawing.SystemColors.Control
         Me.BackColor1 = System.Drawing.Color.Transparent
         Me.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.Controls.Add(Me.panCen)

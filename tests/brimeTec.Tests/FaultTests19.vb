@@ -44,3 +44,16 @@ Public Class FaultTests19
         Assert.Equal(New Single() {0, 0, 300, 100}, {leida.xMin, leida.yMin, leida.xMax, leida.yMax})
     End Sub
 End Class
+
+Public Class FaultTests19Formularios
+    ' The symbol dialog's construction does not stop on a form colour Mono refuses (the form
+    ' still needs its frmSimbolo.resx to open).
+    <Fact>
+    Public Sub SimboloNoParaPorSuColor()
+        Dim ex = Record.Exception(Sub()
+                                      Using f As New frmSimbolo(New funGDI.clsSimbolo(1))
+                                      End Using
+                                  End Sub)
+        Assert.False(TypeOf ex Is ArgumentException, If(ex Is Nothing, "", ex.Message))
+    End Sub
+End Class

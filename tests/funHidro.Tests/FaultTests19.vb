@@ -1,0 +1,29 @@
+Imports System.Windows.Forms
+Imports funHidro
+
+Public Class FaultTests19
+    ' Runs a form job and gives back the messages of the exceptions its events raised.
+    Private Function erroresDe(ByVal trabajo As Action) As List(Of String)
+        Dim errores As New List(Of String)
+        Dim anota As Threading.ThreadExceptionEventHandler = Sub(o, e) errores.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, anota
+        Try
+            trabajo()
+            Application.DoEvents()
+        Finally
+            RemoveHandler Application.ThreadException, anota
+        End Try
+        Return errores
+    End Function
+
+    ' The pattern catalogue and the pattern editor load: a tool tip colour Mono admits, and a
+    ' pattern whose cell (15/15 = 1) is under the size bar's least value.
+    <Fact>
+    Public Sub CatalogoYEditorDeTramasCargan()
+        Dim lista As New List(Of funGDI.clsSimbolo) From {New funGDI.clsSimbolo(1) With {.Trama = "a101012000200", .sDescri = "Calizas"}}
+        Assert.Empty(erroresDe(Sub() frmCatalogoTramas.Instance(lista, 1).Show()))
+        frmCatalogoTramas.Instance(lista, 1).Dispose()
+        Assert.Empty(erroresDe(Sub() frmDibujoTrama.Instance(New clsTrama(1, "a101010150200")).Show()))
+        frmDibujoTrama.Instance(Nothing).Dispose()
+    End Sub
+End Class
