@@ -110,7 +110,7 @@ Public Class frmDibujoTrama
             HScrollBar_1.Visible = True
             HScrollBar_2.Visible = True
 
-            VScrollBar_1.Value = tramaInfo.tamTrama
+            VScrollBar_1.Value = fMax(VScrollBar_1.Minimum, tramaInfo.tamTrama)
             ' Parts below 800 use HScrollBar_1 for the offset (0-50). Angled parts use it for the
             ' angle (0-360).
             If tramaInfo.numTrama < 800 Then
