@@ -233,11 +233,12 @@ Partial Friend Class frmDatosMedidas
         nCuanto = 10 ^ nDeci
         Call validaTiempo()
 
-        ' Readings are rebuilt from the grid on every call. Rows without a time are dropped.
+        ' Readings are rebuilt from the grid on every call. Rows without a time are dropped, and so
+        ' is the empty last row that Enter on the last reading appends.
         eseEnsayo.LasMedidas.Clear() 'Las machaco siempre que saco datos
 
         For Each row As DataRow In miTabla.Rows
-            If row.Item("Tiempo") IsNot DBNull.Value Then
+            If row.Item("Tiempo") IsNot DBNull.Value AndAlso Not (row Is miTabla.Rows(miTabla.Rows.Count - 1) AndAlso row.Item("Nivel") Is DBNull.Value) Then
                 oMedida = New funPibe.oMedida
                 With oMedida
                     If row.Item("SN") IsNot DBNull.Value Then
@@ -312,7 +313,7 @@ Partial Friend Class frmDatosMedidas
 
                     aDescrip(row, 0) = .Item("Observa")
                     ' The use flag is exported as 1 or 0. The import accepts only 1 as true.
-                    aDescrip(row, 1) = If(CBool(.Item("SN")), 1, 0)
+                    aDescrip(row, 1) = If(.Item("SN") IsNot DBNull.Value AndAlso CBool(.Item("SN")), 1, 0)
 
                 End With
             Next
@@ -590,8 +591,8 @@ Partial Friend Class frmDatosMedidas
         dv_1.AllowDelete = False
         dv_1.AllowNew = False
 
-        ' Ordenación por defecto
-        dv_1.Sort = "Tiempo"
+        ' No sort: the view keeps the table's order, whose times validaTiempo keeps increasing. A
+        ' sort on Tiempo moved rows under the grid's current cell while an edit was committed.
 
         DataGridView_1.DataSource = dv_1
 
@@ -878,8 +879,8 @@ Partial Friend Class frmDatosMedidas
         cm = CType(DataGridView_1.BindingContext(dv_1), CurrencyManager)
 
         If Not cm.Position < 0 Then
-            dgr = DataGridView_1.Rows(cm.Position)
-            Return CInt(dgr.Cells(0).Value)
+            ' The 1-based number of the current row (the view keeps the table's order).
+            Return cm.Position + 1
         Else
             Return cId
         End If
@@ -927,8 +928,8 @@ Partial Friend Class frmDatosMedidas
 
         ' Each time must be strictly greater than the one before it. A time that is not is moved
         ' to the previous time plus 0.01. Example: 0, 1, 1, 0.5 becomes 0, 1, 1.01, 1.02. Unique,
-        ' increasing times keep the table order equal to the view sorted on Tiempo, so table row
-        ' indexes can be used as grid row indexes.
+        ' increasing times keep the table in time order, and the view shows the table's order, so
+        ' table row indexes can be used as grid row indexes.
         For row As Integer = 1 To miTabla.Rows.Count - 1
             fTiem = miTabla.Rows(row).Item("Tiempo")
             If fTiem <= lastTiem Then
@@ -1323,7 +1324,8 @@ Partial Friend Class frmDatosMedidas
         If nOpcio <> 2 Then
             drEdid = miTabla.Rows(nDato - 1)
             drEdid.BeginEdit()
-            drEdid.Item("Nivel") = sDato
+            ' A cut leaves no level: the Single column takes DBNull, not "".
+            If sDato = "" Then drEdid.Item("Nivel") = DBNull.Value Else drEdid.Item("Nivel") = sDato
             drEdid.EndEdit()
             Call validaNivel(nDato - 1)
 
