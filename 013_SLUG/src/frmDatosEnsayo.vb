@@ -405,11 +405,9 @@ Friend Class frmDatosEnsayo
         Dim nItem As Integer = miTabla.Rows.Count + 1
 
         miItem = New funSLUG.clsInterpretaSlug(eseEnsayo) With {.Nombre = funGene.funExtensiones.ToUpperFirst(funSLUG.funDeclara.APLI_SLUG_ITEM_INTERPRETA) & " " & nItem.ToString}
-        ' AllowNew is reopened only around the insertion and closed again, so the grid never shows
-        ' a blank new-row line.
-        dv_1.AllowNew = True
+        ' The row goes straight into the table; AllowNew stays off, as reopening it around the
+        ' insertion left the grid rows without cells under Mono.
         meteItem(miItem)
-        dv_1.AllowNew = False
         eseEnsayo.AddInterpretacion(miItem)
         RaiseEvent MeterItem(miItem, bVerItem)
 

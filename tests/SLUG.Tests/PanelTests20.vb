@@ -1,0 +1,124 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports funSLUG
+Imports funSLUG.funDeclara
+
+''' <summary>
+''' The data panels of the main window, opened as frmSlug opens them (an MDI child of the main
+''' window, shown, then loaded with the project), and used through their grids and menus.
+''' </summary>
+Public Class PanelTests20
+
+    ' A new project as frmSlug builds it; its first test holds readings at 0, 1, ... 5 minutes.
+    Private Shared Function Proyecto() As clsProyectoSlugTest
+        Dim elProyecto As New clsProyectoSlugTest(GetType(SLUG.frmSlug).Assembly)
+        Dim ensayo As clsEnsayoSlug = CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0)
+        ensayo.TipoEnsayo = tipo_ensayo.NivelVar
+        ensayo.NivelIni = 10
+        ensayo.LasMedidas.Clear()
+        For t = 0 To 5
+            ensayo.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = t, .Nivel = CSng(9 + t / 10), .Util = True, .Observa = ""})
+        Next
+        Return elProyecto
+    End Function
+
+    Private Shared Function Panel(nombre As String, elProyecto As clsProyectoSlugTest, ByRef grid As DataGridView) As Form
+        ' The date range that Main sets before any panel opens.
+        Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
+        declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
+        declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
+        Dim papa As New Form With {.IsMdiContainer = True}
+        papa.Show()
+        Dim tipo = GetType(SLUG.frmSlug).Assembly.GetType("SLUG." & nombre)
+        Dim f = CType(Activator.CreateInstance(tipo, papa, 4, New Point(0, 0)), Form)
+        f.Show()
+        CType(f, funGene.funDeclara.IFormuChild).meteDatos(elProyecto)
+        grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+        Return f
+    End Function
+
+    Private Shared Function Menu(f As Form, nombre As String) As ToolStripMenuItem
+        Dim campo = f.GetType().GetField("_" & nombre, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Assert.True(campo IsNot Nothing, nombre)
+        Return CType(campo.GetValue(f), ToolStripMenuItem)
+    End Function
+
+    ' A key as the grid gets it from its editing box or from itself.
+    Private Shared Sub Tecla(grid As DataGridView, metodo As String, tecla As Keys)
+        Dim args As Object = If(metodo = "OnKeyDown", New KeyEventArgs(tecla), CObj(tecla))
+        Dim m = GetType(DataGridView).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance,
+                                        Nothing, {args.GetType()}, Nothing)
+        Assert.True(m IsNot Nothing, metodo)
+        m.Invoke(grid, {args})
+    End Sub
+
+    Private Shared Function Tiempos(grid As DataGridView) As List(Of Single)
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Tiempo").Value)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Medidas_un_tiempo_intermedio_editado_y_Enter_deja_los_tiempos_crecientes()
+        Dim grid As DataGridView = Nothing
+        Dim f = Panel("frmDatosMedidas", Proyecto(), grid)
+        ' 2 -> 4 while the next rows hold 3 and 4: the later times are pushed up.
+        grid.CurrentCell = grid.Rows(2).Cells("Tiempo")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "4"
+        grid.NotifyCurrentCellDirty(True)
+        Tecla(grid, "ProcessDialogKey", Keys.Enter)
+        Dim t = Tiempos(grid)
+        Assert.Equal(6, t.Count)
+        Assert.Equal(4.0F, t(2))
+        For i = 1 To t.Count - 1
+            Assert.True(t(i) > t(i - 1), String.Join(" ", t))
+        Next
+        f.MdiParent.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Medidas_cortar_y_pegar_llevan_el_nivel_de_una_fila_a_otra()
+        Dim grid As DataGridView = Nothing
+        Dim f = Panel("frmDatosMedidas", Proyecto(), grid)
+        grid.CurrentCell = grid.Rows(2).Cells("Nivel")
+        Menu(f, "mnuEdiDat_1").PerformClick()
+        Assert.Equal(DBNull.Value, grid.Rows(2).Cells("Nivel").Value)
+        grid.CurrentCell = grid.Rows(4).Cells("Nivel")
+        Menu(f, "mnuEdiDat_3").PerformClick()
+        Assert.Equal(9.2F, CSng(grid.Rows(4).Cells("Nivel").Value))
+        f.MdiParent.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Medidas_la_fila_vacia_final_se_exporta_a_Excel_y_no_se_guarda()
+        Dim elProyecto = Proyecto()
+        Dim grid As DataGridView = Nothing
+        Dim f = Panel("frmDatosMedidas", elProyecto, grid)
+        ' Enter on the last reading's observation appends the empty row at 6 minutes.
+        grid.CurrentCell = grid.Rows(5).Cells("Observa")
+        Tecla(grid, "OnKeyDown", Keys.Enter)
+        Assert.Equal(7, grid.Rows.Count)
+
+        ' Export: a workbook is then open, so import and close are offered.
+        Menu(f, "mnuHerExc_0").PerformClick()
+        Menu(f, "mnuHer").ShowDropDown()
+        Assert.True(Menu(f, "mnuHerExc_1").Enabled)
+        Menu(f, "mnuHer").HideDropDown()
+
+        CType(f, funGene.funDeclara.IFormuChild).sacaDatos()
+        Dim ensayo As clsEnsayoSlug = CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0)
+        Assert.Equal(6, ensayo.LasMedidas.Count)
+        f.MdiParent.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Ensayo_nueva_interpretacion_queda_numerada_en_su_fila()
+        Dim grid As DataGridView = Nothing
+        Dim f = Panel("frmDatosEnsayo", Proyecto(), grid)
+        CType(f, funGene.funDeclara.IFormuPop).mnuPop(11)
+        Assert.Equal({1, 2}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)))
+        Assert.Equal(1, grid.CurrentCell.RowIndex)
+        f.MdiParent.Dispose()
+    End Sub
+
+End Class
