@@ -115,15 +115,13 @@ Public Class frmFijarPar
                 ' If either value is not positive, the dialog stays open and no result is set.
                 If Not b Then Exit Sub
                 '
+                ' The flag comes before DialogResult, whose FormClosing Mono raises at once.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Else
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End Select
-        '
-        bCerrarForm = True
-        ' The form is hidden rather than closed, so TMAX, NCAM and FF stay readable on this
-        ' instance afterwards.
-        Me.Hide()
         '
     End Sub
     '

@@ -60,6 +60,9 @@ Public Class frmEntorno
         Dim bSegui As Boolean
         bSegui = True
 
+        ' Set before DialogResult: under Mono setting it raises FormClosing at once, which must
+        ' pass.
+        bCerrarForm = True
         ' Index 1 is Accept; any other button cancels.
         Select Case iIndex
             Case 1
@@ -84,11 +87,6 @@ Public Class frmEntorno
                 DialogResult = Windows.Forms.DialogResult.Cancel
 
         End Select
-
-        ' Set before the handler returns so that the close triggered by DialogResult passes
-        ' FormClosing.
-        bCerrarForm = True
-        Me.Hide()
     End Sub
 
     Private Sub frmProProyecto_FormClosing(ByVal sender As Object, _
