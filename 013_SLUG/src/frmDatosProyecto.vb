@@ -291,9 +291,9 @@ Friend Class frmDatosProyecto
         ' and 1234 gives "9234".
         eseItem.Punto = "9" & Strings.Right("000" & iIndex.ToString, 3)
 
-        dv_1.AllowNew = True
+        ' Straight into the table, with AllowNew left off: reopening it around the insertion left
+        ' the grid rows without cells under Mono.
         meteItem(eseItem)
-        dv_1.AllowNew = False
 
         eseProyecto.AddPozo(eseItem)
         RaiseEvent NuevoPozo(eseItem, bVerPozo)
@@ -550,7 +550,8 @@ Friend Class frmDatosProyecto
 
         j = Me.DataGridView_1.Rows.Count
 
-        k = If(j > 0, Me.DataGridView_1.CurrentCell.RowIndex, 0)
+        ' No current cell yet (a grid filled while hidden and not clicked) counts as row 0.
+        k = If(j > 0 AndAlso Me.DataGridView_1.CurrentCell IsNot Nothing, Me.DataGridView_1.CurrentCell.RowIndex, 0)
         i = k
 
         nColumna = 1
