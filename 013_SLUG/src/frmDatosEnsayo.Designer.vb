@@ -617,7 +617,7 @@ Partial Class frmDatosEnsayo
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.BackColor = System.Drawing.Color.Transparent
+        Me.ToolStrip1.BackColor = System.Drawing.SystemColors.Control
         resources.ApplyResources(Me.ToolStrip1, "ToolStrip1")
         Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(16, 15)
         Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmdBoton_11, Me.cmdBoton_12, Me.cmdBoton_14, Me.ToolStripSeparator7, Me.cmdBoton_21})

@@ -378,11 +378,9 @@ Friend Class frmDatosPozo
         eItem = New clsEnsayoSlug(esePozo)
         eItem.Nombre = APLI_SLUG_NOMBRE_ENSAYO.ToUpperFirst & " " & nUltimo.ToString
 
-        ' AllowNew is opened only around the insert and closed again, so the grid never offers an
-        ' editable new-row line.
-        dv_1.AllowNew = True
+        ' Straight into the table, with AllowNew left off: reopening it around the insertion left
+        ' the grid rows without cells under Mono.
         meteItem(eItem)
-        dv_1.AllowNew = False
         esePozo.AddEnsayo(eItem)
 
         RaiseEvent MeterItem(eItem, bVerItem)
