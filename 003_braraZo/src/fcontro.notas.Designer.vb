@@ -56,9 +56,10 @@ Partial Class frmNotas
         Me.cmdPrint.BackColor = System.Drawing.Color.PaleTurquoise
         Me.cmdPrint.BackgroundImage = CType(resources.GetObject("cmdPrint.BackgroundImage"), System.Drawing.Image)
         Me.cmdPrint.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
-        Me.cmdPrint.Location = New System.Drawing.Point(70, 0)
+        Me.cmdPrint.Location = New System.Drawing.Point(130, 0)
         Me.cmdPrint.Name = "cmdPrint"
-        Me.cmdPrint.Size = New System.Drawing.Size(35, 32)
+        Me.cmdPrint.Size = New System.Drawing.Size(65, 32)
+        Me.cmdPrint.Text = "Imprimir"
         Me.cmdPrint.TabIndex = 8
         Me.cmdPrint.UseVisualStyleBackColor = False
         '
@@ -81,7 +82,8 @@ Partial Class frmNotas
         Me.cmdImprimir.Dock = System.Windows.Forms.DockStyle.Left
         Me.cmdImprimir.Location = New System.Drawing.Point(35, 0)
         Me.cmdImprimir.Name = "cmdImprimir"
-        Me.cmdImprimir.Size = New System.Drawing.Size(35, 32)
+        Me.cmdImprimir.Size = New System.Drawing.Size(65, 32)
+        Me.cmdImprimir.Text = "Copiar"
         Me.cmdImprimir.TabIndex = 2
         Me.cmdImprimir.UseVisualStyleBackColor = False
         '
@@ -93,7 +95,8 @@ Partial Class frmNotas
         Me.cmdVolver.Dock = System.Windows.Forms.DockStyle.Left
         Me.cmdVolver.Location = New System.Drawing.Point(0, 0)
         Me.cmdVolver.Name = "cmdVolver"
-        Me.cmdVolver.Size = New System.Drawing.Size(35, 32)
+        Me.cmdVolver.Size = New System.Drawing.Size(65, 32)
+        Me.cmdVolver.Text = "Cerrar"
         Me.cmdVolver.TabIndex = 1
         Me.cmdVolver.UseVisualStyleBackColor = False
         '
