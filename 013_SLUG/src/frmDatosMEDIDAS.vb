@@ -1268,9 +1268,10 @@ Partial Friend Class frmDatosMedidas
         Dim bSeleRow As Boolean
 
         ' Copy and cut only apply to the Nivel column. Paste needs a Single stored on the
-        ' clipboard by an earlier copy.
-        bAcumu = miTabla.Rows.Count > 0 AndAlso DataGridView_1.CurrentCell.ColumnIndex = 2 'Nivel
-        bSeleRow = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCell.RowIndex > 0 _
+        ' clipboard by an earlier copy. A grid reloaded while hidden has no current cell until one
+        ' is clicked.
+        bAcumu = miTabla.Rows.Count > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing AndAlso DataGridView_1.CurrentCell.ColumnIndex = 2 'Nivel
+        bSeleRow = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCell IsNot Nothing AndAlso DataGridView_1.CurrentCell.RowIndex > 0 _
                    AndAlso DataGridView_1.SelectedRows.Count > 0
 
         mnuEdiDat_1.Enabled = bAcumu

@@ -80,10 +80,17 @@ Public Class PanelTests20
     Public Sub Medidas_cortar_y_pegar_llevan_el_nivel_de_una_fila_a_otra()
         Dim grid As DataGridView = Nothing
         Dim f = Panel("frmDatosMedidas", Proyecto(), grid)
+        ' With no current cell (the grid reloaded while hidden), Edición opens with cut and copy off.
+        grid.CurrentCell = Nothing
+        Menu(f, "mnuEdi").ShowDropDown()
+        Assert.False(Menu(f, "mnuEdiDat_1").Enabled)
+        Menu(f, "mnuEdi").HideDropDown()
         grid.CurrentCell = grid.Rows(2).Cells("Nivel")
+        Menu(f, "mnuEdi").ShowDropDown()
         Menu(f, "mnuEdiDat_1").PerformClick()
         Assert.Equal(DBNull.Value, grid.Rows(2).Cells("Nivel").Value)
         grid.CurrentCell = grid.Rows(4).Cells("Nivel")
+        Menu(f, "mnuEdi").ShowDropDown()
         Menu(f, "mnuEdiDat_3").PerformClick()
         Assert.Equal(9.2F, CSng(grid.Rows(4).Cells("Nivel").Value))
         f.MdiParent.Dispose()
