@@ -3,7 +3,7 @@ Imports ralnoNor
 
 Module EjemploRalnoNor
     Sub Ejecuta()
-        ' A straight valley: bottom at x = 500 falling southwards, sides rising 2 m per 25 m cell.
+        ' A straight valley (bottom at x = 500 falling southwards, sides rising 0.5 m per 25 m cell), its aspect, permeability classes 1 to 5 and land use.
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ejemplo_ralnoNor") & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(sDir)
         Dim aMallas(3) As brimeTec.clsMallaSingle
@@ -11,7 +11,7 @@ Module EjemploRalnoNor
             aMallas(k) = New brimeTec.clsMallaSingle(0, 0, 1000, 1000, 25, 25, 0, True)
             For i As Integer = 1 To aMallas(k).Filas
                 For j As Integer = 1 To aMallas(k).Colus
-                    aMallas(k).valor(i, j) = {100 + 2 * Math.Abs(j - 21) + 0.5F * i, If(j < 21, 1, If(j > 21, 5, 3)), 1, 1}(k)
+                    aMallas(k).valor(i, j) = {100 + 0.5F * Math.Abs(j - 21) + 0.2F * i, If(j < 21, 1, If(j > 21, 5, 3)), 2 + j Mod 5, 1}(k)
                 Next
             Next
         Next
@@ -23,7 +23,7 @@ Module EjemploRalnoNor
         funDeclara.sMDTPER = sDir & aNombres(2) : funDeclara.sMDTUSO = sDir & aNombres(3)
         funPresas.nPaso = 25 : funPresas._minX = 0 : funPresas._minY = 0 : funPresas._maxX = 1000 : funPresas._maxY = 1000
         For Each p As vPresa In funPresas.calculaPresas(1, 500, 250, {2, 4, 6}, False)
-            Console.WriteLine(String.Format("Presa {0}: posible {1}, coronación {2} m, ancho {3} m, embalse {4} m2, volumen {5:0} m3", p.nItem, p.bPosible, p.nCota, p.nAncho, p.nSuperficie, p.nVolumen))
+            Console.WriteLine(String.Format("Presa {0}: posible {1}, coronación {2} m, ancho {3} m, embalse {4} m2, volumen {5:0} m3, permeable {6} %", p.nItem, p.bPosible, p.nCota, p.nAncho, p.nSuperficie, p.nVolumen, p.nPerme))
         Next
         Dim oPiezo As New Points3D
         oPiezo.addpoint(37, 61, 100) : oPiezo.addpoint(981, 13, 110) : oPiezo.addpoint(22, 947, 120)
