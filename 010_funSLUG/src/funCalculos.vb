@@ -1128,7 +1128,7 @@ FINHVBR:
         mensa = mensa & "{\pard\ql\b " & ("F,    " & funDeclara.APLI_SLUG_AVISO002 & " " & StrDup(NLIS, "."c)).Substring(0, NLIS) & ": " & CambiaComita2(Format(FAC, "0.000E-00")) & "}\par "
 
         mensa = mensa & "{\pard\ql\b " & ("K,    " & funDeclara.APLI_SLUG_AVISO005 & " " & StrDup(NLIS, "."c)).Substring(0, NLIS) & ": " & CambiaComita2(Format(KK, "0.000E-00")) & "}\par "
-        mensa = mensa & "{\pard\ql\b " & ("T,    " & funDeclara.APLI_SLUG_AVISO006 & " " & StrDup(NLIS, "."c)).Substring(0, NLIS) & ": " & CambiaComita2(Format(TT * LI, "0.000E-00")) & "}\par "
+        mensa = mensa & "{\pard\ql\b " & ("T,    " & funDeclara.APLI_SLUG_AVISO006 & " " & StrDup(NLIS, "."c)).Substring(0, NLIS) & ": " & CambiaComita2(Format(TT, "0.000E-00")) & "}\par "
 
         esaInterpreta.nKK = KK
         esaInterpreta.nTT = KK * LI

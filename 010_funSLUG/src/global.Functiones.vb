@@ -177,6 +177,7 @@ Partial Module funSlug
                 Dim eserie As clsSerieDatosXY
                 Dim iColoTota As Integer
 
+                miGrafi.TituloGrafico.Texto = CType(esaInterpretacion.PuntoObserva, funGene.clsGeoPunto).ToString & "  " & APLI_PIBE_AVISO211 & " " & EnumToString(esaInterpretacion.MODO)
                 eSerieCash = funTrasero.funGraficos.buscaSeriePorTag(miGrafi, funPibe.sSerieDescensoReal)
                 If eSerieCash IsNot Nothing Then
                     eserie = .SerieMedidasCorregidas
