@@ -500,7 +500,7 @@ L0:
 	End Function
 	Public Function grabaMap2BMP(ByVal miFormMapa As funDeclara.IDibujable,
 															 Optional ByVal nTipo As Byte = 0) As Boolean
-		Dim oArchivo As New clsArchivo(miFormMapa.Nombre, "", "", "")
+		Dim oArchivo As New clsArchivo(miFormMapa.Nombre.Replace("/", "-"), "", "", "")
 		Dim sLista As String = ""
 
 		grabaMap2BMP = False
