@@ -75,7 +75,21 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
+        Private mVisible As Boolean
+
+        ''' <summary>
+        ''' Word shows its documents; the stand-in has no window, so making it visible saves the
+        ''' active document (see Document.Save) for the user to open.
+        ''' </summary>
         Public Property Visible As Boolean
+            Get
+                Return mVisible
+            End Get
+            Set(ByVal value As Boolean)
+                mVisible = value
+                If value AndAlso Activo IsNot Nothing Then Activo.Save()
+            End Set
+        End Property
 
         ''' <summary>The selection of the active document; with no document open, an error.</summary>
         Public ReadOnly Property Selection As Selection
