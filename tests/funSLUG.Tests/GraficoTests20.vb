@@ -2,6 +2,9 @@ Imports funSLUG
 Imports funSLUG.funDeclara
 Imports funPibe.funDeclara
 
+' funCalculos keeps the fit's variables in its module, so tests that run it must not run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The graph's title after a refit with another method, and the transmissivity that the
 ''' constant-head report prints.
