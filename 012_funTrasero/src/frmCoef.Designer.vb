@@ -67,7 +67,7 @@ Partial Class frmCoef
         Me.AcceptButton = Me.OK_Button
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackColor = System.Drawing.Color.Transparent
+        Me.BackColor = System.Drawing.SystemColors.Control
         Me.BackColor1 = System.Drawing.Color.FromArgb(CType(CType(129, Byte), Integer), CType(CType(169, Byte), Integer), CType(CType(226, Byte), Integer))
         Me.BackColor2 = System.Drawing.Color.Transparent
         Me.CancelButton = Me.Cancel_Button
