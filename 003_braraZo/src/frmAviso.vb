@@ -52,6 +52,8 @@ Public Class frmAviso
     Public Sub New(ByVal _Texto As clsTexto)
         MyBase.New()
         InitializeComponent()
+        ' Set before the window exists: changing it in Load rebuilds the window, and under Mono the first one is still painted after Close.
+        Me.ShowInTaskbar = False
         Me.sTexto = _Texto
         Me.Font = Me.sTexto.Font
     End Sub
