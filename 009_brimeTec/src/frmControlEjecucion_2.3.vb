@@ -105,7 +105,7 @@ Partial Public Class frmControlEjecucion_2
                 .SortMode = DataGridViewColumnSortMode.NotSortable
                 .ReadOnly = True
                 ' ID stays bound for sorting and Find but is never shown.
-                .Width = 0
+                .Width = .MinimumWidth
                 .Visible = False
             End With
 

@@ -276,7 +276,7 @@ Public Class frmCurvaLlenadoGrafo
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         'H
         nColumna = nColumna + 1

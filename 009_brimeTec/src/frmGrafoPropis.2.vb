@@ -99,7 +99,7 @@ Partial Public Class frmGrafoPropis
         Columna.HeaderText = ""
         Columna.ReadOnly = True
         Columna.SortMode = DataGridViewColumnSortMode.NotSortable
-        Columna.Width = 0
+        Columna.Width = Columna.MinimumWidth
         Columna.Visible = False
         cont += 1
 
@@ -193,7 +193,7 @@ Partial Public Class frmGrafoPropis
         Columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Columna.SortMode = DataGridViewColumnSortMode.NotSortable
         Columna.ReadOnly = True
-        Columna.Width = 0
+        Columna.Width = Columna.MinimumWidth
         Columna.Visible = False
         cont = cont + 1
 
@@ -203,7 +203,7 @@ Partial Public Class frmGrafoPropis
         Columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Columna.SortMode = DataGridViewColumnSortMode.NotSortable
         Columna.ReadOnly = True
-        Columna.Width = 0
+        Columna.Width = Columna.MinimumWidth
         Columna.Visible = False
         cont = cont + 1
 

@@ -17,7 +17,7 @@ Partial Public Class frmProEleArco_2
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .ReadOnly = True
             ' ID and NumeroDepo stay bound but are never shown.
-            .Width = 0
+            .Width = .MinimumWidth
             .Visible = False
         End With
 

@@ -106,7 +106,7 @@ Partial Public Class frmProEleNodo_2
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .SortMode = DataGridViewColumnSortMode.NotSortable
                 .ReadOnly = True
-                .Width = 0
+                .Width = .MinimumWidth
                 .Visible = False
             End With
             ncol += 1

@@ -25,16 +25,16 @@ Partial Public Module funGrafos
     Friend misTablasGrafo As clsGrafoSalida
     Friend WithEvents fGrafoSalida As frmGrafoSalida
     Friend lasHerramientas As frmHerraGrafo
-    Public sTxt_1 As String
-    Public sTxt_2 As String
-    Public sTxt_3 As String
-    Public sTxt_4 As String
+    Public sTxt_1 As String = "Aportaciones"
+    Public sTxt_2 As String = "Demandas"
+    Public sTxt_3 As String = "Calibraciones"
+    Public sTxt_4 As String = "Evaporación"
 
     Public sCampo1 As String
     Public sCampo2 As String
 
-    Dim oAccPen As funGene.funDeclara.vTipoDuplo
-    Dim oAccNor As funGene.funDeclara.vTipoDuplo
+    Dim oAccPen As New funGene.funDeclara.vTipoDuplo(-1, "Pendiente de asignación")
+    Dim oAccNor As New funGene.funDeclara.vTipoDuplo(0, "Ninguno")
 
     Public miConexionBD_Tubos As clsConexBD
     Public archiConducciones As clsArchivo

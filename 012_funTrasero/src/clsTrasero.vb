@@ -230,8 +230,8 @@ Public Module funTablas
 			eseCampo = New clsCampoGrid
 			eseCampo.Nombre = sCampoFecha
 			eseCampo.TipoOleDB = OleDb.OleDbType.WChar
-			' The date column is exactly as wide as the date format string.
-			eseCampo.Tamaño = sFormato.Length
+			' The date column is as wide as the date format string, or as the total row's label.
+			eseCampo.Tamaño = Math.Max(sFormato.Length, sTotal.Length)
 			eseCampo.PermiteNulo = True
 			eseCampo.Titulo = sCampoFecha
 			eseCampo.Alineacion = HorizontalAlignment.Center
