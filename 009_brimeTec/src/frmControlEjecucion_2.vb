@@ -83,7 +83,7 @@ Partial Public Class frmControlEjecucion_2
 
     Private ElProyecto As clsProyectoMisSapos
 
-    Private laListaNodosPerfil As List(Of clsGrafoEleNodo)
+    Private laListaNodosPerfil As New List(Of clsGrafoEleNodo)
     ''' <summary>
     ''' Dim at class level gives Private access, the same as misTablasMin.
     ''' </summary>
@@ -178,12 +178,12 @@ Partial Public Class frmControlEjecucion_2
 #Region " Variables control panel cabecera "
     ''' <summary>
     ''' Every Boolean in this region starts as False, and every Integer counter and coordinate
-    ''' starts as 0, when the form is constructed.
+    ''' but the monitor's height (700) starts as 0, when the form is constructed.
     ''' </summary>
     Private bPrimeraVez As Boolean
     Private bMonitorVisible As Boolean
 
-    Private nAltoFormu As Integer
+    Private nAltoFormu As Integer = 700
 
     Private bCortaYa As Boolean ' Hay que parar el cálculo porque hay un error
 
