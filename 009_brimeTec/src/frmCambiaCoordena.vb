@@ -279,13 +279,14 @@ Public Class frmCambiaCoordena
         If nBoton = 1 Then
             bContinuar = DaButi()
             If Not bContinuar Then Exit Sub
+            ' Set before DialogResult so FormClosing does not run the cancel path a second time.
+            bCerrarForm = True
             Me.DialogResult = DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' Set before hiding so FormClosing does not run the cancel path a second time.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

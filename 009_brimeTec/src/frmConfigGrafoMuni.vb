@@ -141,12 +141,13 @@ Public Class frmConfigGrafoMuni
 
       If Not Cont_ Then Exit Sub
 
+      bCerrarForm = True
       Me.DialogResult = Windows.Forms.DialogResult.OK
     Else
+      bCerrarForm = True
       Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End If
 
-    bCerrarForm = True
     ' Hidden rather than closed, so the public fields stay readable once the dialog returns.
     Me.Hide()
   End Sub

@@ -1139,6 +1139,7 @@ Public Class frmCurvaLlenadoGrafo
         If nIndex = 1 Then
             bCerrar = DaButi()
             If bCerrar Then
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -1157,9 +1158,9 @@ Public Class frmCurvaLlenadoGrafo
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         cerrarExcel()
         ' Hidden, not closed, so the caller can still read A, B, C, ConEcuacion, SobreLaBase and
         ' LosValores.

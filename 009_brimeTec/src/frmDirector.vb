@@ -367,8 +367,8 @@ Public Class frmDirector
         Dim bt As Button = CType(sender, Button)
         i = funMisce.getIndex(bt.Name)
         ' Only index 0 gives Cancel. Any other index gives OK.
-        Me.DialogResult = If(i = 0, Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.OK)
         bCerrarForm = True
+        Me.DialogResult = If(i = 0, Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.OK)
         ' Hide keeps the instance and its loaded lists alive for the next Instance call.
         Me.Hide()
     End Sub

@@ -133,12 +133,12 @@ Public Class frmGeorreferencia
         If i = 1 Then
             ok = DaButi()
             If Not ok Then Exit Sub
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-
-        bCerrarForm = True
 
         ' The form is hidden rather than disposed, so the caller can still read GeoRectangulo
         ' afterwards.

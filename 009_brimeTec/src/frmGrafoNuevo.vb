@@ -72,11 +72,12 @@ Public Class frmGrafoNuevo
       End If
       _miGrafo.FormatoFecha = funTrasero.funTrasero.formatoFecha(_miGrafo.TratamientoTemporal)
 
+      bCerrarForm = True
       DialogResult = DialogResult.OK
     Else
+      bCerrarForm = True
       DialogResult = DialogResult.Cancel
     End If
-    bCerrarForm = True
     Me.Hide()
 
   End Sub

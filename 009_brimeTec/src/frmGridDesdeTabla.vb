@@ -143,8 +143,8 @@ Public Class frmGridDesdeTabla
 
         Select Case iTag
             Case 1 'cerrar todo
-                Me.DialogResult = Windows.Forms.DialogResult.OK
                 bCerrarForm = True
+                Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Hide()
             Case 2 'Copiar los resultados
                 Dim dataObject As New DataObject()

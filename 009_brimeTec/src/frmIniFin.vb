@@ -186,16 +186,16 @@ Public Class frmIniFin
             ' Returning here leaves DialogResult unset, so the dialog stays open until the
             ' required choices are made.
             If Not bActuCons Then Exit Sub
+            ' Marks the close as handled so FormClosing does not run the cancel path a second time.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Else
 
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
 
         End If
-
-        ' Marks the close as handled so FormClosing does not run the cancel path a second time.
-        bCerrarForm = True
 
         ' The form is hidden, not disposed, so the caller can still read NodoIni and NodoFin after
         ' the dialog returns.

@@ -203,8 +203,8 @@ Public Class frmOperSIG
 #Region " Generales "
     Private Sub btnCancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
         Dim boton As Button = TryCast(sender, Button)
-        Me.DialogResult = DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = DialogResult.Cancel
         ' bCerrarForm must be set before Close, or the Closing handler cancels it.
         Me.Close()
     End Sub
@@ -241,8 +241,8 @@ Public Class frmOperSIG
                             If Not sigCapaLin() Then Exit Sub
 
                     End Select
-                    Me.DialogResult = DialogResult.OK
                     bCerrarForm = True
+                    Me.DialogResult = DialogResult.OK
                     Me.Close()
                 Else
                     nPagina += 1

@@ -274,8 +274,8 @@ Partial Public Class frmProEleArco_1
         ' reads the fields.
         Me.Focus()
         If meteVaris() Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub
@@ -293,8 +293,8 @@ Partial Public Class frmProEleArco_1
                 Exit Sub
             End If
         End If
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 

@@ -314,10 +314,10 @@ Partial Public Class frmProEleArco_2
         Me.Focus()
         If meteVaris() Then
             'guardar cambios arco
-            DialogResult = Windows.Forms.DialogResult.OK
-            ' bCerrarForm is set before Close so FormClosing does not run the cancel prompt a
+            ' bCerrarForm is set before DialogResult so FormClosing does not run the cancel prompt a
             ' second time.
-            bCerrarForm = True : Me.Close()
+            bCerrarForm = True : DialogResult = Windows.Forms.DialogResult.OK
+            Me.Close()
         End If
     End Sub
 
@@ -334,8 +334,8 @@ Partial Public Class frmProEleArco_2
                 Exit Sub
             End If
         End If
-        DialogResult = Windows.Forms.DialogResult.Cancel
-        bCerrarForm = True : Me.Close()
+        bCerrarForm = True : DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Close()
     End Sub
 
     Private Sub ToolStripDropDownButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) _

@@ -695,9 +695,9 @@ Partial Public Class frmProEleNodo_1
 
         Me.Focus()
         If meteVaris() Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
-            ' This is set before Close so FormClosing does not run the Cancel prompt.
+            ' This is set before DialogResult so FormClosing does not run the Cancel prompt.
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 
@@ -718,8 +718,8 @@ Partial Public Class frmProEleNodo_1
             End If
         End If
 
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
 
     End Sub

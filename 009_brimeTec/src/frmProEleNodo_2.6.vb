@@ -769,10 +769,10 @@ Partial Public Class frmProEleNodo_2
     Private Sub ToolStripButton1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton1.Click
         Me.Focus()
         If meteVaris() Then
-            DialogResult = Windows.Forms.DialogResult.OK
-            ' Set before Close so that FormClosing does not run the cancel prompt a second time.
-            ' The form stays open when meteVaris returns False.
+            ' Set before DialogResult so that FormClosing does not run the cancel prompt a second
+            ' time. The form stays open when meteVaris returns False.
             bCerrarForm = True
+            DialogResult = Windows.Forms.DialogResult.OK
             Close()
         End If
     End Sub
@@ -780,8 +780,8 @@ Partial Public Class frmProEleNodo_2
         '................ 
         If Not bHayCambiosEnEle Then
             ' With no pending changes the form closes with Cancel and no prompt.
-            DialogResult = Windows.Forms.DialogResult.Cancel
             bCerrarForm = True
+            DialogResult = Windows.Forms.DialogResult.Cancel
             Close()
             Exit Sub
         End If
@@ -792,8 +792,8 @@ Partial Public Class frmProEleNodo_2
             ' Cancel returns without reaching the Close below.
             Case Windows.Forms.DialogResult.Cancel : Exit Sub
         End Select
-        DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        DialogResult = Windows.Forms.DialogResult.Cancel
         Close()
     End Sub
 
