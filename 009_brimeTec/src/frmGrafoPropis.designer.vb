@@ -566,6 +566,7 @@ Partial Class frmGrafoPropis
         '
         Me.btnAcc_21.BackColor = System.Drawing.Color.Transparent
         Me.btnAcc_21.BackgroundImage = CType(resources.GetObject("btnAcc_21.BackgroundImage"), System.Drawing.Image)
+        Me.btnAcc_21.Text = "..."
         Me.btnAcc_21.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnAcc_21.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnAcc_21.Dock = System.Windows.Forms.DockStyle.Right
@@ -626,6 +627,7 @@ Partial Class frmGrafoPropis
         '
         Me.btnAcc_11.BackColor = System.Drawing.Color.Transparent
         Me.btnAcc_11.BackgroundImage = CType(resources.GetObject("btnAcc_11.BackgroundImage"), System.Drawing.Image)
+        Me.btnAcc_11.Text = "..."
         Me.btnAcc_11.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnAcc_11.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnAcc_11.Dock = System.Windows.Forms.DockStyle.Right

@@ -884,6 +884,7 @@ Partial Class frmProEleNodo_1
     '
     Me.btnAcc_11.BackColor = System.Drawing.Color.Transparent
     Me.btnAcc_11.BackgroundImage = CType(resources.GetObject("btnAcc_11.BackgroundImage"), System.Drawing.Image)
+    Me.btnAcc_11.Text = "..."
     Me.btnAcc_11.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
     Me.btnAcc_11.Cursor = System.Windows.Forms.Cursors.Default
     Me.btnAcc_11.ForeColor = System.Drawing.SystemColors.ControlText
@@ -2599,22 +2600,22 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripButton1
     '
-    Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
     Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton1.Name = "ToolStripButton1"
     Me.ToolStripButton1.Size = New System.Drawing.Size(24, 24)
-    Me.ToolStripButton1.Text = "&Volver"
+    Me.ToolStripButton1.Text = "&Aceptar"
     Me.ToolStripButton1.ToolTipText = "Aceptar"
     '
     'ToolStripButton4
     '
-    Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton4.Image = CType(resources.GetObject("ToolStripButton4.Image"), System.Drawing.Image)
     Me.ToolStripButton4.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton4.Name = "ToolStripButton4"
     Me.ToolStripButton4.Size = New System.Drawing.Size(24, 24)
-    Me.ToolStripButton4.Text = "&Volver"
+    Me.ToolStripButton4.Text = "&Cancelar"
     Me.ToolStripButton4.ToolTipText = "Cancelar"
     '
     'ToolStripSeparator1
@@ -2624,7 +2625,7 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripDropDownButton1
     '
-    Me.ToolStripDropDownButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripDropDownButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripDropDownButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2})
     Me.ToolStripDropDownButton1.Image = CType(resources.GetObject("ToolStripDropDownButton1.Image"), System.Drawing.Image)
     Me.ToolStripDropDownButton1.ImageTransparentColor = System.Drawing.Color.Magenta
@@ -2650,7 +2651,7 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripButton3
     '
-    Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton3.Image = CType(resources.GetObject("ToolStripButton3.Image"), System.Drawing.Image)
     Me.ToolStripButton3.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton3.Name = "ToolStripButton3"
@@ -2659,7 +2660,7 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripButton6
     '
-    Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton6.Image = CType(resources.GetObject("ToolStripButton6.Image"), System.Drawing.Image)
     Me.ToolStripButton6.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton6.Name = "ToolStripButton6"
@@ -2674,8 +2675,8 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripButton2
     '
-    Me.ToolStripButton2.AutoSize = False
-    Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton2.AutoSize = True
+    Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"), System.Drawing.Image)
     Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton2.Name = "ToolStripButton2"
@@ -2684,8 +2685,8 @@ Partial Class frmProEleNodo_1
     '
     'ToolStripButton5
     '
-    Me.ToolStripButton5.AutoSize = False
-    Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.ToolStripButton5.AutoSize = True
+    Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
     Me.ToolStripButton5.Image = CType(resources.GetObject("ToolStripButton5.Image"), System.Drawing.Image)
     Me.ToolStripButton5.ImageTransparentColor = System.Drawing.Color.Magenta
     Me.ToolStripButton5.Name = "ToolStripButton5"

@@ -753,6 +753,7 @@ Partial Class frmProEleNodo_2
         '
         Me.btnAcc_21.BackColor = System.Drawing.Color.Transparent
         Me.btnAcc_21.BackgroundImage = CType(resources.GetObject("btnAcc_21.BackgroundImage"), System.Drawing.Image)
+        Me.btnAcc_21.Text = "..."
         Me.btnAcc_21.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnAcc_21.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnAcc_21.ForeColor = System.Drawing.SystemColors.ControlText
@@ -768,6 +769,7 @@ Partial Class frmProEleNodo_2
         '
         Me.btnAcc_11.BackColor = System.Drawing.Color.Transparent
         Me.btnAcc_11.BackgroundImage = CType(resources.GetObject("btnAcc_11.BackgroundImage"), System.Drawing.Image)
+        Me.btnAcc_11.Text = "..."
         Me.btnAcc_11.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnAcc_11.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnAcc_11.ForeColor = System.Drawing.SystemColors.ControlText
@@ -908,6 +910,7 @@ Partial Class frmProEleNodo_2
         'cmdCondu_1
         '
         Me.cmdCondu_1.BackgroundImage = CType(resources.GetObject("cmdCondu_1.BackgroundImage"), System.Drawing.Image)
+        Me.cmdCondu_1.Text = "..."
         Me.cmdCondu_1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.cmdCondu_1.Location = New System.Drawing.Point(7, 2)
         Me.cmdCondu_1.Name = "cmdCondu_1"
@@ -3341,22 +3344,22 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripButton1
         '
-        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
         Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton1.Name = "ToolStripButton1"
         Me.ToolStripButton1.Size = New System.Drawing.Size(24, 24)
-        Me.ToolStripButton1.Text = "&Volver"
+        Me.ToolStripButton1.Text = "&Aceptar"
         Me.ToolStripButton1.ToolTipText = "Aceptar"
         '
         'ToolStripButton4
         '
-        Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton4.Image = CType(resources.GetObject("ToolStripButton4.Image"), System.Drawing.Image)
         Me.ToolStripButton4.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton4.Name = "ToolStripButton4"
         Me.ToolStripButton4.Size = New System.Drawing.Size(24, 24)
-        Me.ToolStripButton4.Text = "&Volver"
+        Me.ToolStripButton4.Text = "&Cancelar"
         Me.ToolStripButton4.ToolTipText = "Cancelar"
         '
         'ToolStripSeparator1
@@ -3366,7 +3369,7 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripDropDownButton1
         '
-        Me.ToolStripDropDownButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripDropDownButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripDropDownButton1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem2})
         Me.ToolStripDropDownButton1.Image = CType(resources.GetObject("ToolStripDropDownButton1.Image"), System.Drawing.Image)
         Me.ToolStripDropDownButton1.ImageTransparentColor = System.Drawing.Color.Magenta
@@ -3392,7 +3395,7 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripButton3
         '
-        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton3.Image = CType(resources.GetObject("ToolStripButton3.Image"), System.Drawing.Image)
         Me.ToolStripButton3.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton3.Name = "ToolStripButton3"
@@ -3401,7 +3404,7 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripButton5
         '
-        Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton5.Image = CType(resources.GetObject("ToolStripButton5.Image"), System.Drawing.Image)
         Me.ToolStripButton5.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton5.Name = "ToolStripButton5"
@@ -3411,14 +3414,14 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripDropDownButton2
         '
-        Me.ToolStripDropDownButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripDropDownButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripDropDownButton2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmnu_0, Me.tsmnu_1, Me.tsmnu_2})
         Me.ToolStripDropDownButton2.Image = CType(resources.GetObject("ToolStripDropDownButton2.Image"), System.Drawing.Image)
         Me.ToolStripDropDownButton2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripDropDownButton2.Name = "ToolStripDropDownButton2"
         Me.ToolStripDropDownButton2.Size = New System.Drawing.Size(33, 24)
-        Me.ToolStripDropDownButton2.Text = "Configurar impresión"
-        Me.ToolStripDropDownButton2.ToolTipText = "Configurar impresión"
+        Me.ToolStripDropDownButton2.Text = "Excel"
+        Me.ToolStripDropDownButton2.ToolTipText = "Llevar datos a Excel"
         '
         'tsmnu_0
         '
@@ -3448,8 +3451,8 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripButton2
         '
-        Me.ToolStripButton2.AutoSize = False
-        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton2.AutoSize = True
+        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"), System.Drawing.Image)
         Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton2.Name = "ToolStripButton2"
@@ -3458,12 +3461,12 @@ Partial Class frmProEleNodo_2
         '
         'ToolStripButton6
         '
-        Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton6.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton6.Image = CType(resources.GetObject("ToolStripButton6.Image"), System.Drawing.Image)
         Me.ToolStripButton6.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton6.Name = "ToolStripButton6"
         Me.ToolStripButton6.Size = New System.Drawing.Size(24, 24)
-        Me.ToolStripButton6.Text = "ToolStripButton6"
+        Me.ToolStripButton6.Text = "Tabla a Excel"
         '
         'frmProEleNodo_2
         '
