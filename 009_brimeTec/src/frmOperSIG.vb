@@ -317,7 +317,7 @@ Public Class frmOperSIG
         ReDim bEstado(6)
 
         '08/05/2008 pongo el tamaño estándar al abrir un fomulario
-        Me.Size = New Size(290, 290)
+        Me.Size = New Size(CInt(290 * CurrentAutoScaleDimensions.Width / 6), CInt(290 * CurrentAutoScaleDimensions.Height / 13))
         '**********************
 
         If fVistaSIG.Count < 1 Then bAbre = False

@@ -408,7 +408,7 @@ Public Class frmOptiPoli
   End Sub
 
   Private Sub frmOptiPoli_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-    Me.Size = New Size(280, 390)
+    Me.Size = New Size(CInt(280 * CurrentAutoScaleDimensions.Width / 6), CInt(390 * CurrentAutoScaleDimensions.Height / 13))
 
     ComboBox_1.Items.Clear()
     ComboBox_1.Items.Add(New funGene.funDeclara.vTipoDuplo(1, "Polígono envolvente convexo"))

@@ -44,7 +44,7 @@ Partial Public Class frmProEleArco_1
         Dim i As Integer
         Dim ctl As Control, ctl2 As Control
 
-        Me.Size = New Size(550, 400)
+        Me.Size = New Size(CInt(550 * CurrentAutoScaleDimensions.Width / 6), CInt(400 * CurrentAutoScaleDimensions.Height / 13))
         Me.MinimumSize = New Size(550, 400)
 
         MaximizeBox = False

@@ -103,10 +103,10 @@ Partial Public Class frmProEleArco_2
         Handles MyBase.Load
         'cuestiones de forma
         If _miArco.TipoArco = TipoArcos.Conduccion Then
-            Me.Size = New Size(560, 610)
+            Me.Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(610 * CurrentAutoScaleDimensions.Height / 13))
             Me.MinimumSize = New Size(560, 610)
         Else
-            Me.Size = New Size(560, 320)
+            Me.Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(320 * CurrentAutoScaleDimensions.Height / 13))
             Me.MinimumSize = New Size(560, 320)
         End If
 

@@ -503,7 +503,7 @@ Partial Public Class frmProEleNodo_1
 
         Dim n As Integer, oControl As Windows.Forms.Control
 
-        Me.Size = New Size(550, 430)
+        Me.Size = New Size(CInt(550 * CurrentAutoScaleDimensions.Width / 6), CInt(430 * CurrentAutoScaleDimensions.Height / 13))
         Me.MinimumSize = New Size(550, 430)
 
         Me.Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto

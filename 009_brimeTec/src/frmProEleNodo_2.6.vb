@@ -458,10 +458,10 @@ Partial Public Class frmProEleNodo_2
         '................ 
         If _miNodo.TipoNodo = funGrafos.TipoNodos.Sondeo Then
             ' Sondeo nodes get a taller window, 610 pixels high instead of 475.
-            Size = New Size(560, 610)
+            Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(610 * CurrentAutoScaleDimensions.Height / 13))
             MinimumSize = New Size(560, 610)
         Else
-            Size = New Size(560, 475)
+            Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(475 * CurrentAutoScaleDimensions.Height / 13))
             MinimumSize = New Size(560, 475)
         End If
         '................ 
