@@ -323,7 +323,8 @@ Public Class frmCurvasBomba
 
         miTabla_1.Rows.Clear()
 
-        Me.dv_1.AllowNew = True
+        ' Rows go straight into the table with AllowNew left off: reopening it around the
+        ' insertion left the grid rows without cell values under Mono.
         '' Cargo linea a linea
         For Each laCurva In miLista.LasCurvas
             nCont += 1
