@@ -29,7 +29,7 @@ Partial Public Class frmGraficoPibe
     Private bRedim As Boolean, bMuevePanta As Boolean
     Private objIzq As Panel, objDer As PictureBox
     Private colCheks As New ArrayList
-    Private bVerLeyenda As Boolean
+    Private bVerLeyenda As Boolean = True
     Private bVaPaLargo As Boolean
     Private apicPanel(0 To 4) As PanelEx
     ''' <summary>
