@@ -1,0 +1,33 @@
+Imports System.Windows.Forms
+Imports funPibe
+
+Public Class GraficoPibeTests
+    ' The interpretation window of a pumping well with a simulated curve opens with its left pane
+    ' shown (the series check boxes, as the Ver menu check says) and its parameter rows laid out
+    ' inside the parameter panel, each control inside its row.
+    <Fact>
+    Public Sub GraficoPibeMuestraSeriesYFilasDeParametros()
+        Dim oEnsayo = ensayoConEscalones(60, 5, 120, 10)
+        Dim oPozo As clsPuntoObserva = oEnsayo.PozoBombeo
+        oPozo.HayMedidas = True
+        oPozo.LasMedidas = New ArrayList From {medida(0, 20), medida(30, 20.5F), medida(60, 20.6F), medida(90, 21.4F), medida(120, 21.5F)}
+        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oPozo}
+        oInter.cargaSerieCurvaSimulada(New Single() {10, 20, 40, 60, 80, 100, 120}, New Single() {0.4, 0.5, 0.55, 0.6, 1.3, 1.4, 1.5})
+        Using f As New frmGraficoPibe(creaGrafico(oEnsayo, oInter, True), False, oInter)
+            f.Show()
+            Application.DoEvents()
+            Dim fondo = f.Controls.Find("picFondo_0", True)(0)
+            Assert.True(fondo.Visible)
+            Assert.True(f.Controls.Find("picLeyenda", True)(0).Controls.OfType(Of CheckBox).Any(Function(c) c.Visible))
+            Dim panPar = f.Controls.Find("panPar", True)(0)
+            Assert.True(panPar.Visible)
+            For Each fila As Control In panPar.Controls
+                If Not fila.Visible Then Continue For
+                Assert.True(panPar.ClientRectangle.Contains(fila.Bounds), fila.Name)
+                For Each c As Control In fila.Controls
+                    Assert.True(fila.ClientRectangle.Contains(c.Bounds), c.Name)
+                Next
+            Next
+        End Using
+    End Sub
+End Class
