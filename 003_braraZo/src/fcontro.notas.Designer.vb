@@ -135,6 +135,8 @@ Partial Class frmNotas
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmNotas"
+        ' Set before the window exists, as Load sets it: changed in Load it rebuilds the window, and under Mono the first one is still painted after Close.
+        Me.ShowInTaskbar = False
         Me.panBarraHerra.ResumeLayout(False)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
