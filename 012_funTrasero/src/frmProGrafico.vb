@@ -304,8 +304,12 @@ Partial Public Class frmProGrafico
         cambiaFuente1()
         txtDatos_1.Text = oTitulo.Texto
         chkDatos_1.Checked = oTitulo.Visible
-        DateTimePicker1.Value = _miGrafico.FechaInicio
-        DateTimePicker2.Value = _miGrafico.FechaFinal
+        ' A graph without dates (XY, as the slug and pumping-test graphs) keeps its start at Date.MaxValue,
+        ' which the pickers refuse; they are only shown.
+        If _miGrafico.FechaInicio <= _miGrafico.FechaFinal Then
+            DateTimePicker1.Value = _miGrafico.FechaInicio
+            DateTimePicker2.Value = _miGrafico.FechaFinal
+        End If
 
         Select Case _miGrafico.TratamientoTemporal
             Case funDeclara.Tratamiento_Temporal.diario : optTipoDat_1.Checked = True
