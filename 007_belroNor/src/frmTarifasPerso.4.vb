@@ -561,7 +561,7 @@ Partial Public Class frmTarifasPerso
         Dim oMsg As DialogResult
         Dim oTarifa As clsTarifa
         Dim nn As Integer = DataGridView_1.Rows.Count
-        Dim nColu As Integer = If(nn > 0, DataGridView_1.CurrentCell.RowIndex, 0)
+        Dim nColu As Integer = If(nn > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing, DataGridView_1.CurrentCell.RowIndex, 0)
         Select Case iTipoBoton
             Case 1, 2, 3
                 ' Buttons 1 (new) and 3 (copy) create a tariff. Button 2 only unlocks the current

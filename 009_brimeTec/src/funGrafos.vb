@@ -37,7 +37,7 @@ Partial Public Module funGrafos
     Dim oAccNor As funGene.funDeclara.vTipoDuplo
 
     Public miConexionBD_Tubos As clsConexBD
-    Public archiConducciones As clsArchivo
+    Public archiConducciones As New clsArchivo
 
     Friend Const EXT_ECO As String = "eco"
     Friend Const EXT_XML As String = "g_xml"
@@ -483,7 +483,6 @@ Partial Public Module funGrafos
         ' The connection is built once and reused, but every call still tries to connect.
         If miConexionBD_Tubos Is Nothing Then
             ' With no file name, this falls back to Conducciones.mdb under oDirDatos.PathBarra.
-            ' archiConducciones itself must already exist.
             If archiConducciones.NombreCompleto = "" Then
                 archiConducciones = New clsArchivo(oDirDatos.PathBarra & "Conducciones.mdb", "", "", "")
             End If

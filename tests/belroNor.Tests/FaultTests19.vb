@@ -18,4 +18,5 @@ Public Class FaultTests19
             f.Close()
         End Using
     End Sub
+
 End Class
