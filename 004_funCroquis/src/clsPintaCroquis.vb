@@ -122,6 +122,112 @@ Partial Public Class clsPintaCroquis
     End Function
 
     ''' <summary>
+    ''' Dibuja el croquis en miAreaL. Fija primero las escalas: la profundidad va de 0 (yMin) al
+    ''' fondo del pozo (yMax) entre wY1 y wY2, y los diámetros se miden contra el mayor de la
+    ''' perforación (nnDiamMaxPerfo), que ocupa nDimIni de ancho a partir de nLeftPf. De izquierda a
+    ''' derecha: cotas (hasta wX1), columna litológica (wX1 a wX2), pozo y observaciones (desde wX2b).
+    ''' Luego pinta en este orden: columna litológica, perforación, columna de agua, anulares,
+    ''' tuberías y filtros, nivel, rótulos de tuberías, cotas y observaciones.
+    ''' </summary>
+    Public Overrides Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional nModo As Integer = 0) As Boolean
+        If eseCroquis Is Nothing OrElse miProyecto Is Nothing Then Return False
+
+        miAreaDibu = New RectangleF(miAreaL.Left + bordeIzquierdo, miAreaL.Top + bordeSuperior, miAreaL.Width - bordeIzquierdo - bordeDerecho, miAreaL.Height - bordeSuperior - bordeInferior)
+        ' nMM is one millimetre of a sheet 200 mm high.
+        nMM = miAreaDibu.Height / 200
+        nTamTexto = fontBaseSize * nMM / 3
+        nTamLin = fMax(1.0F, lineBaseSize * nMM / 4)
+
+        yMin = 0 : yMax = eseCroquis.ProfundidadPozo
+        nnDiamMaxPerfo = 0
+        For Each oDato As vDatosCroquis In eseCroquis.ListaDiametrosPerforacion
+            yMax = fMax(yMax, oDato.nHasta) : nnDiamMaxPerfo = fMax(nnDiamMaxPerfo, oDato.nDato)
+        Next
+        For Each oDato As vDatosCroquis In eseCroquis.ListaColumnaLitologica
+            yMax = fMax(yMax, oDato.nHasta)
+        Next
+        For Each oTubo As vTubo In eseCroquis.ListaDiametrosEntubacion
+            nnDiamMaxPerfo = fMax(nnDiamMaxPerfo, oTubo.nDiam)
+        Next
+        If yMax <= yMin OrElse nnDiamMaxPerfo <= 0 Then Return False
+        nProf = yMax
+
+        wY1 = miAreaDibu.Top + 12 * nMM : wY2 = miAreaDibu.Bottom - 4 * nMM
+        wX1 = miAreaDibu.Left + 22 * nMM : wX2 = wX1 + 28 * nMM
+        nLeftPf = wX2 + 8 * nMM : nDimIni = fMin(45 * nMM, miAreaDibu.Width / 4)
+        wX2b = nLeftPf + nDimIni
+
+        Dim y1 As Single, y2 As Single, x1 As Single, nAncho As Single
+        Dim miPen As New Pen(Color.Black, nTamLin)
+        Dim oTexto As New clsTexto(0, 0, "", New Font("Arial", nTamTexto, FontStyle.Bold), Color.Black, AlineacionesTexto.CC, 0)
+
+        If miProyecto.EscribirCabeceraCroquis Then
+            oTexto.Texto = miProyecto.CabeceraCroquis & " - " & eseCroquis.NombreCroquis
+            oTexto.escribeMe(G, miAreaDibu.Left + miAreaDibu.Width / 2, miAreaDibu.Top + 4 * nMM)
+        End If
+
+        ' Columna litológica: cada tramo con su trama (si está en la lista) y su descripción.
+        oTexto.Font = New Font("Arial", nTamTexto * 0.6F, FontStyle.Regular)
+        For Each oDato As vDatosCroquis In eseCroquis.ListaColumnaLitologica
+            y1 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oDato.nDesde - yMin)
+            y2 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oDato.nHasta - yMin)
+            If y2 - y1 >= 1 Then
+                Dim nTramaLito As Integer = oDato.nTrama
+                Dim oSimbolo As clsSimbolo = listaTramasLitologia.Find(Function(x) x.nIDE = nTramaLito)
+                If oSimbolo IsNot Nothing Then
+                    dibuTrama(G, wX1, y1, wX2 - wX1, y2 - y1, New clsTrama(oSimbolo.nIDE, oSimbolo.Trama))
+                End If
+                G.DrawRectangle(miPen, wX1, y1, wX2 - wX1, y2 - y1)
+                If oDato.sDescri <> "" Then
+                    oTexto.Texto = oDato.sDescri : oTexto.escribeMe(G, (wX1 + wX2) / 2, (y1 + y2) / 2)
+                End If
+            End If
+        Next
+
+        ' Perforación: el hueco de cada diámetro, en blanco y con sus paredes.
+        For Each oDato As vDatosCroquis In eseCroquis.ListaDiametrosPerforacion
+            y1 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oDato.nDesde - yMin)
+            y2 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oDato.nHasta - yMin)
+            nAncho = nDimIni * oDato.nDato / nnDiamMaxPerfo
+            x1 = nLeftPf + nDimIni * (1 - (oDato.nDato / nnDiamMaxPerfo)) / 2
+            G.FillRectangle(Brushes.White, x1, y1, nAncho, y2 - y1)
+            G.DrawRectangle(miPen, x1, y1, nAncho, y2 - y1)
+        Next
+
+        ' aRotus(0) guarda el recuadro del texto del nivel; los demás, el diámetro de cada tubo.
+        aRotus.Clear()
+        aRotus.Add(New vRotus)
+        If miProyecto.RepresentaNivelPiezo > 2 Then dibuNivelP(G, 2)
+
+        dibuAnul(G)
+
+        ' Tuberías: las paredes de cada tubo; los filtros, además, con su trama.
+        For Each oTubo As vTubo In eseCroquis.ListaDiametrosEntubacion
+            If oTubo.nHasta > oTubo.nDesde Then
+                y1 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oTubo.nDesde - yMin)
+                y2 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oTubo.nHasta - yMin)
+                nAncho = nDimIni * oTubo.nDiam / nnDiamMaxPerfo
+                x1 = nLeftPf + nDimIni * (1 - (oTubo.nDiam / nnDiamMaxPerfo)) / 2
+                miPen.DashStyle = If(oTubo.nTipo > 100, Drawing2D.DashStyle.Dash, Drawing2D.DashStyle.Solid)
+                pintaLinea(G, x1, y1, x1, y2, miPen)
+                pintaLinea(G, x1 + nAncho, y1, x1 + nAncho, y2, miPen)
+                aRotus.Add(New vRotus With {.nDesde = oTubo.nDesde, .nHasta = oTubo.nHasta, .nDiame = oTubo.nDiam, .nEspe = oTubo.nEspe,
+                                            .nTop = y1, .nColor = 0, .sTexto = oTubo.nDiam.ToString & " mm", .bPrior = oTubo.nTipo <= 100})
+            End If
+        Next
+        miPen.DashStyle = Drawing2D.DashStyle.Solid
+        dibuFilt(G)
+
+        If miProyecto.RepresentaNivelPiezo > 1 Then dibuNivelP(G, 1)
+        dibuRotus(G)
+        dibuRotusV(G)
+        dibuObse(G)
+
+        miPen.Dispose()
+        Return True
+    End Function
+
+    ''' <summary>
     ''' This does not rebuild aRotusV, so the labels keep the nTop positions from the previous draw.
     ''' </summary>
     Public Sub repintaCroquis()

@@ -36,4 +36,39 @@ Public Class FaultTests19
             Assert.Equal(Drawing.SystemColors.Control, f.BackColor)
         End Using
     End Sub
+
+    ' A made-up well of three strata, two drilling diameters, casing with a filter, annular fill
+    ' and a water level drawn as a water column: the sketch window draws it (the base class drew
+    ' nothing), with the water's blue and the bore's walls.
+    <Fact>
+    Public Sub CroquisDibujaElPozo()
+        Dim p = proyecto()
+        p.RepresentaNivelPiezo = 3
+        Dim pozo As New clsPozoCroquis(p) With {.NombreCroquis = "S-1", .ProfundidadPozo = 60, .NivelPiezometrico = 12}
+        pozo.ListaColumnaLitologica.AddRange({New vDatosCroquis With {.nDesde = 0, .nHasta = 15, .sDescri = "Arcillas"},
+                                              New vDatosCroquis With {.nDesde = 15, .nHasta = 60, .sDescri = "Calizas"}})
+        pozo.ListaDiametrosPerforacion.AddRange({New vDatosCroquis With {.nDesde = 0, .nHasta = 20, .nDato = 500},
+                                                 New vDatosCroquis With {.nDesde = 20, .nHasta = 60, .nDato = 350}})
+        pozo.ListaDiametrosEntubacion.AddRange({New vTubo With {.Id = 1, .nDesde = 0, .nHasta = 30, .nTipo = 1, .nDiam = 250},
+                                                New vTubo With {.Id = 2, .nDesde = 30, .nHasta = 60, .nTipo = 104, .nDiam = 250}})
+        pozo.ListaAcondicionamiento.Add(New vAnulares With {.nDesde = 0, .nHasta = 60, .nNumAnu = 1, .aAnu = New List(Of vAnular) From {New vAnular With {.nDimExt = 500, .nDimInt = 250, .nTrama = 1}}})
+        pozo.ListaAuxiliarEntubado = chequeoTubos(pozo.ListaDiametrosEntubacion)
+        pozo.ListaAuxiliarFiltros = chequeoFiltros(pozo.ListaDiametrosEntubacion)
+        Using f = frmPintaCroquis.Instance(p, pozo)
+            f.Show()
+            Application.DoEvents()
+            Assert.True(f.dibujaCroquis())
+            Dim imagen = CType(CType(f.Controls.Find("picMapa", True)(0), PictureBox).Image, Drawing.Bitmap)
+            Dim agua = 0, negro = 0
+            For x = 0 To imagen.Width - 1 Step 2
+                For y = 0 To imagen.Height - 1 Step 2
+                    Dim c = imagen.GetPixel(x, y)
+                    If c.B > 200 AndAlso c.R < 160 Then agua += 1
+                    If c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80 Then negro += 1
+                Next
+            Next
+            Assert.True(agua > 100, "agua " & agua)
+            Assert.True(negro > 100, "negro " & negro)
+        End Using
+    End Sub
 End Class
