@@ -323,7 +323,6 @@ Public Class frmCurvasBomba
 
         miTabla_1.Rows.Clear()
 
-        Me.dv_1.AllowNew = True
         '' Cargo linea a linea
         For Each laCurva In miLista.LasCurvas
             nCont += 1
