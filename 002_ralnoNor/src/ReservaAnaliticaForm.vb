@@ -51,6 +51,8 @@ Public Class ReservaAnaliticaForm
                 tablita.Rows(tablita.Rows.Count - 1)(0) = bor
                 tablita.Rows(tablita.Rows.Count - 1)(1) = ia
             Next
+            ' The curve table opens as the wizard's manual branch opens its own.
+            Call New TablaCurvaLlenadoManualForm(Me.C_acu, tablita).Show()
         Catch ex As Exception
             MessageBox.Show("Por favor revise los parámetros, es posible que haya alguno mal especificado.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

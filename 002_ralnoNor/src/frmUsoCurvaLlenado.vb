@@ -386,6 +386,8 @@ Public Class frmUsoCurvaLlenado
         ' Column drag-reordering is off, so the on-screen order matches the table's column order
         ' and the context menu order.
         DataGridView1.AllowUserToOrderColumns = False
+        ' A table given to the constructor is shown at once; otherwise the database button fills the grid.
+        If Me.midataset.Tables.Count > 0 Then tablaLlenadoNombre = Me.midataset.Tables(0).TableName : Rellena_Datagridview()
 
     End Sub
 
