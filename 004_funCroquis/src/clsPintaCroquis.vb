@@ -505,7 +505,7 @@ Partial Public Class clsPintaCroquis
                                     ypted.Add(New PointF(left + wid, isoTop + xy))
 
                                 ElseIf laHay Then
-                                    isoTop += xy : xy = oDiam.nHasta - eseCroquis.NivelPiezometrico
+                                    isoTop += xy : xy = oDiam.nHasta - oDiam.nDesde
                                     xy = (wY2 - wY1) / (yMax - yMin) * (xy - yMin)
 
                                     wid = nDimIni * oDiam.nDato / nnDiamMaxPerfo

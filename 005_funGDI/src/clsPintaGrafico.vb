@@ -419,10 +419,10 @@ Public Class clsPintaGrafico
             RaiseEvent dibujaResto(unLienzo, 0)
         End If
 
-        ' Only the buffered path has a bitmap to hand back to the picture box. The direct path
-        ' has already drawn on screen.
+        ' Only the buffered path has a bitmap to hand back to the picture box, brought back to
+        ' the box's size (factorAumento draws it larger). The direct path has already drawn on screen.
         If bDobleBuffer Then
-            funGDI.cierraLienzo(picMapa, bjt, True)
+            funGDI.cierraLienzo(picMapa, New Bitmap(bjt, CInt(ancho), CInt(alto)), True)
         End If
 
         unLienzo.Dispose()
