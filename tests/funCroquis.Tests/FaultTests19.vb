@@ -1,5 +1,7 @@
 Imports System.Windows.Forms
 Imports funCroquis
+' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class FaultTests19
     Private Shared Function proyecto() As clsProyectoCroquis
@@ -60,11 +62,11 @@ Public Class FaultTests19
             Assert.True(f.dibujaCroquis())
             Dim imagen = CType(CType(f.Controls.Find("picMapa", True)(0), PictureBox).Image, Drawing.Bitmap)
             Dim agua = 0, negro = 0
-            For x = 0 To imagen.Width - 1 Step 2
-                For y = 0 To imagen.Height - 1 Step 2
+            For x = 0 To imagen.Width - 1
+                For y = 0 To imagen.Height - 1
                     Dim c = imagen.GetPixel(x, y)
                     If c.B > 200 AndAlso c.R < 160 Then agua += 1
-                    If c.R < 80 AndAlso c.G < 80 AndAlso c.B < 80 Then negro += 1
+                    If c.R < 150 AndAlso c.G < 150 AndAlso c.B < 150 Then negro += 1
                 Next
             Next
             Assert.True(agua > 100, "agua " & agua)

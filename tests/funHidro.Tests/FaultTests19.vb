@@ -1,5 +1,7 @@
 Imports System.Windows.Forms
 Imports funHidro
+' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class FaultTests19
     ' Runs a form job and gives back the messages of the exceptions its events raised.

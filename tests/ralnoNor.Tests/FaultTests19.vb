@@ -1,6 +1,8 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports ralnoNor
+' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class FaultTests19
     ' The filling-curve wizard's analytic step: "Graficamos" opens the curve table it computed
