@@ -323,8 +323,6 @@ Public Class frmCurvasBomba
 
         miTabla_1.Rows.Clear()
 
-        ' Rows go straight into the table with AllowNew left off: reopening it around the
-        ' insertion left the grid rows without cell values under Mono.
         '' Cargo linea a linea
         For Each laCurva In miLista.LasCurvas
             nCont += 1
