@@ -135,9 +135,10 @@ Public Class frmTabla_2
 
         Dim ds As DataSet = New DataSet("MiDataSet")
 
-        ' Column layout: 0 is Orden and 1 is ID, both hidden; grid column k from 2 up holds field
-        ' misCampos(k - 1). Field 0 of misCampos never gets a column. The Tag set in iniFormu
-        ' names the table, so it must be set first.
+        ' Column layout: 0 is Orden and 1 is the element ID, both hidden; grid column k from 2 up
+        ' holds field misCampos(k - 1). Field 0 of misCampos (the record number) never gets a
+        ' column, so column 1 takes its name and no field of the layer (a field "ID", say) clashes
+        ' with it. The Tag set in iniFormu names the table, so it must be set first.
         _miTabla_1 = New DataTable(Me.DataGridView_1.Tag.ToString())
         _miTabla_1.Columns.Add("Orden", GetType(Integer))
         If TypeOf (_miCapa) Is funCapas.IConElementos AndAlso misCampos.Count > 0 Then
@@ -145,7 +146,7 @@ Public Class frmTabla_2
             ' drops the widths the user set, so a rebuild after a field change starts from default
             ' widths.
             ReDim aAncho(misCampos.Count)
-            _miTabla_1.Columns.Add("ID", GetType(Integer))
+            _miTabla_1.Columns.Add(DirectCast(misCampos.Item(0), funGene.clsCampo).Nombre, GetType(Integer))
             For nCampo As Integer = 1 To misCampos.Count - 1
                 oCampo = DirectCast(misCampos.Item(nCampo), funGene.clsCampo)
                 Dim oColumn As New DataColumn(oCampo.Nombre)
@@ -191,7 +192,7 @@ Public Class frmTabla_2
         oColumna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         oColumna.SortMode = DataGridViewColumnSortMode.NotSortable
         oColumna.ReadOnly = True
-        oColumna.Width = 0
+        oColumna.Width = oColumna.MinimumWidth
         oColumna.Visible = False
 
         If TypeOf (_miCapa) Is funCapas.IConElementos AndAlso misCampos.Count > 0 Then
@@ -201,7 +202,7 @@ Public Class frmTabla_2
             oColumna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             oColumna.SortMode = DataGridViewColumnSortMode.NotSortable
             oColumna.ReadOnly = True
-            oColumna.Width = 0
+            oColumna.Width = oColumna.MinimumWidth
             oColumna.Visible = False
 
             For nCampo = 1 To misCampos.Count - 1
@@ -242,7 +243,8 @@ Public Class frmTabla_2
         If TypeOf (_miCapa) Is funCapas.IConElementos AndAlso misCampos.Count > 0 Then
             Dim nOrden As Integer = 0 : Dim nId As Integer
             Dim oRow As DataRow
-            dv_1.AllowNew = True
+            ' Rows go into the table itself, so the view keeps AllowNew off: under Mono, turning it
+            ' on and off again leaves the grid unable to take a current cell.
             ' Rows follow the current sort of the layer table's default view, which the header
             ' double-click sets. Column 0 of that table is the one-based element ID, so element
             ' nId - 1 is checked. Hidden elements are skipped, and Orden counts only the rows
@@ -253,7 +255,7 @@ Public Class frmTabla_2
                     nOrden += 1
                     oRow = _miTabla_1.NewRow
                     oRow.Item("Orden") = nOrden
-                    oRow.Item("ID") = nId
+                    oRow.Item(1) = nId
                     For nCampo As Integer = 1 To misCampos.Count - 1
                         oCampo = DirectCast(misCampos.Item(nCampo), funGene.clsCampo)
                         oRow(oCampo.Nombre) = ofila(oCampo.Nombre)
@@ -627,8 +629,9 @@ Public Class frmTabla_2
             Dim nFilaReal As Integer
             ' The search box is moved over the header of the current column, using the first
             ' displayed row to find the column's on-screen left edge and width. It is cleared only
-            ' when the column changes.
-            If nColu <> nColuReal Then
+            ' when the column changes. A grid not yet on screen has no displayed row; the box is
+            ' then placed at the next change of cell.
+            If nColu <> nColuReal AndAlso Me.DataGridView_1.FirstDisplayedCell IsNot Nothing Then
                 nFilaReal = Me.DataGridView_1.FirstDisplayedCell.RowIndex
                 Dim rect As Rectangle = Me.DataGridView_1.GetCellDisplayRectangle(nColu, nFilaReal, True)
                 Me.txtCabeza_1.Left = rect.Left + Me.DataGridView_1.Left
