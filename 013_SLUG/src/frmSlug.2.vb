@@ -111,6 +111,8 @@ Partial Public Class frmSlug
                 fQuePa.HayCambios = False
 
                 ProyectoActual.Vista.RecuadroActual = .BND
+                ' The view's whole extent ("Ver todo") is worked out again from the refilled layer.
+                ProyectoActual.Vista.ReBound(False)
                 ' Doubling the scale is only a signal; the flag restored on the next line keeps
                 ' refreshing the well layer from marking the view as modified.
                 ProyectoActual.Vista.EscalaVista = 2 * ProyectoActual.Vista.EscalaVista 'esto forzar a que sepa que ha cambiado el rectangulo
