@@ -102,8 +102,9 @@ Partial Public Module funDataBase
     ''' Writes the user fields of esaTabla (not the internal ones) and all its rows to
     ''' oArchivo as a dBASE III file, adding the extension "dbf" when the name has none. Field
     ''' names are cut to 10 characters; texts are written in code page 1252, up to 254
-    ''' characters. Numbers take 19 digits (5 decimals unless integer), dates yyyyMMdd, logicals
-    ''' T/F; nulls are written blank. False when the table has no user fields or writing fails.
+    ''' characters. Numbers and texts take the size (and numbers the decimals) of their field in
+    ''' esaTabla; a column with no field takes 19 digits (5 decimals unless integer) or its longest
+    ''' text. Dates yyyyMMdd, logicals T/F; nulls are written blank. False when the table has no user fields or writing fails.
     ''' </summary>
     Public Function grabaTabla(ByVal esaTabla As clsTabla, ByVal oArchivo As clsArchivo) As Boolean
         Try
@@ -136,6 +137,13 @@ Partial Public Module funDataBase
                         Next
                         aLargo(i) = Math.Min(254, nMax)
                 End Select
+                ' A field of the table keeps its own size and decimals, which the readers of the
+                ' file (clsTablaDBF) take from the field and not from the header.
+                Dim oCampo As clsCampo = esaTabla.buscaCampo(dc.ColumnName)
+                If oCampo IsNot Nothing AndAlso oCampo.Tamaño > 0 AndAlso (aTipo(i) = "N"c OrElse aTipo(i) = "C"c) Then
+                    aLargo(i) = Math.Min(254, oCampo.Tamaño)
+                    If aTipo(i) = "N"c Then aDeci(i) = oCampo.Decimales
+                End If
             Next
 
             Dim nLargoFila As Integer = 1
@@ -240,6 +248,11 @@ Partial Public Module funDataBase
             ' The structure and the rows are built by clsTabla itself, then copied into esaTabla.
             Dim oLeida As New clsTabla(dt, esaTabla.CamposFijos)
             If Not oLeida.Abierta OrElse oLeida.Filas <> dt.Rows.Count Then Return False
+            ' Each field keeps the size and decimals of the file, which clsTablaDBF reads by.
+            For Each oCampo As clsCampo In cab.subrecords
+                Dim oLeido As clsCampo = oLeida.buscaCampo(oCampo.Nombre)
+                If oLeido IsNot Nothing Then oLeido.Tamaño = oCampo.Tamaño : oLeido.Decimales = oCampo.Decimales
+            Next
             esaTabla.copiaClase(oLeida)
             esaTabla.Nombre = dt.TableName
             Return True

@@ -530,6 +530,8 @@ Public Class frmProCapa_2
             rdo = DaButi()
 
             If rdo Then
+                ' Set before DialogResult, which under Mono raises FormClosing at once.
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -551,10 +553,10 @@ Public Class frmProCapa_2
 
             ' Choosing No also ends here with Cancel. The edits were already written into _miCapa
             ' as they were made, so the caller decides what to keep.
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
 
-        bCerrarForm = True
 
         ' bCerrarForm is already True at this point, so the FormClosing that follows lets this
         ' close go ahead.

@@ -116,12 +116,14 @@ Public Class frmProVista
                                                                CSng(Me.txtDatos_12.Text.ToNumber))
             Me._miVista.Observaciones = Me.txtDatos_1.Text
 
+            ' The flag stops FormClosing from running the cancel path a second time; it is set
+            ' before DialogResult, which under Mono raises FormClosing at once.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' This flag stops FormClosing from running the cancel path a second time.
-        bCerrarForm = True
 
         Me.Hide()
 salir:

@@ -699,6 +699,9 @@ Public Class frmTabla_2
         Me.btnAcc_14.Visible = False
 
         iniFormu()
+        ' Under Mono the grid builds its bound columns again when the window is made, so the
+        ' hidden columns and the widths that LaCapa set are set once more.
+        agregarEstiloDataGrid(Me.DataGridView_1)
         ' Handlers that check bMeMeto only start acting from here.
         bMeMeto = True
 
