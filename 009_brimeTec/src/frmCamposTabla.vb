@@ -137,7 +137,7 @@ Public Class frmCamposTabla
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         i += 1
@@ -146,7 +146,7 @@ Public Class frmCamposTabla
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         i += 1
@@ -179,7 +179,7 @@ Public Class frmCamposTabla
         col.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         agregarEstiloGrid_Titulos(Grid)
@@ -333,6 +333,9 @@ Public Class frmCamposTabla
                 bDevolver = DaButi()
                 If bDevolver Then
                     Call descargaTabla()
+                    ' Set before DialogResult, which under Mono raises FormClosing at once, so
+                    ' FormClosing stops rerouting the cancel logic.
+                    bCerrarForm = True
                     Me.DialogResult = DialogResult.OK
                 Else
                     Exit Sub
@@ -359,12 +362,10 @@ Public Class frmCamposTabla
                         Exit Sub
                     End If
                 End If
+                bCerrarForm = True
                 Me.DialogResult = DialogResult.Cancel
         End Select
 
-        ' Set only after a button path completes, so FormClosing stops rerouting the close through
-        ' the cancel logic.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

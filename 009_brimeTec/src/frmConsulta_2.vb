@@ -195,18 +195,19 @@ Public Class frmConsulta_2
             siCerrar = DaButi()
             '---------
             If siCerrar Then
+                ' The flag is set before DialogResult, which under Mono raises FormClosing at
+                ' once; without it FormClosing would treat the close as unrequested.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
                 Exit Sub
             End If
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This must be set before the handler returns, or FormClosing would treat the close as
-        ' unrequested and cancel it.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 
