@@ -92,11 +92,13 @@ Public Class frmExpreBool
         If nIndice = 1 Then
             bok = DaButi()
             If Not bok Then Exit Sub
+            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

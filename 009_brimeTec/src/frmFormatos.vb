@@ -126,12 +126,13 @@ Public Class frmFormatos
             siSeguir = DaButi()
             ' Accept with no change leaves the dialog open.
             If Not (siSeguir) Then Return
+            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Set before Hide so FormClosing does not route this through Cancel.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

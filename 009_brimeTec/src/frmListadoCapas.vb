@@ -623,6 +623,8 @@ Public Class frmListadoCapas
             ' pending changes, at least one row and a successful save. If any of these fails, the
             ' jump to FINAL skips the Hide, so the dialog stays open.
             If nOpcion = 1 OrElse (bRetVal AndAlso miListaCapas.guardar) Then
+                ' Set before DialogResult, which under Mono raises FormClosing at once.
+                bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
                 GoTo FINAL
@@ -643,11 +645,10 @@ Public Class frmListadoCapas
                     Exit Sub
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
         ' The dialog is hidden rather than closed, so the caller can still read losArchivos.
-        ' bCerrarForm tells FormClosing that a button already handled the exit.
-        bCerrarForm = True
         Call Me.Hide()
 
 FINAL:

@@ -106,12 +106,13 @@ Public Class frmProMapa
             _miMapa.Nombre = txtDatos_0.Text
             _miMapa.Ancho = _Ancho
             _miMapa.Alto = _Alto
+            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Else
+            bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        ' Marks the result as set so FormClosing does not overwrite it with Cancel.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 

@@ -103,14 +103,14 @@ Public Class frmProProyecto
             _Proyecto.ColorSeleccion = picColor.BackColor.ToArgb
             _Proyecto.DirCapas = txtBuscar_0.Text
             _Proyecto.Observaciones = txtDatos_1.Text
+            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             'cancelar
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        ' Must be set before the form closes, so FormClosing does not run the cancel path again
-        ' after an accept.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 
