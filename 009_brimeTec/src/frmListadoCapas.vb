@@ -107,7 +107,7 @@ Public Class frmListadoCapas
             columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             columna.SortMode = DataGridViewColumnSortMode.NotSortable
             columna.ReadOnly = True
-            columna.Width = 0
+            columna.Width = columna.MinimumWidth
             columna.Visible = False
 
             i += 1
@@ -116,7 +116,7 @@ Public Class frmListadoCapas
             columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             columna.SortMode = DataGridViewColumnSortMode.NotSortable
             columna.ReadOnly = True
-            columna.Width = 0
+            columna.Width = columna.MinimumWidth
             columna.Visible = False
 
             i += 1
@@ -965,8 +965,9 @@ FINAL:
     Private Sub btnOtras_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOtras.Click
 
         ' Retry lets the caller tell "other layers" apart from OK and Cancel in selection mode.
-        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
+        ' Set before DialogResult, which under Mono raises FormClosing at once.
         bCerrarForm = True
+        Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         Call Me.Hide()
 
     End Sub

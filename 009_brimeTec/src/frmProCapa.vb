@@ -302,14 +302,16 @@ Public Class frmProCapa
         Pulsado = CType(sender, Button)
         ' Only index 1 (BAceptar_1, captioned Accept) returns OK; every other button cancels.
         Indice = getIndex(Pulsado.Name)
+        ' bCerrarForm lets the close get past FormClosing; it is set before DialogResult, which
+        ' under Mono raises FormClosing at once.
+        bCerrarForm = True
         If Indice = 1 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
-        bCerrarForm = True
         ' Hide keeps the form and its _miCapa alive so the caller can read MiCapa once ShowDialog
-        ' returns. bCerrarForm lets a later Close get past FormClosing.
+        ' returns.
         Me.Hide()
     End Sub
 

@@ -42,7 +42,9 @@ Partial Public Module funGrafos
     Friend Const EXT_ECO As String = "eco"
     Friend Const EXT_XML As String = "g_xml"
 
-    Friend numEleMasAlto As Integer
+    ' The highest element type number (arc types, from 100, lie above the node types), so a
+    ' graph keeps one default font for every type.
+    Friend numEleMasAlto As Integer = [Enum].GetValues(GetType(TipoArcos)).Cast(Of Integer)().Max()
 
     ''' <summary>
     ''' Disposing on close lets the next calculation see IsDisposed and take a fresh instance. The
