@@ -130,7 +130,8 @@ Public Class frmProCapa
         'Declaramos un objeto DataSet, utilizado para recibir los datos del origen de datos
         Dim ds_Cat As New DataSet("MiDataSet")
         'Creamos la columna que albergará las imágenes
-        dc_img = New DataColumn("Simbolo", GetType(Image))
+        ' Bitmap (what creaImagen draws): Mono shows a column of that type as images.
+        dc_img = New DataColumn("Simbolo", GetType(Bitmap))
         dc_Val = New DataColumn("Valor", GetType(String))
         'Creamos la columna que albergará el nombre de las categorías
         dc_Pri = New DataColumn("Descripcion", GetType(String))

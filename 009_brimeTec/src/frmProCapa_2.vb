@@ -179,7 +179,9 @@ Public Class frmProCapa_2
 
         'dado que grid se servira desde esta tabla sera nombrada para que se sepa 
         'sobre que grid atua 
-        Simbolo = New DataColumn("Simbolo", GetType(Image))                         'columna 1 campo simbolo
+        ' Bitmap (what creaImagen draws): Mono shows a column of that type as images, and one of
+        ' type Image as text.
+        Simbolo = New DataColumn("Simbolo", GetType(Bitmap))                        'columna 1 campo simbolo
         valor = New DataColumn("Valor", GetType(String))                            'columna 2 campo valor
         Descrip = New DataColumn("Descripcion", GetType(String))                    'columna 3 campo descripcion directorio
 
