@@ -420,6 +420,9 @@ Public Class frmTabla2Capa_2
                         Return
                     End If
                 End If
+                ' Set before DialogResult, which under Mono raises FormClosing at once; FormClosing
+                ' would otherwise send the close through the cancel path again.
+                bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 bOtraVezNo = True
@@ -438,13 +441,10 @@ Public Class frmTabla2Capa_2
                     Return
                 End If
             End If
+            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
-        ' This must be set before the handler returns. Setting DialogResult closes the modal form
-        ' afterwards, and FormClosing would otherwise send the close through the cancel path
-        ' again.
-        bCerrarForm = True
         Me.Hide()
     End Sub
 
