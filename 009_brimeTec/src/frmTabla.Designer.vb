@@ -57,12 +57,12 @@ Partial Public Class frmTabla
         '
         'ToolStripButton1
         '
-        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
         Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton1.Name = "ToolStripButton1"
         Me.ToolStripButton1.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton1.Text = "ToolStripButton1"
+        Me.ToolStripButton1.Text = "Volver"
         Me.ToolStripButton1.ToolTipText = "Volver"
         '
         'ToolStripSeparator1
@@ -72,22 +72,22 @@ Partial Public Class frmTabla
         '
         'ToolStripButton2
         '
-        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton2.Image = CType(resources.GetObject("ToolStripButton2.Image"), System.Drawing.Image)
         Me.ToolStripButton2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton2.Name = "ToolStripButton2"
         Me.ToolStripButton2.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton2.Text = "ToolStripButton2"
+        Me.ToolStripButton2.Text = "Propiedades"
         Me.ToolStripButton2.ToolTipText = "Propiedades de la tabla"
         '
         'ToolStripButton3
         '
-        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.ToolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ToolStripButton3.Image = CType(resources.GetObject("ToolStripButton3.Image"), System.Drawing.Image)
         Me.ToolStripButton3.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton3.Name = "ToolStripButton3"
         Me.ToolStripButton3.Size = New System.Drawing.Size(23, 22)
-        Me.ToolStripButton3.Text = "ToolStripButton3"
+        Me.ToolStripButton3.Text = "Enlazar tabla"
         Me.ToolStripButton3.ToolTipText = "Enlazar otra tabla"
         '
         'ToolStripSeparator2
@@ -97,22 +97,22 @@ Partial Public Class frmTabla
         '
         'tsb_Flecha_1
         '
-        Me.tsb_Flecha_1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsb_Flecha_1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsb_Flecha_1.Image = CType(resources.GetObject("tsb_Flecha_1.Image"), System.Drawing.Image)
         Me.tsb_Flecha_1.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsb_Flecha_1.Name = "tsb_Flecha_1"
         Me.tsb_Flecha_1.Size = New System.Drawing.Size(23, 22)
-        Me.tsb_Flecha_1.Text = "ToolStripButton4"
+        Me.tsb_Flecha_1.Text = "Primero"
         Me.tsb_Flecha_1.ToolTipText = "Ir a primer registro"
         '
         'tsb_Flecha_2
         '
-        Me.tsb_Flecha_2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsb_Flecha_2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsb_Flecha_2.Image = CType(resources.GetObject("tsb_Flecha_2.Image"), System.Drawing.Image)
         Me.tsb_Flecha_2.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsb_Flecha_2.Name = "tsb_Flecha_2"
         Me.tsb_Flecha_2.Size = New System.Drawing.Size(23, 22)
-        Me.tsb_Flecha_2.Text = "ToolStripButton5"
+        Me.tsb_Flecha_2.Text = "Anterior"
         Me.tsb_Flecha_2.ToolTipText = "Ir a registro anterior"
         '
         'ToolStripTextBox1
@@ -125,22 +125,22 @@ Partial Public Class frmTabla
         '
         'tsb_Flecha_3
         '
-        Me.tsb_Flecha_3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsb_Flecha_3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsb_Flecha_3.Image = CType(resources.GetObject("tsb_Flecha_3.Image"), System.Drawing.Image)
         Me.tsb_Flecha_3.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsb_Flecha_3.Name = "tsb_Flecha_3"
         Me.tsb_Flecha_3.Size = New System.Drawing.Size(23, 22)
-        Me.tsb_Flecha_3.Text = "ToolStripButton6"
+        Me.tsb_Flecha_3.Text = "Siguiente"
         Me.tsb_Flecha_3.ToolTipText = "Ir a siguiente registro"
         '
         'tsb_Flecha_4
         '
-        Me.tsb_Flecha_4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsb_Flecha_4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsb_Flecha_4.Image = CType(resources.GetObject("tsb_Flecha_4.Image"), System.Drawing.Image)
         Me.tsb_Flecha_4.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsb_Flecha_4.Name = "tsb_Flecha_4"
         Me.tsb_Flecha_4.Size = New System.Drawing.Size(23, 22)
-        Me.tsb_Flecha_4.Text = "ToolStripButton7"
+        Me.tsb_Flecha_4.Text = "Último"
         Me.tsb_Flecha_4.ToolTipText = "Ir a último registro"
         '
         'MainMenu1
