@@ -1014,7 +1014,7 @@ ep_Salir:
             bVisible = cCapa.Visible And cCapa.EscalaMinima <= nEscalaVista And nEscalaVista <= cCapa.EscalaMaxima
             If bVisible Then
                 rrSobreAreaReal = cCapa.BND
-                If funTopo.interSect(rrSobreAreaReal, areaReal) Then
+                If funGene.funTopo.interSect(rrSobreAreaReal, areaReal) Then
                     bEsLaActiva = cCapa Is miCapaActiva
                     cCapa.dibujar(draw, areaLienzo, areaReal, miLapiz, miBrocha, miColorSeleccion, nModo)
                 End If
