@@ -333,8 +333,8 @@ Public Class frmCamposTabla
                 bDevolver = DaButi()
                 If bDevolver Then
                     Call descargaTabla()
-                    ' Set before DialogResult, which under Mono raises FormClosing at once, so
-                    ' FormClosing stops rerouting the cancel logic.
+                    ' Set once a button path closes, before DialogResult, so FormClosing stops
+                    ' rerouting the close through the cancel logic.
                     bCerrarForm = True
                     Me.DialogResult = DialogResult.OK
                 Else

@@ -195,8 +195,8 @@ Public Class frmConsulta_2
             siCerrar = DaButi()
             '---------
             If siCerrar Then
-                ' The flag is set before DialogResult, which under Mono raises FormClosing at
-                ' once; without it FormClosing would treat the close as unrequested.
+                ' This must be set before DialogResult, or FormClosing would treat the close as
+                ' unrequested and cancel it.
                 bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else

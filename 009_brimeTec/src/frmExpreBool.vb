@@ -92,7 +92,6 @@ Public Class frmExpreBool
         If nIndice = 1 Then
             bok = DaButi()
             If Not bok Then Exit Sub
-            ' Set before DialogResult, which under Mono raises FormClosing at once.
             bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

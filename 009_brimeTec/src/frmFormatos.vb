@@ -126,7 +126,7 @@ Public Class frmFormatos
             siSeguir = DaButi()
             ' Accept with no change leaves the dialog open.
             If Not (siSeguir) Then Return
-            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            ' Set before DialogResult so FormClosing does not route this through Cancel.
             bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

@@ -623,7 +623,8 @@ Public Class frmListadoCapas
             ' pending changes, at least one row and a successful save. If any of these fails, the
             ' jump to FINAL skips the Hide, so the dialog stays open.
             If nOpcion = 1 OrElse (bRetVal AndAlso miListaCapas.guardar) Then
-                ' Set before DialogResult, which under Mono raises FormClosing at once.
+                ' The dialog is hidden rather than closed, so the caller can still read losArchivos.
+                ' bCerrarForm tells FormClosing that a button already handled the exit.
                 bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else
@@ -648,7 +649,6 @@ Public Class frmListadoCapas
             bCerrarForm = True
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
-        ' The dialog is hidden rather than closed, so the caller can still read losArchivos.
         Call Me.Hide()
 
 FINAL:
@@ -965,7 +965,6 @@ FINAL:
     Private Sub btnOtras_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOtras.Click
 
         ' Retry lets the caller tell "other layers" apart from OK and Cancel in selection mode.
-        ' Set before DialogResult, which under Mono raises FormClosing at once.
         bCerrarForm = True
         Me.DialogResult = System.Windows.Forms.DialogResult.Retry
         Call Me.Hide()

@@ -532,7 +532,6 @@ Public Class frmProCapa_2
             rdo = DaButi()
 
             If rdo Then
-                ' Set before DialogResult, which under Mono raises FormClosing at once.
                 bCerrarForm = True
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Else

@@ -44,7 +44,7 @@ Partial Public Class frmProEleArco_1
         Dim i As Integer
         Dim ctl As Control, ctl2 As Control
 
-        Me.Size = New Size(550, 400)
+        Me.Size = New Size(CInt(550 * CurrentAutoScaleDimensions.Width / 6), CInt(400 * CurrentAutoScaleDimensions.Height / 13))
         Me.MinimumSize = New Size(550, 400)
 
         MaximizeBox = False
@@ -274,8 +274,8 @@ Partial Public Class frmProEleArco_1
         ' reads the fields.
         Me.Focus()
         If meteVaris() Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub
@@ -293,8 +293,8 @@ Partial Public Class frmProEleArco_1
                 Exit Sub
             End If
         End If
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 

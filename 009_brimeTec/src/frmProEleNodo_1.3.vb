@@ -503,7 +503,7 @@ Partial Public Class frmProEleNodo_1
 
         Dim n As Integer, oControl As Windows.Forms.Control
 
-        Me.Size = New Size(550, 430)
+        Me.Size = New Size(CInt(550 * CurrentAutoScaleDimensions.Width / 6), CInt(430 * CurrentAutoScaleDimensions.Height / 13))
         Me.MinimumSize = New Size(550, 430)
 
         Me.Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto
@@ -695,9 +695,9 @@ Partial Public Class frmProEleNodo_1
 
         Me.Focus()
         If meteVaris() Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
-            ' This is set before Close so FormClosing does not run the Cancel prompt.
+            ' This is set before DialogResult so FormClosing does not run the Cancel prompt.
             bCerrarForm = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 
@@ -718,8 +718,8 @@ Partial Public Class frmProEleNodo_1
             End If
         End If
 
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         bCerrarForm = True
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
 
     End Sub

@@ -103,7 +103,8 @@ Public Class frmProProyecto
             _Proyecto.ColorSeleccion = picColor.BackColor.ToArgb
             _Proyecto.DirCapas = txtBuscar_0.Text
             _Proyecto.Observaciones = txtDatos_1.Text
-            ' Set before DialogResult, which under Mono raises FormClosing at once.
+            ' Must be set before DialogResult, so FormClosing does not run the cancel path again
+            ' after an accept.
             bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

@@ -116,8 +116,7 @@ Public Class frmProVista
                                                                CSng(Me.txtDatos_12.Text.ToNumber))
             Me._miVista.Observaciones = Me.txtDatos_1.Text
 
-            ' The flag stops FormClosing from running the cancel path a second time; it is set
-            ' before DialogResult, which under Mono raises FormClosing at once.
+            ' This flag stops FormClosing from running the cancel path a second time.
             bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

@@ -420,8 +420,9 @@ Public Class frmTabla2Capa_2
                         Return
                     End If
                 End If
-                ' Set before DialogResult, which under Mono raises FormClosing at once; FormClosing
-                ' would otherwise send the close through the cancel path again.
+                ' This must be set before DialogResult. Setting DialogResult closes the modal form
+                ' (under Mono at once), and FormClosing would otherwise send the close through the
+                ' cancel path again.
                 bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else

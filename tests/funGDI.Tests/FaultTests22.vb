@@ -1,0 +1,46 @@
+Public Class ColoresYEfectosTests
+    <Fact>
+    Sub CMYK_IdaYVuelta()
+        Dim oCMYK As CMYK = RGB_to_CMYK(Color.FromArgb(200, 100, 50))
+        Assert.Equal({0, 0.5, 0.75, 0.2157}, {oCMYK.C, oCMYK.M, oCMYK.Y, oCMYK.K}.Select(Function(v) Math.Round(v, 4)))
+        Assert.Equal(Color.FromArgb(200, 100, 50).ToArgb, CMYK_to_RGB(oCMYK).ToArgb)
+    End Sub
+
+    ' Half transparency halves the alpha of every pixel, opaque or not.
+    <Fact>
+    Sub Transparencia_ReduceAlfa()
+        Dim bmp As New Bitmap(2, 1)
+        bmp.SetPixel(0, 0, Color.FromArgb(255, 200, 0, 0))
+        bmp.SetPixel(1, 0, Color.FromArgb(200, 0, 0, 200))
+        Assert.True(transparencia(bmp, 50))
+        Assert.InRange(CInt(bmp.GetPixel(0, 0).A), 126, 129)
+        Assert.InRange(CInt(bmp.GetPixel(1, 0).A), 99, 101)
+    End Sub
+
+    ' A white pixel (sum 765) saturates to white instead of stopping the whole image.
+    <Fact>
+    Sub KeepBrightness_PixelBlanco()
+        Dim bmp As New Bitmap(2, 1)
+        bmp.SetPixel(0, 0, Color.White)
+        bmp.SetPixel(1, 0, Color.FromArgb(60, 30, 10))
+        Assert.True(KeepBrightness(bmp, "Red"))
+        Assert.Equal(Color.White.ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        Assert.Equal(Color.FromArgb(100, 0, 0).ToArgb, bmp.GetPixel(1, 0).ToArgb)
+    End Sub
+End Class
+
+Public Class RellenoTests
+    ' Path gradients follow their rectangle wherever it lies: the centre shows the first colour.
+    <Fact>
+    Sub DegradadosDesdeCentroSiguenAlRectangulo()
+        For Each nTipo In {funRelleno.tipoGradiente.DesdeCentro, funRelleno.tipoGradiente.Diamante, funRelleno.tipoGradiente.Estrella}
+            Using bmp As New Bitmap(100, 100), G As Graphics = Graphics.FromImage(bmp)
+                G.Clear(Color.White)
+                Dim r As New RectangleF(50, 50, 40, 40)
+                G.FillRectangle(funRelleno.devuelveBrocha(r, nTipo, Color.Red, Color.Blue, False), r)
+                Dim c As Color = bmp.GetPixel(70, 70)
+                Assert.True(c.R > 200 AndAlso c.B < 55, nTipo.ToString & ": " & c.ToString)
+            End Using
+        Next
+    End Sub
+End Class
