@@ -137,7 +137,7 @@ Public Class frmCamposTabla
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         i += 1
@@ -146,7 +146,7 @@ Public Class frmCamposTabla
         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         i += 1
@@ -179,7 +179,7 @@ Public Class frmCamposTabla
         col.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
         col.SortMode = DataGridViewColumnSortMode.NotSortable
         col.ReadOnly = True
-        col.Width = 0
+        col.Width = col.MinimumWidth
         col.Visible = False
         '---------------------------------
         agregarEstiloGrid_Titulos(Grid)

@@ -107,7 +107,7 @@ Public Class frmListadoCapas
             columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             columna.SortMode = DataGridViewColumnSortMode.NotSortable
             columna.ReadOnly = True
-            columna.Width = 0
+            columna.Width = columna.MinimumWidth
             columna.Visible = False
 
             i += 1
@@ -116,7 +116,7 @@ Public Class frmListadoCapas
             columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             columna.SortMode = DataGridViewColumnSortMode.NotSortable
             columna.ReadOnly = True
-            columna.Width = 0
+            columna.Width = columna.MinimumWidth
             columna.Visible = False
 
             i += 1
