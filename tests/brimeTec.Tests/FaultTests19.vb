@@ -3,8 +3,8 @@ Imports System.IO
 Imports brimeTec
 Imports brimeTec.funCapas
 Imports funGene
-' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+' Forms are built on one thread at a time (the assembly's CollectionBehavior, in FormsOpenTests.vb): Mono's WinForms
+' fails natively when two test classes build them at once.
 
 Public Class FaultTests19
     ' A windowed read of a binary grid (as ralnoNor's dam and catchment jobs read the MDT) gives
