@@ -1,6 +1,10 @@
 Imports funTrasero
 Imports funTrasero.funDeclara
 
+' Forms are built one test class at a time: the form tests of this assembly read the application's thread
+' exceptions, which another class's forms would raise beside them.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class SepararTests
     ' A yearly total of 1200 spread over months and regrouped every nGrupo months.
     Private Shared Function Separa(ByVal nGrupo As Integer) As Single()
