@@ -24,6 +24,10 @@ Module EjemploBrimeTec
         oProyecto.nuevoItem(oVista, "Vista del ejemplo", True, 10, 20, 800, 600)
         oVista.AddCapa(TipoCapa.tipoShape, fAcuifero)
         oVista.AddCapa(TipoCapa.tipoShape, fPozos)
+        For n As Integer = 0 To oVista.Count - 1
+            oVista.Item(n).Visible = True
+        Next
+        oVista.SetRecuadroMapa(oVista.RecuadroMaximo(), False, False, False, False)
         Using oForm As New frmVistaSimple(oVista)
             oForm.ShowDialog()
         End Using
