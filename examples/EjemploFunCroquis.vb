@@ -16,6 +16,8 @@ Module EjemploFunCroquis
         oPozo.ListaAcondicionamiento.Add(New vAnulares With {.nDesde = 0, .nHasta = 60, .nNumAnu = 1, .aAnu = New List(Of vAnular) From {New vAnular With {.nDimExt = 500, .nDimInt = 250, .nTrama = 1}}})
         oPozo.ListaAuxiliarEntubado = chequeoTubos(oPozo.ListaDiametrosEntubacion)
         oPozo.ListaAuxiliarFiltros = chequeoFiltros(oPozo.ListaDiametrosEntubacion)
-        frmPintaCroquis.Instance(oProyecto, oPozo).ShowDialog()
+        Dim oForm As frmPintaCroquis = frmPintaCroquis.Instance(oProyecto, oPozo)
+        AddHandler oForm.Shown, Sub() oForm.dibujaCroquis()
+        oForm.ShowDialog()
     End Sub
 End Module
