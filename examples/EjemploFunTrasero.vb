@@ -5,12 +5,15 @@ Imports funTrasero.funDeclara
 Module EjemploFunTrasero
     Sub Ejecuta()
         Dim oTempo As New ListadoSeriesTempo With {.FechaInicio = #1/1/2015#, .FechaFinal = #12/1/2019#, .TratamientoTemporal = Tratamiento_Temporal.mensual, .Intervalo = 1}
-        Dim oCampo As New funGene.clsCampo("Caudal", "System.Single", 12, 3) With {.ParaDatos = True}
-        Dim oTabla As New funGene.clsTabla(New ArrayList From {oCampo})
+        Dim dt As New System.Data.DataTable("Caudal")
+        dt.Columns.Add("Fecha", GetType(Date)) : dt.Columns.Add("Caudal", GetType(Single))
         For i As Integer = 0 To 59
-            oTabla.addFila(New Object() {20 + 8 * Math.Sin(i * Math.PI / 6) + (i Mod 7) * 0.5})
+            dt.Rows.Add(#1/1/2015#.AddMonths(i), CSng(20 + 8 * Math.Sin(i * Math.PI / 6) + (i Mod 7) * 0.5))
         Next
-        Dim oSerie As clsSerieDatosTempo = funSeries.creaSerieTempoDesdeCampoTabla(oTabla, oCampo, oTempo)
+        Dim oTabla As New funGene.clsTabla(dt)
+        oTabla.buscaCampo("Fecha").ParaEjeTemporal = True
+        oTabla.buscaCampo("Caudal").ParaDatos = True
+        Dim oSerie As clsSerieDatosTempo = funSeries.creaSerieTempoDesdeCampoTabla(oTabla, oTabla.buscaCampo("Caudal"), oTempo)
         Dim nMed, nMedAn, nMin, nMax, nRango, nVar, nDesv, nCoef, nAsim, nCurt As Single
         If funEstadis.calculosIniciales(oSerie, oTempo) AndAlso funEstadis.calculosEstadisticos(oSerie, oTempo, nMed, nMedAn, nMin, nMax, nRango, nVar, nDesv, nCoef, nAsim, nCurt) Then
             Console.WriteLine(String.Format("Media {0:0.00}  mínimo {1:0.00}  máximo {2:0.00}  desviación típica {3:0.00}  asimetría {4:0.00}", nMed, nMin, nMax, nDesv, nAsim))
