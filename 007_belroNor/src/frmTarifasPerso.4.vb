@@ -499,8 +499,8 @@ Partial Public Class frmTarifasPerso
         Dim bCorrecto As Boolean = True
         Dim iTipoBoton As Integer = getIndex(miBoton.Name)
         Dim nn As Integer = DataGridView_1.Rows.Count
-        ' Row 0 is used when the list is empty.
-        Dim nColu As Integer = If(nn > 0, DataGridView_1.CurrentCell.RowIndex, 0)
+        ' Row 0 is used when the list is empty or no row has been clicked yet.
+        Dim nColu As Integer = If(nn > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing, DataGridView_1.CurrentCell.RowIndex, 0)
 
         If iTipoBoton = 1 Then
             bCorrecto = DaButi()
