@@ -95,9 +95,6 @@ Partial Public Class frmSlug
                     End If
                 Next
 
-                ' The bounds are widened by 1000 before they become the view rectangle below.
-                .BND.ExtentPlus(1000)
-
                 .ModoEdicion = False
                 ' The flag is read before the layer file is written and set back afterwards, so it
                 ' keeps the value it had before the write.
@@ -110,7 +107,8 @@ Partial Public Class frmSlug
 
                 fQuePa.HayCambios = False
 
-                ProyectoActual.Vista.RecuadroActual = .BND
+                ' The view opens on the layer's bounds widened by 1000 (ExtentPlus returns a new rectangle).
+                ProyectoActual.Vista.RecuadroActual = .BND.ExtentPlus(1000)
                 ' The view's whole extent ("Ver todo") is worked out again from the refilled layer.
                 ProyectoActual.Vista.ReBound(False)
                 ' Doubling the scale is only a signal; the flag restored on the next line keeps
