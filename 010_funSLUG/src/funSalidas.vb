@@ -163,10 +163,10 @@ Public Module funSalidas
                 oWord.Selection.MoveRight(Unit:=Word.WdUnits.wdCell, Count:=2, Extend:=Word.WdMovementType.wdMove)
                 If esaInterpreta.MODO = funDeclara.metodo_interpreta.AltaConduc Then
                     InsertaPalabra("Long. efectiva col.agua")
-                    EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.BB, 5))
+                    EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.LE, 5))
                 Else
                     InsertaPalabra("Punto de corte en H/H0")
-                    EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.LE, 5))
+                    EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.BB, 5))
                 End If
 
             End If
@@ -444,10 +444,10 @@ Public Module funSalidas
                     oWord.Selection.MoveRight(Unit:=Word.WdUnits.wdCell, Count:=2, Extend:=Word.WdMovementType.wdMove)
                     If esaInterpreta.MODO = funDeclara.metodo_interpreta.AltaConduc Then
                         InsertaPalabra("Long. efectiva col.agua")
-                        EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.BB, 5))
+                        EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.LE, 5))
                     Else
                         InsertaPalabra("Punto de corte en H/H0")
-                        EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.LE, 5))
+                        EscribeTexto("dcha", 1, fFormatoLimitado(esaInterpreta.BB, 5))
                     End If
 
                 End If
