@@ -428,7 +428,6 @@ Public Class frmCurvasBomba
         End If
 
         '' Cargo linea a linea
-        Me.dv_2.AllowNew = True
         For nCont = 1 To nPuntos
             If nCurv >= nCont Then
                 unPunto = laCurvaSel.LosPuntos(nCont - 1)
@@ -445,7 +444,6 @@ Public Class frmCurvasBomba
             miTabla_2.Rows.Add(oLinea)
             oLinea = Nothing
         Next
-        Me.dv_2.AllowNew = False
 
         validaCaudales()
 
@@ -1354,6 +1352,8 @@ Public Class frmCurvasBomba
             Else
                 cm.Position = 0
             End If
+            ' Under Mono the grid has no current cell yet in Load, and escribeEnReg needs one.
+            Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(cm.Position).Cells("Nombre")
             '' Me meto el código por medio de la rutina del currency manager,
             '' porque el CurrentCellChanged lo he quitado
             escribeEnReg(cm)
@@ -1419,12 +1419,10 @@ Public Class frmCurvasBomba
                     Dim nCaudalNew As Single = Math.Round(((nCaudal1 + nCaudal2) / 2), 2)
                     ' Nothing is inserted unless InterAbierto accepts the midpoint.
                     If InterAbierto(nCaudal1, nCaudalNew, nCaudal2) Then
-                        dv_2.AllowNew = True
                         Fila = miTabla_2.NewRow
                         Fila.Item("Q") = nCaudalNew
                         Fila.Item("H") = 0
                         miTabla_2.Rows.InsertAt(Fila, nFila)
-                        dv_2.AllowNew = False
                         bHayCambios = True
                     End If
                 End If
