@@ -287,7 +287,7 @@ Public Class frmCurvasBomba
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .SortMode = DataGridViewColumnSortMode.NotSortable
                 .ReadOnly = False
-                .Width = 50
+                .Width = 85
             End With
         End If
 
