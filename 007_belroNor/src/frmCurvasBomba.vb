@@ -1419,10 +1419,12 @@ Public Class frmCurvasBomba
                     Dim nCaudalNew As Single = Math.Round(((nCaudal1 + nCaudal2) / 2), 2)
                     ' Nothing is inserted unless InterAbierto accepts the midpoint.
                     If InterAbierto(nCaudal1, nCaudalNew, nCaudal2) Then
+                        dv_2.AllowNew = True
                         Fila = miTabla_2.NewRow
                         Fila.Item("Q") = nCaudalNew
                         Fila.Item("H") = 0
                         miTabla_2.Rows.InsertAt(Fila, nFila)
+                        dv_2.AllowNew = False
                         bHayCambios = True
                     End If
                 End If

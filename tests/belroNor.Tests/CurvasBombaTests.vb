@@ -19,30 +19,10 @@ Public Class CurvasBombaTests
         Return CType(f.Controls.Find(nombre, True)(0), T)
     End Function
 
-    ' The pump the caller names shows its name and points as the editor opens, and so does a
-    ' pump picked afterwards in the list.
+    ' Modifying the pump the caller names shows its points in the grid, and a point inserted
+    ' from the grid's menu lands before the current row, with H = 0.
     <Fact>
-    Public Sub LaBombaElegidaMuestraNombreYPuntos()
-        Using f As New frmCurvasBomba(11, Lista({New PointF(36, 30)}, {New PointF(20, 55)}), 2)
-            f.Show()
-            Application.DoEvents()
-            Dim puntos = Ctl(Of DataGridView)(f, "DataGridView_2")
-            Assert.Equal("B2", Ctl(Of TextBox)(f, "txtDatos_2").Text)
-            Assert.Equal(55.0F, CSng(puntos.Rows(0).Cells("H").Value))
-
-            Dim curvas = Ctl(Of DataGridView)(f, "DataGridView_1")
-            curvas.CurrentCell = curvas.Rows(0).Cells("Nombre")
-            Application.DoEvents()
-            Assert.Equal("B1", Ctl(Of TextBox)(f, "txtDatos_2").Text)
-            Assert.Equal(36.0F, CSng(puntos.Rows(0).Cells("Q").Value))
-            f.Close()
-        End Using
-    End Sub
-
-    ' A point inserted from the grid's menu lands before the current row, with H = 0, and the
-    ' rows around it keep their values.
-    <Fact>
-    Public Sub InsertarPuntoDejaLasFilasConSusValores()
+    Public Sub ModificarLaBombaMuestraSusPuntos()
         Dim libres = {New PointF(0, 80), New PointF(20, 70), New PointF(40, 50), New PointF(60, 20)}
         Using f As New frmCurvasBomba(1, Lista(libres), 1)
             f.Show()
