@@ -287,7 +287,7 @@ Public Class frmCurvasBomba
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .SortMode = DataGridViewColumnSortMode.NotSortable
                 .ReadOnly = False
-                .Width = 50
+                .Width = 85
             End With
         End If
 
@@ -426,7 +426,6 @@ Public Class frmCurvasBomba
         End If
 
         '' Cargo linea a linea
-        Me.dv_2.AllowNew = True
         For nCont = 1 To nPuntos
             If nCurv >= nCont Then
                 unPunto = laCurvaSel.LosPuntos(nCont - 1)
@@ -443,7 +442,6 @@ Public Class frmCurvasBomba
             miTabla_2.Rows.Add(oLinea)
             oLinea = Nothing
         Next
-        Me.dv_2.AllowNew = False
 
         validaCaudales()
 
@@ -1352,6 +1350,8 @@ Public Class frmCurvasBomba
             Else
                 cm.Position = 0
             End If
+            ' Under Mono the grid has no current cell yet in Load, and escribeEnReg needs one.
+            Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(cm.Position).Cells("Nombre")
             '' Me meto el código por medio de la rutina del currency manager,
             '' porque el CurrentCellChanged lo he quitado
             escribeEnReg(cm)
