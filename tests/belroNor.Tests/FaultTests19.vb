@@ -1,8 +1,8 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports belroNor
-' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+' Forms are built on one thread at a time (the assembly's CollectionBehavior, in CurvasBombaTests.vb): Mono's
+' WinForms fails natively when two test classes build them at once.
 
 Public Class FaultTests19
     ' The pump-curve editor loads whole: its curve grid lists the curves it was given, and no
