@@ -991,7 +991,7 @@ Public Class frmCurvasBomba
                         miLista.removeCurva(laCurva)
                         cargaTabla()
                         If miLista.countCurvas > 0 Then
-                            nItem = fMax(1, nItem)
+                            nItem = fMax(1, fMin(nItem, miLista.countCurvas))
                             DataGridView_1.CurrentCell = DataGridView_1.Rows(nItem - 1).Cells(2)
                         End If
                         ' Only a confirmed delete marks the list as changed; DaButi runs either
