@@ -422,7 +422,10 @@ Public Class clsPintaGrafico
         ' Only the buffered path has a bitmap to hand back to the picture box, brought back to
         ' the box's size (factorAumento draws it larger). The direct path has already drawn on screen.
         If bDobleBuffer Then
-            funGDI.cierraLienzo(picMapa, New Bitmap(bjt, CInt(ancho), CInt(alto)), True)
+            ' At factor 1 the buffer already has the box's size and goes as it is.
+            Dim bjtCaja As Bitmap = If(factorResalte = 1, bjt, New Bitmap(bjt, CInt(ancho), CInt(alto)))
+            funGDI.cierraLienzo(picMapa, bjtCaja, True)
+            If bjtCaja IsNot bjt Then bjtCaja.Dispose()
         End If
 
         unLienzo.Dispose()
