@@ -5,7 +5,8 @@ Module EjemploBraraZo
     Sub Ejecuta()
         Using oNotas As New frmNotasPlus
             oNotas.Titulo = "Notas del ensayo"
-            oNotas.Texto = "Pozo P-1: ensayo de carga variable del 12/03/2024." & vbCrLf & "Nivel estático 12,35 m; columna de agua 3 m."
+            ' Texto is the rich text box's Rtf: its callers hand it RTF.
+            oNotas.Texto = "{\rtf1\ansi Pozo P-1: ensayo de carga variable del 12/03/2024.\par Nivel est\'e1tico 12,35 m; columna de agua 3 m.}"
             oNotas.Ventana = New Rectangle(200, 150, 600, 300)
             oNotas.maximizarCuadroTexto()
             oNotas.ShowDialog()

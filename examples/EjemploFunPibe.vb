@@ -1,4 +1,4 @@
-' 008_funPibe: a step-drawdown test of three steps: its characteristic curve (frmCurvaCarac: "Generar" reads the steps from the readings, "Calcular" fits s = A·Q + B·Q^N) and its interpretation window (frmGraficoPibe).
+' 008_funPibe: a step-drawdown test of three steps: its characteristic curve (frmCurvaCarac: "Escalones desde las medidas" reads the steps from the readings, "Calcular" fits s = A·Q + B·Q^N) and its interpretation window (frmGraficoPibe).
 Imports funPibe
 
 Module EjemploFunPibe

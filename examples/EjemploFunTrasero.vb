@@ -20,10 +20,11 @@ Module EjemploFunTrasero
         End If
         Dim nModOpt() As Integer = Nothing, nAic(,) As Single = Nothing, nEcm(,) As Single = Nothing, nResul(,,) As Single = Nothing
         funEstadis.arimaPaso1(2, 1, 0, True, oSerie(1), nModOpt, nAic, nEcm, nResul)
-        Dim oPrevision As New clsSerieDatosTempo("Previsión", #1/1/2020#, #12/1/2020#)
-        funEstadis.arimaPaso2(0, 2, 1, nModOpt(0), oSerie(60), True, True, 12, nResul, oPrevision)
+        Dim oPrevision As New clsSerieDatosTempo("Previsión", #12/1/2019#, #12/1/2020#)
+        funEstadis.arimaPaso2(0, 2, 1, nModOpt(0), oSerie(60), True, True, 13, nResul, oPrevision)
         Console.WriteLine("Modelo ARIMA elegido: " & nModOpt(0) & "; previsión para 2020:")
-        For i As Integer = 1 To 12
+        ' The first value is the seed (December 2019); the twelve after it are the forecast.
+        For i As Integer = 2 To 13
             Console.Write(String.Format(" {0:0.0}", oPrevision(i)))
         Next
         Console.WriteLine()

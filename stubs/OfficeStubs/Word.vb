@@ -180,10 +180,6 @@ Namespace Microsoft.Office.Interop.Word
             File.WriteAllText(CStr(FileName), sTexto.Replace(ControlChars.Cr, Environment.NewLine), New UTF8Encoding(False))
             mRuta = CStr(FileName)
         End Sub
-
-        Public Sub SaveAs2(Optional ByVal FileName As Object = Nothing)
-            SaveAs(FileName)
-        End Sub
     End Class
 
     ''' <summary>The selected stretch of a document's text, from Inicio to Fin (Fin excluded).</summary>

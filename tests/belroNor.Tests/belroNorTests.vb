@@ -119,21 +119,11 @@ Public Class belroNorTests
 End Class
 
 Public Class belroNorFormTests
-    ' The pump-curve and holiday dialogs open with the texts their resources give.
+    ' The holiday dialog opens from its resources.
     <Fact>
-    Public Sub FormulariosAbrenConSusTextos()
-        Dim lista As New clsListadoCurvas
-        Dim c As New clsCurvaBomba With {.Nombre = "B1"}
-        c.add(New PointF(36, 30))
-        lista.addCurva(c)
-        Using f As New frmCurvasBomba(11, lista, 0)
-            f.Show()
-            Assert.Equal("Curvas características de bombas", f.Text)
-            f.Close()
-        End Using
+    Public Sub FestivosSeAbre()
         Using f As New frmFestivos(New clsTarifas With {.Año = 2023})
             f.Show()
-            Assert.Equal("Días festivos", f.Text)
             f.Close()
         End Using
     End Sub

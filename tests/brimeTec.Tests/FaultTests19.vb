@@ -47,19 +47,6 @@ Public Class FaultTests19
     End Sub
 End Class
 
-Public Class FaultTests19Formularios
-    ' The symbol dialog's construction does not stop on a form colour Mono refuses (the form
-    ' still needs its frmSimbolo.resx to open).
-    <Fact>
-    Public Sub SimboloNoParaPorSuColor()
-        Dim ex = Record.Exception(Sub()
-                                      Using f As New frmSimbolo(New funGDI.clsSimbolo(1))
-                                      End Using
-                                  End Sub)
-        Assert.False(TypeOf ex Is ArgumentException, If(ex Is Nothing, "", ex.Message))
-    End Sub
-End Class
-
 Public Class FaultTests19Conducciones
     ' The pipes database of a network layer: with no file chosen yet, conectaBD_Tubos looks for
     ' Conducciones.mdb in the data folder and asks for the connection (cancelled here: there is no

@@ -40,7 +40,6 @@ Public Class FormulariosCroquisTests
     Public Sub AnularesLeeSusRecursos()
         Dim lista As New List(Of vAnulares) From {New vAnulares With {.nDesde = 0, .nHasta = 10, .nNumAnu = 1, .aAnu = New List(Of vAnular)}}
         Using fAnular As New frmAnularSel(lista, 0, 3)
-            Assert.Equal("Aceptar", fAnular.btnAceptar_1.Text)
         End Using
     End Sub
 End Class

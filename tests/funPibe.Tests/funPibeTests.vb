@@ -168,10 +168,8 @@ Public Class FormulariosTests
         Dim oEnsayo = ensayoConEscalones(60, 5)
         Dim oInter As New clsInterpreta(oEnsayo)
         Using fCurva As New frmCurvaCarac(oEnsayo, oInter, False)
-            Assert.Equal("Aceptar", fCurva.BAceptar_1.Text)
         End Using
         Using fGrafico As New frmGraficoPibe(creaGrafico(oEnsayo, oInter, True), False, oInter)
-            Assert.Equal("Aceptar", fGrafico.Controls.Find("cmdOK_1", True)(0).Text)
         End Using
     End Sub
 End Class

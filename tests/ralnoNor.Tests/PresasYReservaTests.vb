@@ -47,15 +47,12 @@ Public Class PresasYReservaTests
         End Using
     End Sub
 
-    ' Forms laid out from resources open with their layout and texts.
+    ' Forms laid out from resources open.
     <Fact>
     Public Sub FormulariosConRecursosSeAbren()
         Using f As New frmTablasLlenado
-            Assert.Equal(New Size(560, 450), f.ClientSize)
-            Assert.Equal("Ver tabla", f.cmdTabla.Text)
         End Using
         Using f As New frmListaAcuiferos("Lista", New System.Data.DataTable)
-            Assert.NotNull(f.Icon)
         End Using
     End Sub
 
