@@ -425,6 +425,22 @@ Public Class TablaCurvaLlenadoManualForm
         nombrescol = ventana.nombrescol
         ventana.Dispose()
 
+        ' Each chosen piezometer's level against the reserve (column 3), as the filling curves are
+        ' drawn: reserve across, level up. Arrays are 1-based.
+        Dim miGrafi As New funTrasero.clsGrafico With {.TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.XY, .Nombre = "Curva de llenado"}
+        miGrafi.TituloGrafico.Texto = Me.Text
+        miGrafi.RotuloHorizontal = funGene.funExtensiones.ToUpperFirst(funHidro.funDeclara.APLI_HIDRO_ITEM_RESERVA) & " hm³"
+        miGrafi.RotuloVertical = funGene.funExtensiones.ToUpperFirst(funHidro.funDeclara.APLI_HIDRO_ITEM_NIVEL) & " " & funHidro.funDeclara.APLI_HIDRO_UNIS_MSNM
+        For Each sCol As String In nombrescol
+            Dim aX As New List(Of Single)({0}), aY As New List(Of Single)({0})
+            For Each fila As DataRow In midataset.Tables(0).Rows
+                If IsNumeric(fila(3)) And IsNumeric(fila(sCol)) Then aX.Add(CSng(fila(3))) : aY.Add(CSng(fila(sCol)))
+            Next
+            Dim miSerie As New funTrasero.clsSerieDatosXY With {.Nombre = sCol}
+            miSerie.insertarDatosVector(aX.ToArray, aY.ToArray, -1, -1)
+            miGrafi.AddSerie(miSerie, funTrasero.funDeclara.Tipo_Representacion.Lineas, funGDI.colorAleatorio(False), 1, True, 1)
+        Next
+        funTrasero.frmGrafico.Instance(New funTrasero.clsProyectoTrasero(System.Reflection.Assembly.GetExecutingAssembly), miGrafi).Show()
 
     End Sub
 

@@ -85,7 +85,7 @@ Public Class frmAcuiferos
         If Not W_ACU Is Nothing Then
             For i As Int32 = 0 To W_ACU.Rows.Count - 1
                 ComboBox_1.Items.Add(
-                    New funGene.funDeclara.vTipoDuplo(W_ACU.Rows(i).Item(8), W_ACU.Rows(i).Item(2)))
+                    New funGene.funDeclara.vTipoDuplo(W_ACU.Rows(i).Item(0), W_ACU.Rows(i).Item(2)))
             Next
         End If
         ' Choosing the first item fills the fields through SelectedIndexChanged. With an empty
@@ -157,7 +157,7 @@ Public Class frmAcuiferos
             x3 = CInt(W_ACU.Rows(ComboBox_1.SelectedIndex).Item(5))
             y3 = CInt(W_ACU.Rows(ComboBox_1.SelectedIndex).Item(6))
             sRistraXY = W_ACU.Rows(ComboBox_1.SelectedIndex).Item(7)
-            ideAcu = W_ACU.Rows(ComboBox_1.SelectedIndex).Item(8)
+            ideAcu = W_ACU.Rows(ComboBox_1.SelectedIndex).Item(0)
         Catch ex As Exception
             ' Any failure clears the selection. The fields keep whatever was assigned before the
             ' failing column.
@@ -170,11 +170,13 @@ Public Class frmAcuiferos
         ' Accept stays off until a valid selection enables it.
         BAceptar_1.Enabled = False
         If Not W_ACU Is Nothing Then
+            ' cargaCombos selects the first item, which overwrites ideAcu and nomAcu.
+            Dim nIde As Int32 = ideAcu, sNom As String = nomAcu
             cargaCombos()
             ' Preselects only when both an identifier and a name were given. The file constructor
             ' leaves both unset.
-            If ideAcu > 0 And nomAcu <> "" Then
-                selecCombo(ideAcu, nomAcu)
+            If nIde > 0 And sNom <> "" Then
+                selecCombo(nIde, sNom)
             End If
         End If
     End Sub

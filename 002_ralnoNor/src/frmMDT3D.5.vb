@@ -40,7 +40,7 @@ Partial Public Class frmMDT3D
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub frmMDT3D_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Size = New Size(300, 420)
+        Me.Size = New Size(CInt(300 * CurrentAutoScaleDimensions.Width / 6), CInt(420 * CurrentAutoScaleDimensions.Height / 13))
 
         Me.cmdPrint_1.Visible = False
         Me.picEstado_2.Visible = False

@@ -93,7 +93,7 @@ Public Class frmTablasLlenado
 
         Dim comd As OleDb.OleDbDataAdapter
         Dim icb As OleDb.OleDbCommandBuilder
-        Dim bHayTabla As Boolean
+        Dim bHayTabla As Boolean = True
 
         Dim miConexion As OleDb.OleDbConnection
         sNombre = lblDatos_7.Text
@@ -105,9 +105,8 @@ Public Class frmTablasLlenado
             If miConexion IsNot Nothing Then
                 If funGene.funADO.existeTabla(miConexion, sNombre) Then
 
-                    ' bHayTabla stays False unless a table with this name already existed and was
-                    ' dropped, so a table is only rebuilt under a name that is already in the
-                    ' database.
+                    ' A table already under this name is dropped first; if it cannot be, nothing
+                    ' is written.
                     bHayTabla = funGene.funADO.borraTabla(miConexion, sNombre)
 
                 End If
