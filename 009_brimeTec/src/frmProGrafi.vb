@@ -67,11 +67,8 @@ Public Class frmProGrafi
 
             End Select
 
-            ' Set on both paths so that FormClosing lets the dialog end.
-            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else
-            bCerrarForm = True
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         End If
 
