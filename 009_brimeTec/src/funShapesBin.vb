@@ -191,7 +191,7 @@ salir:
 				laTablaCapa = New clsTablaDBF(laCapa.TablaCapa.Archivo, laCapa.TablaCapa.CamposFijos)
 			Else
 				_misShapes = laCapa.misShapes
-				laTablaCapa = laCapa.TablaCapa.clonaClase
+				laTablaCapa = CType(laCapa.TablaCapa, clsTablaDBF).clonaClase
 			End If
 
 			' Every shape needs one table row. A shape that ItemShape returned as Nothing makes
