@@ -30,8 +30,8 @@ Partial Public Module funGrafos
     Public sTxt_3 As String = "Calibraciones"
     Public sTxt_4 As String = "Evaporación"
 
-    Public sCampo1 As String
-    Public sCampo2 As String
+    Public sCampo1 As String = "Intervalo"
+    Public sCampo2 As String = "Fecha"
 
     Dim oAccPen As New funGene.funDeclara.vTipoDuplo(-1, "Pendiente de asignación")
     Dim oAccNor As New funGene.funDeclara.vTipoDuplo(0, "Ninguno")
