@@ -1352,6 +1352,132 @@ Partial Public Class clsCapaGrafo
     End Function
 
     ''' <summary>
+    ''' Writes the graph as a capaGrafo element, in the paths deSerializaMe reads: version, name,
+    ''' type, time settings, frame, default fonts, each element through its own SerializaXML, the
+    ''' series (temporal first, then calibration, and one data row per interval holding index,
+    ''' month, day, hour and the value of every series in that order), curves and solutes.
+    ''' </summary>
+    Private Function serializaMe(ByRef writer As System.Xml.XmlTextWriter) As Boolean
+        Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        Dim misSeries As New List(Of clsSerieDatosTempo)
+        Dim nTipos As Array
+        Dim nCadena As String
+        Dim i As Integer, ii As Integer, faltan As Integer
+        Try
+            writer.WriteStartElement("capaGrafo")
+            writer.WriteElementString("version", VERSION_ACTUAL_GRAFOS)
+            writer.WriteElementString("id", IDE.ToString)
+            writer.WriteElementString("nombre", Nombre)
+            writer.WriteElementString("descripcion", Descripcion)
+            writer.WriteElementString("tipo", CInt(Tipo_Grafo).ToString)
+            writer.WriteElementString("unidad", Unidad)
+            writer.WriteStartElement("tratamientoTemporal")
+            writer.WriteElementString("fechaInicio", FechaInicio.ToString("dd/MM/yyyy", inv))
+            writer.WriteElementString("fechaFinal", FechaFinal.ToString("dd/MM/yyyy", inv))
+            writer.WriteElementString("tratamientoTemporal", CInt(TratamientoTemporal).ToString)
+            writer.WriteElementString("intervalo", Intervalo.ToString)
+            writer.WriteElementString("formatoFecha", FormatoFecha)
+            writer.WriteEndElement()
+            writer.WriteStartElement("marcoCapa")
+            writer.WriteElementString("xMin", xMin.ToString(inv))
+            writer.WriteElementString("yMin", yMin.ToString(inv))
+            writer.WriteElementString("xMax", xMax.ToString(inv))
+            writer.WriteElementString("yMax", yMax.ToString(inv))
+            writer.WriteEndElement()
+            writer.WriteElementString("pintarDescargas", If(PintoDescargas, "1", "0"))
+            writer.WriteElementString("pintarFiltraciones", If(PintoFiltraciones, "1", "0"))
+            writer.WriteElementString("verTextos", VerTextosElementos.ToString)
+            writer.WriteElementString("tamEscala", TamEscala.ToString)
+
+            ' One font per node type and per arc type, under the type number that picks its slot.
+            ' The size is read back with CSng, so it is written in the current culture.
+            writer.WriteStartElement("FuentesDefecto")
+            For Each nCadena In {"Nodos", "Arcos"}
+                If nCadena = "Nodos" Then nTipos = [Enum].GetValues(GetType(TipoNodos)) Else nTipos = [Enum].GetValues(GetType(TipoArcos))
+                writer.WriteStartElement(nCadena)
+                writer.WriteElementString("numTipos" & nCadena, nTipos.Length.ToString)
+                For i = 1 To nTipos.Length
+                    ii = CInt(nTipos.GetValue(i - 1))
+                    writer.WriteStartElement("Fuentes" & nCadena & "_" & i.ToString)
+                    writer.WriteElementString(If(nCadena = "Nodos", "tipoNodo", "tipoArco"), ii.ToString)
+                    writer.WriteElementString("nombre", aFuentes(ii).Name)
+                    writer.WriteElementString("size", aFuentes(ii).Size.ToString)
+                    writer.WriteElementString("estilo", CInt(aFuentes(ii).Style).ToString)
+                    writer.WriteElementString("colorA", aFuentes(ii).Color.A.ToString)
+                    writer.WriteElementString("colorR", aFuentes(ii).Color.R.ToString)
+                    writer.WriteElementString("colorG", aFuentes(ii).Color.G.ToString)
+                    writer.WriteElementString("colorB", aFuentes(ii).Color.B.ToString)
+                    writer.WriteEndElement()
+                Next
+                writer.WriteEndElement()
+            Next
+            writer.WriteEndElement()
+
+            writer.WriteStartElement("elementos")
+            writer.WriteElementString("numero", aElementos.Count.ToString)
+            For i = 1 To aElementos.Count
+                writer.WriteStartElement("elemento_" & i.ToString)
+                If Not CType(aElementos(i - 1), clsGrafoEle).SerializaXML(Me, writer) Then Return False
+                writer.WriteEndElement()
+            Next
+            writer.WriteEndElement()
+
+            ' Calibration series are told apart on reading by a campo starting with "CL".
+            writer.WriteStartElement("series")
+            writer.WriteElementString("numero", (misSeriesTemp.Count + misSeriesCali.Count).ToString)
+            For Each nCadena In {"listaSeriesTemporales", "listaSeriesCalibracion"}
+                Dim laLista As List(Of clsSerieDatosTempo) = If(nCadena = "listaSeriesTemporales", misSeriesTemp, misSeriesCali)
+                writer.WriteStartElement(nCadena)
+                writer.WriteElementString("numero", laLista.Count.ToString)
+                For i = 1 To laLista.Count
+                    writer.WriteStartElement(If(laLista Is misSeriesTemp, "serieTempo_", "serieCalibra_") & i.ToString)
+                    writer.WriteElementString("nombre", laLista(i - 1).Nombre)
+                    writer.WriteElementString("orden", laLista(i - 1).IDE.ToString)
+                    writer.WriteElementString("campo", If(laLista Is misSeriesTemp, "ST", "CL") & i.ToString)
+                    writer.WriteElementString("tipo", CInt(laLista(i - 1).TipoSerieTemporal).ToString)
+                    writer.WriteElementString("unidades", laLista(i - 1).Unidades)
+                    writer.WriteEndElement()
+                    misSeries.Add(laLista(i - 1))
+                Next
+                writer.WriteEndElement()
+            Next
+            writer.WriteStartElement("datosSeries")
+            faltan = 0
+            For Each laSerie As clsSerieDatosTempo In misSeries
+                faltan = fMax(faltan, laSerie.NumeroDatos)
+            Next
+            writer.WriteElementString("numero", faltan.ToString)
+            For i = 1 To faltan
+                Dim laFecha As Date = misSeries(0).Index(i)
+                nCadena = i.ToString & " " & laFecha.Month.ToString & " " & laFecha.Day.ToString & " " & laFecha.Hour.ToString
+                For Each laSerie As clsSerieDatosTempo In misSeries
+                    nCadena &= " " & laSerie.valor(i).ToString(inv)
+                Next
+                writer.WriteElementString("datos_" & i.ToString.PadLeft(5, "0"c), nCadena)
+            Next
+            writer.WriteEndElement()
+            writer.WriteEndElement()
+
+            writer.WriteStartElement("CurvasCaracter")
+            If Not misCurvasBomba.SerializaXML(writer) Then Return False
+            writer.WriteEndElement()
+            writer.WriteStartElement("CurvasRendimiento")
+            If Not misCurvasRendi.SerializaXML(writer) Then Return False
+            writer.WriteEndElement()
+            writer.WriteStartElement("Contaminantes")
+            writer.WriteElementString("numero", aSolutos.Count.ToString)
+            For i = 1 To aSolutos.Count
+                writer.WriteElementString("soluto_" & i.ToString, aSolutos(i - 1))
+            Next
+            writer.WriteEndElement()
+            writer.WriteEndElement()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Draws arcs first and nodes over them, then the labels and other extra graphics through
     ''' dibujarResto.
     ''' </summary>
@@ -1449,7 +1575,7 @@ Partial Public Class clsCapaGrafo
                 miEscritor.Formatting = Formatting.Indented
                 miEscritor.Indentation = 4
                 miEscritor.WriteStartDocument()
-                If Me.serializaCapa(miEscritor) Then
+                If Me.serializaMe(miEscritor) Then
                     eseArchivo.Nombre = Me.Nombre
                     eseArchivo.Descripcion = Me.Descripcion
                     eseArchivo.Filtro = Me.Filtro

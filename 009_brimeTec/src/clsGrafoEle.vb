@@ -1074,6 +1074,69 @@ Public MustInherit Class clsGrafoEle
     Public MustOverride Function DeSerializaXML(ByVal _miCapa As clsCapaGrafo, ByVal nVersion As Integer, ByVal ruta As String, ByVal doc As System.Xml.XmlDocument) As Boolean
     Public MustOverride Function SerializaXML(ByVal _miCapa As clsCapaGrafo, ByRef writer As System.Xml.XmlTextWriter) As Boolean
 
+    ''' <summary>
+    ''' Writes the members every element type shares, in the paths the readers take for format 520
+    ''' and later: priority and the variables in groups of ten, material, pressure, series column,
+    ''' related node and the three monthly volumes.
+    ''' </summary>
+    Protected Sub escribeVariables(ByRef writer As System.Xml.XmlTextWriter)
+        Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        writer.WriteStartElement("variables")
+        writer.WriteElementString("prioridad", Prioridad.ToString)
+        writer.WriteElementString("numVariables", misVar.Length.ToString)
+        For nVar As Integer = 0 To misVar.Length - 1 Step 10
+            writer.WriteElementString("variables_" & (nVar + 1).ToString & "_" & (nVar + 10).ToString, String.Join(" ", misVar.Skip(nVar).Take(10).Select(Function(v) v.ToString(inv))))
+        Next
+        writer.WriteElementString("material", sMaterial)
+        writer.WriteElementString("presion", sPresion)
+        writer.WriteEndElement()
+        writer.WriteElementString("columnaAportDeman", ColumnaAportDeman.ToString)
+        writer.WriteElementString("nodoRelacionado", NodoRelacionado.ToString)
+        writer.WriteElementString("volumenMax", String.Join(" ", aVolMax.Select(Function(v) v.ToString(inv))))
+        writer.WriteElementString("volumenMin", String.Join(" ", aVolMin.Select(Function(v) v.ToString(inv))))
+        writer.WriteElementString("volumenOtro", String.Join(" ", aVolOtro.Select(Function(v) v.ToString(inv))))
+    End Sub
+
+    ''' <summary>
+    ''' Reads what escribeVariables writes. A missing node leaves its member as it is.
+    ''' </summary>
+    Protected Sub leeVariables(ByVal ruta As String, ByVal doc As System.Xml.XmlDocument)
+        Dim xmlNode As System.Xml.XmlNode = doc.SelectSingleNode(ruta & "variables/prioridad")
+        Dim listaElem As ArrayList
+        Dim nElementos As Integer
+        If xmlNode IsNot Nothing Then Prioridad = CInt(xmlNode.InnerXml)
+        xmlNode = doc.SelectSingleNode(ruta & "variables/numVariables")
+        nElementos = If(xmlNode Is Nothing, 0, fMin(CInt(xmlNode.InnerXml), numMaxVaris))
+        For nVar As Integer = 0 To nElementos - 1 Step 10
+            xmlNode = doc.SelectSingleNode(ruta & "variables/variables_" & (nVar + 1).ToString & "_" & (nVar + 10).ToString)
+            If xmlNode IsNot Nothing Then
+                listaElem = devuelveElementos(xmlNode.InnerXml)
+                For n As Integer = 0 To listaElem.Count - 1
+                    Variable(nVar + n) = CSng(listaElem(n).ToString.ToNumber)
+                Next
+            End If
+        Next
+        xmlNode = doc.SelectSingleNode(ruta & "variables/material")
+        If xmlNode IsNot Nothing Then sMaterial = xmlNode.InnerXml.leeCadenaXML
+        xmlNode = doc.SelectSingleNode(ruta & "variables/presion")
+        If xmlNode IsNot Nothing Then sPresion = xmlNode.InnerXml.leeCadenaXML
+        xmlNode = doc.SelectSingleNode(ruta & "columnaAportDeman")
+        If xmlNode IsNot Nothing Then ColumnaAportDeman = CInt(xmlNode.InnerXml)
+        xmlNode = doc.SelectSingleNode(ruta & "nodoRelacionado")
+        If xmlNode IsNot Nothing Then NodoRelacionado = CInt(xmlNode.InnerXml)
+        For Each sVol As String In {"volumenMax", "volumenMin", "volumenOtro"}
+            xmlNode = doc.SelectSingleNode(ruta & sVol)
+            If xmlNode IsNot Nothing Then
+                listaElem = devuelveElementos(xmlNode.InnerXml)
+                For n As Integer = 0 To fMin(listaElem.Count, 12) - 1
+                    If sVol = "volumenMax" Then aVolMax(n) = listaElem(n).ToString.ToNumber
+                    If sVol = "volumenMin" Then aVolMin(n) = listaElem(n).ToString.ToNumber
+                    If sVol = "volumenOtro" Then aVolOtro(n) = listaElem(n).ToString.ToNumber
+                Next
+            End If
+        Next
+    End Sub
+
 #Region "Propiedades de Solo Lectura"
 
     Public MustOverride ReadOnly Property Shape() As clsShape

@@ -867,8 +867,10 @@ Public Class clsGrafoEleArco
         Call copia(miArcoOri)
     End Sub
     ''' <summary>
-    ''' Writes the core of what DeSerializaXML reads: type, id, flags, label, both ends as 1-based
-    ''' positions in the layer and every point ("n x y") including both ends.
+    ''' Writes what DeSerializaXML reads: type, id, flags, label with its place, font and colour,
+    ''' the shared members (escribeVariables), curves, associated elements, both ends as 1-based
+    ''' positions in the layer and every point ("n x y") including both ends. The municipal
+    ''' conditions and the ecological points are not written.
     ''' </summary>
     Public Overrides Function SerializaXML(ByVal _miCapa As clsCapaGrafo, ByRef writer As Xml.XmlTextWriter) As Boolean
         Try
@@ -886,7 +888,29 @@ Public Class clsGrafoEleArco
             writer.WriteStartElement("texto")
             writer.WriteElementString("texto", Texto)
             writer.WriteElementString("visible", If(VerTexto, "1", "0"))
+            writer.WriteElementString("x", simbolo.miTexto.X.ToString(inv))
+            writer.WriteElementString("y", simbolo.miTexto.Y.ToString(inv))
+            writer.WriteElementString("alineacion", CInt(simbolo.miTexto.Alineacion).ToString)
+            writer.WriteElementString("rotacion", simbolo.miTexto.Rotacion.ToString(inv))
+            writer.WriteStartElement("font")
+            writer.WriteElementString("fontName", simbolo.miTexto.Font.Name)
+            writer.WriteElementString("fontSize", simbolo.miTexto.Font.Size.ToString(inv))
+            writer.WriteElementString("fontBold", If((simbolo.miTexto.Font.Style And FontStyle.Bold) <> 0, "1", "0"))
+            writer.WriteElementString("fontItalic", If((simbolo.miTexto.Font.Style And FontStyle.Italic) <> 0, "1", "0"))
+            writer.WriteElementString("fontUnderline", If((simbolo.miTexto.Font.Style And FontStyle.Underline) <> 0, "1", "0"))
+            writer.WriteElementString("fontStrikeout", If((simbolo.miTexto.Font.Style And FontStyle.Strikeout) <> 0, "1", "0"))
             writer.WriteEndElement()
+            writer.WriteStartElement("color")
+            writer.WriteElementString("A", simbolo.miTexto.ColorFont.A.ToString)
+            writer.WriteElementString("R", simbolo.miTexto.ColorFont.R.ToString)
+            writer.WriteElementString("G", simbolo.miTexto.ColorFont.G.ToString)
+            writer.WriteElementString("B", simbolo.miTexto.ColorFont.B.ToString)
+            writer.WriteEndElement()
+            writer.WriteEndElement()
+            escribeVariables(writer)
+            writer.WriteElementString("curvaCaracteristica", CurvaCaracteristica.ToString)
+            writer.WriteElementString("curvaRendimiento", CurvaRendimiento.ToString)
+            writer.WriteElementString("asociaciones", String.Join(" ", MisElementosAsociados))
             writer.WriteElementString("elementoInicial", nIni.ToString)
             writer.WriteElementString("elementoFinal", nFin.ToString)
             writer.WriteStartElement("vertices")

@@ -72,7 +72,8 @@ Public Class clsGrafoEleNodo
 
     ''' <summary>
     ''' Reads the node under ruta: id, activo, auxiliar, texto/texto, texto/visible and its
-    ''' position x, y, and cota, bloqueado and the demands by month and hour. The position is required; any failure gives False.
+    ''' position x, y, and cota, bloqueado, the demands by month and hour and, through
+    ''' leeVariables, the members all elements share. The position is required; any failure gives False.
     ''' </summary>
     Public Overrides Function DeSerializaXML(ByVal _miCapa As clsCapaGrafo, ByVal nVersion As Integer, ByVal ruta As String, ByVal doc As Xml.XmlDocument) As Boolean
         Try
@@ -97,6 +98,7 @@ Public Class clsGrafoEleNodo
             If xmlNode IsNot Nothing Then devuelveElementos(xmlNode.InnerXml).CopyTo(aDemanMes, 1)
             xmlNode = doc.SelectSingleNode(ruta & "demandaDia")
             If xmlNode IsNot Nothing Then devuelveElementos(xmlNode.InnerXml).CopyTo(aDemanDia, 1)
+            leeVariables(ruta, doc)
             TuDeQuienEres = _miCapa
             Return True
         Catch ex As Exception
@@ -124,6 +126,7 @@ Public Class clsGrafoEleNodo
             writer.WriteElementString("bloqueado", If(PosicionBloqueada, "1", "0"))
             writer.WriteElementString("demandaMes", String.Join(" ", aDemanMes.Skip(1)))
             writer.WriteElementString("demandaDia", String.Join(" ", aDemanDia.Skip(1)))
+            escribeVariables(writer)
             Return True
         Catch ex As Exception
             Return False
