@@ -388,7 +388,11 @@ L0:
     ''' </summary>
     Function escribir(ByRef FileName As String) As Boolean
         Dim fd As Integer
+        Dim miCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Try
+            ' DXF numbers take a decimal point whatever culture the program runs in; Format and
+            ' PrintLine follow the thread's culture.
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
             fd = FreeFile()
             FileOpen(fd, FileName, OpenMode.Output)
             Call Me.escribirHeader(fd)
@@ -398,6 +402,8 @@ L0:
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = miCultura
         End Try
     End Function
 

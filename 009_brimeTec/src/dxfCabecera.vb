@@ -153,10 +153,14 @@ Friend Class dxfCabecera
         Loop
     End Sub
      ''' <summary>
-     ''' Extents are written in 3D and limits only in X and Y, all with one decimal. A field never
-     ''' set is written as its marker, e.g. -9999999.0.
+     ''' Extents are written in 3D and limits only in X and Y, all with one decimal. Extents and
+     ''' limits never set (a drawing read without them, or bounds grown with updateBounds) are
+     ''' written from the working bounds, and an unset Z as 0.
      ''' </summary>
      Public Sub escribir(ByVal fd As Integer)
+        If eMinX = 9999999 Then eMinX = minX : eMinY = minY : eMaxX = maxX : eMaxY = maxY
+        If eMinZ = 9999999 Then eMinZ = If(minZ = 9999999, 0, minZ) : eMaxZ = If(maxZ = -9999999, 0, maxZ)
+        If rMinX = 9999999 Then rMinX = minX : rMinY = minY : rMaxX = maxX : rMaxY = maxY
         PrintLine(fd, "  9")
         PrintLine(fd, "$EXTMIN")
         PrintLine(fd, " 10")
