@@ -7,7 +7,8 @@ Imports System.xml
 ' -----------------------------------------------------------
 '   variante de la capa estándar pero SIN Tabla Asociada
 ' -----------------------------------------------------------
-<Serializable()> Public Class clsCapaDir
+' The legend's symbols go in MiLeyenda, an ArrayList, so XmlSerializer must be told their type.
+<Serializable(), Xml.Serialization.XmlInclude(GetType(funGDI.clsSimbolo))> Public Class clsCapaDir
     Inherits clsCapa
     Implements funCapas.IConElementos
 
@@ -274,11 +275,13 @@ Imports System.xml
             objStreamWriter = New System.IO.FileStream(eseArchi.NombreCompleto, IO.FileMode.Create)
             x = New Xml.Serialization.XmlSerializer(Me.GetType)
             x.Serialize(objStreamWriter, Me) 'objeto que se guarda
-            objStreamWriter.Close()
             bParaBorrar = False
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            ' Closed also when serializing fails, so the file is not left locked.
+            If objStreamWriter IsNot Nothing Then objStreamWriter.Close()
         End Try
 
     End Function
