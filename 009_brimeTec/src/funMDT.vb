@@ -594,7 +594,7 @@ Public Module funMDT
     End Function
     ''' <summary>
     ''' Writes the Surfer DSAA text layout: the tag, then "columns rows", "xmin xmax", "ymin ymax"
-    ''' and "zmin zmax". Then comes one text line per matrix row, starting with row 1. I/O
+    ''' and "zmin zmax". Then comes one text line per matrix row, starting with the last. I/O
     ''' exceptions are not caught here.
     ''' </summary>
     Public Function EscrituraSurferASCII(ByVal sArchivo As String, ByVal miMalla As clsMalla(Of Single)) As Boolean
@@ -631,7 +631,9 @@ Public Module funMDT
         writer.WriteLine(CStr(xMin) & " " & CStr(xMax))
         writer.WriteLine(CStr(yMin) & " " & CStr(yMax))
         writer.WriteLine(CStr(Z_Min) & " " & CStr(Z_Max))
-        For ii = 1 To _Filas
+        ' Surfer lists the rows from the lowest y up, so the last matrix row goes first, as
+        ' lecturaDatosSurferASCII reads it back.
+        For ii = _Filas To 1 Step -1
             For jj = 1 To miColus
                 column = CStr(miMalla.aMatriz(ii, jj))
                 ' Each value is right-aligned in a 10-character field and followed by a space.
