@@ -717,6 +717,9 @@ Partial Public Class frmDepuraSerie
         txtDatos_1.Text = nVarMax.ToString
 
         '   se supone que previamente el grafico estara cargado
+        ' The series being edited gets one mark per point, 1 to NumeroDatos (1 = wrong datum).
+        Dim miSerieRepre As clsRepresentaSerie = buscaSerieEditada(miGrafico)
+        If miSerieRepre IsNot Nothing Then ReDim Preserve miSerieRepre.aColorPunto(miSerieRepre.SerieDatos.NumeroDatos)
 
         bMeMeto = True
         bSiDibujo = True
