@@ -207,7 +207,7 @@ Public Class frmAgrupaSerie
 
             ' The interval is clamped to 1..30 even if the box never lost focus. For example, "45"
             ' gives 30 and "0" gives 1.
-            tempoAgr = New clsSerieDatosTempo(txtDatos_0.Text, DateTimePicker_1.Value, DateTimePicker_2.Value, elTratamiento, CInt(fMax(1, fMin(txtDatos_11.Text.ToNumber, 30))))
+            tempoAgr = New clsSerieDatosTempo(txtDatos_10.Text, fechaI, fechaF, elTratamiento, CInt(fMax(1, fMin(txtDatos_11.Text.ToNumber, 30))))
             ' This must be set before DialogResult so FormClosing does not run the cancel path
             ' again.
             bCerrarForm = True
