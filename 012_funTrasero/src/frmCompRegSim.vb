@@ -985,6 +985,9 @@ SAL_0:
 
             End Select
         End If
+        ' Under Mono the grid makes no row for the first one added to an empty table (option 7 adds
+        ' only one) and its paint fails; refreshing the binding makes the grid build its rows.
+        CType(DataGrid_1.BindingContext(miDataSet, DataGrid_1.Tag.ToString), CurrencyManager).Refresh()
 
         DaButi()
 
