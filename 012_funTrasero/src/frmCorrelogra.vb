@@ -227,8 +227,8 @@ Public Class frmCorrelogra
         nIndice = getIndex(oControl.Name)
         dFecha = oControl.Value
         ' The start picker rounds with True and the end picker with False, the same as the accept
-        ' path.
-        oControl.Value = redondeaFecha(dFecha, _miProyecto.TratamientoTemporal, nIndice = 1)
+        ' path, clamped to the picker bounds as in ComboBox_1_SelectedIndexChanged.
+        oControl.Value = fMax(oControl.MinDate, fMin(redondeaFecha(dFecha, _miProyecto.TratamientoTemporal, nIndice = 1), oControl.MaxDate))
 
         DaButi()
     End Sub
