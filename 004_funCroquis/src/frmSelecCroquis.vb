@@ -343,7 +343,6 @@ Public Class frmSelecCroquis
         Dim nInde As Integer = 0
 
         miTabla_1.Rows.Clear()
-        dv_1.AllowNew = True
         For Each elCroquis As clsPozoCroquis In miProyecto.LosCroquis
             nInde = nInde + 1
 
@@ -360,7 +359,6 @@ Public Class frmSelecCroquis
             miTabla_1.Rows.Add(miFila)
             miFila = Nothing
         Next
-        dv_1.AllowNew = False
     End Sub
 
     ''' <summary>
@@ -672,6 +670,8 @@ Public Class frmSelecCroquis
         Me.cmdBoton_11.Visible = False
 
         Me.iniFormu()
+        ' The first well is made current here, as Mono does not do it when the grid is bound.
+        If DataGridView_1.Rows.Count > 0 Then DataGridView_1.CurrentCell = DataGridView_1.Item(1, 0)
 
         bMeMeto = True
         cm = CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager)
