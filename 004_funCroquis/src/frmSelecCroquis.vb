@@ -762,6 +762,7 @@ Public Class frmSelecCroquis
 
                                     elPunto = llera.Punto
                                     If elPunto IsNot Nothing Then
+                                        elCroquis.copiaClase(elPunto)
                                         modificaPunto(miProyecto, elCroquis)
 
                                         miProyecto.sustituyeCroquis(indi - 1, elCroquis, False)
