@@ -32,7 +32,7 @@ Public Class FaultTests19
         Dim pozo As New clsPozoCroquis(p)
         Assert.Empty(erroresDe(Sub() frmPintaCroquis.Instance(p, pozo).Show()))
         frmPintaCroquis.Instance(p, pozo).Dispose()
-        ' Built as frmDatosPunto builds it (the page is Friend); frmDatosPunto itself, shown, overflows Mono's stack.
+        ' Built as frmDatosPunto builds it (the page is Friend).
         Dim tPagina = GetType(funHidro.frmDatosPunto).Assembly.GetType("funHidro.frmDatosPunto_1")
         Using f = CType(Activator.CreateInstance(tPagina, New Object() {Nothing, 1, New Drawing.Point(0, 0), p, True, False}), Form)
             Assert.Equal(Drawing.SystemColors.Control, f.BackColor)

@@ -1,0 +1,40 @@
+Imports System.Windows.Forms
+Imports funHidro
+
+Public Class Issue26Tests
+    ' A project as the inventory jobs hand one over; the form only reads its settings.
+    Private Class ProyectoInventario
+        Inherits clsProyectoHidro
+        Public Overrides Function clonaClase() As funGene.clsProyecto
+            Return Me
+        End Function
+        Public Overrides Function ficheroEscribe(ByVal eseArchivo As funGene.clsArchivo) As Boolean
+            Return True
+        End Function
+        Public Overrides Function ficheroLee(ByVal eseArchivo As funGene.clsArchivo) As Boolean
+            Return True
+        End Function
+        Public Overrides Function guardar() As Boolean
+            Return True
+        End Function
+        Public Overrides Function sePuedeCerrar() As Boolean
+            Return True
+        End Function
+    End Class
+
+    ' Editing a water point opens the point's form with its data on the first page, and the page
+    ' gets its room (a 60x40 panel sent Mono's window manager into an endless resize: stack overflow).
+    <Fact>
+    Public Sub DatosPuntoAbreConSusDatos()
+        Dim punto As New clsPuntoDalronia("2317", "4", "0001") With {.Nombre = "Pozo del Molino", .Profundidad = 60, .Nivel = "12"}
+        Using f As New frmDatosPunto(New ProyectoInventario, punto, False, False)
+            f.Show()
+            Application.DoEvents()
+            Dim pagina = f.Controls.Find("panCen", True)(0).Controls(0)
+            Assert.Equal("Pozo del Molino", CType(pagina.Controls.Find("txtDatos_10", True)(0), TextBox).Text)
+            Assert.Equal("60", CType(pagina.Controls.Find("txtDatos_22", True)(0), TextBox).Text)
+            Assert.True(pagina.Width >= 812 AndAlso pagina.Height >= 553, pagina.Size.ToString)
+            Assert.True(f.Width <= 1024 AndAlso f.Height <= 768, f.Size.ToString)
+        End Using
+    End Sub
+End Class
