@@ -591,7 +591,7 @@ Partial Public Class clsPintaCroquis
         nAltoText = xTexto1.TextHeight(G, "0")
 
         For Each oDato As vDatosCroquis In eseCroquis.ListaObservaciones
-            y = (wY2 - wY1) / (yMax - yMin) * (oDato.nDesde - yMin)
+            y = wY1 + (wY2 - wY1) / (yMax - yMin) * (oDato.nDesde - yMin)
             pintaLinea(G, wX2b + 15 * nMM, y, wX2b + 16.5 * nMM, y, miPen)
             strLineas = oDato.sDescri
             ' Observations are cut to 200 characters.
