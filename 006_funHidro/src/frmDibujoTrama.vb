@@ -221,6 +221,7 @@ Public Class frmDibujoTrama
         If bAceptar Then
             Ok = daButi()
             If Ok Then
+                laTramaOriginal.CadenaTrama = sTramaNueva
                 bCerrarForm = True
                 Me.DialogResult = DialogResult.OK
             Else
