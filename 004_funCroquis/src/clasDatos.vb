@@ -718,12 +718,79 @@ Public Class clsProyectoCroquis
     End Function
 
 
+    ''' <summary>
+    ''' Writes the project as XML: the base data (SerializaXML_Datos) and the sketch and
+    ''' inventory databases it opens. The sketches themselves stay in the sketch database.
+    ''' </summary>
     Public Overrides Function ficheroEscribe(ByVal eseArchivo As clsArchivo) As Boolean
-        Return True
+        Dim bGrabado As Boolean = False
+        Dim grabaXML As XmlTextWriter
+
+        Try
+            If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then Kill(eseArchivo.NombreCompleto)
+            grabaXML = New XmlTextWriter(eseArchivo.NombreCompleto, Nothing)
+            With grabaXML
+                .Formatting = Formatting.Indented
+                .Indentation = 4
+                .WriteStartDocument()
+                .WriteStartElement("ProyectoCroquis")
+                bGrabado = SerializaXML_Datos(grabaXML)
+                .WriteElementString("BDCroquis", oArchivoCroquis.NombreCompleto)
+                .WriteElementString("BDInventario", ArchiBDInventario.NombreCompleto)
+                .WriteEndElement()
+                .WriteEndDocument()
+                .Close()
+            End With
+        Catch ex As Exception
+            bGrabado = False
+        End Try
+
+        If bGrabado Then
+            eseArchivo.Nombre = Me.Nombre
+            eseArchivo.Descripcion = Me.Descripcion
+            eseArchivo.Filtro = Me.Filtro
+            eseArchivo.Fecha = Now
+            Me.Archivo = eseArchivo.clonaClase
+            Me.HayCambios = False
+        Else
+            MessageBox.Show(APLI_GENE_AVISO32 & " " & eseArchivo.NombreArchivo & ".", APLI_GENE_AVISO33, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
+
+        Return bGrabado
     End Function
 
+    ''' <summary>
+    ''' Reads a file written by ficheroEscribe: the base data and the names of the sketch and
+    ''' inventory databases. Opening them is left to conexionesBDProyecto.
+    ''' </summary>
     Public Overrides Function ficheroLee(ByVal eseArchivo As clsArchivo) As Boolean
-        Return True
+        Dim bLeido As Boolean = False
+        Dim miXML As New XmlDocument
+        Dim nodo As XmlNode
+
+        Try
+            ' With no resolver, external DTDs and entities named in the file are not fetched.
+            miXML.XmlResolver = Nothing
+            miXML.Load(eseArchivo.NombreCompleto)
+            If DeSerializaXML_Datos("/ProyectoCroquis", miXML) Then
+                nodo = miXML.SelectSingleNode("/ProyectoCroquis/BDCroquis")
+                If nodo IsNot Nothing Then oArchivoCroquis = New clsArchivo(nodo.InnerText)
+                nodo = miXML.SelectSingleNode("/ProyectoCroquis/BDInventario")
+                If nodo IsNot Nothing Then ArchiBDInventario = New clsArchivo(nodo.InnerText)
+                bLeido = True
+            End If
+        Catch ex As Exception
+            bLeido = False
+        End Try
+
+        If bLeido Then
+            Me.Archivo = eseArchivo.clonaClase
+            Me.HayCambios = False
+        Else
+            MessageBox.Show(APLI_GENE_AVISO31 & " " & eseArchivo.NombreCompleto & ".", APLI_GENE_AVISO34, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
+
+        Return bLeido
     End Function
 
     Public Overrides Function guardar() As Boolean
