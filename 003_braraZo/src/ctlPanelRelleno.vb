@@ -61,6 +61,8 @@ Public Class ctlPanelRelleno
     End Property
 
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
+        ' The panel's own colour first, so that a transparent BackColor1 or BackColor2 blends with it and not with black.
+        MyBase.OnPaintBackground(e)
         ctlFormRelleno.rellenaFondo(e.Graphics, Me.ClientRectangle, mGradiente, mBackColor1, mBackColor2, bDegradado)
     End Sub
 
