@@ -123,7 +123,7 @@ Public Module funSalidas
                 ' A missing level still writes two blank cells, so every measurement row advances
                 ' four cells: time, level, drawdown, remarks.
                 bNivel = oMedida.Nivel.HasValue
-                EscribeTexto("dcha", 1, fFormatoLimitado(nMinu, 2))
+                EscribeTexto("dcha", 1, CambiaComita2(nMinu.ToString))
                 If bNivel Then
                     nNivel = CSng(oMedida.Nivel)
                     EscribeTexto("dcha", 1, CambiaComita2(nNivel.ToString))
@@ -410,7 +410,7 @@ Public Module funSalidas
                     nMinu = oMedida.Minu / nMult
 
                     bNivel = oMedida.Nivel.HasValue
-                    EscribeTexto("dcha", 1, fFormatoLimitado(nMinu, 2))
+                    EscribeTexto("dcha", 1, CambiaComita2(nMinu.ToString))
                     If bNivel Then
                         nNivel = CSng(oMedida.Nivel)
                         EscribeTexto("dcha", 1, CambiaComita2(nNivel.ToString))
