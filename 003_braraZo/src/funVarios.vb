@@ -450,7 +450,7 @@ Public Module funVarios
 
     ''' <summary>
     ''' Search order: the name as given, the same path on the current drive, the current or sDirOri
-    ''' directory, the whole tree under the file's path, then DirGene, and finally the user. The
+    ''' directory, the whole tree under sDirOri (or the file's path), then DirGene, and finally the user. The
     ''' first hit returns 2. oArchivo changes only on 2.
     ''' </summary>
     Public Function fExisteArchi(ByRef oArchivo As clsArchivo, Optional ByVal sDirOri As String = "") As Byte
@@ -498,8 +498,7 @@ Public Module funVarios
             If sDirOri = "" Then
                 oArchivoX.NombreCompleto = dirActual() & NombreArchivo
             Else
-                oArchivoX.NombreCompleto = sDirOri
-                oArchivoX.NombreCompleto = oArchivoX.PathBarra & NombreArchivo
+                oArchivoX.NombreCompleto = IO.Path.Combine(sDirOri, NombreArchivo)
             End If
             If buscaDir(oArchivoX.NombreCompleto, FileAttribute.Normal) <> "" Then
                 nRes = 2
@@ -507,7 +506,7 @@ Public Module funVarios
             End If
 
             ' Mirar Toda el Arbol
-            NombreArchivo = oArchivo.PathArchivo
+            NombreArchivo = If(sDirOri = "", oArchivo.PathArchivo, sDirOri)
             Dim sDir As System.IO.DirectoryInfo
             Dim rDir() As System.IO.FileInfo
             sDir = New System.IO.DirectoryInfo(NombreArchivo)
