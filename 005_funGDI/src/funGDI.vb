@@ -293,7 +293,8 @@ Public Module funGDI
             ' GDI+ multiplies the row (R, G, B, A, 1), with channels scaled to 0..1, by the
             ' matrix, so the fifth row is an offset added to each channel.
             ia.SetColorMatrix(cm)
-            g.CompositingMode = Drawing2D.CompositingMode.SourceCopy
+            ' A picture without alpha keeps blending: copying would premultiply its colours.
+            If Image.IsAlphaPixelFormat(img.PixelFormat) Then g.CompositingMode = Drawing2D.CompositingMode.SourceCopy
             g.DrawImage(tempBmp, rc, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
             g.Dispose()
 
@@ -434,8 +435,8 @@ Public Module funGDI
                     tempBmp.SetPixel(nX, nY, miC)
                 Next nY
             Next nX
-            ' tempBmp is drawn over img without attributes, so pixels with alpha below 255 blend
-            ' with what img already holds.
+            ' tempBmp replaces img's pixels, alpha included, instead of blending over them.
+            G.CompositingMode = Drawing2D.CompositingMode.SourceCopy
             G.DrawImage(tempBmp, rc, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel)
             G.Dispose()
 
