@@ -71,7 +71,7 @@ Public Class ctlDataGridPrintDocument
         Else
             stitulo = dataGridToPrint.Nombre
         End If
-        Dim rBox As RectangleF = funGDI.funGDI.pintaTexto(ev.Graphics, colLeft, rowTop, stitulo, New Font("Arial", 12, FontStyle.Bold), Color.Black, funGDI.funGDI.AlineacionesTexto.UL, 0, True)
+        Dim rBox As RectangleF = funGDI.funGDI.pintaTexto(ev.Graphics, colLeft, rowTop, stitulo, New Font("Arial", 12, FontStyle.Bold), Color.Black, funGDI.funGDI.AlineacionesTexto.LR, 0, True)
         ' The title's height comes off the space left for the rows.
         AnchoPagina = ev.MarginBounds.Height - rBox.Height
         rowTop += rBox.Height

@@ -764,14 +764,15 @@ Public Class ctlDataGrid
 
             sTexto = funMatriz.TrozosEnMatriz(sTitulo, "|")
             nTam = calculaAnchoTexto(G, miFuente, sTexto)
+            ' The first line is centred half a line plus 3 below the top, the others follow it.
             nTop = rs.Top + Me.Font.GetHeight(G) / 2 + 3
             ' When the cell is narrower than the text width minus 3, the title is left-aligned
             ' from the cell edge. Otherwise it is centred at the midpoint plus 3.
             If rs.Width < nTam - 3 Then
-                alinea = AlineacionesTexto.LL
+                alinea = AlineacionesTexto.CR
                 nLeft = rs.Left
             Else
-                alinea = AlineacionesTexto.LC
+                alinea = AlineacionesTexto.CC
                 nLeft = rs.Left + rs.Width / 2 + 3
             End If
 
