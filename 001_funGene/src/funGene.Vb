@@ -23,7 +23,7 @@ Public Module funGene
     Public Function dirActual() As String
         Dim aux As String
         aux = CurDir()
-        If Right(aux, 1) <> "\" Then aux = aux & "\"
+        If Right(aux, 1) <> IO.Path.DirectorySeparatorChar Then aux = aux & IO.Path.DirectorySeparatorChar
         dirActual = aux
     End Function
 
