@@ -147,6 +147,9 @@ Partial Public Module funPibe
             miSerieDibu = Nothing
             ' ================================= ESTILO DE LA SERIE X1 ======================
 
+            MaxX_h = fMax(Of Single)(MaxX_h, miSerie.X_max)
+            MaxY_h = fMax(Of Single)(MaxY_h, miSerie.Y_max)
+            MinY_h = fMin(Of Single)(MinY_h, miSerie.Y_min)
             miSerie = Nothing
         End If
         ' Depresion del manantial  -----------------------------------------------------------
@@ -714,6 +717,16 @@ Partial Public Module funPibe
                 miSerieDibu = buscaSeriePorTag(miGrafi, sSerie2)
                 If Not miSerieDibu Is Nothing Then
                     miSerieDibu.SerieDatos = miSerie
+                Else
+                    ' a curve fitted after the chart was built joins it with creaGraficoManant's style
+                    miSerie.Nombre = APLI_PIBE_ROTU_CAUDALCON
+                    miSerieDibu = New clsRepresentaSerie(miSerie)
+                    miSerieDibu.TipoRepresentacion = Tipo_Representacion.Lineas
+                    miSerieDibu.miColor = Color.DarkKhaki
+                    miSerieDibu.Grosor = 1
+                    miSerieDibu.Visible = True
+                    miSerieDibu.Tag = sSerie2
+                    miGrafi.AddSerie(miSerieDibu)
                 End If
             End If
             ' la serie teorica simulada -----------------------------------------------------------
