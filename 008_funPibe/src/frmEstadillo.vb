@@ -60,6 +60,22 @@ Public Class frmEstadillo
 
 	Const ExcellTopeFilas As Integer = 65536
 
+	''' <summary>
+	''' The sheet of one point of the test: nOpc 0 edits the point's levels, 1 the spring's flows.
+	''' The readings are a copy of the point's; Medidas gives them back after saving (OK).
+	''' sDirectorio, ended by the separator, is where the Excel sheet is written.
+	''' </summary>
+	Public Sub New(ByVal eseEnsayo As clsEnsayoBombeo, ByVal esePunto As clsPuntoObserva, ByVal nOpc As Byte, ByVal sDirectorio As String)
+
+		InitializeComponent()
+		miEnsayo = eseEnsayo
+		miPunto = esePunto
+		nOpcion = nOpc
+		sDirTrabajo = sDirectorio
+		misMedidas = New ArrayList(esePunto.LasMedidas)
+		miFechaIni = eseEnsayo.FechaInicio
+	End Sub
+
 	Public ReadOnly Property Medidas() As ArrayList
 		Get
 			Return misMedidas
