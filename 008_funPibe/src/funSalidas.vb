@@ -113,10 +113,9 @@ Public Module funSalidas
 
         ' The template path is PathBarra followed directly by the file name, for example
         ' "Dibujo_eng.dot".
-        objDoc =
-            oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
-
         Try
+            objDoc =
+                oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
             If (BuscaPalabra("%%Inicio%%")) Then
 
                 EscribeTexto("dcha", 21, esePunto.Hoja)
@@ -392,10 +391,9 @@ Public Module funSalidas
                 sPlantilla = String.Concat(sPlanti2, ".dot")
         End Select
 
-        objDoc =
-            oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
-
         Try
+            objDoc =
+                oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
             If (BuscaPalabra("%%Inicio%%")) Then
 
                 EscribeTexto("dcha", 4, esePunto.Hoja & "-" & esePunto.Octante & "-" & esePunto.Punto & vbTab & eseEnsayo.Nombre)
@@ -494,10 +492,9 @@ Public Module funSalidas
                 sPlantilla = String.Concat(sPlanti3, ".dot")
         End Select
 
-        objDoc =
-            oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
-
         Try
+            objDoc =
+                oWord.Documents.Add(oDirDatos.PathBarra & sPlantilla)
 
             If (BuscaPalabra("%%Inicio%%")) Then
 
