@@ -16,7 +16,7 @@ Public Class Issue28Tests
         For d As Integer = 0 To 5
             oEnsayo.elManantial.LasMedidas.Add(medida(1440 * d, 5 - 0.32F * d))
         Next
-        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oEnsayo.elManantial, .bAFECC = True}
+        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oEnsayo.PozoBombeo, .bAFECC = True}
 
         Dim elGrafico = creaGrafico(oEnsayo, oInter, False)
         Assert.True(elGrafico.EjeY.ZoomMin <= 294.0F)
