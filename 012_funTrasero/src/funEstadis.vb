@@ -640,7 +640,8 @@ Salida:
             VARR(RR) = AUTOVAR(NN, MEDR, RES2)
             STDR = VARR(RR) ^ 0.5
             ' The penalty counts only P2 + Q2, so it is the same for every RR and the choice
-            ' follows residual variance. AIC(0) is reported, but MODOPT only ranges over 1..R1.
+            ' follows residual variance. AIC(0) is reported, but MODOPT only ranges over 1..R1;
+            ' with R1 = 0 it stays 0, the model without MA terms.
             AIC(RR) = Math.Log(VARR(RR)) + 2 * (P2 + Q2) / NDAT
             For K = 1 To RR
                 RESUL(RR, K) = TETA(K)
@@ -654,7 +655,7 @@ Salida:
             End If
         Next RR
 
-        Return MODOPT > 0
+        Return MODOPT > 0 OrElse R1 = 0
     End Function
 
     ''' <summary>
