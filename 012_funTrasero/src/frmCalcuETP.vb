@@ -968,8 +968,6 @@ Partial Public Class frmCalcuETP
         ' optMetodo_1 is already checked in the designer, so this raises no CheckedChanged. The
         ' lines below set by hand what the handler would set for method 1.
         Me.optMetodo_1.Checked = True
-        nVapor = 1
-        Me.optVapor_1.Checked = True
         Me.Label2.Text = sRotu0
 
         Me.GroupBox3.Visible = True
@@ -1077,6 +1075,10 @@ Partial Public Class frmCalcuETP
             If Me.cmb_6.Items.Count > 0 Then Me.cmb_6.SelectedIndex = 0
         End If
 
+        ' Vapour option 1 is checked once the humidity list is filled, so its handler lists it in cmb_3.
+        nVapor = 1
+        Me.optVapor_1.Checked = True
+
         miProceso.StartInfo.FileName = ""
 
         DaButi()
@@ -1157,12 +1159,13 @@ Partial Public Class frmCalcuETP
         Me.Label5.Visible = (nVapor = 1)
         Me.cmb_4.Visible = (nVapor = 1)
 
-        If nVapor = 2 Or nVapor = 3 Then
+        If nVapor <> 4 Then
             ' Clearing resets the selection to -1, so selecting index 0 afterwards always raises
-            ' cmb_3_SelectedIndexChanged and drops the earlier pick.
+            ' cmb_3_SelectedIndexChanged and drops the earlier pick. Options 1 and 2 list the
+            ' humidity series, option 3 the dew-point ones.
             Me.cmb_3.Items.Clear()
             Me.cmb_3.Items.Add(New vTipoDuploObjeto(Nothing, ""))
-            If nVapor = 2 Then
+            If nVapor <> 3 Then
                 For Each unObjet As vTipoDuploObjeto In Me.losItemsHumedad
                     Me.cmb_3.Items.Add(unObjet)
                 Next
