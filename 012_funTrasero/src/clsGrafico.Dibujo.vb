@@ -13,7 +13,8 @@ Partial Public Class clsGrafico
         If miAreaDibu.Width <= 0 OrElse miAreaDibu.Height <= 0 OrElse misSeries Is Nothing Then Return False
         Try
             If _tituloGrafico IsNot Nothing AndAlso _tituloGrafico.Visible Then
-                _tituloGrafico.escribeMe(G, miAreaL.Left + (miAreaL.Width - _tituloGrafico.TextWidth(G)) / 2, miAreaL.Top + (bordeSuperior - _tituloGrafico.TextHeight(G)) / 2)
+                ' The title is written centred (CC) on the point given: the middle of the top border.
+                _tituloGrafico.escribeMe(G, miAreaL.Left + miAreaL.Width / 2, miAreaL.Top + bordeSuperior / 2)
             End If
 
             ' bars of several series share each slot: count them first
