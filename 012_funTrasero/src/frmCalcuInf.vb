@@ -180,9 +180,11 @@ Public Class frmCalcuINF
             Dim nVal As Integer
             nVal = frmNC.Parametro
             If bAux Then
+                Me.nP0 = calculaUmbralESC(nVal)
                 Me.txtDatos_4.Text = nVal.ToString
                 Me.txtDatos_3.Text = Math.Round(calculaUmbralESC(nVal)).ToString
             Else
+                Me.nP0 = nVal
                 Me.txtDatos_3.Text = nVal.ToString
                 Me.txtDatos_4.Text = Math.Round(calculaNumCurva(nVal)).ToString
             End If
