@@ -641,17 +641,17 @@ Friend Class frmDatosInterpreta
         nIndex = funGene.funMisce.getIndex(txtX.Name)
 
         ' Control characters (below 32), such as Backspace and Enter, skip the filter. Fields 1..3
-        ' take reals, 4, 6 and 7 take integers, 8 takes a percentage, and name (10) and notes (12)
-        ' take any text.
+        ' take reals, 4 takes integers, B (6), Le (7) and the percentage (8) take positive decimals,
+        ' and name (10) and notes (12) take any text.
         Select Case AscW(e.KeyChar)
             Case Is >= 32
 
                 Select Case nIndex
                     Case 1, 2, 3
                         e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
-                    Case 4, 6, 7
+                    Case 4
                         e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
-                    Case 8
+                    Case 6, 7, 8
                         e = funGene.funValidaTeclas.limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 
                 End Select
