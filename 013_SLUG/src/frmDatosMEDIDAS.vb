@@ -1084,6 +1084,17 @@ Partial Friend Class frmDatosMedidas
         End If
     End Sub
 
+    Private Sub DataGridView_1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView_1.DataError
+
+        ' Mono's grid cannot parse an emptied numeric cell (.NET gives it DBNull) and keeps it
+        ' open: it takes the "0" that CellEndEdit stores for an emptied cell, and the edit ends.
+        If DataGridView_1.IsCurrentCellInEditMode AndAlso DataGridView_1.EditingControl.Text = "" Then
+            DataGridView_1.EditingControl.Text = "0"
+            DataGridView_1.EndEdit()
+        End If
+
+    End Sub
+
     Private Sub DataGridView_1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView_1.CellPainting
 
         If e.Value Is Nothing Then Exit Sub
@@ -1301,6 +1312,9 @@ Partial Friend Class frmDatosMedidas
 
         nOpcio = funGene.funMisce.getIndex(mnuOtro.Name)
         nDato = numDato()
+        ' A level cell still being edited is ended first: left open, it wrote its old text back
+        ' over the cut or pasted level when the cell was left.
+        DataGridView_1.EndEdit()
 
         ' Options 1 and 2 copy the level. An empty level clears the clipboard instead.
         If nOpcio < 3 Then
