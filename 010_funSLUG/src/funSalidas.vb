@@ -115,7 +115,9 @@ Public Module funSalidas
                 oWord.Selection.SelectRow()
             End If
 
-            For i As Integer = 0 To miEnsayo.LasMedidas.Count - 1
+            ' Only a variable-head test has readings (the panel offers them for it alone); a
+            ' constant-head test holds just the time-0 row the panels index, which is not printed.
+            For i As Integer = 0 To If(miEnsayo.TipoEnsayo = funDeclara.tipo_ensayo.NivelVar, miEnsayo.LasMedidas.Count, 0) - 1
                 oMedida = miEnsayo.LasMedidas.Item(i)
                 ' With nMult 100, a Minu of 1250 is written as 12.5.
                 nMinu = oMedida.Minu / nMult

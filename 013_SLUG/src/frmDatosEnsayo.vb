@@ -295,10 +295,12 @@ Friend Class frmDatosEnsayo
         txtDatos_19.Text = eseEnsayo.LI.ToString
         txtDatos_20.Text = eseEnsayo.sObserva
         ' NumericUpDown_1 accepts only 1..100 (see iniFormu), so NUEMP is clamped before
-        ' assignment. For example, 0 becomes 1 and 250 becomes 100. The ValueChanged handler then
-        ' writes the clamped value back to the test without flagging a change.
+        ' assignment. For example, 0 becomes 1 and 250 becomes 100. The clamped value is written
+        ' back to the test without flagging a change (ValueChanged does not run when the box
+        ' already shows it, as a new test's 0 shown as 1 did, and the report printed 0).
         Dim nNUEMP As Integer = funGene.funMates.fMax(1, funGene.funMates.fMin(eseEnsayo.NUEMP, 100))
 		NumericUpDown_1.Value = nNUEMP
+        eseEnsayo.NUEMP = nNUEMP
 		txtDatos_22.Text = eseEnsayo.QQ.ToString
 		txtDatos_23.Text = eseEnsayo.H0.ToString
         ' For a constant-head test the H0 box shows H, which matches the LostFocus handler: there,
