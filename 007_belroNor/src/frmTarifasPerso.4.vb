@@ -80,6 +80,10 @@ Partial Public Class frmTarifasPerso
             miTabla_2.Columns.Add(New DataColumn("Energia_" & j.ToString, GetType(System.Double)))
         Next j
         'Tabla 2 Rellena-2
+        ' The grid is bound again so that it takes the rebuilt columns: Mono's grid keeps the
+        ' columns it had when bound, and styling them by index then runs past its last column.
+        DataGridView_2.DataSource = Nothing
+        DataGridView_2.DataSource = dv_2
         agregarEstiloDataGrid(DataGridView_2)
         objREnderer_2 = New braraZo.clsHeaderDecorator(DataGridView_2)
         For i = 1 To 12
