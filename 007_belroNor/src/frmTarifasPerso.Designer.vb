@@ -313,7 +313,6 @@ Partial Class frmTarifasPerso
         '
         Me.BAceptar_0.BackColor = System.Drawing.Color.Transparent
         Me.BAceptar_0.Cursor = System.Windows.Forms.Cursors.Default
-        Me.BAceptar_0.DialogResult = System.Windows.Forms.DialogResult.Cancel
         resources.ApplyResources(Me.BAceptar_0, "BAceptar_0")
         Me.BAceptar_0.ForeColor = System.Drawing.SystemColors.ControlText
         Me.BAceptar_0.Name = "BAceptar_0"
