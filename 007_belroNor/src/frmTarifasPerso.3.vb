@@ -342,8 +342,8 @@ Partial Public Class frmTarifasPerso
         Dim iRegis As Integer = DataGridView_1.Rows.Count
 
         ' The row is taken before the prompt so a No answer can return to it. It is 0 when the
-        ' grid has no rows.
-        laFila = If(iRegis > 0, DataGridView_1.CurrentCell.RowIndex, 0)
+        ' grid has no rows or no row has been clicked yet.
+        laFila = If(iRegis > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing, DataGridView_1.CurrentCell.RowIndex, 0)
 
         If bTarifaModificada = True Then
             Dim v As DialogResult
