@@ -149,8 +149,9 @@ Public Class frmListadoCapas
         Dim miFila As DataRow
         Dim i As Integer = 0
 
+        ' Rows go into the table with the view's AllowNew left off (reopening it around the
+        ' insertion left the grid rows without cell values under Mono).
         miTabla_1.Rows.Clear()
-        dv_1.AllowNew = True
 
         ' Only layers with HayCambios set are listed. iniFormu sets that flag to whether the
         ' layer's file was found. Orden numbers only the listed rows, from 1 upward. In
@@ -170,8 +171,6 @@ Public Class frmListadoCapas
                                                      funGene.funDeclara.APLI_GENE_AVISO34, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Next
-
-        dv_1.AllowNew = False
 
         cargaTabla = True
     End Function
@@ -344,9 +343,10 @@ Public Class frmListadoCapas
         Me.panControles.Enabled = False
 
         ' dirProyecto must not be empty, because Substring(Length - 1) would then throw. The
-        ' trailing backslash lets file names be appended directly.
-        If Not dirProyecto.Substring(dirProyecto.Length - 1) = "\" Then
-            dirProyecto = dirProyecto & "\"
+        ' trailing separator (the system's, as the chosen files' paths carry it) lets file names
+        ' be appended directly.
+        If Not dirProyecto.Substring(dirProyecto.Length - 1) = IO.Path.DirectorySeparatorChar Then
+            dirProyecto = dirProyecto & IO.Path.DirectorySeparatorChar
         End If
         sArchi = New funGene.clsArchivo(Me.dirProyecto & funInfoMeta.sArchivoListaCapas, "", "", "")
         ' If the list file exists it is loaded. Otherwise the dialog starts with an empty list
@@ -673,6 +673,9 @@ FINAL:
             ' A new layer is added at the end, so its row is the last one, at Count. An edited
             ' layer replaces the entry at its current IDE.
             If bItemNuevo Then
+                ' The new layer was just read from its file, so it is listed as found (cargaTabla
+                ' lists only the layers whose HayCambios says so).
+                laInfoCapaActual.HayCambios = True
                 miListaCapas.addCapa(laInfoCapaActual)
                 elIndex = miListaCapas.Count
             Else
@@ -683,8 +686,9 @@ FINAL:
             Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(elIndex - 1).Cells(2)
 
             Case 2 ' Cancelar
+            ' With an empty list there is no row to go back to.
             elIndex = Me.itemActivo
-            Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(elIndex - 1).Cells(2)
+            If elIndex > 0 Then Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(elIndex - 1).Cells(2)
 
             Case 3 ' Imprimir
             printDoc = New System.Drawing.Printing.PrintDocument
@@ -990,8 +994,8 @@ FINAL:
         sArchivoLog = Nothing
 
         If sPath = "" Then
-            If Not dirProyecto.Substring(dirProyecto.Length - 1) = "\" Then
-                dirProyecto = dirProyecto & "\"
+            If Not dirProyecto.Substring(dirProyecto.Length - 1) = IO.Path.DirectorySeparatorChar Then
+                dirProyecto = dirProyecto & IO.Path.DirectorySeparatorChar
             End If
             lArchi.NombreCompleto = Me.dirProyecto
 
