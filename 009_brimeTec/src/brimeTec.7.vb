@@ -496,8 +496,9 @@ Partial Public Module brimeTec
             Case Else
                 Return False
         End Select
-        ' Only reached for a known nnn. The freshly built project starts with no pending
-        ' changes.
+        ' Only reached for a known nnn. The preset's view is the active one, and the freshly built
+        ' project starts with no pending changes.
+        eseProyecto.VistaActiva = eseProyecto.NumeroVistas
         eseProyecto.HayCambios = False
         Return True
     End Function

@@ -53,4 +53,29 @@ Public Class Issue29bTests
         Assert.True(File.Exists(sLista))
         Assert.Contains("<path>" & capa.NombreCompleto & "</path>", File.ReadAllText(sLista))
     End Sub
+
+    ' The off-screen picture of a preset project (102, an aquifer's view), as an outside caller
+    ' asks for it: the preset reads its layers from the Capas folder of the current folder, and
+    ' the picture of its view is drawn 1000 wide.
+    <Fact>
+    Public Sub PresetProjectGivesThePictureOfItsView()
+        Dim sDir = ProyectoTests.DirNuevo()
+        Directory.CreateDirectory(Path.Combine(sDir, "Capas"))
+        For Each sCapa In {"ali_perm", "ali_acui", "ali_nucl", "RIOS_MDT", "lagos"}
+            Dim capa As New clsCapaShape(sCapa, funCapas.TipoFormas.Poligonos, New ArrayList From {New clsCampo("PERME", "System.String", 10)})
+            capa.ModoEdicion = True
+            capa.Add(funShapes.creaPoligono(1, {New Drawing.PointF(678000, 4237000), New Drawing.PointF(678000, 4245000), New Drawing.PointF(690000, 4245000), New Drawing.PointF(678000, 4237000)}), New Object() {"ALTA"})
+            Assert.True(capa.ficheroCapaEscribe(New clsArchivo(Path.Combine(sDir, "Capas", sCapa & ".shp"), "", "", "")))
+        Next
+        Dim sAntes = CurDir()
+        ChDir(sDir)
+        Try
+            Dim xMin As Single = 676075, yMin As Single = 4235820, xMax As Single = 691733, yMax As Single = 4246554
+            Dim imagen = brimeTec.creaVistaInvisible(xMin, yMin, xMax, yMax, Nothing, 0, 0, 0, Nothing, 102)
+            Assert.NotNull(imagen)
+            Assert.Equal(New Drawing.Size(1000, 686), imagen.Size)
+        Finally
+            ChDir(sAntes)
+        End Try
+    End Sub
 End Class
