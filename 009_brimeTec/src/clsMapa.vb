@@ -537,7 +537,8 @@ Public Class clsMapa
     ' dibujaMapa:         Dibuja la composición del mapa en su formato normal
     Public Function dibujaMapa(Optional ByVal bRedibuja As Boolean = True) As Boolean
         Dim Retorno As Boolean
-        ' Ahora saco el mapa a pantalla
+        ' Ahora saco el mapa a pantalla, en un lienzo del tamaño de la hoja
+        Lienzo.Size = New Size(Me.Ancho, Me.Alto)
         Dim bmp As New Bitmap(Lienzo.Width, Lienzo.Height)
         Dim G As Graphics = preparaLienzo(bmp, False)
 
