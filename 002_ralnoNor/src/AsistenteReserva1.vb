@@ -101,12 +101,15 @@ Public Class AsistenteReserva1
             mallaPiezo = krigea(nPaso)
             Dim nSuper, nEspesor, nSuperUtil As Single
             Dim nTotal, nUtil As Single
+            ' The exploitation limit does not go below the aquifer floor: the useful reserve is
+            ' part of the total.
+            Dim nLimite As Decimal = Math.Max(numNpl.Value, numPm.Value)
             If cmbMetodo.SelectedIndex = 0 Then
                 nTotal = Estima_Reserva.reservatotal1(mallaPiezo, nPaso, numPm.Value, numPt.Value, numSs.Value, numSy.Value, nSuper, nEspesor)
-                nUtil = Estima_Reserva.reservautil1(mallaPiezo, nPaso, numPt.Value, numNpl.Value, numSs.Value, numSy.Value, nSuperUtil)
+                nUtil = Estima_Reserva.reservautil1(mallaPiezo, nPaso, numPt.Value, nLimite, numSs.Value, numSy.Value, nSuperUtil)
             Else
                 nTotal = Estima_Reserva.reservatotal2(mallaPiezo, nPaso, numPm.Value, numSy.Value, nSuper, nEspesor)
-                nUtil = Estima_Reserva.reservautil2(mallaPiezo, nPaso, numNpl.Value, numSy.Value, nSuperUtil)
+                nUtil = Estima_Reserva.reservautil2(mallaPiezo, nPaso, nLimite, numSy.Value, nSuperUtil)
             End If
             txtResultado.Text = "Puntos piezométricos: " & lapuntos.numelementos & vbCrLf &
                                 "Superficie: " & Math.Round(nSuper / 1000000, 2) & " km²" & vbCrLf &
