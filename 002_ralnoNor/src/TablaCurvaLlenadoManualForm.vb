@@ -440,7 +440,10 @@ Public Class TablaCurvaLlenadoManualForm
             miSerie.insertarDatosVector(aX.ToArray, aY.ToArray, -1, -1)
             miGrafi.AddSerie(miSerie, funTrasero.funDeclara.Tipo_Representacion.Lineas, funGDI.colorAleatorio(False), 1, True, 1)
         Next
-        funTrasero.frmGrafico.Instance(New funTrasero.clsProyectoTrasero(System.Reflection.Assembly.GetExecutingAssembly), miGrafi).Show()
+        Dim fGrafi As funTrasero.frmGrafico = funTrasero.frmGrafico.Instance(New funTrasero.clsProyectoTrasero(System.Reflection.Assembly.GetExecutingAssembly), miGrafi)
+        ' Owned by this window: the chart's Cerrar activates its owner.
+        Me.AddOwnedForm(fGrafi)
+        fGrafi.Show()
 
     End Sub
 
