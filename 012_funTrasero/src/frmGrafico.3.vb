@@ -498,8 +498,6 @@ Partial Public Class frmGrafico
 
         If t = picLeyenda.Height * picLeyenda.Width And Not bEntroDeTodas Then Exit Sub
 
-        t = picLeyenda.Height * picLeyenda.Width
-
         'voy a borrar los combos que haya en la picLeyenda
         For n = picLeyenda.Controls.Count - 1 To 0 Step -1
             If TypeOf (picLeyenda.Controls.Item(n)) Is CheckBox Then
@@ -562,6 +560,7 @@ Partial Public Class frmGrafico
         Next
 
         picLeyenda.Height = nYY + 10
+        t = picLeyenda.Height * picLeyenda.Width
         G.Dispose()
         picLeyenda.Refresh()
         ' With no series serieActiva is not read and the status text is cleared.
