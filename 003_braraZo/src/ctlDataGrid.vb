@@ -676,16 +676,18 @@ Public Class ctlDataGrid
         MyBase.OnPaint(ev)
 
         nAltura = Me.HeaderFont.Height
+        ' The header band starts below the caption when it shows: the caption is as tall as its
+        ' font or its 16-pixel buttons, plus 2.
+        nPosy = IIf(Me.CaptionVisible, funMates.fMax(Me.CaptionFont.Height, 16) + 2, 0)
 
         ' Headers are only overdrawn when the clip area reaches into the header band. Otherwise
         ' the base paint alone covers the region.
-        If e.ClipRectangle.Top < nAltura Then
+        If e.ClipRectangle.Top < nPosy + nAltura Then
             If Me.RowHeadersVisible Then
                 nLeft = Me.RowHeaderWidth + 4
             Else
                 nLeft = 4
             End If
-            nPosy = 0
             ' Header cells are laid out left to right over the visible columns. The first one
             ' takes its right edge from the cell bounds because it may be partly scrolled.
             ' Example: RowHeaderWidth 35 puts nLeft at 39. A cell right edge of 139 then gives
