@@ -130,11 +130,12 @@ Public Module funCadenas
     End Function
 
     ''' <summary>
-    ''' Breaks a text into lines joined by sSeparador (vbCr when empty). A line is cut at the first
-    ''' blank found once it holds nMinimo characters, and never holds more than nMaximo: without such
-    ''' a blank, a rest longer than nMaximo is cut at its last blank before nMaximo, or at nMaximo. The blank
-    ''' where a line is cut is dropped.
-    ''' CortaCadena("uno dos tres", 3, 7, "|") gives "uno|dos|tres".
+    ''' Breaks a text into lines joined by sSeparador (vbCr when empty). A line is cut at its last
+    ''' blank within the first nMinimo characters, or else at the first blank after them, and never
+    ''' holds more than nMaximo: without such a blank, a rest longer than nMaximo is cut at its last
+    ''' blank before nMaximo, or at nMaximo. The blank where a line is cut is dropped.
+    ''' CortaCadena("uno dos tres", 3, 7, "|") gives "uno|dos|tres"; CortaCadena("Serie que completa",
+    ''' 12, 100, "|") gives "Serie que|completa".
     ''' </summary>
     Public Function CortaCadena(ByVal sCadena As String, ByVal nMinimo As Integer, ByVal nMaximo As Integer,
                                 Optional ByVal sSeparador As String = "") As String
@@ -146,7 +147,8 @@ Public Module funCadenas
         Dim sb As New System.Text.StringBuilder
         Dim sResto As String = sCadena
         Do While sResto.Length > nMinimo
-            Dim nCorte As Integer = sResto.IndexOf(" "c, nMinimo)
+            Dim nCorte As Integer = sResto.LastIndexOf(" "c, nMinimo)
+            If nCorte <= 0 Then nCorte = sResto.IndexOf(" "c, nMinimo)
             If nCorte < 0 OrElse nCorte > nMaximo Then
                 If sResto.Length <= nMaximo Then Exit Do
                 nCorte = sResto.LastIndexOf(" "c, nMaximo)

@@ -54,3 +54,13 @@ Public Class TablaTests
         Assert.Equal(2.25, CDbl(oLeida(1, "NIVEL")), 3)
     End Sub
 End Class
+
+Public Class CadenasTests
+    ' Column headers of two lines (funTrasero frmCompRegSim asks for lines of about 12 characters):
+    ' the line is cut at the last blank within those characters.
+    <Fact>
+    Public Sub CortaCadenaEnLineasDeSuLongitud()
+        Assert.Equal("Serie que|completa", funCadenas.CortaCadena("Serie que completa", 12, 100, "|"))
+        Assert.Equal("uno|dos|tres", funCadenas.CortaCadena("uno dos tres", 3, 7, "|"))
+    End Sub
+End Class
