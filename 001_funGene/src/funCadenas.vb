@@ -30,10 +30,11 @@ Public Module funCadenas
     ''' A number as text with at most nCifras significant digits (at least 1). Values from 1E-4 up
     ''' to 10^nCifras are written in fixed notation, others (except 0) in scientific notation
     ''' ("1.2346E+08"). With bQuitaCeros the trailing zeros of the decimals are dropped
-    ''' (12.5 and not 12.500); otherwise all nCifras digits are kept. NaN and infinities give "".
+    ''' (12.5 and not 12.500); otherwise all nCifras digits are kept. NaN and infinities give their
+    ''' culture's text ("NaN", "Infinito"), which the numeric table columns of the callers read back.
     ''' </summary>
     Public Function fFormatoLimitado(ByVal nValor As Double, ByVal nCifras As Integer, Optional ByVal bQuitaCeros As Boolean = False) As String
-        If Double.IsNaN(nValor) OrElse Double.IsInfinity(nValor) Then Return ""
+        If Double.IsNaN(nValor) OrElse Double.IsInfinity(nValor) Then Return nValor.ToString
         nCifras = Math.Max(1, Math.Min(nCifras, 15))
         If nValor = 0 Then Return "0"
 
