@@ -10,7 +10,7 @@ Public Class Issue25FormatoTests
     Public Sub Informe_escribe_los_tiempos_como_el_panel()
         Dim elProyecto As New clsProyectoSlugTest(GetType(SLUG.frmSlug).Assembly)
         Dim ensayo As clsEnsayoSlug = CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0)
-        ensayo.decimales_tiempo = 2
+        ensayo.TipoEnsayo = tipo_ensayo.NivelVar : ensayo.decimales_tiempo = 2
         ensayo.LasMedidas.Clear()
         For Each t In {500, 12000, 10002}
             ensayo.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = t, .Nivel = 9.5F, .Util = True, .Observa = ""})
