@@ -28,8 +28,9 @@ Public Module funCadenas
 
     ''' <summary>
     ''' A number as text with at most nCifras significant digits (at least 1). Values from 1E-4 up
-    ''' to 10^nCifras are written in fixed notation, others (except 0) in scientific notation
-    ''' ("1.2346E+08"). With bQuitaCeros the trailing zeros of the decimals are dropped
+    ''' are written in fixed notation, those of more than nCifras whole digits rounded to a whole
+    ''' number (a distance of 25 m with 1 digit is "25", not "3E+01"); smaller ones (except 0) in
+    ''' scientific notation ("1.2346E-05"). With bQuitaCeros the trailing zeros of the decimals are dropped
     ''' (12.5 and not 12.500); otherwise all nCifras digits are kept. NaN and infinities give their
     ''' culture's text ("NaN", "Infinito"), which the numeric table columns of the callers read back.
     ''' </summary>
@@ -41,7 +42,7 @@ Public Module funCadenas
         Dim nAbs As Double = Math.Abs(nValor)
         Dim nExpo As Integer = CInt(Math.Floor(Math.Log10(nAbs)))
         Dim sRet As String
-        If nAbs >= 0.0001 AndAlso nExpo < nCifras Then
+        If nAbs >= 0.0001 Then
             Dim nDecimales As Integer = Math.Max(0, nCifras - 1 - nExpo)
             nValor = Math.Round(nValor, Math.Min(nDecimales, 15))
             sRet = nValor.ToString("F" & nDecimales.ToString)
