@@ -104,7 +104,7 @@ Public Module brimeTec
             Dim g As Graphics = preparaLienzo(bmp, True)
             g.Clear(miVista.Lienzo.BackColor)
             elRect = New Rectangle(0, 0, miVista.Lienzo.Width, miVista.Lienzo.Height)
-            miVista.dibujarClase(g, elRect, True, Color.PaleGreen.ToArgb)
+            miVista.dibujarClase(g, elRect, True, Color.PaleGreen.ToArgb, 1)
             cierraLienzo(miVista.Lienzo, bmp, True)
             'el nuevo rectangulo 
             Dim miVistaRecuadro As clsGeoRectangulo

@@ -331,9 +331,11 @@ Imports System.Xml.Serialization
     End Sub
     Sub New(ByVal eseProyecto As clsProyectoMisSapos, ByVal nnn As Integer, ByVal xMin As Single, ByVal yMin As Single, ByVal xMax As Single, ByVal yMax As Single)
         Me.New(eseProyecto)
-        ' RecuadroMaximo starts as a copy of the study area until layers are added.
+        ' The view starts showing the study area, and RecuadroMaximo starts as a copy of it until
+        ' layers are added.
         recuAli = New clsGeoRectangulo(xMin, yMin, xMax, yMax)
         recuMax = recuAli.clonaClase
+        RecuadroActual = recuAli
         nIndice = nnn
     End Sub
     Public Function clonaClase() As clsVista

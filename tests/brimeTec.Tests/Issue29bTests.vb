@@ -55,16 +55,18 @@ Public Class Issue29bTests
     End Sub
 
     ' The off-screen picture of a preset project (102, an aquifer's view), as an outside caller
-    ' asks for it: the preset reads its layers from the Capas folder of the current folder, and
-    ' the picture of its view is drawn 1000 wide.
+    ' asks for it: the preset reads its layers from the Capas folder of the current folder (the
+    ' rivers as lines), and the picture of its view is drawn 1000 wide, its layers in it.
     <Fact>
     Public Sub PresetProjectGivesThePictureOfItsView()
         Dim sDir = ProyectoTests.DirNuevo()
         Directory.CreateDirectory(Path.Combine(sDir, "Capas"))
         For Each sCapa In {"ali_perm", "ali_acui", "ali_nucl", "RIOS_MDT", "lagos"}
-            Dim capa As New clsCapaShape(sCapa, funCapas.TipoFormas.Poligonos, New ArrayList From {New clsCampo("PERME", "System.String", 10)})
+            Dim bRios = sCapa = "RIOS_MDT"
+            Dim capa As New clsCapaShape(sCapa, If(bRios, funCapas.TipoFormas.Lineas, funCapas.TipoFormas.Poligonos), New ArrayList From {New clsCampo("PERME", "System.String", 10)})
             capa.ModoEdicion = True
-            capa.Add(funShapes.creaPoligono(1, {New Drawing.PointF(678000, 4237000), New Drawing.PointF(678000, 4245000), New Drawing.PointF(690000, 4245000), New Drawing.PointF(678000, 4237000)}), New Object() {"ALTA"})
+            Dim puntos = {New Drawing.PointF(678000, 4237000), New Drawing.PointF(678000, 4245000), New Drawing.PointF(690000, 4245000), New Drawing.PointF(678000, 4237000)}
+            capa.Add(If(bRios, CType(funShapes.creaPolilinea(1, puntos), clsShape), funShapes.creaPoligono(1, puntos)), New Object() {"ALTA"})
             Assert.True(capa.ficheroCapaEscribe(New clsArchivo(Path.Combine(sDir, "Capas", sCapa & ".shp"), "", "", "")))
         Next
         Dim sAntes = CurDir()
@@ -74,6 +76,8 @@ Public Class Issue29bTests
             Dim imagen = brimeTec.creaVistaInvisible(xMin, yMin, xMax, yMax, Nothing, 0, 0, 0, Nothing, 102)
             Assert.NotNull(imagen)
             Assert.Equal(New Drawing.Size(1000, 686), imagen.Size)
+            ' Inside the triangle the top layer (lakes) is painted with its own legend colour.
+            Assert.Equal(Drawing.Color.FromArgb(0, 0, 192).ToArgb, CType(imagen, Drawing.Bitmap).GetPixel(300, 300).ToArgb)
         Finally
             ChDir(sAntes)
         End Try
