@@ -88,7 +88,7 @@ Public Class clsGrafiTexto
         copia(miGrafiOri)
     End Sub
 
-    Public Sub New(ByVal _XX As Integer, ByVal _YY As Integer, ByVal Texto As String, ByVal FuenteLetras As Font, ByVal _Color As Color, Optional ByVal _Alin As AlineacionesTexto = AlineacionesTexto.LL, Optional ByVal _Rota As Single = 0)
+    Public Sub New(ByVal _XX As Integer, ByVal _YY As Integer, ByVal Texto As String, ByVal FuenteLetras As Font, ByVal _Color As Color, Optional ByVal _Alin As AlineacionesTexto = AlineacionesTexto.UR, Optional ByVal _Rota As Single = 0)
         ' The frame size passed here is replaced by the first dibujar.
         MyBase.New(_XX, _YY, 0, 0, clsMapa.TipoGrafico.Texto)
         iniciaClase()
@@ -101,11 +101,12 @@ Public Class clsGrafiTexto
 
     ''' <summary>
     ''' Hides the base iniciaClase and calls it first. Defaults are Arial 11 regular, black,
-    ''' IZQUIERDA_ABAJO alignment and no rotation.
+    ''' IZQUIERDA_ABAJO alignment (funGDI's UR: the point is the text's lower left corner) and no
+    ''' rotation.
     ''' </summary>
     Protected Shadows Sub iniciaClase()
         MyBase.iniciaClase()
-        miTexto = New clsTexto(0, 0, "", New Font("Arial", 11, Regular), Color.Black, AlineacionesTexto.LL, 0)
+        miTexto = New clsTexto(0, 0, "", New Font("Arial", 11, Regular), Color.Black, AlineacionesTexto.UR, 0)
         bCurva = False
     End Sub
 
