@@ -462,7 +462,7 @@ Public Module funVistas
         Dim inicial As PointF, finalTope As PointF, final As PointF
         Dim recAct As clsGeoRectangulo = esaVista.RecuadroActual
 
-        nHastaCuantos = calculaTope(esaVista.EscalaVista)
+        nHastaCuantos = calculaTope(calculaEscala(anchoVista, CSng(recAct.Ancho)))
         ' Bar length in pixels is the round ground length times pixels per map unit. Example: 200
         ' units on an 800 px view spanning 2000 units gives 80 px.
         nSignaX = CInt(nHastaCuantos * anchoVista / recAct.Ancho)
