@@ -1,7 +1,6 @@
 Imports funSLUG
 Imports funSLUG.funDeclara
 
-<Collection("Informe")>
 Public Class InformeTests
     ' The Word report of a Hvorslev interpretation, as Informe writes it through the stand-in: the intercept B
     ' goes under its label "Punto de corte en H/H0" (it printed Le there, and B under Le's label).

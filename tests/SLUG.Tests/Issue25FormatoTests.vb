@@ -1,8 +1,6 @@
 Imports funSLUG
 Imports funSLUG.funDeclara
 
-' Both report tests read the newest report of the documents folder, so they run one after the other.
-<Collection("Informe")>
 Public Class Issue25FormatoTests
     ' The Word report writes each reading's time as the measurements panel shows it (5, 120, 100,02),
     ' not cut to two significant digits (5,0, 1,2E+02, 1,0E+02).

@@ -4,6 +4,10 @@ Imports System.Windows.Forms
 Imports funSLUG
 Imports funSLUG.funDeclara
 
+' WinForms under Mono is not safe across threads, and the report tests read the newest report of
+' the documents folder: test classes run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The data panels of the main window, opened as frmSlug opens them (an MDI child of the main
 ''' window, shown, then loaded with the project), and used through their grids and menus.
