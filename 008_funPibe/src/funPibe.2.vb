@@ -630,8 +630,9 @@ Partial Public Module funPibe
 
     End Function
     ''' <summary>
-    ''' Swaps fresh data into the series already on the chart, found by Tag. Style, visibility and
-    ''' the per-point colour flags set at creation stay as they were. Any exception makes it return
+    ''' Swaps fresh data into the series already on the chart, found by Tag; a fitted curve not yet
+    ''' on it is added. Style, visibility and the per-point colour flags set at creation stay as
+    ''' they were. Any exception makes it return
     ''' False, and then the axis ranges are not recomputed.
     ''' </summary>
     Private Function refrescaGraficoManant(eseEnsayo As clsEnsayoBombeo, esaInterpretacion As clsInterpreta, ByRef miGrafi As clsGrafico) As Boolean
