@@ -230,8 +230,14 @@ Partial Friend Class frmDatosMedidas
         ' Time decimals are limited to 0 to 5. With 2 decimals nCuanto is 100, and a time of 1.25
         ' is stored as Minu 125.
         nDeci = fMax(0, fMin(eseEnsayo.decimales_tiempo, 5))
-        nCuanto = 10 ^ nDeci
         Call validaTiempo()
+        ' A time with decimals the test does not keep (an emptied or repeated time becomes the
+        ' previous one + 0.01) takes the test to 2 decimals, or Minu rounds it back onto that time.
+        For Each row As DataRow In miTabla.Rows
+            If row.Item("Tiempo") IsNot DBNull.Value AndAlso CSng(row.Item("Tiempo")) <> Math.Round(CSng(row.Item("Tiempo")), nDeci) Then nDeci = fMax(nDeci, 2)
+        Next
+        eseEnsayo.decimales_tiempo = nDeci
+        nCuanto = 10 ^ nDeci
 
         ' Readings are rebuilt from the grid on every call. Rows without a time are dropped, and so
         ' is the empty last row that Enter on the last reading appends.
@@ -933,7 +939,7 @@ Partial Friend Class frmDatosMedidas
         For row As Integer = 1 To miTabla.Rows.Count - 1
             fTiem = miTabla.Rows(row).Item("Tiempo")
             If fTiem <= lastTiem Then
-                fTiem = lastTiem + 0.01
+                fTiem = CSng(Math.Round(lastTiem + 0.01, 2))
                 miTabla.Rows(row).Item("Tiempo") = fTiem
             End If
             lastTiem = fTiem
