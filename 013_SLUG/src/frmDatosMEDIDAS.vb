@@ -1353,6 +1353,7 @@ Partial Friend Class frmDatosMedidas
         End If
 
         bHayCambios = True
+        RaiseEvent HeCambiado(Me)
 
     End Sub
 
