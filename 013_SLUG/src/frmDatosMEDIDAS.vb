@@ -815,6 +815,8 @@ Partial Friend Class frmDatosMedidas
             DataGridView_1.Rows(0).Cells("Tiempo").Style.BackColor = colorCeldaFija
             DataGridView_1.Rows(0).Cells("Tiempo").Style.SelectionBackColor = colorCeldaFija
             DataGridView_1.Rows(0).Cells("Tiempo").Style.SelectionForeColor = DataGridView_1.DefaultCellStyle.ForeColor
+            ' Mono leaves the reloaded grid without a current cell, which the right-click menu reads.
+            DataGridView_1.CurrentCell = DataGridView_1.Rows(0).Cells(0)
         End If
 
         ' The list passed in becomes the test's readings.
