@@ -350,12 +350,15 @@ Public Class frmListadoCapas
         End If
         sArchi = New funGene.clsArchivo(Me.dirProyecto & funInfoMeta.sArchivoListaCapas, "", "", "")
         ' If the list file exists it is loaded. Otherwise the dialog starts with an empty list
-        ' that will be saved under the same name.
+        ' that will be saved under the same name, in the project folder.
         If Not funGene.funGene.buscaDir(sArchi.NombreCompleto, FileAttribute.Normal) = "" Then
             Me.miListaCapas = New clsListadoCapas(sArchi)
             Me.miListaCapas.Nombre = funInfoMeta.sArchivoListaCapas
         Else
             Me.miListaCapas = New clsListadoCapas
+            ' Setting the path empties the list's date, which a new list takes as today.
+            Me.miListaCapas.Archivo.NombreCompleto = sArchi.NombreCompleto
+            Me.miListaCapas.Fecha = Now
             Me.miListaCapas.Nombre = funInfoMeta.sArchivoListaCapas
         End If
 
