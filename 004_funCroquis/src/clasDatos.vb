@@ -425,7 +425,8 @@ Public Class clsProyectoCroquis
                    ByVal ArchiBDCroquis As clsArchivo, _
                    ByVal ArchiBDAux As clsArchivo)
         Call Me.New(_eseExe, ArchiBDCroquis, ArchiBDAux)
-
+        ' A given project file is opened, as the other parts' projects open theirs.
+        If eseArchivo IsNot Nothing AndAlso eseArchivo.NombreCompleto <> "" Then ficheroLee(eseArchivo)
     End Sub
     Public Overrides Function clonaClase() As clsProyecto
         Dim clase As clsProyectoCroquis
