@@ -1,5 +1,8 @@
 Imports System.Drawing.Drawing2D
 
+' System.Drawing under Mono (libgdiplus) is not safe across threads: test classes run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class funGDITests
     Private Shared Function Lienzo(ByRef G As Graphics) As Bitmap
         Dim bmp As New Bitmap(60, 60)
