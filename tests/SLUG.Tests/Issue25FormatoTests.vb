@@ -16,12 +16,7 @@ Public Class Issue25FormatoTests
         Next
         Dim inter As clsInterpretaSlug = ensayo.LasInterpretaciones(0)
         inter.MODO = metodo_interpreta.Hvorslev
-        Dim sDocs = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        Dim antes = Now.AddSeconds(-1)
-        funSalidas.imprimeFicha(0, New funGene.clsArchivo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datos", "Manual_SlugIn.pdf"), "", "", ""), "", inter, Nothing, Nothing)
-        Dim informe = New IO.DirectoryInfo(sDocs).GetFiles("Document*.txt").Where(Function(f) f.LastWriteTime >= antes).OrderBy(Function(f) f.LastWriteTime).Last()
-        Dim sTexto = IO.File.ReadAllText(informe.FullName)
-        informe.Delete()
+        Dim sTexto = InformeTests.TextoDelInforme(inter)
         For Each sTiempo In {"5", "120", funGene.CambiaComita2(100.02F.ToString)}
             Assert.Contains(vbLf & sTiempo & vbTab & funGene.CambiaComita2(9.5F.ToString), sTexto)
         Next

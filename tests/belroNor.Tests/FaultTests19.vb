@@ -34,32 +34,12 @@ Public Class FaultTests19
     ' shown (the grid has no current cell yet).
     <Fact>
     Public Sub TarifasPersoCopiaSinFilaPulsada()
-        Dim tars As New clsTarifas With {.Año = 2023}
-        cargaValoresDefecto(tars)
-        Dim sDir = IO.Path.Combine(IO.Path.GetTempPath(), "belroNor19" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(sDir)
-        Dim antes = IO.Directory.GetCurrentDirectory(), cultura = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        IO.Directory.SetCurrentDirectory(sDir)
-        Assert.True(tars.ficheroEscribe(New funGene.clsArchivo("tarifas." & funDeclara.APLI_IXSAVEL_TARI_EXT)))
-        Dim errores As New List(Of String)
-        Dim anota As Threading.ThreadExceptionEventHandler = Sub(o, e) errores.Add(e.Exception.Message)
-        AddHandler Application.ThreadException, anota
-        Try
-            Using f = frmTarifasPerso.Instance(tars)
-                f.Show()
-                Application.DoEvents()
-                Dim grid = CType(GetType(frmTarifasPerso).GetProperty("DataGridView_1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataGridView)
-                grid.CurrentCell = Nothing
-                CType(GetType(frmTarifasPerso).GetProperty("btnAccion_3", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button).PerformClick()
-                Application.DoEvents()
-                Assert.Empty(errores)
-                Assert.EndsWith("(bis)", CType(GetType(frmTarifasPerso).GetProperty("txtDatos_2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), TextBox).Text)
-            End Using
-        Finally
-            RemoveHandler Application.ThreadException, anota
-            IO.Directory.SetCurrentDirectory(antes)
-            Threading.Thread.CurrentThread.CurrentCulture = cultura
-        End Try
+        TarifasTests.ConEditorDeTarifas(Sub(f, tars, errores)
+                                            TarifasTests.Control(Of DataGridView)(f, "DataGridView_1").CurrentCell = Nothing
+                                            TarifasTests.Control(Of Button)(f, "btnAccion_3").PerformClick()
+                                            Application.DoEvents()
+                                            Assert.Empty(errores)
+                                            Assert.EndsWith("(bis)", TarifasTests.Control(Of TextBox)(f, "txtDatos_2").Text)
+                                        End Sub)
     End Sub
 End Class

@@ -9,7 +9,7 @@ Public Class FaultTests19
     End Function
 
     ' Runs a form job and gives back the messages of the exceptions its events raised.
-    Private Shared Function erroresDe(ByVal trabajo As Action) As List(Of String)
+    Friend Shared Function erroresDe(ByVal trabajo As Action) As List(Of String)
         Dim errores As New List(Of String)
         Dim anota As Threading.ThreadExceptionEventHandler = Sub(o, e) errores.Add(e.Exception.Message)
         AddHandler Application.ThreadException, anota

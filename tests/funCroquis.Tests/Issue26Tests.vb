@@ -18,20 +18,15 @@ Public Class Issue26Tests
     <Fact>
     Public Sub SelectorListaLosPozosSinFilasEnBlanco()
         Dim p = proyectoConPozos()
-        Dim errores As New List(Of String)
-        Dim anota As Threading.ThreadExceptionEventHandler = Sub(o, e) errores.Add(e.Exception.Message)
-        AddHandler Application.ThreadException, anota
-        Try
-            Using f = frmSelecCroquis.Instance(p)
-                f.Show()
-                Application.DoEvents()
-                Dim rejilla = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
-                Assert.Equal({"Sondeo 1", "Sondeo 2", "Sondeo 3"}, rejilla.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("NOMBRE").Value)).ToArray())
-                Assert.Same(p.LosCroquis(0), f.CroquisSeleccinado)
-            End Using
-        Finally
-            RemoveHandler Application.ThreadException, anota
-        End Try
+        Dim errores = FaultTests19.erroresDe(Sub()
+                                                 Using f = frmSelecCroquis.Instance(p)
+                                                     f.Show()
+                                                     Application.DoEvents()
+                                                     Dim rejilla = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+                                                     Assert.Equal({"Sondeo 1", "Sondeo 2", "Sondeo 3"}, rejilla.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("NOMBRE").Value)).ToArray())
+                                                     Assert.Same(p.LosCroquis(0), f.CroquisSeleccinado)
+                                                 End Using
+                                             End Sub)
         Assert.Empty(errores)
     End Sub
     ' Saving a sketch project (Save with its .p_cro name) writes a file that, read back into a new
