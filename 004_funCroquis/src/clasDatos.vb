@@ -720,8 +720,9 @@ Public Class clsProyectoCroquis
 
 
     ''' <summary>
-    ''' Writes the project as XML: the base data (SerializaXML_Datos) and the sketch and
-    ''' inventory databases it opens. The sketches themselves stay in the sketch database.
+    ''' Writes the project as XML: the base data (SerializaXML_Datos), the sketch and inventory
+    ''' databases it opens, its name, description and sketch settings. The sketches themselves
+    ''' stay in the sketch database.
     ''' </summary>
     Public Overrides Function ficheroEscribe(ByVal eseArchivo As clsArchivo) As Boolean
         Dim bGrabado As Boolean = False
@@ -738,6 +739,25 @@ Public Class clsProyectoCroquis
                 bGrabado = SerializaXML_Datos(grabaXML)
                 .WriteElementString("BDCroquis", oArchivoCroquis.NombreCompleto)
                 .WriteElementString("BDInventario", ArchiBDInventario.NombreCompleto)
+                .WriteElementString("Nombre", Nombre)
+                .WriteElementString("Descripcion", Descripcion)
+                .WriteStartElement("Croquis")
+                .WriteElementString("CabeceraCroquis", CabeceraCroquis)
+                .WriteElementString("ColorNivelPiezometrico", XmlConvert.ToString(ColorNivelPiezometrico.ToArgb))
+                .WriteElementString("ConoAutomatico", XmlConvert.ToString(ConoAutomatico))
+                .WriteElementString("DiametroMinimo", XmlConvert.ToString(DiametroMinimo))
+                .WriteElementString("EscribirCabeceraCroquis", XmlConvert.ToString(EscribirCabeceraCroquis))
+                .WriteElementString("EscribirCabeceraInventario", XmlConvert.ToString(EscribirCabeceraInventario))
+                .WriteElementString("EscribirPie", XmlConvert.ToString(EscribirPie))
+                .WriteElementString("EscribirNivel", XmlConvert.ToString(EscribirNivel))
+                .WriteElementString("EscribirFecha", XmlConvert.ToString(EscribirFecha))
+                .WriteElementString("ItemTitulo1", XmlConvert.ToString(ItemTitulo1))
+                .WriteElementString("ItemTitulo2", XmlConvert.ToString(ItemTitulo2))
+                .WriteElementString("LongitudCono", XmlConvert.ToString(LongitudCono))
+                .WriteElementString("RepresentaNivelPiezo", XmlConvert.ToString(RepresentaNivelPiezo))
+                .WriteElementString("SeparacionMinima", XmlConvert.ToString(SeparacionMinima))
+                .WriteElementString("TramoMinimo", XmlConvert.ToString(TramoMinimo))
+                .WriteEndElement()
                 .WriteEndElement()
                 .WriteEndDocument()
                 .Close()
@@ -761,8 +781,9 @@ Public Class clsProyectoCroquis
     End Function
 
     ''' <summary>
-    ''' Reads a file written by ficheroEscribe: the base data and the names of the sketch and
-    ''' inventory databases. Opening them is left to conexionesBDProyecto.
+    ''' Reads a file written by ficheroEscribe: the base data, the names of the sketch and
+    ''' inventory databases, the project's name, description and sketch settings. Opening the
+    ''' databases is left to conexionesBDProyecto.
     ''' </summary>
     Public Overrides Function ficheroLee(ByVal eseArchivo As clsArchivo) As Boolean
         Dim bLeido As Boolean = False
@@ -778,6 +799,29 @@ Public Class clsProyectoCroquis
                 If nodo IsNot Nothing Then oArchivoCroquis = New clsArchivo(nodo.InnerText)
                 nodo = miXML.SelectSingleNode("/ProyectoCroquis/BDInventario")
                 If nodo IsNot Nothing Then ArchiBDInventario = New clsArchivo(nodo.InnerText)
+                nodo = miXML.SelectSingleNode("/ProyectoCroquis/Nombre")
+                If nodo IsNot Nothing Then Nombre = nodo.InnerText
+                nodo = miXML.SelectSingleNode("/ProyectoCroquis/Descripcion")
+                If nodo IsNot Nothing Then Descripcion = nodo.InnerText
+                ' The sketch settings, written by ficheroEscribe in one element.
+                nodo = miXML.SelectSingleNode("/ProyectoCroquis/Croquis")
+                If nodo IsNot Nothing Then
+                    CabeceraCroquis = nodo("CabeceraCroquis").InnerText
+                    ColorNivelPiezometrico = Color.FromArgb(XmlConvert.ToInt32(nodo("ColorNivelPiezometrico").InnerText))
+                    ConoAutomatico = XmlConvert.ToBoolean(nodo("ConoAutomatico").InnerText)
+                    DiametroMinimo = XmlConvert.ToSingle(nodo("DiametroMinimo").InnerText)
+                    EscribirCabeceraCroquis = XmlConvert.ToBoolean(nodo("EscribirCabeceraCroquis").InnerText)
+                    EscribirCabeceraInventario = XmlConvert.ToBoolean(nodo("EscribirCabeceraInventario").InnerText)
+                    EscribirPie = XmlConvert.ToBoolean(nodo("EscribirPie").InnerText)
+                    EscribirNivel = XmlConvert.ToBoolean(nodo("EscribirNivel").InnerText)
+                    EscribirFecha = XmlConvert.ToBoolean(nodo("EscribirFecha").InnerText)
+                    ItemTitulo1 = XmlConvert.ToByte(nodo("ItemTitulo1").InnerText)
+                    ItemTitulo2 = XmlConvert.ToByte(nodo("ItemTitulo2").InnerText)
+                    LongitudCono = XmlConvert.ToSingle(nodo("LongitudCono").InnerText)
+                    RepresentaNivelPiezo = XmlConvert.ToByte(nodo("RepresentaNivelPiezo").InnerText)
+                    SeparacionMinima = XmlConvert.ToSingle(nodo("SeparacionMinima").InnerText)
+                    TramoMinimo = XmlConvert.ToSingle(nodo("TramoMinimo").InnerText)
+                End If
                 bLeido = True
             End If
         Catch ex As Exception
@@ -785,6 +829,11 @@ Public Class clsProyectoCroquis
         End Try
 
         If bLeido Then
+            ' The project keeps the name and description it was saved with, as ficheroEscribe
+            ' gives them to the file it writes.
+            eseArchivo.Nombre = Me.Nombre
+            eseArchivo.Descripcion = Me.Descripcion
+            eseArchivo.Filtro = Me.Filtro
             Me.Archivo = eseArchivo.clonaClase
             Me.HayCambios = False
         Else
