@@ -40,6 +40,11 @@ Public Class frmSelecCroquis
     Private elToolTip As ToolTip
 
     ''' <summary>
+    ''' Draws the current well's sketch on picMapa, as frmPintaCroquis does on its own.
+    ''' </summary>
+    Private miGrafico As clsPintaCroquis
+
+    ''' <summary>
     ''' ID holds the 1-based position in LosCroquis, so the chosen row maps back through ID - 1.
     ''' Example: ID 3 gives LosCroquis(2), whatever the current sort or filter. Returns Nothing when
     ''' there are no rows or no current cell.
@@ -410,8 +415,12 @@ Public Class frmSelecCroquis
 
         elCroquis = Me.CroquisSeleccinado
 
+        ' A well without sketch data leaves the box cleared, as does no current well.
         If elCroquis IsNot Nothing Then
-
+            miGrafico.Croquis = elCroquis
+            miGrafico.creaDibujo()
+        Else
+            miGrafico.borraLienzo()
         End If
     End Sub
 
@@ -479,6 +488,9 @@ Public Class frmSelecCroquis
         ' their columns.
         Me.actualizaGrid()
         Me.cargaTabla()
+
+        miGrafico = New clsPintaCroquis(miProyecto, Nothing) With {.bConservarRelacionAnchoAlto = False, .factorAumentoDibujo = 2}
+        miGrafico.Lienzo = picMapa
 
         'Ponemos los ContextMenuStrip
         cmbCampos.Items.Clear()
