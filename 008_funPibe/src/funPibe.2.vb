@@ -210,6 +210,8 @@ Partial Public Module funPibe
         ' la serie teorica simulada -----------------------------------------------------------
 
         ' la serie medida simulada -----------------------------------------------------------
+        ' in days, like the chart's other series (the point's loaders leave it in minutes)
+        esaInterpretacion.cargaSerieMedida(False)
         If esaInterpretacion.SerieMedida.NumeroDatosBuenos > 5 Then
 
             miSerie = esaInterpretacion.SerieMedida
@@ -733,6 +735,7 @@ Partial Public Module funPibe
             ' la serie teorica simulada -----------------------------------------------------------
 
             ' la serie medida simulada -----------------------------------------------------------
+            esaInterpretacion.cargaSerieMedida(False)
             If esaInterpretacion.SerieMedida.NumeroDatosBuenos > 5 Then
 
                 miSerie = esaInterpretacion.SerieMedida
