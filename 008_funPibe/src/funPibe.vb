@@ -201,7 +201,8 @@ Partial Public Module funPibe
         nLapsoHoras = 0
 
         oMedida = lasMedidas.Item(0)
-        nNivelIni = oMedida.Nivel
+        ' a first reading with no level yet counts as 0, as the sheet's validaNivel takes it
+        nNivelIni = oMedida.Nivel.GetValueOrDefault()
 
         If elEnsayo.bCICLO = True Then
             ' Cyclic pumping runs aHoraMes(month) hours a day and stops for the rest. For example,
