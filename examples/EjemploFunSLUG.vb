@@ -14,7 +14,10 @@ Module EjemploFunSLUG
         Next
         Dim oInter As clsInterpretaSlug = oEnsayo.LasInterpretaciones(0)
         oInter.MODO = metodo_interpreta.Hvorslev : oInter.FF = 4
-        Console.WriteLine(funCalculos.LlamaCalculos(oEnsayo, oInter, False, False, True, 50, 0.001F, 0.00001F, 0.5F))
+        ' The notes come as RTF, as the notes window shows them: their text is printed.
+        Using oNotas As New Windows.Forms.RichTextBox With {.Rtf = funCalculos.LlamaCalculos(oEnsayo, oInter, False, False, True, 50, 0.001F, 0.00001F, 0.5F)}
+            Console.WriteLine(oNotas.Text)
+        End Using
         Console.WriteLine("K = " & oInter.nKK & " m/s")
         Dim oGrafico As funTrasero.clsGrafico = funSlug.creaGrafico(oEnsayo, oInter, False)
         frmGraficoSlug.Instance(oGrafico, oInter).ShowDialog()

@@ -45,4 +45,17 @@ Public Class TarifasTests
                                Assert.Equal(tars.LasTarifas(2).Nombre, Control(Of TextBox)(f, "txtDatos_2").Text)
                            End Sub)
     End Sub
+
+    ' Copy pressed, in the editor of a tariffs file, before any row was clicked copies the tariff
+    ' shown (the grid has no current cell yet).
+    <Fact>
+    Public Sub TarifasPersoCopiaSinFilaPulsada()
+        ConEditorDeTarifas(Sub(f, tars, errores)
+                               Control(Of DataGridView)(f, "DataGridView_1").CurrentCell = Nothing
+                               Control(Of Button)(f, "btnAccion_3").PerformClick()
+                               Application.DoEvents()
+                               Assert.Empty(errores)
+                               Assert.EndsWith("(bis)", Control(Of TextBox)(f, "txtDatos_2").Text)
+                           End Sub)
+    End Sub
 End Class

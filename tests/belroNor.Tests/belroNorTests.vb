@@ -1,5 +1,6 @@
 Imports belroNor
 Imports System.Drawing
+Imports System.Windows.Forms
 
 Public Class belroNorTests
     ' The language switch rewrites the message texts; an unknown code falls back to Spanish.
@@ -119,12 +120,20 @@ Public Class belroNorTests
 End Class
 
 Public Class belroNorFormTests
-    ' The holiday dialog opens from its resources.
+    ' The holiday dialog of a tariff: a holiday unticked and Aceptar hand back the tariff without it.
     <Fact>
-    Public Sub FestivosSeAbre()
-        Using f As New frmFestivos(New clsTarifas With {.Año = 2023})
+    Public Sub FestivosDesmarcadoSeQuitaAlAceptar()
+        Dim tars As New clsTarifas With {.Año = 2023}
+        tars.aFestivos.Clear()
+        tars.aFestivos.AddRange({New Date(2023, 1, 6), New Date(2023, 12, 25)})
+        Using f As New frmFestivos(tars)
             f.Show()
-            f.Close()
+            Dim lista = CType(f.Controls.Find("chkList_1", True)(0), CheckedListBox)
+            lista.SelectedIndex = 1
+            lista.SetItemChecked(1, False)
+            CType(f.Controls.Find("BAceptar_1", True)(0), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal({New Date(2023, 1, 6)}, f.Tarifas.aFestivos.ToArray)
         End Using
     End Sub
 End Class

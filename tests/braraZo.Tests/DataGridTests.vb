@@ -1,5 +1,6 @@
 Imports System.Data
 Imports braraZo
+Imports funGene
 
 Public Class DataGridTests
     ' With the caption shown, the painted column headers sit in the header band below it: they were
@@ -28,6 +29,37 @@ Public Class DataGridTests
                 Dim yCabecera = Enumerable.Range(0, g.Height).First(Function(y) g.HitTest(x, y).Type = DataGrid.HitTestType.ColumnHeader)
                 Assert.NotEqual(Color.Red.ToArgb, bmp.GetPixel(x, yCabecera \ 2).ToArgb)
                 Assert.Equal(Color.Red.ToArgb, bmp.GetPixel(x, yCabecera + g.HeaderFont.Height \ 2).ToArgb)
+            End Using
+        End Using
+    End Sub
+
+    ' A printed cell's value lies inside its own cell, left- or right-aligned, within the row's height.
+    <Fact>
+    Public Sub ValoresDentroDeSuCelda()
+        Dim dt As New DataTable("t")
+        dt.Columns.Add("a") : dt.Columns.Add("b")
+        dt.Rows.Add("MMMM", "MMMM")
+        Using g As New ctlDataGrid With {.HeaderForeColor = Color.Black}
+            g.BindingContext = New BindingContext
+            g.DataSource = dt
+            Dim ts As New ctlDataGridTableStyle(g, "t")
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "a") With {.Alignment = HorizontalAlignment.Left})
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "b") With {.Alignment = HorizontalAlignment.Right})
+            g.TableStyles.Add(ts)
+            Using bmp As New Bitmap(400, 100), Gr As Graphics = Graphics.FromImage(bmp)
+                Gr.Clear(Color.White)
+                Dim celdas = {New RectangleF(100, 30, 100, 20), New RectangleF(200, 30, 100, 20)}
+                g.pintaTextoDatos(Gr, celdas(0), 0, 0)
+                g.pintaTextoDatos(Gr, celdas(1), 1, 0)
+                Dim tinta = From x In Enumerable.Range(0, 400), y In Enumerable.Range(0, 100)
+                            Where bmp.GetPixel(x, y).R < 128 Select New Point(x, y)
+                For i As Integer = 0 To 1
+                    Dim c As RectangleF = celdas(i)
+                    Dim enCelda = tinta.Where(Function(p) p.X >= c.Left AndAlso p.X < c.Right).ToList
+                    Assert.NotEmpty(enCelda)
+                    Assert.True(enCelda.Min(Function(p) p.Y) >= c.Top AndAlso enCelda.Max(Function(p) p.Y) < c.Bottom)
+                Next
+                Assert.DoesNotContain(tinta, Function(p) p.X < 100 OrElse p.X >= 300)
             End Using
         End Using
     End Sub

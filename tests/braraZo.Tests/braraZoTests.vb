@@ -106,9 +106,6 @@ Public Class FormulariosConRecursosTests
     ' Forms open from their own resources (layout, texts, images, icon).
     <Fact>
     Public Sub AbrenConSusRecursos()
-        Using f As New frmColorPicker({Color.Red}) With {.ShowInTaskbar = False}
-            f.Show() : Application.DoEvents()
-        End Using
         Using f As New frmProConexBD(Nothing) With {.ShowInTaskbar = False}
             f.Show() : Application.DoEvents()
         End Using

@@ -1,5 +1,10 @@
 Imports brimeTec
 Imports brimeTec.funGrafos
+Imports System.Drawing
+Imports System.IO
+Imports brimeTec.funCapas
+Imports funGene
+Imports funTrasero.funDeclara
 
 Public Class GrafoTests
     ' Nodes are numbered within their own type, and each type keeps its own count.
@@ -13,5 +18,89 @@ Public Class GrafoTests
         Assert.Equal({1, 1, 2}, nodos.Select(Function(n) n.Index))
         Assert.Equal({1, 2, 3}, nodos.Select(Function(n) n.Orden))
         Assert.Equal(2, grafo.TotalSegunTipo(TipoNodos.Presa))
+    End Sub
+
+    ' An ecological network of four nodes (inflow, junction, demand, final node) joined by two
+    ' intakes and one river reach, with their auxiliary conductions to each element's receiver:
+    ' seven arcs. Two months of inflow (50 and 44 hm3) and demand (10 and 8 hm3).
+    Friend Shared Function RedCuenca() As clsCapaGrafo
+        Dim grafo As New clsCapaGrafo("Cuenca")
+        grafo.TratamientoTemporal = Tratamiento_Temporal.mensual
+        grafo.FechaInicio = New Date(2000, 1, 1)
+        grafo.FechaFinal = New Date(2000, 2, 1)
+        Dim nodo = Function(tipo As TipoNodos, x As Single, y As Single) New clsGrafoEleNodo(tipo, queSimboloNodo(grafo, tipo), x, y, False)
+        Dim fin = nodo(TipoNodos.Nodo_final, 0, 0)
+        Dim nud = nodo(TipoNodos.Nodo, 0, 200)
+        Dim apo = nodo(TipoNodos.Aportacion, 0, 300)
+        Dim dem = nodo(TipoNodos.Demanda_urbana, 100, 200)
+        apo.ColumnaAportDeman = 1
+        dem.ColumnaAportDeman = 1
+        grafo.Add(fin, True)
+        nud.NodoRelacionado = fin.IDE
+        grafo.Add(nud, True)
+        apo.NodoRelacionado = nud.IDE
+        grafo.Add(apo, True)
+        dem.NodoRelacionado = fin.IDE
+        grafo.Add(dem, True)
+        Dim toma As New clsGrafoEleArco(TipoArcos.Toma, queSimboloArco(grafo, TipoArcos.Toma, TipoNodos.Demanda_urbana), nud, dem, False)
+        toma.NodoRelacionado = fin.IDE : toma.Prioridad = 1
+        grafo.Add(toma, True)
+        Dim cond As New clsGrafoEleArco(TipoArcos.Conduccion, queSimboloArco(grafo, TipoArcos.Conduccion, TipoNodos.Demanda_urbana), nud, dem, False)
+        cond.NodoRelacionado = fin.IDE : cond.Prioridad = 2
+        grafo.Add(cond, True)
+        Dim serie = Function(nombre As String, tipo As Tipo_Serie_Temporal, valores As Single())
+                        Dim s As New funTrasero.clsSerieDatosTempo(nombre, grafo) With {.IDE = 1, .TipoSerieTemporal = tipo, .Unidades = "hm3"}
+                        For i = 1 To valores.Length
+                            s.valor(i) = valores(i - 1)
+                        Next
+                        Return s
+                    End Function
+        grafo.AddSerieTempo(serie("Entradas", Tipo_Serie_Temporal.Aportaciones, {50, 44}))
+        grafo.AddSerieTempo(serie("Riego", Tipo_Serie_Temporal.Demandas, {10, 8}))
+        Return grafo
+    End Function
+
+    ' Every element with its type, ends, receiver, series column and priority, by name (IDEs are
+    ' renumbered on reading), then the period and each series with its values.
+    Private Shared Function Describe(ByVal g As clsCapaGrafo) As String
+        Dim nombre = Function(nIde As Integer) If(nIde > 0, CType(g.Item(nIde - 1), clsGrafoEle).Nombre, "-")
+        Dim lineas = g.Enumera.Cast(Of clsGrafoEle).Select(Function(e) e.Nombre & " " & If(TypeOf e Is clsGrafoEleArco, nombre(CType(e, clsGrafoEleArco).ElementoInicial) & ">" & nombre(CType(e, clsGrafoEleArco).ElementoFinal), "") & " r:" & nombre(e.NodoRelacionado) & " c:" & e.ColumnaAportDeman & " p:" & e.Prioridad).OrderBy(Function(t) t).ToList
+        lineas.Add(g.Tipo_Grafo & " " & g.TratamientoTemporal & " " & g.FechaInicio.ToString("d") & "-" & g.FechaFinal.ToString("d"))
+        For Each serie In g.SeriesTemporales
+            lineas.Add(serie.Nombre & " " & serie.IDE & " " & serie.TipoSerieTemporal & " " & serie.Unidades & ": " & String.Join(" ", Enumerable.Range(1, serie.NumeroDatos).Select(Function(i) serie.valor(i))))
+        Next
+        Return String.Join(vbLf, lineas)
+    End Function
+
+    ' The network saved as g_xml is read back with the same elements, links and series.
+    <Fact>
+    Public Sub NetworkSavedAsGxmlIsReadBackWhole()
+        Dim grafo = RedCuenca()
+        Dim f As New clsArchivo(Path.Combine(ProyectoTests.DirNuevo(), "cuenca.g_xml"), "", "", "")
+        Dim leido As New clsCapaGrafo("Otra")
+        Dim vistos = ProyectoTests.Avisos(Sub()
+                                Assert.True(grafo.ficheroCapaEscribe(f))
+                                Assert.True(leido.ficheroCapaLee(New clsArchivo(f.NombreCompleto, "", "", "")))
+                            End Sub)
+        Assert.Empty(vistos)
+        Assert.Equal(4, leido.ListaNodos.Count)
+        Assert.Equal(7, leido.ListaArcos.Count)
+        Assert.Equal(Describe(grafo), Describe(leido))
+    End Sub
+
+    ' The ecological model gives its 14 tables. By hand: 50 + 44 = 94 hm3 flow in; the
+    ' demand of 10 + 8 = 18 is served whole by the intake (priority 1), so the conduction gets 0;
+    ' the junction passes 94 - 18 = 76 on and the demand returns its 18, so the final node gets 94.
+    <Fact>
+    Public Sub EcologicalModelGivesItsTablesAsCountedByHand()
+        Dim salida = funGrafoEco.CALCULA(RedCuenca(), 0)
+        Assert.NotNull(salida)
+        Assert.Equal(14, salida.NumTablas)
+        Dim total = Function(tabla As String, columna As String) CSng(salida.Enumera.First(Function(t) t.Nombre = tabla).Tabla.Select(sCampo2 & " = 'TOTAL'")(0)(columna))
+        Assert.Equal(18, total("URBANO_1_M", "DEMANDA"))
+        Assert.Equal(18, total("URBANO_1_M", "TOMA_1"))
+        Assert.Equal(0, total("URBANO_1_M", "CONDUC_1"))
+        Assert.Equal(76, total("NODO_1_M", "C_OBLIGA_1"))
+        Assert.Equal(94, total("NODO_FIN_1_M", "TOTAL_E"))
     End Sub
 End Class

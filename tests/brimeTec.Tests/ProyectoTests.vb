@@ -2,6 +2,7 @@ Imports System.IO
 Imports brimeTec
 Imports brimeTec.funCapas
 Imports funGene
+Imports System.Windows.Forms
 
 Public Class ProyectoTests
     ' A point layer of two wells written as a shapefile in a new folder.
@@ -75,5 +76,52 @@ Public Class ProyectoTests
         Dim filas = tabla.leeTablaDBF()
         tabla.cierraDBF()
         Assert.Equal({1, 2}, filas.Rows.Cast(Of Data.DataRow).Select(Function(r) CInt(r("ID"))))
+    End Sub
+
+    ' Runs the job and answers every message box with its close button, returning their texts, so
+    ' a failed save or read reports instead of waiting for a click.
+    Friend Shared Function Avisos(ByVal trabajo As Action) As List(Of String)
+        Dim vistos As New List(Of String)
+        Dim cierra As EventHandler = Sub()
+                                         For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList
+                                             If f.GetType.Name.Contains("MessageBox") Then vistos.Add(f.Text) : f.Close()
+                                         Next
+                                     End Sub
+        AddHandler Windows.Forms.Application.Idle, cierra
+        Try
+            trabajo()
+        Finally
+            RemoveHandler Windows.Forms.Application.Idle, cierra
+        End Try
+        Return vistos
+    End Function
+
+    ' The off-screen picture of a preset project (102, an aquifer's view), as an outside caller
+    ' asks for it: the preset reads its layers from the Capas folder of the current folder (the
+    ' rivers as lines), and the picture of its view is drawn 1000 wide, its layers in it.
+    <Fact>
+    Public Sub PresetProjectGivesThePictureOfItsView()
+        Dim sDir = ProyectoTests.DirNuevo()
+        Directory.CreateDirectory(Path.Combine(sDir, "Capas"))
+        For Each sCapa In {"ali_perm", "ali_acui", "ali_nucl", "RIOS_MDT", "lagos"}
+            Dim bRios = sCapa = "RIOS_MDT"
+            Dim capa As New clsCapaShape(sCapa, If(bRios, funCapas.TipoFormas.Lineas, funCapas.TipoFormas.Poligonos), New ArrayList From {New clsCampo("PERME", "System.String", 10)})
+            capa.ModoEdicion = True
+            Dim puntos = {New Drawing.PointF(678000, 4237000), New Drawing.PointF(678000, 4245000), New Drawing.PointF(690000, 4245000), New Drawing.PointF(678000, 4237000)}
+            capa.Add(If(bRios, CType(funShapes.creaPolilinea(1, puntos), clsShape), funShapes.creaPoligono(1, puntos)), New Object() {"ALTA"})
+            Assert.True(capa.ficheroCapaEscribe(New clsArchivo(Path.Combine(sDir, "Capas", sCapa & ".shp"), "", "", "")))
+        Next
+        Dim sAntes = CurDir()
+        ChDir(sDir)
+        Try
+            Dim xMin As Single = 676075, yMin As Single = 4235820, xMax As Single = 691733, yMax As Single = 4246554
+            Dim imagen = brimeTec.creaVistaInvisible(xMin, yMin, xMax, yMax, Nothing, 0, 0, 0, Nothing, 102)
+            Assert.NotNull(imagen)
+            Assert.Equal(New Drawing.Size(1000, 686), imagen.Size)
+            ' Inside the triangle the top layer (lakes) is painted with its own legend colour.
+            Assert.Equal(Drawing.Color.FromArgb(0, 0, 192).ToArgb, CType(imagen, Drawing.Bitmap).GetPixel(300, 300).ToArgb)
+        Finally
+            ChDir(sAntes)
+        End Try
     End Sub
 End Class

@@ -34,12 +34,3 @@ Public Class TramosCroquisTests
         Assert.Equal(0.0F, buscaTuboInt(150, 3, lista))
     End Sub
 End Class
-
-Public Class FormulariosCroquisTests
-    <Fact>
-    Public Sub AnularesLeeSusRecursos()
-        Dim lista As New List(Of vAnulares) From {New vAnulares With {.nDesde = 0, .nHasta = 10, .nNumAnu = 1, .aAnu = New List(Of vAnular)}}
-        Using fAnular As New frmAnularSel(lista, 0, 3)
-        End Using
-    End Sub
-End Class

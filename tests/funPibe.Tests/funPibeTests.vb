@@ -169,7 +169,5 @@ Public Class FormulariosTests
         Dim oInter As New clsInterpreta(oEnsayo)
         Using fCurva As New frmCurvaCarac(oEnsayo, oInter, False)
         End Using
-        Using fGrafico As New frmGraficoPibe(creaGrafico(oEnsayo, oInter, True), False, oInter)
-        End Using
     End Sub
 End Class

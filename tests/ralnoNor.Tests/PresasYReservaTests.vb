@@ -1,6 +1,10 @@
 Imports System.Drawing
 Imports System.Reflection
 Imports ralnoNor
+Imports System.Windows.Forms
+
+' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class PresasYReservaTests
 
@@ -47,12 +51,18 @@ Public Class PresasYReservaTests
         End Using
     End Sub
 
-    ' Forms laid out from resources open.
+    ' The aquifer list of the reserves' evolution: "select all" and Aceptar hand back every aquifer's row.
     <Fact>
-    Public Sub FormulariosConRecursosSeAbren()
-        Using f As New frmTablasLlenado
-        End Using
-        Using f As New frmListaAcuiferos("Lista", New System.Data.DataTable)
+    Public Sub ListaAcuiferosDevuelveLosMarcados()
+        Dim tabla As New System.Data.DataTable
+        tabla.Columns.Add("C_ACU") : tabla.Columns.Add("ACUIFERO")
+        tabla.Rows.Add("A1", "Vega") : tabla.Rows.Add("A2", "Sierra")
+        Using f As New frmListaAcuiferos("Lista", tabla)
+            f.Show()
+            CType(f.Controls.Find("btnSel_1", True)(0), Button).PerformClick()
+            CType(f.Controls.Find("BAceptar_1", True)(0), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal({"A1", "A2"}, f.LaLista.Cast(Of System.Data.DataRow).Select(Function(r) CStr(r("C_ACU"))))
         End Using
     End Sub
 
@@ -90,5 +100,52 @@ Public Class PresasYReservaTests
         Assert.Equal(1, rel(20, 20))     ' block 450..525 inside
         Assert.Equal(-1, rel(70, 70))    ' block 1700..1775 apart
         Assert.Equal(0, rel(40, 20))     ' block straddles y = 1000
+    End Sub
+
+    ' The filling-curve wizard's analytic step: "Graficamos" opens the curve table it computed
+    ' (levels 100 to 110 every 2 m), and that table, given to the curve-use window, shows its
+    ' columns.
+    <Fact>
+    Public Sub CurvaAnaliticaSeMuestraYSeUsa()
+        Dim poli = brimeTec.funShapes.creaPoligono(1, New PointF() {New PointF(0, 0), New PointF(0, 2000), New PointF(2000, 2000), New PointF(2000, 0), New PointF(0, 0)})
+        Dim acu As New funDeclara.codigoConNombre With {.codigo = "A1", .nombre = "Acuífero de prueba"}
+        Using f As New ReservaAnaliticaForm("A1", #1/1/2000#, #12/31/2000#, poli, acu)
+            f.Show()
+            f.hmNumericUpDown9.Value = 100 : f.htNumericUpDown10.Value = 110 : f.ihNumericUpDown8.Value = 2
+            f.Button1.PerformClick()
+            Application.DoEvents()
+            Dim tablaForm = Application.OpenForms.OfType(Of TablaCurvaLlenadoManualForm).Single
+            Dim tabla = CType(tablaForm.DataGridView1.DataSource, DataView).Table
+            Assert.Equal(New Single() {100, 102, 104, 106, 108, 110}, tabla.Rows.Cast(Of DataRow).Select(Function(r) CSng(r(1))).ToArray)
+            tablaForm.Close()
+            Using uso As New frmUsoCurvaLlenado(tabla.Copy)
+                uso.Show()
+                Application.DoEvents()
+                Dim grid = CType(uso.Controls.Find("DataGridView1", True)(0), DataGridView)
+                Assert.Equal({"Reserva(hm³)", "Cota(msnm)"}, grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToArray)
+                Assert.Equal(6, grid.Rows.Count)
+            End Using
+        End Using
+    End Sub
+
+    ' The kriged reserve wizard with the aquifer floor at 50 m and the exploitation limit left at
+    ' 0 (method 2, sy): Calcular gives a useful reserve no larger than the total one.
+    <Fact>
+    Public Sub ReservaUtilNoSuperaLaTotal()
+        Dim p As New Points3D
+        p.addpoint(37, 61, 100) : p.addpoint(981, 13, 110) : p.addpoint(22, 947, 120)
+        p.addpoint(963, 991, 130) : p.addpoint(488, 529, 115)
+        Dim contorno = brimeTec.funShapes.creaPoligono(1, New PointF() {New PointF(0, 0), New PointF(0, 1000), New PointF(1000, 1000), New PointF(1000, 0), New PointF(0, 0)})
+        Using f As New AsistenteReserva1(p, contorno)
+            f.Show()
+            Dim numeros = f.Controls.OfType(Of NumericUpDown).ToList
+            numeros(0).Value = 100 ' paso de la malla
+            numeros(1).Value = 50 ' cota del muro
+            numeros(5).Value = 0 ' nivel límite de explotación
+            f.Controls.OfType(Of Button).First(Function(b) b.Text = "Calcular").PerformClick()
+            Dim reserva = Function(sRotulo As String) CDbl(f.Controls.OfType(Of TextBox).First.Lines.First(Function(l) l.StartsWith(sRotulo)).Split(":"c)(1).Replace("hm³", ""))
+            Assert.True(reserva("Reserva total") > 0)
+            Assert.InRange(reserva("Reserva útil"), 0, reserva("Reserva total"))
+        End Using
     End Sub
 End Class

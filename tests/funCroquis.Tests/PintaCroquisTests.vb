@@ -3,9 +3,9 @@ Imports funCroquis
 ' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-Public Class FaultTests19
+Public Class PintaCroquisTests
     Private Shared Function proyecto() As clsProyectoCroquis
-        Return New clsProyectoCroquis(GetType(FaultTests19).Assembly, New funGene.clsArchivo, New funGene.clsArchivo)
+        Return New clsProyectoCroquis(GetType(PintaCroquisTests).Assembly, New funGene.clsArchivo, New funGene.clsArchivo)
     End Function
 
     ' Runs a form job and gives back the messages of the exceptions its events raised.
@@ -22,13 +22,11 @@ Public Class FaultTests19
         Return errores
     End Function
 
-    ' The sketch selector (hidden ID column at its least width), the sketch window (tool tip
-    ' colour Mono admits) load without error, and a water point's first page (form colour) is built.
+    ' The sketch window (tool tip colour Mono admits) loads without error, and a water point's first
+    ' page (form colour) is built.
     <Fact>
     Public Sub FormulariosDeCroquisYPuntoCargan()
         Dim p = proyecto()
-        Assert.Empty(erroresDe(Sub() frmSelecCroquis.Instance(p).Show()))
-        frmSelecCroquis.Instance(p).Dispose()
         Dim pozo As New clsPozoCroquis(p)
         Assert.Empty(erroresDe(Sub() frmPintaCroquis.Instance(p, pozo).Show()))
         frmPintaCroquis.Instance(p, pozo).Dispose()

@@ -5,7 +5,7 @@ Imports funSLUG
 ''' frmFijarPar as the main window and the graph window open it: shown modally, a value typed in
 ''' a box, then Aceptar; they copy TMAX and NCAM only when ShowDialog returns OK.
 ''' </summary>
-Public Class DialogTests20
+Public Class FijarParTests
 
     <Fact>
     Public Sub FijarPar_Aceptar_devuelve_OK_con_el_tiempo_tecleado()

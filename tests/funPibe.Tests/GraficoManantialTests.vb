@@ -1,6 +1,6 @@
 Imports funPibe
 
-Public Class Issue28Tests
+Public Class GraficoManantialTests
     ' Spring chart of a three-step test (7, 12 and 16.2 l/s, i.e. about 600 to 1400 m3/day, for
     ' three days) whose spring falls from 432 to 294 m3/day over five days: the axes take in the
     ' spring's readings, and a fitted curve that comes after the chart was built joins it on refresh.

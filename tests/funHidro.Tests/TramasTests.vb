@@ -3,7 +3,7 @@ Imports funHidro
 ' Forms are built on one thread at a time: Mono's WinForms fails natively when two test classes build them at once.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-Public Class FaultTests19
+Public Class TramasTests
     ' Runs a form job and gives back the messages of the exceptions its events raised.
     Private Function erroresDe(ByVal trabajo As Action) As List(Of String)
         Dim errores As New List(Of String)

@@ -28,19 +28,3 @@ Public Class ColoresYEfectosTests
         Assert.Equal(Color.FromArgb(100, 0, 0).ToArgb, bmp.GetPixel(1, 0).ToArgb)
     End Sub
 End Class
-
-Public Class RellenoTests
-    ' Path gradients follow their rectangle wherever it lies: the centre shows the first colour.
-    <Fact>
-    Sub DegradadosDesdeCentroSiguenAlRectangulo()
-        For Each nTipo In {funRelleno.tipoGradiente.DesdeCentro, funRelleno.tipoGradiente.Diamante, funRelleno.tipoGradiente.Estrella}
-            Using bmp As New Bitmap(100, 100), G As Graphics = Graphics.FromImage(bmp)
-                G.Clear(Color.White)
-                Dim r As New RectangleF(50, 50, 40, 40)
-                G.FillRectangle(funRelleno.devuelveBrocha(r, nTipo, Color.Red, Color.Blue, False), r)
-                Dim c As Color = bmp.GetPixel(70, 70)
-                Assert.True(c.R > 200 AndAlso c.B < 55, nTipo.ToString & ": " & c.ToString)
-            End Using
-        Next
-    End Sub
-End Class

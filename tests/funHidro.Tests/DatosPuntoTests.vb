@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports funHidro
 
-Public Class Issue26Tests
+Public Class DatosPuntoTests
     ' A project as the inventory jobs hand one over; the form only reads its settings.
     Private Class ProyectoInventario
         Inherits clsProyectoHidro

@@ -9,7 +9,7 @@ Imports funPibe.funDeclara
 ''' The graph's title after a refit with another method, and the transmissivity that the
 ''' constant-head report prints.
 ''' </summary>
-Public Class GraficoTests20
+Public Class GraficoSlugTests
 
     Private Shared Function Ensayo(tipo As tipo_ensayo) As clsEnsayoSlug
         Dim e As New clsEnsayoSlug(New clsPozoEnsayo(Nothing))

@@ -1,0 +1,32 @@
+Imports System.Windows.Forms
+Imports funCroquis
+
+Public Class SelectorCroquisTests
+    ' A project holding three made-up wells, as a caller fills it.
+    Private Shared Function proyectoConPozos() As clsProyectoCroquis
+        Dim p As New clsProyectoCroquis(GetType(SelectorCroquisTests).Assembly, New funGene.clsArchivo, New funGene.clsArchivo)
+        For i = 1 To 3
+            Dim c As New clsPozoCroquis(p) With {.NombreCroquis = "Sondeo " & i, .ProfundidadPozo = 50 + 10 * i, .NivelPiezometrico = 10 + i, .IDE = i}
+            c.Hoja = "2317" : c.Octante = "4" : c.Punto = "000" & i
+            p.LosCroquis.Add(c)
+        Next
+        Return p
+    End Function
+
+    ' The selector lists the three wells and nothing else, with the first one current, and its
+    ' Load raises nothing (a blank row made current gave DBNull to CroquisSeleccinado).
+    <Fact>
+    Public Sub SelectorListaLosPozosSinFilasEnBlanco()
+        Dim p = proyectoConPozos()
+        Dim errores = PintaCroquisTests.erroresDe(Sub()
+                                                 Using f = frmSelecCroquis.Instance(p)
+                                                     f.Show()
+                                                     Application.DoEvents()
+                                                     Dim rejilla = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+                                                     Assert.Equal({"Sondeo 1", "Sondeo 2", "Sondeo 3"}, rejilla.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("NOMBRE").Value)).ToArray())
+                                                     Assert.Same(p.LosCroquis(0), f.CroquisSeleccinado)
+                                                 End Using
+                                             End Sub)
+        Assert.Empty(errores)
+    End Sub
+End Class

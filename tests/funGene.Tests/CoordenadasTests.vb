@@ -1,0 +1,15 @@
+Imports funGene
+
+Public Class CoordenadasTests
+    ' Buenos Aires, zone 21 south: the false northing is added going to UTM and taken away coming back.
+    <Fact>
+    Public Sub HemisferioSurIdaYVuelta()
+        Dim oCoor As New clsCoordena
+        Dim nX, nY, nLong, nLati As Double
+        oCoor.Grados2Utm(-58.38, -34.6, nX, nY, 21, "S")
+        Assert.InRange(nY, 6169000.0, 6171000.0)
+        oCoor.Utm2Grados(nX, nY, 21, "S", nLong, nLati)
+        Assert.Equal(-34.6, nLati, 3)
+        Assert.Equal(-58.38, nLong, 3)
+    End Sub
+End Class
