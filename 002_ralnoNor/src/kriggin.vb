@@ -114,8 +114,6 @@ Public Class kriggin
                             dist(i) = dist0
                             disp(i) = k
                             Exit For
-                        ElseIf (dist0 = dist(i)) Then
-                            i = n + 1
                         End If
                     Next
                 Next
