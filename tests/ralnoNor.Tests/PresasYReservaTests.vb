@@ -17,7 +17,6 @@ Public Class PresasYReservaTests
     <Fact>
     Public Sub AsistenteReservaKrigeaDentroDelContorno()
         Dim p As New Points3D
-        ' Irregular positions: kriggin skips a station at exactly the same distance as another.
         p.addpoint(37, 61, 100) : p.addpoint(981, 13, 110) : p.addpoint(22, 947, 120)
         p.addpoint(963, 991, 130) : p.addpoint(488, 529, 115)
         Using f As New AsistenteReserva1(p, Cuadrado(0, 0, 1000, 1000))
@@ -37,6 +36,20 @@ Public Class PresasYReservaTests
             Dim s, e As Single
             Dim r = Estima_Reserva.reservatotal2(m, 100, 90, 0.1, s, e)
             Assert.Equal(r * 2, Estima_Reserva.reservatotal2(m, 100, 90, 0.2, s, e), 0)
+        End Using
+    End Sub
+
+    ' Stations on the plane z = 100 + 0.02x + 0.01y, two of them (700,280 and 300,720) exactly as
+    ' far from the cell at (500,500): both take a slot, and the cell gets the plane's 115 m.
+    <Fact>
+    Public Sub AsistenteReservaKrigeaConEstacionesEquidistantes()
+        Dim p As New Points3D
+        For Each xy In {(37, 61), (963, 991), (700, 280), (300, 720)}
+            p.addpoint(xy.Item1, xy.Item2, 100 + 0.02F * xy.Item1 + 0.01F * xy.Item2)
+        Next
+        Using f As New AsistenteReserva1(p, Cuadrado(0, 0, 1000, 1000))
+            Dim m = f.krigea(100)
+            Assert.Equal(115, m.valor(m.numFila(500), m.numColu(500)), 1)
         End Using
     End Sub
 
