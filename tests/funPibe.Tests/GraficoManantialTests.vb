@@ -26,4 +26,23 @@ Public Class GraficoManantialTests
         Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
         Assert.NotNull(funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerie2))
     End Sub
+
+    ' A spring read nine times over six days, on its own interpretation: the stored-volume series
+    ' (in minutes as the point's loaders leave it) is drawn in days like the rest, so the X axis
+    ' runs to 6, not 8640, also when the point is set again and the chart refreshed.
+    <Fact>
+    Public Sub GraficoManantialLlevaElVolumenEnDias()
+        Dim oEnsayo = ensayoConEscalones(180, 4, 360, 8, 540, 12)
+        oEnsayo.elManantial = New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
+        oEnsayo.elManantial.LasMedidas = New ArrayList
+        For Each nMinu As Single In {0, 720, 1440, 2880, 4320, 5040, 5760, 7200, 8640}
+            oEnsayo.elManantial.LasMedidas.Add(medida(nMinu, 6 - nMinu / 2000))
+        Next
+        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oEnsayo.elManantial, .bAFECC = True}
+        Dim elGrafico = creaGrafico(oEnsayo, oInter, True)
+        Assert.Equal(6.0F, elGrafico.EjeX.ZoomMax)
+        oInter.PuntoObserva = oEnsayo.elManantial
+        Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
+        Assert.Equal(6.0F, CType(funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerie3).SerieDatos, funTrasero.clsSerieDatosXY).X_max)
+    End Sub
 End Class
