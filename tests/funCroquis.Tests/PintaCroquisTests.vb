@@ -38,12 +38,8 @@ Public Class PintaCroquisTests
     End Sub
 
     ' A made-up well of three strata, two drilling diameters, casing with a filter, annular fill
-    ' and a water level drawn as a water column: the sketch window draws it (the base class drew
-    ' nothing), with the water's blue and the bore's walls.
-    <Fact>
-    Public Sub CroquisDibujaElPozo()
-        Dim p = proyecto()
-        p.RepresentaNivelPiezo = 3
+    ' and a water level.
+    Friend Shared Function pozoConCroquis(ByVal p As clsProyectoCroquis) As clsPozoCroquis
         Dim pozo As New clsPozoCroquis(p) With {.NombreCroquis = "S-1", .ProfundidadPozo = 60, .NivelPiezometrico = 12}
         pozo.ListaColumnaLitologica.AddRange({New vDatosCroquis With {.nDesde = 0, .nHasta = 15, .sDescri = "Arcillas"},
                                               New vDatosCroquis With {.nDesde = 15, .nHasta = 60, .sDescri = "Calizas"}})
@@ -54,19 +50,35 @@ Public Class PintaCroquisTests
         pozo.ListaAcondicionamiento.Add(New vAnulares With {.nDesde = 0, .nHasta = 60, .nNumAnu = 1, .aAnu = New List(Of vAnular) From {New vAnular With {.nDimExt = 500, .nDimInt = 250, .nTrama = 1}}})
         pozo.ListaAuxiliarEntubado = chequeoTubos(pozo.ListaDiametrosEntubacion)
         pozo.ListaAuxiliarFiltros = chequeoFiltros(pozo.ListaDiametrosEntubacion)
+        Return pozo
+    End Function
+
+    ' How many pixels of a picture box's image (none without one) are of the colour asked for.
+    Friend Shared Function pixeles(ByVal caja As PictureBox, ByVal esDelColor As Func(Of Drawing.Color, Boolean)) As Integer
+        Dim imagen = CType(caja.Image, Drawing.Bitmap), n = 0
+        If imagen Is Nothing Then Return 0
+        For x = 0 To imagen.Width - 1
+            For y = 0 To imagen.Height - 1
+                If esDelColor(imagen.GetPixel(x, y)) Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    ' The well drawn as a water column: the sketch window draws it (the base class drew nothing),
+    ' with the water's blue and the bore's walls.
+    <Fact>
+    Public Sub CroquisDibujaElPozo()
+        Dim p = proyecto()
+        p.RepresentaNivelPiezo = 3
+        Dim pozo = pozoConCroquis(p)
         Using f = frmPintaCroquis.Instance(p, pozo)
             f.Show()
             Application.DoEvents()
             Assert.True(f.dibujaCroquis())
-            Dim imagen = CType(CType(f.Controls.Find("picMapa", True)(0), PictureBox).Image, Drawing.Bitmap)
-            Dim agua = 0, negro = 0
-            For x = 0 To imagen.Width - 1
-                For y = 0 To imagen.Height - 1
-                    Dim c = imagen.GetPixel(x, y)
-                    If c.B > 200 AndAlso c.R < 160 Then agua += 1
-                    If c.R < 150 AndAlso c.G < 150 AndAlso c.B < 150 Then negro += 1
-                Next
-            Next
+            Dim caja = CType(f.Controls.Find("picMapa", True)(0), PictureBox)
+            Dim agua = pixeles(caja, Function(c) c.B > 200 AndAlso c.R < 160)
+            Dim negro = pixeles(caja, Function(c) c.R < 150 AndAlso c.G < 150 AndAlso c.B < 150)
             Assert.True(agua > 100, "agua " & agua)
             Assert.True(negro > 100, "negro " & negro)
         End Using

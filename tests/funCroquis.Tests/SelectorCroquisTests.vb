@@ -29,4 +29,22 @@ Public Class SelectorCroquisTests
                                              End Sub)
         Assert.Empty(errores)
     End Sub
+
+    ' The 'Croquis seleccionado' box draws the current well's sketch (it stayed blank), and is
+    ' cleared when the current well is one without sketch data.
+    <Fact>
+    Public Sub SelectorDibujaElCroquisDelPozoActual()
+        Dim p = proyectoConPozos()
+        p.LosCroquis(0) = PintaCroquisTests.pozoConCroquis(p)
+        Dim oscuro As Func(Of Drawing.Color, Boolean) = Function(c) c.R < 150 AndAlso c.G < 150 AndAlso c.B < 150
+        Using f = frmSelecCroquis.Instance(p)
+            f.Show()
+            Application.DoEvents()
+            Dim caja = CType(f.Controls.Find("picMapa", True)(0), PictureBox)
+            Assert.True(PintaCroquisTests.pixeles(caja, oscuro) > 100)
+            Dim rejilla = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            rejilla.CurrentCell = rejilla.Item(1, 1)
+            Assert.Equal(0, PintaCroquisTests.pixeles(caja, oscuro))
+        End Using
+    End Sub
 End Class
