@@ -276,6 +276,9 @@ Friend Class frmDatosEnsayo
         ' DateTimePicker throws ArgumentOutOfRangeException for a Value outside MinDate..MaxDate,
         ' so the stored start date is clamped into that range first.
         DateTimePicker_1.Value = funGene.funMates.fMax(DateTimePicker_1.MinDate, funGene.funMates.fMin(eseEnsayo.FechaInicio, DateTimePicker_1.MaxDate))
+        ' ValueChanged shows the end only when the start changes; a test that starts when the one
+        ' shown before did would keep that test's end.
+        cambiaDuracion(DateInterval.Second)
 
         ' SelectedItem is looked up with Equals, so a new vTipoDuplo selects an entry only when
         ' its Equals matches by content. bMeMeto is True around the assignment so that the combo

@@ -50,18 +50,18 @@ End Sub
 
 Private Sub fDatMedida_CambiaDuracion(ByVal eseEnsayo As funSLUG.clsEnsayoSlug, ByVal nDura As Single) Handles fDatMedida.CambiaDuracion
 
-    ' The new duration is stored on the test before cambiaDuracion runs, with the interval given
-    ' in seconds.
-    fDatEnsayo.Ensayo.nDuracion = nDura
-    fDatEnsayo.cambiaDuracion(DateInterval.Second)
+    ' The new duration is stored on the test given before cambiaDuracion runs, with the interval
+    ' given in seconds; the test panel is refreshed only when it shows that test.
+    eseEnsayo.nDuracion = nDura
+    If fDatEnsayo.Ensayo Is eseEnsayo Then fDatEnsayo.cambiaDuracion(DateInterval.Second)
 
 End Sub
 
 Private Sub fDatMedida_CambiaH0(ByVal elEnsayo As funSLUG.clsEnsayoSlug, ByVal H0 As Single) Handles fDatMedida.CambiaH0
 
-    ' H0 is stored on the test before cambiaH0 runs.
-    fDatEnsayo.Ensayo.H0 = H0
-    fDatEnsayo.cambiaH0()
+    ' H0 is stored on the test given; the test panel is refreshed only when it shows that test.
+    elEnsayo.H0 = H0
+    If fDatEnsayo.Ensayo Is elEnsayo Then fDatEnsayo.cambiaH0()
 
 End Sub
 
