@@ -1,6 +1,6 @@
 Imports funPibe
 
-Public Class Issue28Tests
+Public Class GraficoManantialTests
     ' Spring chart of a three-step test (7, 12 and 16.2 l/s, i.e. about 600 to 1400 m3/day, for
     ' three days) whose spring falls from 432 to 294 m3/day over five days: the axes take in the
     ' spring's readings, and a fitted curve that comes after the chart was built joins it on refresh.
@@ -25,5 +25,24 @@ Public Class Issue28Tests
         oInter.cargaSerieCurvaSimulada(New Single() {0, 1, 2, 3, 4, 5, 6}, New Single() {432, 400, 370, 340, 315, 294, 280})
         Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
         Assert.NotNull(funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerie2))
+    End Sub
+
+    ' A spring read nine times over six days, on its own interpretation: the stored-volume series
+    ' (in minutes as the point's loaders leave it) is drawn in days like the rest, so the X axis
+    ' runs to 6, not 8640, also when the point is set again and the chart refreshed.
+    <Fact>
+    Public Sub GraficoManantialLlevaElVolumenEnDias()
+        Dim oEnsayo = ensayoConEscalones(180, 4, 360, 8, 540, 12)
+        oEnsayo.elManantial = New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
+        oEnsayo.elManantial.LasMedidas = New ArrayList
+        For Each nMinu As Single In {0, 720, 1440, 2880, 4320, 5040, 5760, 7200, 8640}
+            oEnsayo.elManantial.LasMedidas.Add(medida(nMinu, 6 - nMinu / 2000))
+        Next
+        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oEnsayo.elManantial, .bAFECC = True}
+        Dim elGrafico = creaGrafico(oEnsayo, oInter, True)
+        Assert.Equal(6.0F, elGrafico.EjeX.ZoomMax)
+        oInter.PuntoObserva = oEnsayo.elManantial
+        Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
+        Assert.Equal(6.0F, CType(funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerie3).SerieDatos, funTrasero.clsSerieDatosXY).X_max)
     End Sub
 End Class
