@@ -132,6 +132,43 @@ Public Class PanelesTests
         f.MdiParent.Dispose()
     End Sub
 
+    ' The main window, with Main's dates, data file and Spanish dates, holds a variable-head test's
+    ' readings (to 180 s) in the measurements panel and another test, starting with it, on the test
+    ' panel: a new initial level and Guardar give H0 and the duration to the readings' test, and the
+    ' panel shows the other test's end.
+    <Fact>
+    Public Sub Guardar_da_la_duracion_de_las_medidas_a_su_ensayo()
+        Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
+        declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
+        declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
+        declara.GetField("oArchiBD").SetValue(Nothing, New funGene.clsArchivo())
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Dim fSlug As New SLUG.frmSlug
+        Try
+            fSlug.Show()
+            Dim campo = Function(n As String) GetType(SLUG.frmSlug).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fSlug)
+            Dim pozo As clsPozoEnsayo = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0)
+            Dim variable As clsEnsayoSlug = pozo.LosEnsayos(0)
+            Dim otro As New clsEnsayoSlug(pozo) With {.FechaInicio = variable.FechaInicio}
+            variable.NivelIni = 10
+            pozo.AddEnsayo(otro)
+            For t = 60 To 180 Step 60
+                variable.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = t, .Nivel = 0, .Util = True, .Observa = ""})
+            Next
+            Dim medidas As Object = campo("_fDatMedida"), ensayo As Object = campo("_fDatEnsayo")
+            medidas.Ensayo = variable
+            ensayo.Ensayo = otro
+            medidas.cambiaNivelInicial()
+            CType(medidas, funGene.funDeclara.IFormuChild).sacaDatos()
+            Assert.Equal({180.0F, 0.0F, 10.0F, 0.0F}, {variable.nDuracion, otro.nDuracion, variable.H0, otro.H0})
+            Assert.Equal(Format(otro.FechaInicio, "dd/MM/yyyy HH:mm"), CType(ensayo, Form).Controls.Find("lblDatos_12", True)(0).Text)
+        Finally
+            fSlug.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
     ' The interpretation panel's decimal fields, typed into as the user types.
     <Fact>
     Public Sub Interpretacion_B_y_Le_admiten_decimales()
