@@ -118,6 +118,8 @@ Public Class clsGrafiVista
         If Not miVista Is Nothing Then
             ' When not linked, the last cached image is reused as long as one exists.
             If bEnlace Or (miImagen Is Nothing) Then
+                ' A view open in no window draws on its own canvas, at the frame's size.
+                If miVista.Lienzo.Parent Is Nothing Then miVista.Lienzo.Size = New Size(Ancho() * areaLienzo.Width / areaPapel.Width, Alto() * areaLienzo.Height / areaPapel.Height)
                 miVista.RefrescaEstaVista(True, True)
                 miImagen = miVista.Lienzo.Image
             End If

@@ -291,7 +291,7 @@ Public Class clsMapa
 
         _Proyecto = Nothing
         ' Gives Lienzo an image from the start. generaImagen copies Lienzo.Image when it is
-        ' asked not to redraw.
+        ' asked not to redraw and the sheet has been drawn.
         picMapa = New Windows.Forms.PictureBox
         picMapa.Image = New Bitmap(100, 100)
 
@@ -607,7 +607,8 @@ Public Class clsMapa
         Dim bmpMapa As Bitmap
         Dim pmpMapa As PictureBox = New PictureBox
 
-        If bReDibuja Then Call dibujaMapa(True)
+        ' A sheet not drawn yet (its canvas not of the sheet's size) is drawn first.
+        If bReDibuja Or picMapa.Image.Size <> New Size(Me.Ancho, Me.Alto) Then Call dibujaMapa(True)
         bmpMapa = New Bitmap(Me.picMapa.Image)
         pmpMapa.Image = bmpMapa
 

@@ -406,8 +406,8 @@ Imports System.Xml.Serialization
         ' view.
         nMargenVista = 500
         _Proyecto = Nothing
-        ' This is a 100 x 100 placeholder canvas painted WhiteSmoke. A real canvas is expected
-        ' through Lienzo.
+        ' This is a 100 x 100 placeholder canvas painted WhiteSmoke. A window gives its own
+        ' canvas through Lienzo; a view in no window draws on this one (RefrescaEstaVista).
         picVista = New PictureBox
         picVista.Image = New Bitmap(100, 100)
         GR = getGraphicsObject(picVista)
@@ -1136,8 +1136,13 @@ ep_Salir:
     ''' Recalcula &amp; Fuerza el Refresco de Capas de (la) la vista.
     ''' Actualiza, REDIBUJA la imagen del Lienzo de la vista (el PictureBox)</summary>
     Public Sub RefrescaEstaVista(ByVal bRedibujaVista As Boolean, ByVal bRedibujaEleGr As Boolean)
-        ' This only raises dibujaLienzo. The drawing is done by whoever handles that event.
-        RaiseEvent dibujaLienzo(bRedibujaVista, bRedibujaEleGr)
+        ' The window that shows the view draws it on dibujaLienzo; with no window handling
+        ' that event, the view draws its own canvas.
+        If dibujaLienzoEvent Is Nothing Then
+            dibujaVista(bRedibujaVista)
+        Else
+            RaiseEvent dibujaLienzo(bRedibujaVista, bRedibujaEleGr)
+        End If
     End Sub
 
     ''' <summary>Refresca las distintas capas de Sobrecarga que rodean el
