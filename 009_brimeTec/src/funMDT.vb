@@ -594,8 +594,8 @@ Public Module funMDT
     End Function
     ''' <summary>
     ''' Writes the Surfer DSAA text layout: the tag, then "columns rows", "xmin xmax", "ymin ymax"
-    ''' and "zmin zmax". Then comes one text line per matrix row, starting with the last. I/O
-    ''' exceptions are not caught here.
+    ''' and "zmin zmax". Then comes one text line per matrix row, from row 1 (the lowest y) up,
+    ''' numbers with decimal points. I/O exceptions are not caught here.
     ''' </summary>
     Public Function EscrituraSurferASCII(ByVal sArchivo As String, ByVal miMalla As clsMalla(Of Single)) As Boolean
         'Escribir el archivo ASCII de Surfer
@@ -613,6 +613,7 @@ Public Module funMDT
         Dim miColus As Integer
         Dim MiSpace As Integer
         Dim ii As Integer, jj As Integer
+        Dim inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
         cabecera = "DSAA"
         xMin = miMalla.xMin
@@ -628,14 +629,13 @@ Public Module funMDT
         '** Creamos la cabecera
         writer.WriteLine(cabecera)
         writer.WriteLine(CStr(miColus) & " " & CStr(_Filas))
-        writer.WriteLine(CStr(xMin) & " " & CStr(xMax))
-        writer.WriteLine(CStr(yMin) & " " & CStr(yMax))
-        writer.WriteLine(CStr(Z_Min) & " " & CStr(Z_Max))
-        ' Surfer lists the rows from the lowest y up, so the last matrix row goes first, as
-        ' lecturaDatosSurferASCII reads it back.
-        For ii = _Filas To 1 Step -1
+        writer.WriteLine(xMin.ToString(inv) & " " & xMax.ToString(inv))
+        writer.WriteLine(yMin.ToString(inv) & " " & yMax.ToString(inv))
+        writer.WriteLine(Z_Min.ToString(inv) & " " & Z_Max.ToString(inv))
+        ' Surfer lists the rows from the lowest y up, as the matrix holds them (row 1 at yMin).
+        For ii = 1 To _Filas
             For jj = 1 To miColus
-                column = CStr(miMalla.aMatriz(ii, jj))
+                column = miMalla.aMatriz(ii, jj).ToString(inv)
                 ' Each value is right-aligned in a 10-character field and followed by a space.
                 writer.Write(Right(Space(MiSpace) & column, MiSpace) & " ")
             Next
@@ -783,18 +783,18 @@ Public Module funMDT
             readString = listaCBF(kk)
             kk += 1
             lista = devuelveElementos(readString)
-            xxMin = lista.Item(0)
-            xxMax = lista.Item(1)
+            xxMin = ToNumber(lista.Item(0))
+            xxMax = ToNumber(lista.Item(1))
             readString = listaCBF(kk)
             kk += 1
             lista = devuelveElementos(readString)
-            yyMin = lista.Item(0)
-            yyMax = lista.Item(1)
+            yyMin = ToNumber(lista.Item(0))
+            yyMax = ToNumber(lista.Item(1))
             readString = listaCBF(kk)
             kk += 1
             lista = devuelveElementos(readString)
-            z_Min = lista.Item(0)
-            z_Max = lista.Item(1)
+            z_Min = ToNumber(lista.Item(0))
+            z_Max = ToNumber(lista.Item(1))
             '** Estimamos el paso en X y en Y
             dPasoX = (xxMax - xxMin) / (miColus - 1)
             ' Steps are range over count minus 1. Example: x from 0 to 100 with 11 columns gives
@@ -828,9 +828,8 @@ Public Module funMDT
             ii = 1
             For jj = 1 To miColus
                 MiZ = CSng(ToNumber(Trozos(jj)))
-                ' File row ii goes to matrix row _Filas + 1 - ii, so the first row in the file
-                ' lands in the last matrix row.
-                miMalla.aMatriz(_Filas + 1 - ii, jj) = MiZ
+                ' File row ii goes to matrix row ii: Surfer lists the lowest y first, as row 1.
+                miMalla.aMatriz(ii, jj) = MiZ
             Next
             '-
             For ii = 2 To _Filas
@@ -844,7 +843,7 @@ Public Module funMDT
                 Trozos = TrozosEnMatriz(linea, " ")
                 For jj = 1 To miColus
                     MiZ = CSng(ToNumber(Trozos(jj)))
-                    miMalla.aMatriz(_Filas + 1 - ii, jj) = MiZ
+                    miMalla.aMatriz(ii, jj) = MiZ
                 Next
             Next
 
