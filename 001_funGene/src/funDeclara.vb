@@ -1079,7 +1079,7 @@ Public Module funDeclara
             listaPuntos.Add(New PointF(punto4.x, punto4.y))
         End Function
         Public Function perimetro() As Single
-            Return calculaPerimetro(listaPuntos)
+            Return calculaPerimetro(listaPuntos) + distPuntoPunto(punto4.x, punto4.y, punto1.x, punto1.y)
         End Function
     End Structure
 
@@ -1110,7 +1110,7 @@ Public Module funDeclara
             listaPuntos.Add(New PointF(punto3.x, punto3.y))
         End Function
         Public Function perimetro() As Single
-            Return calculaPerimetro(listaPuntos)
+            Return calculaPerimetro(listaPuntos) + distPuntoPunto(punto3.x, punto3.y, punto1.x, punto1.y)
         End Function
     End Structure
 #End Region

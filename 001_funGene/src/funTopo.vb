@@ -35,7 +35,8 @@ Public Module funTopo
     End Function
 
     ''' <summary>
-    ''' Perimeter of the polygon through the points in order, closed back to the first point.
+    ''' Length of the path through the points in order. A ring is measured whole when it repeats
+    ''' its first point at the end, as clsShapePart closes its polygons.
     ''' </summary>
     Public Function calculaPerimetro(ByVal misPuntos As IList) As Double
         If misPuntos Is Nothing OrElse misPuntos.Count < 2 Then Return 0
@@ -46,8 +47,7 @@ Public Module funTopo
             nSuma += distPuntoPunto(pAnt, p)
             pAnt = p
         Next
-        ' The ring is closed back to its first vertex; a list that repeats it adds nothing.
-        Return nSuma + distPuntoPunto(pAnt, aPuntoF(misPuntos(0)))
+        Return nSuma
     End Function
 
     Private Function aPuntoF(ByVal o As Object) As PointF
