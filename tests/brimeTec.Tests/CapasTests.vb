@@ -44,6 +44,20 @@ Public Class CapasTests
         Assert.Equal(New Single() {100, 200, 300, 500}, {leida.xMin, leida.yMin, leida.xMax, leida.yMax})
     End Sub
 
+    ' A line of 300 + 400 m saved as a shapefile has the length 700 (its path, not closed back to
+    ' its start) in its attribute table, as the table window loads it.
+    <Fact>
+    Public Sub LineLengthInTheTableIsItsPath()
+        Dim capa As New clsCapaShape("Rios", TipoFormas.Lineas, New ArrayList From {New clsCampo("ID", "System.Int32", 11)})
+        capa.ModoEdicion = True
+        capa.Add(funShapes.creaPolilinea(1, {New PointF(700000, 4260000), New PointF(700300, 4260000), New PointF(700300, 4260400)}), New Object() {1})
+        Dim f As New clsArchivo(Path.Combine(ProyectoTests.DirNuevo(), "rios.shp"), "", "", "")
+        Assert.True(capa.ficheroCapaEscribe(f))
+        Dim leida As New clsCapaShape(f)
+        leida.capaDBFRecarga()
+        Assert.Equal(700.0, CDbl(leida.TablaCapa.valor(0, "__LONGITUD__")))
+    End Sub
+
     ' Under es-ES, a drawing read from a DXF without header and saved again as .dxf gets its
     ' extent in the header, with decimal points, and reads back with it.
     <Fact>

@@ -22,23 +22,21 @@ Public Class MallaTests
         Assert.Null(funMDT.lecturaDatosBinaria(f, 2000, 2000, 3000, 3000, 0, 0))
     End Sub
 
-    ' A 41 x 41 grid written as Surfer .grd (as grabaMalla writes it) reads back cell for cell.
+    ' Under es-ES, a Surfer grid written by hand (rows from the lowest y up) reads with row 1 at
+    ' the lowest y, and is written back as Surfer lists it, with decimal points.
     <Fact>
-    Public Sub SurferGridIsReadBackInItsOrder()
+    Public Sub SurferGridIsReadAndWrittenInSurfersOrder()
         Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
         Try
-            Dim malla As New clsMallaSingle(0, 0, 400, 400, 10, 10, -9999, True)
-            For i = 1 To malla.Filas
-                For j = 1 To malla.Colus
-                    malla.valor(i, j) = 100 * i + j + 0.5F
-                Next
-            Next
-            Dim f = Path.Combine(ProyectoTests.DirNuevo(), "mdt.grd")
-            Assert.True(funMDT.EscrituraSurferASCII(f, malla))
-            Dim leida = funMDT.leeMalla(New clsArchivo(f, "", "", ""))
-            Assert.Equal(41, leida.Filas)
-            Assert.Equal({101.5F, 141.5F, 4101.5F, 4141.5F}, {leida.valor(1, 1), leida.valor(1, 41), leida.valor(41, 1), leida.valor(41, 41)})
+            Dim sDir = ProyectoTests.DirNuevo()
+            Dim lineas = {"DSAA", "3 2", "700000 700200", "4260000.0 4260100.0", "1.5 6.5", "1.5 2.5 3.5", "4.5 5.5 6.5"}
+            File.WriteAllLines(Path.Combine(sDir, "surfer.grd"), lineas)
+            Dim malla = funMDT.leeMalla(New clsArchivo(Path.Combine(sDir, "surfer.grd"), "", "", ""))
+            Assert.Equal({4260000, 1.5F, 3.5F, 4.5F}, {malla.yMin, malla.valor(1, 1), malla.valor(1, 3), malla.valor(2, 1)})
+            Assert.True(funMDT.EscrituraSurferASCII(Path.Combine(sDir, "copia.grd"), malla))
+            Dim escritas = File.ReadAllLines(Path.Combine(sDir, "copia.grd")).Select(Function(l) String.Join(" ", l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)))
+            Assert.Equal({"4260000 4260100", "1.5 6.5", "1.5 2.5 3.5", "4.5 5.5 6.5"}, escritas.Skip(3))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = cultura
         End Try

@@ -1,22 +1,34 @@
 Imports System.Drawing
 Imports brimeTec
+Imports brimeTec.funCapas
+Imports funGene
 
 Public Class MapaTests
-    ' The picture of an 800 x 600 sheet with a title at (30, 40), the frame of a 2000 m wide view
-    ' (700 px) and its scale bar at (100, 540): the title starts at its point, and the bar (1000 m,
-    ' 350 px) starts black at its point and ends within the sheet.
+    ' The picture of an 800 x 600 sheet never drawn, as grabaMap2BMP exports it, with a title at
+    ' (30, 40), the frame of a 2000 m wide view open in no window (700 x 400 px) and its scale bar
+    ' at (100, 540): the title starts at its point; the view's 1000 m square shows in its legend
+    ' colour, 350 px a side (bare above it); the bar (1000 m, 350 px) starts black at its point
+    ' and ends within the sheet.
     <Fact>
-    Public Sub SheetShowsItsTitleAndItsScaleBar()
+    Public Sub SheetShowsItsTitleItsMapAndItsScaleBar()
         Dim proyecto As New clsProyectoMisSapos(GetType(MapaTests).Assembly)
         Dim vista As New clsVista(proyecto, 1, 0, 0, 2000, 1000)
+        Dim capa As New clsCapaShape("Acuifero", TipoFormas.Poligonos, New ArrayList From {New clsCampo("ID", "System.Int32", 11)})
+        capa.ModoEdicion = True
+        capa.Add(funShapes.creaPoligono(1, {New PointF(500, 0), New PointF(500, 1000), New PointF(1500, 1000), New PointF(1500, 0), New PointF(500, 0)}), New Object() {1})
+        Dim fichero As New clsArchivo(IO.Path.Combine(ProyectoTests.DirNuevo(), "acuifero.shp"), "", "", "")
+        Assert.True(capa.ficheroCapaEscribe(fichero))
+        vista.AddCapa(TipoCapa.tipoShape, fichero)
+        vista.Item(0).Visible = True
         Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 600)
         Dim marco As New clsGrafiVista(50, 80, 700, 400, vista)
         mapa.Add(marco, False)
         mapa.Add(New clsGrafiTexto(30, 40, "Acuífero", New Font("Arial", 20), Color.Red), False)
         mapa.Add(New clsGrafiEscala(100, 540, 300, 40, marco, 0, New Font("Arial", 10)), False)
-        Dim imagen = CType(mapa.generaImagen(True, 0), Bitmap)
+        Dim imagen = CType(funMisce.grabaMap2Imagen(mapa), Bitmap)
         Dim rojos = From x In Enumerable.Range(0, 200) From y In Enumerable.Range(0, 80) Where imagen.GetPixel(x, y).ToArgb = Color.Red.ToArgb Select x
         Assert.InRange(rojos.Min, 30, 40)
         Assert.Equal({Color.Black.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(101, 542).ToArgb, imagen.GetPixel(799, 542).ToArgb})
+        Assert.Equal({CType(vista.Item(0).MiLeyenda(0), funGDI.clsSimbolo).ColorSimbolo.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(240, 440).ToArgb, imagen.GetPixel(400, 95).ToArgb})
     End Sub
 End Class
