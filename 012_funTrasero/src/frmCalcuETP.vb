@@ -915,8 +915,8 @@ Partial Public Class frmCalcuETP
         nBoton = getIndex(elBoton.Name)
         fFecha1 = elBoton.Value
         ' The start picker rounds with True and the end picker with False, matching the rounding
-        ' Accept applies.
-        elBoton.Value = redondeaFecha(fFecha1, _miProyecto.TratamientoTemporal, (nBoton = 1))
+        ' Accept applies, clamped to the picker range.
+        elBoton.Value = fMax(Of Date)(elBoton.MinDate, fMin(Of Date)(redondeaFecha(fFecha1, _miProyecto.TratamientoTemporal, (nBoton = 1)), elBoton.MaxDate))
         DaButi()
     End Sub
 

@@ -218,8 +218,8 @@ Public Class frmCalcuINF
         dFechaTMP = oPeticion.Value
 
         ' The start picker rounds as a start date and the end picker as an end date, matching the
-        ' rounding done on accept.
-        oPeticion.Value = redondeaFecha(dFechaTMP, Me._miProyecto.TratamientoTemporal, (index = 1))
+        ' rounding done on accept, clamped to the picker range as in ComboBox_1_SelectedIndexChanged.
+        oPeticion.Value = funMates.fMax(oPeticion.MinDate, funMates.fMin(redondeaFecha(dFechaTMP, Me._miProyecto.TratamientoTemporal, (index = 1)), oPeticion.MaxDate))
         DaButi()
     End Sub
 

@@ -266,8 +266,8 @@ Public Class frmCalcuLLU
     Dim oDTP As System.Windows.Forms.DateTimePicker = CType(sender, System.Windows.Forms.DateTimePicker)
     Dim nTipo As Integer = getIndex(oDTP.Name)
     Dim dFecha As Date = oDTP.Value
-    ' The first picker rounds as a period start, the second as a period end.
-    oDTP.Value = redondeaFecha(dFecha, _miProyecto.TratamientoTemporal, nTipo = 1)
+    ' The first picker rounds as a period start, the second as a period end, clamped to the picker range.
+    oDTP.Value = fMax(oDTP.MinDate, fMin(redondeaFecha(dFecha, _miProyecto.TratamientoTemporal, nTipo = 1), oDTP.MaxDate))
     Me.DaButi()
   End Sub
 
