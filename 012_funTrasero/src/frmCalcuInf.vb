@@ -136,12 +136,12 @@ Public Class frmCalcuINF
                 bAux = False
             End If
 
-            ' This check only runs if the earlier checks passed. A series with any bad data inside
-            ' the rounded period is rejected rather than trimmed.
+            ' This check and the trimming only run if the earlier checks passed. A series with any
+            ' bad data inside the rounded period is rejected rather than trimmed.
             If (bAux) AndAlso (Me._miSerieP.obtenerNumeroDatosMalos(d1, d2) > 0) Then
                 MsgBox(funDeclara.APLI_TRASERO_AVISO5_1 & "." & vbCrLf & funDeclara.APLI_TRASERO_AVISO6 & ".", MsgBoxStyle.Exclamation)
                 bAux = False
-            ElseIf (Me._miSerieP.FechaInicio <> d1) Or (Me._miSerieP.FechaFinal <> d2) Then
+            ElseIf (bAux) AndAlso ((Me._miSerieP.FechaInicio <> d1) Or (Me._miSerieP.FechaFinal <> d2)) Then
                 Dim serieAUX As clsSerieDatosTempo
                 serieAUX = CType(Me._miSerieP.clonaClase, clsSerieDatosTempo)
                 Me._miSerieP.copiaRestringida(serieAUX, d1, d2, 1.0F)
