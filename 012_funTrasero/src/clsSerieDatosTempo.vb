@@ -758,8 +758,10 @@ error_XMLleer:
         Dim nnn As Integer
         ' Slot number of a date: whole units from the start plus one interval, integer-divided by
         ' the interval. Monthly, interval 3, start January 1950: July 1950 gives (6 + 3) \ 3 = 3.
-        ' The start date gives 1, and earlier dates give 0 or less.
-        nnn = CInt(DateDiff(intervaloFecha(nTratamiento), _fechaInicio, esaFecha)) + nIntervalo
+        ' The start date gives 1, and earlier dates give 0 or less. A hydrological year starts on 1
+        ' October: three months on, its boundaries fall on the 1 January that DateDiff counts.
+        Dim nMeses As Integer = If(nTratamiento = Tratamiento_Temporal.año_hidro, 3, 0)
+        nnn = CInt(DateDiff(intervaloFecha(nTratamiento), DateAdd(DateInterval.Month, nMeses, _fechaInicio), DateAdd(DateInterval.Month, nMeses, esaFecha))) + nIntervalo
         nnn = nnn \ nIntervalo
         Return nnn
     End Function

@@ -2079,6 +2079,7 @@ TheEnd:
         Dim fechadeSeparaAux As Date
         Dim fechadeSeparaFin As Date
         Dim i, j, fuera, nIndexIni, nIndexFin, nDatos As Integer
+        Dim nMeses As Integer = If(_tratamiento = Tratamiento_Temporal.año_hidro, 3, 0)
         Dim Valor As Double
         Dim elDato() As Single
         Dim newCursor, oldCursor As Cursor
@@ -2112,8 +2113,9 @@ TheEnd:
 
             ' Number of target periods between the group start and this item. Example: with a
             ' daily source, a monthly target and _inter 1, a group starting on 1 Jan gives 1 on 1
-            ' Feb, which closes January.
-            fuera = DateDiff(intervaloFecha(_tratamiento), fechadeSeparaAux, fechadeSeparaAuxAnt)
+            ' Feb, which closes January. A hydrological year closes on 1 October: three months on,
+            ' that boundary falls on the 1 January that DateDiff counts.
+            fuera = DateDiff(intervaloFecha(_tratamiento), DateAdd(DateInterval.Month, nMeses, fechadeSeparaAux), DateAdd(DateInterval.Month, nMeses, fechadeSeparaAuxAnt))
 
             If fuera = _inter Or i > nIndexFin Then
 

@@ -419,11 +419,13 @@ Public Module funTrasero
     ''' The difference counts calendar boundaries, and adding 1 includes both ends. Integer division
     ''' by Intervalo in VB gives a Double, so Ceiling counts a partial last group. For example,
     ''' months January to December give 12, and with Intervalo 5 the result is 3. Intervalo must be
-    ''' positive.
+    ''' positive. A hydrological year starts on 1 October, so both dates are moved three months on
+    ''' to bring its boundaries to the 1 January that DateDiff counts.
     ''' </summary>
     Public Function numeroIntervalos(ByVal iTempo As ITratamientoTempo) As Integer
         Dim nNumero As Integer
-        nNumero = DateDiff(intervaloFecha(iTempo.TratamientoTemporal), iTempo.FechaInicio, iTempo.FechaFinal) + 1
+        Dim nMeses As Integer = If(iTempo.TratamientoTemporal = Tratamiento_Temporal.año_hidro, 3, 0)
+        nNumero = DateDiff(intervaloFecha(iTempo.TratamientoTemporal), DateAdd(DateInterval.Month, nMeses, iTempo.FechaInicio), DateAdd(DateInterval.Month, nMeses, iTempo.FechaFinal)) + 1
         nNumero = Math.Ceiling(nNumero / iTempo.Intervalo)
         Return nNumero
     End Function
