@@ -717,9 +717,17 @@ Partial Public Class frmDepuraSerie
         txtDatos_1.Text = nVarMax.ToString
 
         '   se supone que previamente el grafico estara cargado
-        ' The series being edited gets one mark per point, 1 to NumeroDatos (1 = wrong datum).
+        ' The series being edited gets one mark per point, 1 to NumeroDatos (1 = wrong datum), and
+        ' two symbols: its own for good data (mark 0) and a red triangle for wrong data (mark 1).
         Dim miSerieRepre As clsRepresentaSerie = buscaSerieEditada(miGrafico)
-        If miSerieRepre IsNot Nothing Then ReDim Preserve miSerieRepre.aColorPunto(miSerieRepre.SerieDatos.NumeroDatos)
+        If miSerieRepre IsNot Nothing Then
+            ReDim Preserve miSerieRepre.aColorPunto(miSerieRepre.SerieDatos.NumeroDatos)
+            Dim oMalo As funGDI.funDeclara.RepresentaPunto = miSerieRepre.TiposDeRepresentacion(0)
+            oMalo.Contorno = Color.Red : oMalo.Relleno = Color.Red : oMalo.Tipo = funGDI.funDeclara.Tipo_Dibujo_Punto.Triangulo
+            miSerieRepre.aRepre = {miSerieRepre.TiposDeRepresentacion(0), oMalo}
+            miSerieRepre.aColor = {miSerieRepre.miColor, Color.Red}
+            miSerieRepre.bMultiSimbol = True
+        End If
 
         bMeMeto = True
         bSiDibujo = True

@@ -47,9 +47,9 @@ Partial Public Class frmDepuraSerie
 
         ' The offset (e.X - nRatonX) is how far the mouse has moved since the press, and it is
         ' added to the panel's current position. The result is clamped so the panel stays right of
-        ' and below picMapa's corner, inside the form's width, and above the status bar.
-        nFormuX = fMax(Me.picMapa.Left, fMin((Me.picPuntos.Left - nRatonX) + e.X, Me.Width - Me.picPuntos.Width))
-        nFormuY = fMax(Me.picMapa.Top, fMin((Me.picPuntos.Top - nRatonY) + e.Y, Me.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
+        ' and below picMapa's corner, inside the form's client width, and above the status bar.
+        nFormuX = fMax(Me.picMapa.Left, fMin((Me.picPuntos.Left - nRatonX) + e.X, Me.ClientSize.Width - Me.picPuntos.Width))
+        nFormuY = fMax(Me.picMapa.Top, fMin((Me.picPuntos.Top - nRatonY) + e.Y, Me.ClientSize.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
         Me.picPuntos.Location = New Point(nFormuX, nFormuY)
     End Sub
 
@@ -688,8 +688,8 @@ fin:
                         ' The panel opens at the release point, clamped inside the form and above
                         ' the status bar. Its height is set first because the vertical limit
                         ' depends on it.
-                        nFormuX = fMax(Me.picMapa.Left, fMin(Me.picMapa.Left + e.X, Me.Width - Me.picPuntos.Width))
-                        nFormuY = fMax(Me.picMapa.Top, fMin(Me.picMapa.Top + e.Y, Me.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
+                        nFormuX = fMax(Me.picMapa.Left, fMin(Me.picMapa.Left + e.X, Me.ClientSize.Width - Me.picPuntos.Width))
+                        nFormuY = fMax(Me.picMapa.Top, fMin(Me.picMapa.Top + e.Y, Me.ClientSize.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
                         Me.picPuntos.Location = New Point(nFormuX, nFormuY)
 
                         Me.imgPuntos.Visible = True : Me.cmdOK_10.Visible = True
@@ -707,8 +707,8 @@ fin:
                         Me.picPuntos.Height = 50
                         ' For tool 3 the smaller panel is placed 10 pixels below and right of the
                         ' cursor, without the point controls.
-                        nFormuX = fMax(Me.picMapa.Left, fMin(Me.picMapa.Left + e.X + 10, Me.Width - Me.picPuntos.Width))
-                        nFormuY = fMax(Me.picMapa.Top, fMin(Me.picMapa.Top + e.Y + 10, Me.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
+                        nFormuX = fMax(Me.picMapa.Left, fMin(Me.picMapa.Left + e.X + 10, Me.ClientSize.Width - Me.picPuntos.Width))
+                        nFormuY = fMax(Me.picMapa.Top, fMin(Me.picMapa.Top + e.Y + 10, Me.ClientSize.Height - (Me.picPuntos.Height + Me.picEstado.Height)))
                         Me.picPuntos.Location = New Point(nFormuX, nFormuY)
                         Me.imgPuntos.Visible = False : Me.cmdOK_10.Visible = False
                         Me.cmdOK_11.Visible = False : Me.picPuntos.Visible = True
