@@ -16,4 +16,20 @@ Public Class AgrupaSerieTests
             Assert.Equal(2003, f.Tempo.FechaFinal.Year)
         End Using
     End Sub
+
+    ' Monthly rain Oct 2010 - Sep 2012 (10, 20, ... 240 mm) grouped into hydrological years gives two years,
+    ' 1 October to 30 September, with their sums 780 and 2220 mm; they closed at 1 January, three groups to 2013.
+    <Fact>
+    Public Sub AgruparEnAnosHidrologicosCierraEl30DeSeptiembre()
+        Dim v(24) As Single
+        For m As Integer = 1 To 24 : v(m) = 10 * m : Next
+        Dim lluvia As New clsSerieDatosTempo("Lluvia", #10/1/2010#, v, Tratamiento_Temporal.mensual) With {.TipoSerieTemporal = Tipo_Serie_Temporal.Precipitación}
+        Using f As New frmAgrupaSerie(lluvia, lluvia.Nombre) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            FormsOpenTests.Busca(Of RadioButton)(f, "optTipoDat_14").Checked = True
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            Assert.Equal(#9/30/2012#, f.Tempo.FechaFinal)
+            Assert.Equal({780.0F, 2220.0F}, lluvia.obtenerDatosVector(f.Tempo).Skip(1))
+        End Using
+    End Sub
 End Class
