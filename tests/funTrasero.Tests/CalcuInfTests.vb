@@ -1,0 +1,26 @@
+Imports System.Windows.Forms
+Imports funTrasero
+Imports funTrasero.funDeclara
+
+Public Class CalcuInfTests
+    ' A period of 7 months is refused ("por años completos"); corrected to 2000-2003, Aceptar takes it and the
+    ' series comes back cut to it. The refused period had already cut the series, which then had nulls in 2000-2003.
+    <Fact>
+    Public Sub TrasUnPeriodoRechazadoAceptaElCorregido()
+        Dim lluvia = FormsOpenTests.LluviaMensual()
+        Dim proyecto As New clsProyectoTrasero(lluvia, GetType(clsSerieDatosTempo).Assembly)
+        proyecto.AddSerie(lluvia)
+        Using f As New frmCalcuINF(proyecto, New ArrayList From {lluvia}, lluvia, 10) With {.ShowInTaskbar = False},
+              cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
+            AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList().ForEach(Sub(d) d.Close())
+            f.Show() : Application.DoEvents()
+            Dim desde = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_1"), hasta = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_2")
+            desde.Value = #6/1/2000# : hasta.Value = #12/1/2000#
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            desde.Value = #1/1/2000# : hasta.Value = #12/1/2003#
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal(#12/31/2003#, f.SerieP.FechaFinal)
+        End Using
+    End Sub
+End Class
