@@ -113,8 +113,11 @@ Public Class frmSerieDota
 			If bTodoOK = False Then Exit Sub
 			_miSerie.Nombre = txtDatos_0.Text
 			_miSerie.FechaInicio = DateTimePicker_1.Value
-			' Counts both end dates, so two intervals between the rounded dates give three values.
-			Dim iNC As Integer = CInt(DateDiff(intervaloFecha(_miSerie.TratamientoTemporal), dFechaIni, dFechaFin, _
+			' Counts both end dates, so two intervals between the rounded dates give three values. A
+			' hydrological year starts on 1 October: three months on, its boundaries fall on the 1
+			' January that DateDiff counts.
+			Dim nMeses As Integer = If(_miSerie.TratamientoTemporal = Tratamiento_Temporal.año_hidro, 3, 0)
+			Dim iNC As Integer = CInt(DateDiff(intervaloFecha(_miSerie.TratamientoTemporal), DateAdd(DateInterval.Month, nMeses, dFechaIni), DateAdd(DateInterval.Month, nMeses, dFechaFin), _
 										  vbSunday, vbFirstJan1) + 1)
 			If optSiNo_1.Checked Then
 				' Holds iNC + 1 slots. Slot 0 stays unused and values fill 1..iNC.
