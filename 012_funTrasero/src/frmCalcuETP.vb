@@ -536,6 +536,9 @@ Partial Public Class frmCalcuETP
         fFecha2 = Me.DateTimePicker_2.Value
 
         If nBoton = 1 Then
+            ' The checks below trim or average each series in place once it passes; these copies put
+            ' them back if a later check fails, so that a corrected period starts from whole series.
+            Dim lasCopias = {_miSerieT1?.clonaClase, _miSerieT2?.clonaClase, _miSerieH1?.clonaClase, _miSerieH2?.clonaClase, _miSerieTR?.clonaClase, _miSerieVL?.clonaClase, _miSerieHS?.clonaClase}
 
             bBien = DaButi()
 
@@ -661,8 +664,10 @@ Partial Public Class frmCalcuETP
                 bCerrarForm = True
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
-                ' A failed check keeps the dialog open with no DialogResult. Series already
-                ' trimmed or averaged earlier in this click stay that way.
+                ' A failed check keeps the dialog open with no DialogResult, and the series as they
+                ' were before this click.
+                _miSerieT1 = lasCopias(0) : _miSerieT2 = lasCopias(1) : _miSerieH1 = lasCopias(2) : _miSerieH2 = lasCopias(3)
+                _miSerieTR = lasCopias(4) : _miSerieVL = lasCopias(5) : _miSerieHS = lasCopias(6)
                 Exit Sub
             End If
         Else
