@@ -1,0 +1,30 @@
+Imports System.Windows.Forms
+Imports funTrasero
+Imports funTrasero.funDeclara
+
+Public Class CalcuEtpTests
+    ' Hargreaves with the maximum series missing June 2003: 2003-2004 is refused; corrected to 2000-2002, Aceptar takes
+    ' it. The refused period had already cut the minimum series to 2003-2004, which then had nulls in 2000-2002.
+    <Fact>
+    Public Sub TrasUnPeriodoRechazadoAceptaElCorregido()
+        Dim tmin = FormsOpenTests.LluviaMensual(), tmax = FormsOpenTests.LluviaMensual()
+        tmax(42) = tmax.ValorNulo
+        Dim proyecto As New clsProyectoTrasero(tmin, GetType(clsSerieDatosTempo).Assembly)
+        proyecto.AddSerie(tmin)
+        Using f As New frmCalcuETP(proyecto, New ArrayList From {tmin, tmax}, tmin, False, New List(Of clsSerieDatosTempo)) With {.ShowInTaskbar = False},
+              cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
+            AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList().ForEach(Sub(d) d.Close())
+            f.Show() : Application.DoEvents()
+            FormsOpenTests.Busca(Of RadioButton)(f, "optMetodo_2").PerformClick()
+            FormsOpenTests.Busca(Of ComboBox)(f, "cmb_2").SelectedIndex = 1
+            Dim desde = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_1"), hasta = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_2")
+            desde.Value = #1/1/2003# : hasta.Value = #12/1/2004#
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            Assert.NotEqual(DialogResult.OK, f.DialogResult)
+            desde.Value = #1/1/2000# : hasta.Value = #12/1/2002#
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal(#1/1/2000#, f.SerieTmin.FechaInicio)
+        End Using
+    End Sub
+End Class
