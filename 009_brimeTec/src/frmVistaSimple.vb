@@ -919,6 +919,10 @@ Public Class frmVistaSimple
         End If
         ' Table and info forms opened from this window are always closed with it.
         cerrarFormAux()
+        ' Closed, the window no longer draws the view: the view draws itself, on a canvas of its
+        ' own that keeps the window's last picture.
+        RemoveHandler miVista.dibujaLienzo, AddressOf miVista_DibujaLienzo
+        miVista.Lienzo = New PictureBox With {.Image = picMapa.Image}
 
     End Sub
 

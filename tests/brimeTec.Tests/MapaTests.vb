@@ -12,14 +12,7 @@ Public Class MapaTests
     <Fact>
     Public Sub SheetShowsItsTitleItsMapAndItsScaleBar()
         Dim proyecto As New clsProyectoMisSapos(GetType(MapaTests).Assembly)
-        Dim vista As New clsVista(proyecto, 1, 0, 0, 2000, 1000)
-        Dim capa As New clsCapaShape("Acuifero", TipoFormas.Poligonos, New ArrayList From {New clsCampo("ID", "System.Int32", 11)})
-        capa.ModoEdicion = True
-        capa.Add(funShapes.creaPoligono(1, {New PointF(500, 0), New PointF(500, 1000), New PointF(1500, 1000), New PointF(1500, 0), New PointF(500, 0)}), New Object() {1})
-        Dim fichero As New clsArchivo(IO.Path.Combine(ProyectoTests.DirNuevo(), "acuifero.shp"), "", "", "")
-        Assert.True(capa.ficheroCapaEscribe(fichero))
-        vista.AddCapa(TipoCapa.tipoShape, fichero)
-        vista.Item(0).Visible = True
+        Dim vista = VistaConCuadrado(proyecto)
         Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 600)
         Dim marco As New clsGrafiVista(50, 80, 700, 400, vista)
         mapa.Add(marco, False)
@@ -31,4 +24,37 @@ Public Class MapaTests
         Assert.Equal({Color.Black.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(101, 542).ToArgb, imagen.GetPixel(799, 542).ToArgb})
         Assert.Equal({CType(vista.Item(0).MiLeyenda(0), funGDI.clsSimbolo).ColorSimbolo.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(240, 440).ToArgb, imagen.GetPixel(400, 95).ToArgb})
     End Sub
+
+    ' A view shown in its window (frmVistaSimple) and closed, then put in a 700 x 350 frame of a
+    ' sheet: its 1000 m square shows square, drawn at the frame's size, not the closed window's
+    ' picture stretched into the frame.
+    <Fact>
+    Public Sub ViewClosedInItsWindowShowsInTheFrameAtTheFramesSize()
+        Dim proyecto As New clsProyectoMisSapos(GetType(MapaTests).Assembly)
+        Dim vista = VistaConCuadrado(proyecto)
+        Using fVista As New frmVistaSimple(vista)
+            AddHandler fVista.Shown, Sub() fVista.Close()
+            fVista.ShowDialog()
+            Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 600)
+            mapa.Add(New clsGrafiVista(50, 80, 700, 350, vista), False)
+            Dim imagen = CType(funMisce.grabaMap2Imagen(mapa), Bitmap)
+            Dim nColor = CType(vista.Item(0).MiLeyenda(0), funGDI.clsSimbolo).ColorSimbolo.ToArgb
+            Dim cuadro = (From x In Enumerable.Range(50, 700) From y In Enumerable.Range(80, 350) Where imagen.GetPixel(x, y).ToArgb = nColor Select New Point(x, y)).ToList
+            Dim nAlto = cuadro.Max(Function(p) p.Y) - cuadro.Min(Function(p) p.Y)
+            Assert.InRange(cuadro.Max(Function(p) p.X) - cuadro.Min(Function(p) p.X), nAlto - 2, nAlto + 2)
+        End Using
+    End Sub
+
+    ' A 2000 x 1000 m view holding a layer with a 1000 m square in its middle.
+    Private Shared Function VistaConCuadrado(proyecto As clsProyectoMisSapos) As clsVista
+        Dim vista As New clsVista(proyecto, 1, 0, 0, 2000, 1000)
+        Dim capa As New clsCapaShape("Acuifero", TipoFormas.Poligonos, New ArrayList From {New clsCampo("ID", "System.Int32", 11)})
+        capa.ModoEdicion = True
+        capa.Add(funShapes.creaPoligono(1, {New PointF(500, 0), New PointF(500, 1000), New PointF(1500, 1000), New PointF(1500, 0), New PointF(500, 0)}), New Object() {1})
+        Dim fichero As New clsArchivo(IO.Path.Combine(ProyectoTests.DirNuevo(), "acuifero.shp"), "", "", "")
+        Assert.True(capa.ficheroCapaEscribe(fichero))
+        vista.AddCapa(TipoCapa.tipoShape, fichero)
+        vista.Item(0).Visible = True
+        Return vista
+    End Function
 End Class
