@@ -4,7 +4,8 @@ Partial Public Class clsGrafico
 
     ''' <summary>
     ''' Common start of every constructor: visible, no series, a title, an X axis and two
-    ''' vertical axes (the second hidden until a series uses it), frame and margins.
+    ''' vertical axes (dibujarClase draws the second only while a visible series uses it), frame
+    ''' and margins.
     ''' </summary>
     Private Sub iniciaClase()
         sNombre = APLI_TRASERO_ITEM_GRAFICO
@@ -30,7 +31,6 @@ Partial Public Class clsGrafico
         oEjeY_2 = New clsEje
         oEjeY_2.Nombre = APLI_TRASERO_ITEM_EJEY
         oEjeY_2.Orientacion = 270
-        oEjeY_2.Visible = False
         marcoGrafica = True
         pintaCuadricula = True
         bordeSuperior = 40

@@ -29,7 +29,8 @@ Public Class GraficoManantialTests
 
     ' A spring read nine times over six days, on its own interpretation: the stored-volume series
     ' (in minutes as the point's loaders leave it) is drawn in days like the rest, so the X axis
-    ' runs to 6, not 8640, also when the point is set again and the chart refreshed.
+    ' runs to 6, not 8640, also when the point is set again and the chart refreshed; drawn, its
+    ' green line shows on the second axis.
     <Fact>
     Public Sub GraficoManantialLlevaElVolumenEnDias()
         Dim oEnsayo = ensayoConEscalones(180, 4, 360, 8, 540, 12)
@@ -44,5 +45,9 @@ Public Class GraficoManantialTests
         oInter.PuntoObserva = oEnsayo.elManantial
         Assert.True(refrescaGrafico(oEnsayo, oInter, elGrafico))
         Assert.Equal(6.0F, CType(funTrasero.funGraficos.buscaSeriePorTag(elGrafico, sSerie3).SerieDatos, funTrasero.clsSerieDatosXY).X_max)
+        Using bmp As New Drawing.Bitmap(600, 400), lienzo = Drawing.Graphics.FromImage(bmp)
+            elGrafico.dibujarClase(lienzo, New Drawing.RectangleF(0, 0, 600, 400), True, 0, 1)
+            Assert.Contains(Enumerable.Range(0, 600 * 400), Function(p) bmp.GetPixel(p Mod 600, p \ 600).ToArgb = Drawing.Color.Green.ToArgb)
+        End Using
     End Sub
 End Class

@@ -38,7 +38,6 @@ Public Class GraficoTests
         Assert.False(g.AddSerie(New clsRepresentaSerie(xy)))
         Assert.True(g.AddSerie(New clsRepresentaSerie(New clsSerieDatosTempo)))
         Assert.Equal(1, g.Count)
-        Assert.False(g.SegundoEjeVertical.Visible)
     End Sub
 
     ' The title is written centred on the point it is given (alignment CC), so the graph hands it the middle of
