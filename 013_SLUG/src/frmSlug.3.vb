@@ -241,8 +241,8 @@ Partial Public Class frmSlug
             If funDeclara.bVerNotas Then
                 Me.muestraNotas(sNotas)
             End If
-            Me.fDatInter.meteVariablesOptimizacion(esaInterpretacion)       ' Meto variables
-            Me.fDatEnsayo.cambiaItemLista(esaInterpretacion)                ' Cambio el item en la lista
+            If Me.fDatInter.Interpretacion Is esaInterpretacion Then Me.fDatInter.meteVariablesOptimizacion(esaInterpretacion)       ' Meto variables
+            If Me.fDatEnsayo.Ensayo Is eseEnsayo Then Me.fDatEnsayo.cambiaItemLista(esaInterpretacion)                ' Cambio el item en la lista
             Me.fDatInter.HayCambios = True
             ' The chart form can be closed on its own, so it is touched only while it still exists
             ' and is not disposed.
@@ -440,13 +440,13 @@ Partial Public Class frmSlug
         ' the chart is built from what it already holds.
         If Not esaInterpretacion.hayDatos Then
             If Not esaInterpretacion.hayCurva Then
-                funSLUG.funCalculos.LlamaCalculos(Me.fDatEnsayo.Ensayo, esaInterpretacion,
+                funSLUG.funCalculos.LlamaCalculos(esaInterpretacion.MiEnsayo, esaInterpretacion,
                                                   True, True, True,
                                                   funDeclara.ITEMAX, funDeclara.ERMIN, funDeclara.DIFER, 0.5)
             End If
         End If
 
-        eGrafi = funSLUG.funSlug.creaGrafico(Me.fDatEnsayo.Ensayo, esaInterpretacion, bTodasVisibles)
+        eGrafi = funSLUG.funSlug.creaGrafico(esaInterpretacion.MiEnsayo, esaInterpretacion, bTodasVisibles)
 
         Return eGrafi
     End Function

@@ -339,7 +339,7 @@ Partial Public Class frmSlug
             oG = fGrafi.ElGrafico
             ' The existing graph is recalculated in place; if that returns False the graph is
             ' built again from scratch.
-            If funSLUG.funSlug.refrescaGrafico(fDatEnsayo.Ensayo, esaInterpretacion, oG) Then
+            If funSLUG.funSlug.refrescaGrafico(esaInterpretacion.MiEnsayo, esaInterpretacion, oG) Then
                 fGrafi.Interpretacion = esaInterpretacion
                 fGrafi.refrescar(True, True)
             Else

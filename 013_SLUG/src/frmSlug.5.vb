@@ -147,27 +147,32 @@ End Sub
 
 Private Sub fGrafi_CambioEnGrafico(ByVal elGrafico As funTrasero.clsGrafico, ByVal laInterpreta As funSLUG.clsInterpretaSlug) Handles fGrafi.CambioEnGrafico
 
-    fDatMedida.cambiaUtil(laInterpreta.MiEnsayo.LasMedidas)
-    fDatEnsayo.Ensayo.LasMedidas = laInterpreta.MiEnsayo.LasMedidas    ' para que no pierda los retoques
+    ' The graph marks the readings of its interpretation's own test; the readings panel takes the
+    ' marks only when it holds that test.
+    If fDatMedida.Ensayo Is laInterpreta.MiEnsayo Then fDatMedida.cambiaUtil(laInterpreta.MiEnsayo.LasMedidas)
 
 End Sub
 
 Private Sub fGrafi_CambioEnInterpreta(ByVal laInterpretacion As funSLUG.clsInterpretaSlug) Handles fGrafi.CambioEnInterpreta
 
-    fDatInter.meteVariablesOptimizacion(laInterpretacion)
-    fDatEnsayo.cambiaItemLista(laInterpretacion)
+    ' The graph's interpretation is simulated on its own test; the panels are refreshed only when
+    ' they show it. The graph is refreshed only when the simulation reports success.
+    If fDatInter.Interpretacion Is laInterpretacion Then fDatInter.meteVariablesOptimizacion(laInterpretacion)
+    If fDatEnsayo.Ensayo Is laInterpretacion.MiEnsayo Then fDatEnsayo.cambiaItemLista(laInterpretacion)
 
-    ' The graph is refreshed only when the simulation reports success.
-    If calculaSimulacion(fDatEnsayo.Ensayo, fDatInter.Interpretacion) Then
+    If calculaSimulacion(laInterpretacion.MiEnsayo, laInterpretacion) Then
         refrescaGrafico(fGrafi.Interpretacion)
     End If
 
 End Sub
 
 Private Sub fGrafi_EjecutarInterpretacion() Handles fGrafi.EjecutarInterpretacion
-    ' Reuses the menu handler, so running the fit from the graph window behaves exactly like the
-    ' menu.
-    mnuHerOpti_Click(mnuHerOpti, New EventArgs())
+    ' The menu's fit, run on the graph's own interpretation and its test, which need not be the
+    ' ones on screen.
+    Dim laInt As funSLUG.clsInterpretaSlug = fGrafi.Interpretacion, nHab As Boolean = laInt.hayCurva
+    If calculaInterpretacion(laInt.MiEnsayo, laInt) Then
+        If nHab Then refrescaGrafico(laInt) Else muestraGrafico(laInt)
+    End If
 End Sub
 
 Private Sub fGrafi_MeCierro() Handles fGrafi.MeCierro
