@@ -169,6 +169,55 @@ Public Class PanelesTests
         End Try
     End Sub
 
+    ' Test A's graph stays open while test B (other readings) is on the panels: a point unmarked in
+    ' the graph, its Simular and its Ajustar act on A; B keeps its readings and the graph stays A's.
+    <Fact>
+    Public Sub Grafico_de_un_ensayo_actua_sobre_el_con_otro_en_pantalla()
+        Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
+        declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
+        declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
+        declara.GetField("oArchiBD").SetValue(Nothing, New funGene.clsArchivo())
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Dim fSlug As New SLUG.frmSlug, grafi As funSLUG.frmGraficoSlug = Nothing
+        Try
+            fSlug.Show()
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim campo = Function(n As String) GetType(SLUG.frmSlug).GetField(n, flags).GetValue(fSlug)
+            Dim pozo As clsPozoEnsayo = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0)
+            Dim a As clsEnsayoSlug = pozo.LosEnsayos(0), b As New clsEnsayoSlug(pozo)
+            pozo.AddEnsayo(b)
+            For Each e In {a, b}
+                e.TipoEnsayo = tipo_ensayo.NivelVar : e.NivelIni = 10 : e.H0 = 0.5 : e.H = 10 : e.LW = 5
+                e.RC = 0.05F : e.RW = 0.1F : e.LI = 2 : e.LasMedidas.Clear()
+                For t = 1 To If(e Is a, 8, 5)
+                    e.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = t, .Nivel = CSng(10 - 0.5 * Math.Exp(-t / If(e Is a, 2, 4))), .Util = True, .Observa = ""})
+                Next
+                e.LasInterpretaciones(0).MODO = metodo_interpreta.Hvorslev
+                funCalculos.LlamaCalculos(e, e.LasInterpretaciones(0), False, False, True, 50, 0.001F, 0.00001F, 0.5)
+            Next
+            Dim ensayo As Object = campo("_fDatEnsayo"), inter As Object = campo("_fDatInter")
+            ensayo.Ensayo = a : inter.Interpretacion = a.LasInterpretaciones(0)
+            GetType(SLUG.frmSlug).GetMethod("muestraGrafico", flags).Invoke(fSlug, {a.LasInterpretaciones(0)})
+            ensayo.Ensayo = b : inter.Interpretacion = b.LasInterpretaciones(0)
+            grafi = CType(campo("_fGrafi"), funSLUG.frmGraficoSlug)
+            Dim deGrafi = Function(n As String) GetType(funSLUG.frmGraficoSlug).GetField(n, flags).GetValue(grafi)
+            ' Point 2 selected and unmarked, then Aplicar.
+            GetType(funSLUG.frmGraficoSlug).GetField("aCampoR", flags).SetValue(grafi, New Integer() {0, 2})
+            CType(deGrafi("_chkPuntos"), CheckBox).Checked = False
+            GetType(funSLUG.frmGraficoSlug).GetMethod("cmdOK_Click", flags).Invoke(grafi, {deGrafi("_cmdOK_1"), EventArgs.Empty})
+            Assert.NotSame(a.LasMedidas, b.LasMedidas)
+            CType(deGrafi("_mnuHerSimula"), ToolStripMenuItem).PerformClick()
+            Assert.Equal(8.0F, a.LasInterpretaciones(0).SerieMedidasCorregidas.X_max)
+            CType(deGrafi("_mnuHerOptimiza"), ToolStripMenuItem).PerformClick()
+            Assert.Same(a.LasInterpretaciones(0), grafi.Interpretacion)
+        Finally
+            grafi?.Dispose()
+            fSlug.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
     ' The interpretation panel's decimal fields, typed into as the user types.
     <Fact>
     Public Sub Interpretacion_B_y_Le_admiten_decimales()
