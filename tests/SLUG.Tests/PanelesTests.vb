@@ -132,12 +132,9 @@ Public Class PanelesTests
         f.MdiParent.Dispose()
     End Sub
 
-    ' The main window, with Main's dates, data file and Spanish dates, holds a variable-head test's
-    ' readings (to 180 s) in the measurements panel and another test, starting with it, on the test
-    ' panel: a new initial level and Guardar give H0 and the duration to the readings' test, and the
-    ' panel shows the other test's end.
-    <Fact>
-    Public Sub Guardar_da_la_duracion_de_las_medidas_a_su_ensayo()
+    ' The main window with what Main sets first (dates, data file) and Spanish dates; the test is
+    ' handed the window and its private fields by name. Afterwards runs before the window goes.
+    Private Shared Sub ConVentanaPrincipal(ByVal prueba As Action(Of SLUG.frmSlug, Func(Of String, Object)), Optional ByVal despues As Action = Nothing)
         Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
         declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
         declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
@@ -147,7 +144,20 @@ Public Class PanelesTests
         Dim fSlug As New SLUG.frmSlug
         Try
             fSlug.Show()
-            Dim campo = Function(n As String) GetType(SLUG.frmSlug).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fSlug)
+            prueba(fSlug, Function(n) GetType(SLUG.frmSlug).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fSlug))
+        Finally
+            despues?.Invoke()
+            fSlug.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
+    ' The main window holds a variable-head test's readings (to 180 s) in the measurements panel and
+    ' another test, starting with it, on the test panel: a new initial level and Guardar give H0 and
+    ' the duration to the readings' test, and the panel shows the other test's end.
+    <Fact>
+    Public Sub Guardar_da_la_duracion_de_las_medidas_a_su_ensayo()
+        ConVentanaPrincipal(Sub(fSlug, campo)
             Dim pozo As clsPozoEnsayo = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0)
             Dim variable As clsEnsayoSlug = pozo.LosEnsayos(0)
             Dim otro As New clsEnsayoSlug(pozo) With {.FechaInicio = variable.FechaInicio}
@@ -163,27 +173,16 @@ Public Class PanelesTests
             CType(medidas, funGene.funDeclara.IFormuChild).sacaDatos()
             Assert.Equal({180.0F, 0.0F, 10.0F, 0.0F}, {variable.nDuracion, otro.nDuracion, variable.H0, otro.H0})
             Assert.Equal(Format(otro.FechaInicio, "dd/MM/yyyy HH:mm"), CType(ensayo, Form).Controls.Find("lblDatos_12", True)(0).Text)
-        Finally
-            fSlug.Dispose()
-            Threading.Thread.CurrentThread.CurrentCulture = cultura
-        End Try
+        End Sub)
     End Sub
 
     ' Test A's graph stays open while test B (other readings) is on the panels: a point unmarked in
     ' the graph, its Simular and its Ajustar act on A; B keeps its readings and the graph stays A's.
     <Fact>
     Public Sub Grafico_de_un_ensayo_actua_sobre_el_con_otro_en_pantalla()
-        Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
-        declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
-        declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
-        declara.GetField("oArchiBD").SetValue(Nothing, New funGene.clsArchivo())
-        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        Dim fSlug As New SLUG.frmSlug, grafi As funSLUG.frmGraficoSlug = Nothing
-        Try
-            fSlug.Show()
+        Dim grafi As funSLUG.frmGraficoSlug = Nothing
+        ConVentanaPrincipal(Sub(fSlug, campo)
             Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-            Dim campo = Function(n As String) GetType(SLUG.frmSlug).GetField(n, flags).GetValue(fSlug)
             Dim pozo As clsPozoEnsayo = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0)
             Dim a As clsEnsayoSlug = pozo.LosEnsayos(0), b As New clsEnsayoSlug(pozo)
             pozo.AddEnsayo(b)
@@ -211,11 +210,7 @@ Public Class PanelesTests
             Assert.Equal(8.0F, a.LasInterpretaciones(0).SerieMedidasCorregidas.X_max)
             CType(deGrafi("_mnuHerOptimiza"), ToolStripMenuItem).PerformClick()
             Assert.Same(a.LasInterpretaciones(0), grafi.Interpretacion)
-        Finally
-            grafi?.Dispose()
-            fSlug.Dispose()
-            Threading.Thread.CurrentThread.CurrentCulture = cultura
-        End Try
+        End Sub, Sub() grafi?.Dispose())
     End Sub
 
     ' The interpretation panel's decimal fields, typed into as the user types.
