@@ -392,7 +392,7 @@ Public Module funDeclara
         APLI_PIBE_AVISO150 = "The parameters introduced for calculation are not correct"
         APLI_PIBE_AVISO151 = "Interpretation does not converge"
         APLI_PIBE_AVISO152 = "Simulation..."
-        APLI_PIBE_AVISO155 = "Calculation error"
+        APLI_PIBE_AVISO155 = "Error calculation"
 
         APLI_PIBE_AVISO159 = "Real drawdown"
         APLI_PIBE_AVISO160 = "Theoretical drawdown"
