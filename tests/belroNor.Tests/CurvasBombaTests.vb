@@ -82,4 +82,59 @@ Public Class CurvasBombaTests
             RemoveHandler Application.ThreadException, anota
         End Try
     End Sub
+
+    ' One design point: the head curve H = H0 + K·Q^M passes through it, starts at 1.33 times its
+    ' head and reaches 0 at twice its flow.
+    <Fact>
+    Public Sub CurvaCaracteristicaDesdeUnPunto()
+        Dim c As New clsCurvaBomba
+        c.add(New PointF(36, 30))
+        calculaCurvaCaracteristicaBomba(c)
+        Dim H = Function(q As Double) c.misVaris(1) + c.misVaris(2) * q ^ c.misVaris(3)
+        Assert.Equal(39.9, c.misVaris(1), 6)
+        Assert.Equal(30, H(0.01), 4)
+        Assert.Equal(0, H(0.02), 4)
+    End Sub
+
+    ' Two points give the efficiency parabola through the origin; other counts give zeros.
+    <Fact>
+    Public Sub CurvaRendimiento()
+        Dim c As New clsCurvaBomba
+        c.add(New PointF(10, 50))
+        c.add(New PointF(20, 80))
+        calculaCurvaRendimientoBomba(c)
+        Assert.Equal(-0.1, c.misVaris(1), 6)
+        Assert.Equal(6, c.misVaris(2), 6)
+        c.add(New PointF(30, 90))
+        calculaCurvaRendimientoBomba(c)
+        Assert.Equal(0, c.misVaris(1))
+    End Sub
+
+    ' A curve list goes to XML and back; curves are renumbered 1..n as they are read.
+    <Fact>
+    Public Sub ListadoCurvasXML()
+        Dim lista As New clsListadoCurvas With {.Nombre = "Bombas"}
+        For Each nom In {"B", "A"}
+            Dim c As New clsCurvaBomba With {.Nombre = nom, .Tipo = clsCurvaBomba.Tipo_Curva_Bomba.Caracteristica}
+            c.add(New PointF(10, 40)) : c.add(New PointF(20, 30))
+            lista.addCurva(c)
+        Next
+        Dim sw As New IO.StringWriter
+        Dim w As New Xml.XmlTextWriter(sw)
+        w.WriteStartElement("raiz")
+        Assert.True(lista.SerializaXML(w))
+        w.WriteEndElement() : w.Flush()
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(sw.ToString)
+        Dim leida As New clsListadoCurvas
+        Assert.True(leida.DeSerializaXML(0, "/raiz/", doc))
+        Assert.Equal("Bombas", leida.Nombre)
+        Assert.Equal({"B", "A"}, leida.LasCurvas.Select(Function(x) x.Nombre).ToArray)
+        Assert.Equal(2, leida.LasCurvas(1).IDE)
+        Assert.Equal(2, leida.LasCurvas(1).count)
+        Assert.Equal(clsCurvaBomba.Tipo_Curva_Bomba.Caracteristica, leida.LasCurvas(0).Tipo)
+        leida.reordenaCurvasNombre()
+        Assert.Equal("A", leida.LasCurvas(0).Nombre)
+        Assert.Equal(1, leida.LasCurvas(0).IDE)
+    End Sub
 End Class

@@ -58,4 +58,71 @@ Public Class TarifasTests
                                Assert.EndsWith("(bis)", Control(Of TextBox)(f, "txtDatos_2").Text)
                            End Sub)
     End Sub
+
+    ' A tariff set is written to its XML file and read back whole. The file keeps dates as
+    ' dd/MM/yyyy and reads them by the current culture, so the test runs in Spanish; the file
+    ' stands in the working folder, as clsArchivo joins folders with "\".
+    <Fact>
+    Public Sub TarifasSeGuardanYSeLeen()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "belroNorTar" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim antes As String = IO.Directory.GetCurrentDirectory()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        IO.Directory.SetCurrentDirectory(dir)
+        Try
+            Dim tars As New clsTarifas With {.Año = 2023}
+            cargaValoresDefecto(tars)
+            tars.LasTarifas(0).aCostEne(3, 1) = 0.125
+            cargaReactivaDefecto(tars.LasTarifas(0))
+            Dim nombre As String = "mis tarifas." & funDeclara.APLI_IXSAVEL_TARI_EXT
+            Assert.True(tars.ficheroEscribe(New funGene.clsArchivo(nombre)))
+            Assert.True(IO.File.Exists(nombre))
+
+            Dim leidas As New clsTarifas
+            Assert.True(leidas.ficheroLee(New funGene.clsArchivo(nombre)))
+            Assert.Equal(tars.count, leidas.count)
+            Assert.Equal(2023, leidas.Año)
+            Assert.Equal("2.0A", leidas.LasTarifas(0).Nombre)
+            Assert.Equal(0.125, leidas.LasTarifas(0).aCostEne(3, 1), 6)
+            Assert.Equal(0.8F, leidas.LasTarifas(0).aCostRea(1).nHasta)
+        Finally
+            IO.Directory.SetCurrentDirectory(antes)
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+            IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ' Weekends are holidays; listed holidays move into the tariff year, and 29 February of a
+    ' leap year is dropped in a common year.
+    <Fact>
+    Public Sub FestivosDelAñoDeLaTarifa()
+        Dim tars As New clsTarifas With {.Año = 2023}
+        tars.aFestivos.Clear()
+        tars.aFestivos.Add(New Date(2020, 1, 6))
+        tars.aFestivos.Add(New Date(2020, 2, 29))
+        Assert.True(cambiaFestivos(tars))
+        Assert.Equal(365, tars.DiasFestivos.GetUpperBound(0))
+        Assert.True(tars.DiasFestivos(1))   ' domingo 1/1/2023
+        Assert.False(tars.DiasFestivos(2))  ' lunes
+        Assert.True(tars.DiasFestivos(6))   ' 6 de enero, viernes
+        Assert.Equal({New Date(2023, 1, 6)}, tars.aFestivos.ToArray)
+    End Sub
+
+    ' The holiday dialog of a tariff: a holiday unticked and Aceptar hand back the tariff without it.
+    <Fact>
+    Public Sub FestivosDesmarcadoSeQuitaAlAceptar()
+        Dim tars As New clsTarifas With {.Año = 2023}
+        tars.aFestivos.Clear()
+        tars.aFestivos.AddRange({New Date(2023, 1, 6), New Date(2023, 12, 25)})
+        Using f As New frmFestivos(tars)
+            f.Show()
+            Dim lista = CType(f.Controls.Find("chkList_1", True)(0), CheckedListBox)
+            lista.SelectedIndex = 1
+            lista.SetItemChecked(1, False)
+            CType(f.Controls.Find("BAceptar_1", True)(0), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+            Assert.Equal({New Date(2023, 1, 6)}, f.Tarifas.aFestivos.ToArray)
+        End Using
+    End Sub
 End Class
