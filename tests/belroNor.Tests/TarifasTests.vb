@@ -33,8 +33,7 @@ Public Class TarifasTests
         Return CType(GetType(frmTarifasPerso).GetProperty(sNombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), T)
     End Function
 
-    ' Another row picked in the tariffs editor's list shows that tariff's data (its detail grid
-    ' had been styled before its columns were rebuilt).
+    ' Another row picked in the tariffs editor's list shows that tariff's data.
     <Fact>
     Public Sub TarifasPersoOtraFilaMuestraSuTarifa()
         ConEditorDeTarifas(Sub(f, tars, errores)

@@ -1,8 +1,8 @@
 Imports braraZo
 
 Public Class AvisoTests
-    ' funTrasero's frmEstadillo shows this notice while it fills its table. Under Mono a window rebuilt after it was shown
-    ' (ShowInTaskbar changed in Load) got paint messages after Close, and the application stopped.
+    ' The notice funTrasero's frmEstadillo shows while it fills its table stays one window from Show to
+    ' cerrarMe: its handle is made once.
     <Fact>
     Public Sub ElAvisoDeCargaSeMuestraEnUnaSolaVentana()
         Dim ventanas As Integer

@@ -3,8 +3,8 @@ Imports braraZo
 Imports funGene
 
 Public Class DataGridTests
-    ' With the caption shown, the painted column headers sit in the header band below it: they were
-    ' painted from the top of the control, over the caption, and left the grid's own headers bare.
+    ' With the caption shown, the painted column headers fill the header band below it and leave the
+    ' caption clear.
     <Fact>
     Public Sub LasCabecerasQuedanBajoElTitulo()
         Dim dt As New DataTable("Tramos")

@@ -1,9 +1,8 @@
 Imports braraZo
 
 Public Class NotasTests
-    ' The notes window of the fits (funPibe's characteristic curve, SLUG's interpretation): under Mono a window
-    ' rebuilt after it was shown (ShowInTaskbar changed in Load) got paint messages after Close, and the
-    ' dialog that opened it stopped.
+    ' The notes window of the fits (funPibe's characteristic curve, SLUG's interpretation) stays one
+    ' window from Show to Close: its handle is made once.
     <Fact>
     Public Sub LasNotasSeMuestranEnUnaSolaVentana()
         Dim ventanas As Integer
