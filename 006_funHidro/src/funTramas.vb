@@ -261,7 +261,7 @@ Public Module funTramas
             ' Alternante stacks one row of each layer in turn down the area, cycling through the
             ' layers. The running top is passed in place of the height, and each pattern, seeing
             ' Alternante, starts its rows there, so each call draws one band. Each layer's offset
-            ' is its band height, so it must be above zero for the loop to move down.
+            ' is its band height; a layer with no offset takes one row of its own cell size.
             Case tipo_trama.Alternante
                 Dim nk As Integer = 0
                 Dim nfAlto As Single = 0
@@ -272,7 +272,7 @@ Public Module funTramas
                     ' symbols changes from band to band.
                     nk += 1
                     pintaTrama(draw, nnWidth, nfAlto, laParteTrama, laTrama.TipoTrama, nk)
-                    nfAlto += laParteTrama.desplazamiento
+                    nfAlto += If(laParteTrama.desplazamiento > 0, laParteTrama.desplazamiento, laParteTrama.tamTrama)
                     nj += 1
                     If nj >= laTrama.PartesDeLaTrama.Count Then nj = 0
                 Loop

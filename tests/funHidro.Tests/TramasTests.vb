@@ -28,4 +28,16 @@ Public Class TramasTests
         Assert.Empty(erroresDe(Sub() frmDibujoTrama.Instance(New clsTrama(1, "a101010150200")).Show()))
         frmDibujoTrama.Instance(Nothing).Dispose()
     End Sub
+
+    ' Two catalogue layers with no offset (Arenas and Arcilla) drawn in turn: the drawing ends
+    ' and reaches the foot of the area.
+    <Fact>
+    Public Sub DibuTramaAlternanteSinDesplazamientoLlegaAlPie()
+        Dim oTrama As New clsTrama(1, "b122011500000123011500000")
+        Dim bmp As New Drawing.Bitmap(120, 90)
+        Dim hilo As New Threading.Thread(Sub() funTramas.dibuTrama(Drawing.Graphics.FromImage(bmp), 0, 0, 120, 90, oTrama)) With {.IsBackground = True}
+        hilo.Start()
+        Assert.True(hilo.Join(10000))
+        Assert.Contains(Enumerable.Range(0, 120), Function(x) bmp.GetPixel(x, 80).A > 0)
+    End Sub
 End Class
