@@ -475,6 +475,7 @@ Public Class frmSelecCroquis
 
         Me.DaButi()
         bMeMeto = True
+        Me.escribeEnTSTB(CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager))
     End Sub
 
     Private Sub iniFormu()

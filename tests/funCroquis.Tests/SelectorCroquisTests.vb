@@ -47,4 +47,26 @@ Public Class SelectorCroquisTests
             Assert.Equal(0, PintaCroquisTests.pixeles(caja, oscuro))
         End Using
     End Sub
+
+    ' Filtrar on NOMBRE, then Filtrar with an empty text: the first well is current again, the box
+    ' draws its sketch and the counter shows its place.
+    <Fact>
+    Public Sub FiltrarMuestraElPozoActual()
+        Dim p = proyectoConPozos()
+        p.LosCroquis(0) = PintaCroquisTests.pozoConCroquis(p)
+        Using f = frmSelecCroquis.Instance(p)
+            f.Show()
+            Application.DoEvents()
+            Dim barra = CType(f.Controls.Find("ToolStrip1", True)(0), ToolStrip)
+            CType(barra.Items("cmbCampos"), ToolStripComboBox).SelectedItem = "NOMBRE"
+            For Each texto In {"2", ""}
+                barra.Items("ToolStripTextBox2").Text = texto
+                barra.Items("cmdBoton_22").PerformClick()
+            Next
+            Application.DoEvents()
+            Assert.Same(p.LosCroquis(0), f.CroquisSeleccinado)
+            Assert.Matches("^1 .* 3$", barra.Items("ToolStripTextBox1").Text)
+            Assert.True(PintaCroquisTests.pixeles(CType(f.Controls.Find("picMapa", True)(0), PictureBox), Function(c) c.R < 150 AndAlso c.G < 150 AndAlso c.B < 150) > 100)
+        End Using
+    End Sub
 End Class
