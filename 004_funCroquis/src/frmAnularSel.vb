@@ -175,7 +175,7 @@ Public Class frmAnularSel
             etiq(iii).ForeColor = Color.DarkBlue
             panAnulares.Controls.Add(etiq(iii))
             etiq(iii).BringToFront()
-            pintaTexto(graf, misPic(iii).Left, 10, elAnularIN.nDimExt.ToString, panDiam.Font, Color.Blue, AlineacionesTexto.CC, 0, True)
+            pintaTexto(graf, misPic(iii).Left, 10, elAnularIN.nDimExt.ToString, panDiam.Font, Color.Blue, AlineacionesTexto.CR, 0, True)
             If iii > 0 Then
                 indi = 100 + iii
                 etiq(indi) = New Label
