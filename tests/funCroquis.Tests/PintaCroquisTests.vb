@@ -65,8 +65,8 @@ Public Class PintaCroquisTests
         Return n
     End Function
 
-    ' The well drawn as a water column: the sketch window draws it (the base class drew nothing),
-    ' with the water's blue and the bore's walls.
+    ' The well drawn as a water column: the sketch window draws it, with the water's blue and the
+    ' bore's walls.
     <Fact>
     Public Sub CroquisDibujaElPozo()
         Dim p = proyecto()

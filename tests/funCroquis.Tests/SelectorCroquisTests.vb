@@ -14,7 +14,7 @@ Public Class SelectorCroquisTests
     End Function
 
     ' The selector lists the three wells and nothing else, with the first one current, and its
-    ' Load raises nothing (a blank row made current gave DBNull to CroquisSeleccinado).
+    ' Load raises nothing.
     <Fact>
     Public Sub SelectorListaLosPozosSinFilasEnBlanco()
         Dim p = proyectoConPozos()
@@ -30,8 +30,8 @@ Public Class SelectorCroquisTests
         Assert.Empty(errores)
     End Sub
 
-    ' The 'Croquis seleccionado' box draws the current well's sketch (it stayed blank), and is
-    ' cleared when the current well is one without sketch data.
+    ' The 'Croquis seleccionado' box draws the current well's sketch, and is cleared when the
+    ' current well is one without sketch data.
     <Fact>
     Public Sub SelectorDibujaElCroquisDelPozoActual()
         Dim p = proyectoConPozos()
