@@ -155,6 +155,10 @@ Public Class frmCalcuLLU
 
     Dim oSerieFiltrada As clsSerieDatosTempo
     If iTipo = 1 Then
+      ' The checks below trim each series in place once it passes; these copies put them back if a
+      ' later check fails, so that a corrected period starts from whole series.
+      Dim laCopiaP As clsSerieDatosTempo = _miSerieP.clonaClase
+      Dim laCopiaETP As clsSerieDatosTempo = _miSerieETP.clonaClase
       bReturn = DaButi()
 
       ' DaButi gives no message, so the date order is checked again here to tell the user why.
@@ -180,7 +184,7 @@ Public Class frmCalcuLLU
       If bReturn AndAlso _miSerieP.obtenerNumeroDatosMalos(dFechaDesde, dFechaHasta) > 0 Then
         MsgBox(APLI_TRASERO_AVISO5_1 & "." & vbCrLf & APLI_TRASERO_AVISO6 & ".", MsgBoxStyle.Exclamation)
         bReturn = False
-      ElseIf _miSerieP.FechaInicio <> dFechaDesde Or _miSerieP.FechaFinal <> dFechaHasta Then
+      ElseIf bReturn AndAlso (_miSerieP.FechaInicio <> dFechaDesde Or _miSerieP.FechaFinal <> dFechaHasta) Then
         oSerieFiltrada = _miSerieP.clonaClase
         _miSerieP.copiaRestringida(oSerieFiltrada, dFechaDesde, dFechaHasta, 1.0!)
         ' After copiaRestringida the end date is compared again; a mismatch rejects the period.
@@ -228,8 +232,10 @@ Public Class frmCalcuLLU
         bCerrarForm = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
       Else
-        ' On any failed check the dialog stays open, DialogResult is not set and bCerrarForm stays
-        ' False.
+        ' On any failed check the dialog stays open, DialogResult is not set, bCerrarForm stays
+        ' False and the series are as they were before this click.
+        _miSerieP = laCopiaP
+        _miSerieETP = laCopiaETP
         Exit Sub
       End If
     Else
