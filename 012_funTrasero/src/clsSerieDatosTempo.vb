@@ -26,9 +26,9 @@ Public Class clsSerieDatosTempo
 #Region "Implementaciones ITratamiemto"
     Public Property FechaFinal As Date Implements ITratamientoTempo.FechaFinal
         Get
-            ' The end date is the date of the last slot. An empty series reports the date of slot
-            ' 1.
-            Return redondeaFecha(Index(fMax(1, numDatos)), TratamientoTemporal, False)
+            ' The end date is the end of the last slot, which spans Intervalo steps. An empty series
+            ' reports the end of slot 1.
+            Return redondeaFecha(Index(fMax(1, numDatos)), TratamientoTemporal, Intervalo, False)
         End Get
         Set(value As Date)
             ' No hago nada

@@ -32,4 +32,21 @@ Public Class AgrupaSerieTests
             Assert.Equal({780.0F, 2220.0F}, lluvia.obtenerDatosVector(f.Tempo).Skip(1))
         End Using
     End Sub
+
+    ' Monthly rain Oct 2008 - Sep 2009 (10, 20, ... 120 mm) grouped by 3 months gives four quarters, the last one
+    ' ending on 30 September, with their sums.
+    <Fact>
+    Public Sub AgruparEnTrimestresDaLosCuatroConSusSumas()
+        Dim v(12) As Single
+        For m As Integer = 1 To 12 : v(m) = 10 * m : Next
+        Dim lluvia As New clsSerieDatosTempo("Lluvia", #10/1/2008#, v, Tratamiento_Temporal.mensual) With {.TipoSerieTemporal = Tipo_Serie_Temporal.Precipitación}
+        Using f As New frmAgrupaSerie(lluvia, lluvia.Nombre) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            FormsOpenTests.Busca(Of TextBox)(f, "txtDatos_11").Text = "3"
+            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+            Dim trimestres = funSeries.agrupaSerie(lluvia, f.Tempo)
+            Assert.Equal(#9/30/2009#, trimestres.FechaFinal)
+            Assert.Equal({60.0F, 150.0F, 240.0F, 330.0F}, trimestres.obtenerDatosVector().Skip(1))
+        End Using
+    End Sub
 End Class
