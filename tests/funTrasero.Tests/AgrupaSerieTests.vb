@@ -18,7 +18,7 @@ Public Class AgrupaSerieTests
     End Sub
 
     ' Monthly rain Oct 2010 - Sep 2012 (10, 20, ... 240 mm) grouped into hydrological years gives two years,
-    ' 1 October to 30 September, with their sums 780 and 2220 mm; they closed at 1 January, three groups to 2013.
+    ' 1 October to 30 September, with their sums 780 and 2220 mm.
     <Fact>
     Public Sub AgruparEnAnosHidrologicosCierraEl30DeSeptiembre()
         Dim v(24) As Single

@@ -4,7 +4,7 @@ Imports funTrasero.funDeclara
 
 Public Class CalcuEtpTests
     ' Hargreaves with the maximum series missing June 2003: 2003-2004 is refused; corrected to 2000-2002, Aceptar takes
-    ' it. The refused period had already cut the minimum series to 2003-2004, which then had nulls in 2000-2002.
+    ' it and the minimum series comes back starting with it.
     <Fact>
     Public Sub TrasUnPeriodoRechazadoAceptaElCorregido()
         Dim tmin = FormsOpenTests.LluviaMensual(), tmax = FormsOpenTests.LluviaMensual()

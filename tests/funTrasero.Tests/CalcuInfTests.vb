@@ -4,7 +4,7 @@ Imports funTrasero.funDeclara
 
 Public Class CalcuInfTests
     ' A period of 7 months is refused ("por años completos"); corrected to 2000-2003, Aceptar takes it and the
-    ' series comes back cut to it. The refused period had already cut the series, which then had nulls in 2000-2003.
+    ' series comes back cut to it.
     <Fact>
     Public Sub TrasUnPeriodoRechazadoAceptaElCorregido()
         Dim lluvia = FormsOpenTests.LluviaMensual()

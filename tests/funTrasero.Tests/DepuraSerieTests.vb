@@ -4,7 +4,7 @@ Imports funTrasero.funDeclara
 
 Public Class DepuraSerieTests
     ' A 90-day level series with two wrong readings (days 30 and 31): Aplicar marks them and SerieTempo
-    ' gives them back as nulls. The marks were one element long and both threw IndexOutOfRangeException.
+    ' gives them back as nulls.
     <Fact>
     Public Sub DepurarNivelMarcaLosDatosErroneos()
         Dim v(90) As Single

@@ -3,8 +3,8 @@ Imports funTrasero
 Imports funTrasero.funDeclara
 
 Public Class EstadilloTests
-    ' Exported to Excel (the stand-in), a value changed in the table comes back from the sheet; the
-    ' import read the dates as day numbers from a start date never set, and said the series had no data.
+    ' Exported to Excel (the stand-in), a value changed in the table comes back from the sheet, with no
+    ' message.
     <Fact>
     Public Sub ElEstadilloVuelveDeExcel()
         Dim avisos As New List(Of String)

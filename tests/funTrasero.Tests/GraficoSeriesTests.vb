@@ -2,10 +2,8 @@ Imports funTrasero
 Imports funTrasero.funDeclara
 
 Public Class GraficoSeriesTests
-    ' The legend draws one 40-pixel row per series into a picture as tall as the panel it sets for them. The size
-    ' it kept to skip needless rebuilds was the one before it set that height, so when the panel came back to its
-    ' first 110 pixels the rebuild was skipped and the 50-pixel picture was tiled: the series stood twice in the
-    ' legend, with a stray mark below.
+    ' The legend draws one 40-pixel row per series into a picture as tall as the panel it sets for them, so each
+    ' series stands in it once.
     <Fact>
     Public Sub LaLeyendaMuestraCadaSerieUnaVez()
         Dim temperatura As New clsSerieDatosTempo("Temperatura", #1/1/2015#, Enumerable.Range(0, 61).Select(Function(i) CSng(15 + 8 * Math.Sin(i * Math.PI / 6))).ToArray(), Tratamiento_Temporal.mensual)

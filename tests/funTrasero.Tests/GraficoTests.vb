@@ -16,7 +16,7 @@ Public Class GraficoTests
     End Sub
 
     ' The title is written centred on the point it is given (alignment CC), so the graph hands it the middle of
-    ' its top border; a long title stood half its width too far left and lost its start.
+    ' its top border: a long title stands centred over the graph.
     <Fact>
     Public Sub ElTituloQuedaCentradoSobreElGrafico()
         Dim g As New clsGrafico("Caudal", New ListadoSeriesTempo With {.FechaInicio = #1/1/2000#, .FechaFinal = #1/1/2002#, .TratamientoTemporal = Tratamiento_Temporal.mensual, .Intervalo = 1})

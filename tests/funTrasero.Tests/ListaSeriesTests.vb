@@ -4,7 +4,7 @@ Imports funTrasero.funDeclara
 Public Class ListaSeriesTests
     ' The graph's Series > Nueva serie opens the list of the project's series (sized 298 x 290 as it loads): a
     ' series checked there and accepted is added to the graph. The buttons of the list are pressed only if they
-    ' lie inside the window, as a user must reach them; the layout put them below it.
+    ' lie inside the window, as a user must reach them.
     <Fact>
     Public Sub NuevaSerieAnadeLaSerieElegidaAlGrafico()
         Dim lluvia = FormsOpenTests.SerieMensual()

@@ -2,8 +2,8 @@ Imports funTrasero
 Imports funTrasero.funDeclara
 
 Public Class ProGraficoTests
-    ' The properties of a graph without dates (the XY graphs of the slug and pumping tests): the
-    ' pickers refused its Date.MaxValue start and the window's Load stopped.
+    ' The properties window of a graph without dates (the XY graphs of the slug and pumping tests) loads
+    ' without an error.
     <Fact>
     Public Sub PropiedadesDeUnGraficoXYCargan()
         Dim errores As New List(Of String)

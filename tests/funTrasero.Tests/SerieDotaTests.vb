@@ -3,8 +3,8 @@ Imports funTrasero
 Imports funTrasero.funDeclara
 
 Public Class SerieDotaTests
-    ' A new series of hydrological years 2010/11 and 2011/12, filled from the monthly boxes, gets two values to
-    ' 30/09/2012; DateDiff counted the 1 January between the dates, three values to 30/09/2013.
+    ' A new series of hydrological years 2010/11 and 2011/12, filled from the monthly boxes, gets two values and
+    ' ends on 30/09/2012.
     <Fact>
     Public Sub SerieEnAnosHidrologicosTieneUnValorPorAno()
         Dim serie As New clsSerieDatosTempo("Aportación", #10/1/2010#, #9/30/2012#, Tratamiento_Temporal.año_hidro)
