@@ -538,7 +538,13 @@ Partial Public Class frmCalcuETP
         If nBoton = 1 Then
             ' The checks below trim or average each series in place once it passes; these copies put
             ' them back if a later check fails, so that a corrected period starts from whole series.
-            Dim lasCopias = {_miSerieT1?.clonaClase, _miSerieT2?.clonaClase, _miSerieH1?.clonaClase, _miSerieH2?.clonaClase, _miSerieTR?.clonaClase, _miSerieVL?.clonaClase, _miSerieHS?.clonaClase}
+            Dim laCopiaT1 As clsSerieDatosTempo = If(_miSerieT1 Is Nothing, Nothing, _miSerieT1.clonaClase)
+            Dim laCopiaT2 As clsSerieDatosTempo = If(_miSerieT2 Is Nothing, Nothing, _miSerieT2.clonaClase)
+            Dim laCopiaH1 As clsSerieDatosTempo = If(_miSerieH1 Is Nothing, Nothing, _miSerieH1.clonaClase)
+            Dim laCopiaH2 As clsSerieDatosTempo = If(_miSerieH2 Is Nothing, Nothing, _miSerieH2.clonaClase)
+            Dim laCopiaTR As clsSerieDatosTempo = If(_miSerieTR Is Nothing, Nothing, _miSerieTR.clonaClase)
+            Dim laCopiaVL As clsSerieDatosTempo = If(_miSerieVL Is Nothing, Nothing, _miSerieVL.clonaClase)
+            Dim laCopiaHS As clsSerieDatosTempo = If(_miSerieHS Is Nothing, Nothing, _miSerieHS.clonaClase)
 
             bBien = DaButi()
 
@@ -666,8 +672,13 @@ Partial Public Class frmCalcuETP
             Else
                 ' A failed check keeps the dialog open with no DialogResult, and the series as they
                 ' were before this click.
-                _miSerieT1 = lasCopias(0) : _miSerieT2 = lasCopias(1) : _miSerieH1 = lasCopias(2) : _miSerieH2 = lasCopias(3)
-                _miSerieTR = lasCopias(4) : _miSerieVL = lasCopias(5) : _miSerieHS = lasCopias(6)
+                _miSerieT1 = laCopiaT1
+                _miSerieT2 = laCopiaT2
+                _miSerieH1 = laCopiaH1
+                _miSerieH2 = laCopiaH2
+                _miSerieTR = laCopiaTR
+                _miSerieVL = laCopiaVL
+                _miSerieHS = laCopiaHS
                 Exit Sub
             End If
         Else
