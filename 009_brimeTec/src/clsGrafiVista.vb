@@ -120,8 +120,12 @@ Public Class clsGrafiVista
             If bEnlace Or (miImagen Is Nothing) Then
                 ' A view open in no window draws on its own canvas, at the frame's size.
                 If miVista.Lienzo.Parent Is Nothing Then miVista.Lienzo.Size = New Size(Ancho() * areaLienzo.Width / areaPapel.Width, Alto() * areaLienzo.Height / areaPapel.Height)
+                ' Each frame draws the view's own rectangle: drawing refits it to the frame, so the
+                ' view gets it back afterwards.
+                Dim recVista As clsGeoRectangulo = miVista.RecuadroActual
                 miVista.RefrescaEstaVista(True, True)
                 miImagen = miVista.Lienzo.Image
+                miVista.RecuadroActual = recVista
             End If
 
             ' The frame corner follows the anchor on every draw. The scale is the same as

@@ -45,6 +45,21 @@ Public Class MapaTests
         End Using
     End Sub
 
+    ' One view in two frames of a sheet (500 x 250 and 200 x 200), the sheet drawn three times:
+    ' the view's 1000 m square shows 250 px wide in the first frame each time.
+    <Fact>
+    Public Sub ViewInTwoFramesKeepsItsSizeOnEachRedraw()
+        Dim proyecto As New clsProyectoMisSapos(GetType(MapaTests).Assembly)
+        Dim vista = VistaConCuadrado(proyecto)
+        Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 600)
+        mapa.Add(New clsGrafiVista(50, 80, 500, 250, vista), False)
+        mapa.Add(New clsGrafiVista(580, 80, 200, 200, vista), False)
+        Dim nColor = CType(vista.Item(0).MiLeyenda(0), funGDI.clsSimbolo).ColorSimbolo.ToArgb
+        Dim anchos = From n In Enumerable.Range(1, 3) Let imagen = CType(mapa.generaImagen(True, 0), Bitmap)
+                     Select (From x In Enumerable.Range(50, 500) Where imagen.GetPixel(x, 205).ToArgb = nColor).Count
+        Assert.All(anchos, Sub(nAncho) Assert.InRange(nAncho, 245, 255))
+    End Sub
+
     ' A 2000 x 1000 m view holding a layer with a 1000 m square in its middle.
     Private Shared Function VistaConCuadrado(proyecto As clsProyectoMisSapos) As clsVista
         Dim vista As New clsVista(proyecto, 1, 0, 0, 2000, 1000)
