@@ -910,6 +910,8 @@ Public Class clsGrafiEscala
             esteX = Me.X * factor
             esteY = Me.Y * factor
             esteAncho = Me.miVistaG.Ancho * factor
+            ' A view in no window shows its own rectangle fitted to the frame: the bar takes that scale.
+            If miVistaG.Vista.Lienzo.Parent Is Nothing Then esteAncho = esteAncho * miVistaG.Vista.RecuadroActual.Ancho / miVistaG.Vista.GetRecuadroMapa(New RectangleF(0, 0, miVistaG.Ancho, miVistaG.Alto), TipoRecuadroVista.Actual).Ancho
 
             ' The bar length comes from the linked view's width, so the bar always spans the
             ' view. The returned rectangle is the area actually painted, in pixels.
