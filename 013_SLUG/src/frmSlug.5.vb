@@ -465,10 +465,13 @@ Private Sub glBoton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     If TypeOf elBoton.Tag Is clsPozoEnsayo Then
         elPoz = CType(elBoton.Tag, clsPozoEnsayo)
         fDatPozo.Pozo = elPoz
+        fDatEnsayo.Ensayo = fDatPozo.Pozo.LosEnsayos(0)
+        fDatInter.Interpretacion = fDatEnsayo.Ensayo.LasInterpretaciones(0)
         actualizaPestas(2, mnuVerLey_2.Checked)
     ElseIf TypeOf elBoton.Tag Is clsEnsayoSlug Then
         elEns = CType(elBoton.Tag, clsEnsayoSlug)
         fDatEnsayo.Ensayo = elEns
+        fDatInter.Interpretacion = fDatEnsayo.Ensayo.LasInterpretaciones(0)
         actualizaPestas(3, mnuVerLey_2.Checked)
     ElseIf TypeOf elBoton.Tag Is clsInterpretaSlug Then
         laInt = CType(elBoton.Tag, clsInterpretaSlug)

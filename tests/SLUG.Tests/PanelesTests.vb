@@ -213,6 +213,29 @@ Public Class PanelesTests
         End Sub, Sub() grafi?.Dispose())
     End Sub
 
+    ' The left panel's buttons: a test's button leaves that test's first interpretation on the
+    ' panels below it, a well's button that well's first test and its first interpretation.
+    <Fact>
+    Public Sub Botones_del_panel_izquierdo_dejan_debajo_su_ensayo_y_su_interpretacion()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim proyecto As clsProyectoSlugTest = campo("ProyectoActual")
+            Dim norte As clsPozoEnsayo = proyecto.LosPozos(0), sur As New clsPozoEnsayo(proyecto), c As New clsEnsayoSlug(norte)
+            norte.AddEnsayo(c) : proyecto.AddPozo(sur)
+            GetType(SLUG.frmSlug).GetMethod("creaTreeView", flags).Invoke(fSlug, Nothing)
+            Dim ensayo As Object = campo("_fDatEnsayo"), inter As Object = campo("_fDatInter")
+            Dim pulsa = Sub(nivel As Integer, item As Object)
+                GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {nivel, True})
+                CType(campo("_panBotones"), Panel).Controls.OfType(Of braraZo.GlassButton)().First(Function(b) b.Tag Is item).PerformClick()
+            End Sub
+            pulsa(2, c)
+            Assert.Same(c.LasInterpretaciones(0), inter.Interpretacion)
+            pulsa(1, sur)
+            Assert.Same(sur.LosEnsayos(0), ensayo.Ensayo)
+            Assert.Same(CType(sur.LosEnsayos(0), clsEnsayoSlug).LasInterpretaciones(0), inter.Interpretacion)
+        End Sub)
+    End Sub
+
     ' The interpretation panel's decimal fields, typed into as the user types.
     <Fact>
     Public Sub Interpretacion_B_y_Le_admiten_decimales()
