@@ -80,7 +80,8 @@ Private Sub fDatMedida_HeCambiado(ByVal miFormu As funGene.funDeclara.IFormuChil
     fDatEnsayo.Ensayo.LasMedidas = fDatMedida.Ensayo.LasMedidas
 
     ' recuperados desde aQUÍ 02/10/13
-    calculaSimulacion(fDatEnsayo.Ensayo, fDatInter.Interpretacion)
+    ' Only an interpretation with a curve is simulated again: before its first fit there is none.
+    If fDatInter.Interpretacion.hayCurva Then calculaSimulacion(fDatEnsayo.Ensayo, fDatInter.Interpretacion)
 
     ' The graph is redrawn only if its window is open. An existing curve is refreshed; otherwise
     ' the graph is drawn from scratch.

@@ -236,6 +236,33 @@ Public Class PanelesTests
         End Sub)
     End Sub
 
+    ' A variable-head test's 12 readings, with Hvorslev chosen and no fit yet, ticked one by one
+    ' in the readings panel's Sí/No column: the test keeps all 12 ticks.
+    <Fact>
+    Public Sub Medidas_marcadas_antes_del_ajuste_se_guardan_todas()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim a As clsEnsayoSlug = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0).LosEnsayos(0)
+            a.TipoEnsayo = tipo_ensayo.NivelVar : a.NivelIni = 10 : a.H = 10 : a.LW = 5 : a.RC = 0.05F : a.RW = 0.1F : a.LI = 2
+            a.LasMedidas.Clear()
+            For t = 0 To 12
+                a.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = 30 * t, .Nivel = CSng(10 - 0.5 * Math.Exp(-t / 4)), .Util = False, .Observa = ""})
+            Next
+            a.LasInterpretaciones(0).MODO = metodo_interpreta.Hvorslev
+            GetType(SLUG.frmSlug).GetMethod("creaTreeView", flags).Invoke(fSlug, Nothing)
+            GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {4, True})
+            Dim grid = CType(CType(campo("_fDatMedida"), Form).Controls.Find("DataGridView_1", True)(0), DataGridView)
+            For fila = 1 To 12
+                grid.CurrentCell = grid.Rows(fila).Cells(0)
+                grid.BeginEdit(True)
+                CType(grid.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = True
+                grid.NotifyCurrentCellDirty(True)
+            Next
+            grid.CurrentCell = grid.Rows(0).Cells(1)
+            Assert.Equal(12, a.LasMedidas.Cast(Of funPibe.funDeclara.oMedida).Count(Function(m) m.Util))
+        End Sub)
+    End Sub
+
     ' The interpretation panel's decimal fields, typed into as the user types.
     <Fact>
     Public Sub Interpretacion_B_y_Le_admiten_decimales()
