@@ -206,6 +206,8 @@ Public Class PanelesTests
             CType(deGrafi("_chkPuntos"), CheckBox).Checked = False
             GetType(funSLUG.frmGraficoSlug).GetMethod("cmdOK_Click", flags).Invoke(grafi, {deGrafi("_cmdOK_1"), EventArgs.Empty})
             Assert.NotSame(a.LasMedidas, b.LasMedidas)
+            ' Simular rebuilds A's measured series from A's own readings.
+            a.LasInterpretaciones(0).limpiaSeries(4)
             CType(deGrafi("_mnuHerSimula"), ToolStripMenuItem).PerformClick()
             Assert.Equal(8.0F, a.LasInterpretaciones(0).SerieMedidasCorregidas.X_max)
             CType(deGrafi("_mnuHerOptimiza"), ToolStripMenuItem).PerformClick()
