@@ -80,7 +80,8 @@ Private Sub fDatMedida_HeCambiado(ByVal miFormu As funGene.funDeclara.IFormuChil
     fDatEnsayo.Ensayo.LasMedidas = fDatMedida.Ensayo.LasMedidas
 
     ' recuperados desde aQUÍ 02/10/13
-    calculaSimulacion(fDatEnsayo.Ensayo, fDatInter.Interpretacion)
+    ' Only an interpretation with a curve is simulated again: before its first fit there is none.
+    If fDatInter.Interpretacion.hayCurva Then calculaSimulacion(fDatEnsayo.Ensayo, fDatInter.Interpretacion)
 
     ' The graph is redrawn only if its window is open. An existing curve is refreshed; otherwise
     ' the graph is drawn from scratch.
@@ -465,10 +466,13 @@ Private Sub glBoton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     If TypeOf elBoton.Tag Is clsPozoEnsayo Then
         elPoz = CType(elBoton.Tag, clsPozoEnsayo)
         fDatPozo.Pozo = elPoz
+        fDatEnsayo.Ensayo = fDatPozo.Pozo.LosEnsayos(0)
+        fDatInter.Interpretacion = fDatEnsayo.Ensayo.LasInterpretaciones(0)
         actualizaPestas(2, mnuVerLey_2.Checked)
     ElseIf TypeOf elBoton.Tag Is clsEnsayoSlug Then
         elEns = CType(elBoton.Tag, clsEnsayoSlug)
         fDatEnsayo.Ensayo = elEns
+        fDatInter.Interpretacion = fDatEnsayo.Ensayo.LasInterpretaciones(0)
         actualizaPestas(3, mnuVerLey_2.Checked)
     ElseIf TypeOf elBoton.Tag Is clsInterpretaSlug Then
         laInt = CType(elBoton.Tag, clsInterpretaSlug)

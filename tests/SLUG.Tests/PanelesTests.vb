@@ -206,11 +206,63 @@ Public Class PanelesTests
             CType(deGrafi("_chkPuntos"), CheckBox).Checked = False
             GetType(funSLUG.frmGraficoSlug).GetMethod("cmdOK_Click", flags).Invoke(grafi, {deGrafi("_cmdOK_1"), EventArgs.Empty})
             Assert.NotSame(a.LasMedidas, b.LasMedidas)
+            ' Simular rebuilds A's measured series from A's own readings.
+            a.LasInterpretaciones(0).limpiaSeries(4)
             CType(deGrafi("_mnuHerSimula"), ToolStripMenuItem).PerformClick()
             Assert.Equal(8.0F, a.LasInterpretaciones(0).SerieMedidasCorregidas.X_max)
             CType(deGrafi("_mnuHerOptimiza"), ToolStripMenuItem).PerformClick()
             Assert.Same(a.LasInterpretaciones(0), grafi.Interpretacion)
         End Sub, Sub() grafi?.Dispose())
+    End Sub
+
+    ' The left panel's buttons: a test's button leaves that test's first interpretation on the
+    ' panels below it, a well's button that well's first test and its first interpretation.
+    <Fact>
+    Public Sub Botones_del_panel_izquierdo_dejan_debajo_su_ensayo_y_su_interpretacion()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim proyecto As clsProyectoSlugTest = campo("ProyectoActual")
+            Dim norte As clsPozoEnsayo = proyecto.LosPozos(0), sur As New clsPozoEnsayo(proyecto), c As New clsEnsayoSlug(norte)
+            norte.AddEnsayo(c) : proyecto.AddPozo(sur)
+            GetType(SLUG.frmSlug).GetMethod("creaTreeView", flags).Invoke(fSlug, Nothing)
+            Dim ensayo As Object = campo("_fDatEnsayo"), inter As Object = campo("_fDatInter")
+            Dim pulsa = Sub(nivel As Integer, item As Object)
+                GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {nivel, True})
+                CType(campo("_panBotones"), Panel).Controls.OfType(Of braraZo.GlassButton)().First(Function(b) b.Tag Is item).PerformClick()
+            End Sub
+            pulsa(2, c)
+            Assert.Same(c.LasInterpretaciones(0), inter.Interpretacion)
+            pulsa(1, sur)
+            Assert.Same(sur.LosEnsayos(0), ensayo.Ensayo)
+            Assert.Same(CType(sur.LosEnsayos(0), clsEnsayoSlug).LasInterpretaciones(0), inter.Interpretacion)
+        End Sub)
+    End Sub
+
+    ' A variable-head test's 12 readings, with Hvorslev chosen and no fit yet, ticked one by one
+    ' in the readings panel's Sí/No column: the test keeps all 12 ticks.
+    <Fact>
+    Public Sub Medidas_marcadas_antes_del_ajuste_se_guardan_todas()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim a As clsEnsayoSlug = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0).LosEnsayos(0)
+            a.TipoEnsayo = tipo_ensayo.NivelVar : a.NivelIni = 10 : a.H = 10 : a.LW = 5 : a.RC = 0.05F : a.RW = 0.1F : a.LI = 2
+            a.LasMedidas.Clear()
+            For t = 0 To 12
+                a.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = 30 * t, .Nivel = CSng(10 - 0.5 * Math.Exp(-t / 4)), .Util = False, .Observa = ""})
+            Next
+            a.LasInterpretaciones(0).MODO = metodo_interpreta.Hvorslev
+            GetType(SLUG.frmSlug).GetMethod("creaTreeView", flags).Invoke(fSlug, Nothing)
+            GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {4, True})
+            Dim grid = CType(CType(campo("_fDatMedida"), Form).Controls.Find("DataGridView_1", True)(0), DataGridView)
+            For fila = 1 To 12
+                grid.CurrentCell = grid.Rows(fila).Cells(0)
+                grid.BeginEdit(True)
+                CType(grid.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = True
+                grid.NotifyCurrentCellDirty(True)
+            Next
+            grid.CurrentCell = grid.Rows(0).Cells(1)
+            Assert.Equal(12, a.LasMedidas.Cast(Of funPibe.funDeclara.oMedida).Count(Function(m) m.Util))
+        End Sub)
     End Sub
 
     ' The interpretation panel's decimal fields, typed into as the user types.
