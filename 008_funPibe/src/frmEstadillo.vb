@@ -1235,6 +1235,9 @@ Public Class frmEstadillo
 			' Keeps the value before editing so CellEndEdit flags a change only when the text
 			' really differs.
 			sTexto = DataGridView_1.Rows(nFila).Cells(nColu).Value.ToString
+			' A new minute stays in its row until CellEndEdit, so the Minuto-sorted view does not
+			' move the row while the grid is still writing the edit.
+			If nColu = 3 Then dv_1(nFila).BeginEdit()
 		End If
 
 	End Sub
@@ -1245,6 +1248,7 @@ Public Class frmEstadillo
 		nFila = e.RowIndex
 		nColu = e.ColumnIndex
 		If bMeMeto Then
+			If nColu = 3 Then dv_1(nFila).EndEdit()
 			If nOpcion = 0 Then
 				Select Case nColu
 					Case 0

@@ -14,4 +14,23 @@ Public Class EstadilloTests
             Assert.Equal(f.Medidas.Count, CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView).Rows.Count)
         End Using
     End Sub
+
+    ' A minute typed in the grid below the earlier ones puts its reading just after the reading
+    ' already at that minute; the other readings keep their minutes, all in ascending order.
+    <Fact>
+    Public Sub MinutoFueraDeOrdenOcupaSuSitio()
+        Dim oEnsayo = ensayoConEscalones(240, 4)
+        Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
+        oPiezo.LasMedidas = New ArrayList From {medida(0, 47), medida(5, 47.41F), medida(60, 47.66F), medida(240, 47.9F)}
+        Using f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            grid.CurrentCell = grid.Rows(3).Cells("Minuto")
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "5"
+            grid.EndEdit() : Application.DoEvents()
+            Assert.Equal({0, 5, 5.1F, 60}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Minuto").Value)))
+            Assert.Equal({47, 47.41F, 47.9F, 47.66F}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Nivel").Value)))
+        End Using
+    End Sub
 End Class
