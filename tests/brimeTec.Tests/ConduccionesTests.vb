@@ -10,7 +10,7 @@ Imports funGene
 Public Class ConduccionesTests
     ' The pipes database of a network layer: with no file chosen yet, conectaBD_Tubos looks for
     ' Conducciones.mdb in the data folder and asks for the connection (cancelled here: there is no
-    ' Access engine), instead of stopping on an unassigned file.
+    ' Access engine).
     <Fact>
     Public Sub ConexionDeConduccionesPideLaBaseDeDatos()
         brimeTec.DirDatos = New clsArchivo(ProyectoTests.DirNuevo() & IO.Path.DirectorySeparatorChar, "", "", "")

@@ -17,7 +17,7 @@ Public Class ColoresYEfectosTests
         Assert.InRange(CInt(bmp.GetPixel(1, 0).A), 99, 101)
     End Sub
 
-    ' A white pixel (sum 765) saturates to white instead of stopping the whole image.
+    ' A white pixel (sum 765) saturates to white and the rest of the image is processed.
     <Fact>
     Sub KeepBrightness_PixelBlanco()
         Dim bmp As New Bitmap(2, 1)
