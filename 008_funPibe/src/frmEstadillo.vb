@@ -1202,6 +1202,12 @@ Public Class frmEstadillo
 			e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 		End If
 	End Sub
+	Private Sub validar_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+		' A minute confirmed by key is written before the grid moves to the next cell, so its row can
+		' move in the Minuto-sorted view while the grid is not yet moving; the key then moves no further.
+		If DataGridView_1.CurrentCell.ColumnIndex = 3 AndAlso (e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab _
+			OrElse e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then DataGridView_1.EndEdit()
+	End Sub
 	Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK_0.Click, cmdOK_1.Click
 		Dim nItem As Integer
 		Dim cmdCommand As Button
@@ -1291,6 +1297,7 @@ Public Class frmEstadillo
 		Dim miCtrlTexto As TextBox
 		miCtrlTexto = e.Control
 		AddHandler miCtrlTexto.KeyPress, AddressOf validar_Keypress
+		AddHandler miCtrlTexto.PreviewKeyDown, AddressOf validar_PreviewKeyDown
 	End Sub
 
 	Private Sub DataGridView_1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView_1.MouseClick

@@ -32,4 +32,24 @@ Public Class EstadilloTests
             Assert.Equal({47, 47.41F, 47.9F, 47.66F}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Nivel").Value)))
         End Using
     End Sub
+
+    ' A minute confirmed with Enter in the grid takes its place among the earlier readings, and
+    ' the other readings keep their minutes.
+    <Fact>
+    Public Sub MinutoConfirmadoConIntroOcupaSuSitio()
+        Dim oEnsayo = ensayoConEscalones(240, 4)
+        Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
+        oPiezo.LasMedidas = New ArrayList From {medida(0, 47), medida(5, 47.41F), medida(60, 47.66F), medida(240, 47.9F)}
+        Using f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
+            f.Show() : Application.DoEvents()
+            Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            grid.CurrentCell = grid.Rows(2).Cells("Minuto")
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "1"
+            grid.EditingControl.PreProcessControlMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
+            Application.DoEvents()
+            Assert.Equal({0, 1, 5, 240}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Minuto").Value)))
+            Assert.Equal({47, 47.66F, 47.41F, 47.9F}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Nivel").Value)))
+        End Using
+    End Sub
 End Class
