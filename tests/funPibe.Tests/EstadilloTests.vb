@@ -14,42 +14,38 @@ Public Class EstadilloTests
         End Using
     End Sub
 
-    ' A minute typed in the grid below the earlier ones puts its reading just after the reading
-    ' already at that minute; the other readings keep their minutes, all in ascending order.
-    <Fact>
-    Public Sub MinutoFueraDeOrdenOcupaSuSitio()
+    ' A piezometer's sheet with readings at 0, 5, 60 and 240 min: the minute of grid row nFila is
+    ' typed as sMinuto and the edit ended by termina. Returns the grid's minutes, then its levels.
+    Private Shared Function EditaMinuto(nFila As Integer, sMinuto As String, termina As Action(Of DataGridView)) As Single()()
         Dim oEnsayo = ensayoConEscalones(240, 4)
         Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
         oPiezo.LasMedidas = New ArrayList From {medida(0, 47), medida(5, 47.41F), medida(60, 47.66F), medida(240, 47.9F)}
         Using f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
             f.Show() : Application.DoEvents()
             Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
-            grid.CurrentCell = grid.Rows(3).Cells("Minuto")
+            grid.CurrentCell = grid.Rows(nFila).Cells("Minuto")
             grid.BeginEdit(True)
-            grid.EditingControl.Text = "5"
-            grid.EndEdit() : Application.DoEvents()
-            Assert.Equal({0, 5, 5.1F, 60}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Minuto").Value)))
-            Assert.Equal({47, 47.41F, 47.9F, 47.66F}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Nivel").Value)))
+            grid.EditingControl.Text = sMinuto
+            termina(grid) : Application.DoEvents()
+            Return {"Minuto", "Nivel"}.Select(Function(c) grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells(c).Value)).ToArray()).ToArray()
         End Using
+    End Function
+
+    ' A minute typed in the grid below the earlier ones puts its reading just after the reading
+    ' already at that minute; the other readings keep their minutes, all in ascending order.
+    <Fact>
+    Public Sub MinutoFueraDeOrdenOcupaSuSitio()
+        Dim columnas = EditaMinuto(3, "5", Sub(grid) grid.EndEdit())
+        Assert.Equal({0, 5, 5.1F, 60}, columnas(0))
+        Assert.Equal({47, 47.41F, 47.9F, 47.66F}, columnas(1))
     End Sub
 
     ' A minute confirmed with Enter in the grid takes its place among the earlier readings, and
     ' the other readings keep their minutes.
     <Fact>
     Public Sub MinutoConfirmadoConIntroOcupaSuSitio()
-        Dim oEnsayo = ensayoConEscalones(240, 4)
-        Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
-        oPiezo.LasMedidas = New ArrayList From {medida(0, 47), medida(5, 47.41F), medida(60, 47.66F), medida(240, 47.9F)}
-        Using f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
-            f.Show() : Application.DoEvents()
-            Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
-            grid.CurrentCell = grid.Rows(2).Cells("Minuto")
-            grid.BeginEdit(True)
-            grid.EditingControl.Text = "1"
-            grid.EditingControl.PreProcessControlMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
-            Application.DoEvents()
-            Assert.Equal({0, 1, 5, 240}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Minuto").Value)))
-            Assert.Equal({47, 47.66F, 47.41F, 47.9F}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Nivel").Value)))
-        End Using
+        Dim columnas = EditaMinuto(2, "1", Sub(grid) grid.EditingControl.PreProcessControlMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)))
+        Assert.Equal({0, 1, 5, 240}, columnas(0))
+        Assert.Equal({47, 47.66F, 47.41F, 47.9F}, columnas(1))
     End Sub
 End Class

@@ -11,18 +11,12 @@ Public Class CalcuEtpTests
         tmax(42) = tmax.ValorNulo
         Dim proyecto As New clsProyectoTrasero(tmin, GetType(clsSerieDatosTempo).Assembly)
         proyecto.AddSerie(tmin)
-        Using f As New frmCalcuETP(proyecto, New ArrayList From {tmin, tmax}, tmin, False, New List(Of clsSerieDatosTempo)) With {.ShowInTaskbar = False},
-              cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
-            AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList().ForEach(Sub(d) d.Close())
-            f.Show() : Application.DoEvents()
-            FormsOpenTests.Busca(Of RadioButton)(f, "optMetodo_2").PerformClick()
-            FormsOpenTests.Busca(Of ComboBox)(f, "cmb_2").SelectedIndex = 1
-            Dim desde = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_1"), hasta = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_2")
-            desde.Value = #1/1/2003# : hasta.Value = #12/1/2004#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
-            Assert.NotEqual(DialogResult.OK, f.DialogResult)
-            desde.Value = #1/1/2000# : hasta.Value = #12/1/2002#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+        Using f As New frmCalcuETP(proyecto, New ArrayList From {tmin, tmax}, tmin, False, New List(Of clsSerieDatosTempo)) With {.ShowInTaskbar = False}
+            Assert.NotEqual(DialogResult.OK, FormsOpenTests.AceptaDosPeriodos(f, #1/1/2003#, #12/1/2004#, #1/1/2000#, #12/1/2002#,
+                Sub()
+                    FormsOpenTests.Busca(Of RadioButton)(f, "optMetodo_2").PerformClick()
+                    FormsOpenTests.Busca(Of ComboBox)(f, "cmb_2").SelectedIndex = 1
+                End Sub))
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(#1/1/2000#, f.SerieTmin.FechaInicio)
         End Using

@@ -10,15 +10,8 @@ Public Class CalcuInfTests
         Dim lluvia = FormsOpenTests.LluviaMensual()
         Dim proyecto As New clsProyectoTrasero(lluvia, GetType(clsSerieDatosTempo).Assembly)
         proyecto.AddSerie(lluvia)
-        Using f As New frmCalcuINF(proyecto, New ArrayList From {lluvia}, lluvia, 10) With {.ShowInTaskbar = False},
-              cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
-            AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList().ForEach(Sub(d) d.Close())
-            f.Show() : Application.DoEvents()
-            Dim desde = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_1"), hasta = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_2")
-            desde.Value = #6/1/2000# : hasta.Value = #12/1/2000#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
-            desde.Value = #1/1/2000# : hasta.Value = #12/1/2003#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+        Using f As New frmCalcuINF(proyecto, New ArrayList From {lluvia}, lluvia, 10) With {.ShowInTaskbar = False}
+            FormsOpenTests.AceptaDosPeriodos(f, #6/1/2000#, #12/1/2000#, #1/1/2000#, #12/1/2003#)
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(#12/31/2003#, f.SerieP.FechaFinal)
         End Using

@@ -10,15 +10,8 @@ Public Class CalcuLluTests
         Dim lluvia = FormsOpenTests.LluviaMensual(), etp = FormsOpenTests.LluviaMensual()
         Dim proyecto As New clsProyectoTrasero(lluvia, GetType(clsSerieDatosTempo).Assembly)
         proyecto.AddSerie(lluvia)
-        Using f As New frmCalcuLLU(proyecto, New ArrayList From {lluvia}, lluvia, New ArrayList From {etp}, etp) With {.ShowInTaskbar = False},
-              cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
-            AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(d) d.Modal).ToList().ForEach(Sub(d) d.Close())
-            f.Show() : Application.DoEvents()
-            Dim desde = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_1"), hasta = FormsOpenTests.Busca(Of DateTimePicker)(f, "DateTimePicker_2")
-            desde.Value = #3/1/2001# : hasta.Value = #11/1/2001#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
-            desde.Value = #1/1/2001# : hasta.Value = #12/1/2002#
-            FormsOpenTests.Busca(Of Button)(f, "BAceptar_1").PerformClick()
+        Using f As New frmCalcuLLU(proyecto, New ArrayList From {lluvia}, lluvia, New ArrayList From {etp}, etp) With {.ShowInTaskbar = False}
+            FormsOpenTests.AceptaDosPeriodos(f, #3/1/2001#, #11/1/2001#, #1/1/2001#, #12/1/2002#)
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(#1/1/2001#, f.SerieP.FechaInicio)
             Assert.Equal(#12/31/2002#, f.SerieP.FechaFinal)
