@@ -11,7 +11,7 @@ Public Class CalcuInfTests
         Dim proyecto As New clsProyectoTrasero(lluvia, GetType(clsSerieDatosTempo).Assembly)
         proyecto.AddSerie(lluvia)
         Using f As New frmCalcuINF(proyecto, New ArrayList From {lluvia}, lluvia, 10) With {.ShowInTaskbar = False}
-            FormsOpenTests.AceptaDosPeriodos(f, #6/1/2000#, #12/1/2000#, #1/1/2000#, #12/1/2003#)
+            Assert.NotEqual(DialogResult.OK, FormsOpenTests.AceptaDosPeriodos(f, #6/1/2000#, #12/1/2000#, #1/1/2000#, #12/1/2003#))
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(#12/31/2003#, f.SerieP.FechaFinal)
         End Using

@@ -11,7 +11,7 @@ Public Class CalcuLluTests
         Dim proyecto As New clsProyectoTrasero(lluvia, GetType(clsSerieDatosTempo).Assembly)
         proyecto.AddSerie(lluvia)
         Using f As New frmCalcuLLU(proyecto, New ArrayList From {lluvia}, lluvia, New ArrayList From {etp}, etp) With {.ShowInTaskbar = False}
-            FormsOpenTests.AceptaDosPeriodos(f, #3/1/2001#, #11/1/2001#, #1/1/2001#, #12/1/2002#)
+            Assert.NotEqual(DialogResult.OK, FormsOpenTests.AceptaDosPeriodos(f, #3/1/2001#, #11/1/2001#, #1/1/2001#, #12/1/2002#))
             Assert.Equal(DialogResult.OK, f.DialogResult)
             Assert.Equal(#1/1/2001#, f.SerieP.FechaInicio)
             Assert.Equal(#12/31/2002#, f.SerieP.FechaFinal)
