@@ -4,25 +4,30 @@ Imports brimeTec.funCapas
 Imports funGene
 
 Public Class MapaTests
-    ' The picture of an 800 x 600 sheet never drawn, as grabaMap2BMP exports it, with a title at
+    ' The picture of an 800 x 780 sheet never drawn, as grabaMap2BMP exports it, with a title at
     ' (30, 40), the frame of a 2000 m wide view open in no window (700 x 400 px) and its scale bar
     ' at (100, 540): the title starts at its point; the view's 1000 m square shows in its legend
     ' colour, 350 px a side (bare above it); the bar (1000 m, 350 px) starts black at its point
-    ' and ends within the sheet.
+    ' and ends within the sheet. A second frame of the view, 600 x 120 px, shows it fitted at
+    ' 1000 m in 120 px: its bar at (100, 740) spans 2000 m in 240 px, not 1000 m in 300 px.
     <Fact>
     Public Sub SheetShowsItsTitleItsMapAndItsScaleBar()
         Dim proyecto As New clsProyectoMisSapos(GetType(MapaTests).Assembly)
         Dim vista = VistaConCuadrado(proyecto)
-        Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 600)
+        Dim mapa As New clsMapa(proyecto, "Plano", 1, 800, 780)
         Dim marco As New clsGrafiVista(50, 80, 700, 400, vista)
         mapa.Add(marco, False)
         mapa.Add(New clsGrafiTexto(30, 40, "Acuífero", New Font("Arial", 20), Color.Red), False)
         mapa.Add(New clsGrafiEscala(100, 540, 300, 40, marco, 0, New Font("Arial", 10)), False)
+        Dim marcoAncho As New clsGrafiVista(50, 570, 600, 120, vista)
+        mapa.Add(marcoAncho, False)
+        mapa.Add(New clsGrafiEscala(100, 740, 300, 40, marcoAncho, 0, New Font("Arial", 10)), False)
         Dim imagen = CType(funMisce.grabaMap2Imagen(mapa), Bitmap)
         Dim rojos = From x In Enumerable.Range(0, 200) From y In Enumerable.Range(0, 80) Where imagen.GetPixel(x, y).ToArgb = Color.Red.ToArgb Select x
         Assert.InRange(rojos.Min, 30, 40)
         Assert.Equal({Color.Black.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(101, 542).ToArgb, imagen.GetPixel(799, 542).ToArgb})
         Assert.Equal({CType(vista.Item(0).MiLeyenda(0), funGDI.clsSimbolo).ColorSimbolo.ToArgb, imagen.GetPixel(799, 5).ToArgb}, {imagen.GetPixel(240, 440).ToArgb, imagen.GetPixel(400, 95).ToArgb})
+        Assert.Equal(340, (From x In Enumerable.Range(100, 400) Where imagen.GetPixel(x, 742).ToArgb = Color.Black.ToArgb).Max)
     End Sub
 
     ' A view shown in its window (frmVistaSimple) and closed, then put in a 700 x 350 frame of a
