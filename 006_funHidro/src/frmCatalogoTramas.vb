@@ -199,7 +199,6 @@ Public Class frmCatalogoTramas
         elToolTip = New ToolTip
 
         elToolTip.ToolTipIcon = ToolTipIcon.Info
-        elToolTip.ToolTipTitle = sRotuloTipoTrama
         elToolTip.BackColor = Color.FromArgb(192, 255, 192)
         elToolTip.UseFading = True
         elToolTip.UseAnimation = True
@@ -212,6 +211,7 @@ Public Class frmCatalogoTramas
         sIdioma = IdiomaDeLaLibreria
 
         Call Establecer_Idioma()
+        elToolTip.ToolTipTitle = sRotuloTipoTrama
 
 
         ' Six columns of 128 pixels, to match nNumMaxColumnas, plus 71, gives 839.

@@ -18,15 +18,36 @@ Public Class TramasTests
         Return errores
     End Function
 
-    ' The pattern catalogue and the pattern editor load: a tool tip colour Mono admits, and a
-    ' pattern whose cell (15/15 = 1) is under the size bar's least value.
+    ' Whether a pattern thumbnail has anything drawn down its middle (its ground is transparent).
+    Private Function pintada(ByVal pic As Control) As Boolean
+        Dim bmp = CType(pic.BackgroundImage, Drawing.Bitmap)
+        Return Enumerable.Range(0, bmp.Height).Any(Function(y) bmp.GetPixel(bmp.Width \ 2, y).A > 0)
+    End Function
+
+    ' The pattern catalogue lists the pattern given, drawn, its name under the kind in the tool tip
+    ' (a tool tip colour Mono admits); the pattern editor opens on the given pattern: its layer
+    ' drawn, colour, offset (200/15) and kind, and the size bar at its least value for a cell
+    ' (15/15 = 1) under it.
     <Fact>
-    Public Sub CatalogoYEditorDeTramasCargan()
+    Public Sub CatalogoYEditorDeTramasMuestranLaTrama()
         Dim lista As New List(Of funGDI.clsSimbolo) From {New funGDI.clsSimbolo(1) With {.Trama = "a101012000200", .sDescri = "Calizas"}}
-        Assert.Empty(erroresDe(Sub() frmCatalogoTramas.Instance(lista, 1).Show()))
-        frmCatalogoTramas.Instance(lista, 1).Dispose()
-        Assert.Empty(erroresDe(Sub() frmDibujoTrama.Instance(New clsTrama(1, "a101010150200")).Show()))
-        frmDibujoTrama.Instance(Nothing).Dispose()
+        Dim catalogo = frmCatalogoTramas.Instance(lista, 1)
+        Assert.Empty(erroresDe(Sub() catalogo.Show()))
+        Dim pic = Assert.Single(catalogo.Controls.Find("panCen", True)(0).Controls.OfType(Of PictureBox))
+        Dim tip = CType(GetType(frmCatalogoTramas).GetField("elToolTip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(catalogo), ToolTip)
+        Assert.Equal("Calizas", tip.GetToolTip(pic))
+        Assert.Equal("Tipo de trama", tip.ToolTipTitle)
+        Assert.True(pintada(pic))
+        catalogo.Dispose()
+        Dim editor = frmDibujoTrama.Instance(New clsTrama(1, "a101010150200"))
+        Assert.Empty(erroresDe(Sub() editor.Show()))
+        Dim control = Function(nombre As String) editor.Controls.Find(nombre, True)(0)
+        Assert.Equal("Azul", control("cmbDatos_2").Text)
+        Assert.Equal(13, CType(control("HScrollBar_1"), ScrollBar).Value)
+        Assert.Equal(4, CType(control("VScrollBar_1"), ScrollBar).Value)
+        Assert.True(CType(control("optTipoTrama_1"), RadioButton).Checked)
+        Assert.True(pintada(control("picTrama_1")) And Not pintada(control("picTrama_2")))
+        editor.Dispose()
     End Sub
 
     ' Two catalogue layers with no offset (Arenas and Arcilla) drawn in turn: the drawing ends
