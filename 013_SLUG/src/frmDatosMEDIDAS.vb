@@ -208,6 +208,8 @@ Partial Friend Class frmDatosMedidas
 
     Private Function meteDatos(ByVal miEnsayo As clsEnsayoSlug) As Boolean
 
+        ' A tick still open in the grid is first given to the test it was clicked on.
+        DataGridView_1.EndEdit()
         eseEnsayo = miEnsayo
         ' With bMeMeto off while loading, the edit handlers do not treat loaded values as user
         ' changes.
@@ -227,6 +229,8 @@ Partial Friend Class frmDatosMedidas
         Dim nCuanto As Integer
         Dim nMinutos As Single
 
+        ' A tick still open in the grid (the last one clicked) is taken too.
+        DataGridView_1.EndEdit()
         ' Time decimals are limited to 0 to 5. With 2 decimals nCuanto is 100, and a time of 1.25
         ' is stored as Minu 125.
         nDeci = fMax(0, fMin(eseEnsayo.decimales_tiempo, 5))
@@ -1095,8 +1099,9 @@ Partial Friend Class frmDatosMedidas
     Private Sub DataGridView_1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView_1.DataError
 
         ' Mono's grid cannot parse an emptied numeric cell (.NET gives it DBNull) and keeps it
-        ' open: it takes the "0" that CellEndEdit stores for an emptied cell, and the edit ends.
-        If DataGridView_1.IsCurrentCellInEditMode AndAlso DataGridView_1.EditingControl.Text = "" Then
+        ' open: it takes the "0" that CellEndEdit stores for an emptied cell, and the edit ends. A
+        ' check-box cell has no editing control.
+        If DataGridView_1.IsCurrentCellInEditMode AndAlso DataGridView_1.EditingControl IsNot Nothing AndAlso DataGridView_1.EditingControl.Text = "" Then
             DataGridView_1.EditingControl.Text = "0"
             DataGridView_1.EndEdit()
         End If

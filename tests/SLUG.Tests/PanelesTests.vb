@@ -239,12 +239,15 @@ Public Class PanelesTests
     End Sub
 
     ' A variable-head test's 12 readings, with Hvorslev chosen and no fit yet, ticked one by one
-    ' in the readings panel's Sí/No column: the test keeps all 12 ticks.
+    ' in the readings panel's Sí/No column, each tick left open as a click leaves it: the panel
+    ' reloaded (Ensayo, then Medidas...) after the 11th and the project saved after the 12th keep
+    ' all 12 ticks.
     <Fact>
     Public Sub Medidas_marcadas_antes_del_ajuste_se_guardan_todas()
         ConVentanaPrincipal(Sub(fSlug, campo)
             Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-            Dim a As clsEnsayoSlug = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0).LosEnsayos(0)
+            Dim proyecto As clsProyectoSlugTest = campo("ProyectoActual")
+            Dim a As clsEnsayoSlug = proyecto.LosPozos(0).LosEnsayos(0)
             a.TipoEnsayo = tipo_ensayo.NivelVar : a.NivelIni = 10 : a.H = 10 : a.LW = 5 : a.RC = 0.05F : a.RW = 0.1F : a.LI = 2
             a.LasMedidas.Clear()
             For t = 0 To 12
@@ -259,8 +262,13 @@ Public Class PanelesTests
                 grid.BeginEdit(True)
                 CType(grid.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = True
                 grid.NotifyCurrentCellDirty(True)
+                If fila = 11 Then
+                    GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {3, True})
+                    GetType(SLUG.frmSlug).GetMethod("actualizaPestas", flags).Invoke(fSlug, {4, True})
+                End If
             Next
-            grid.CurrentCell = grid.Rows(0).Cells(1)
+            proyecto.Archivo = New funGene.clsArchivo(IO.Path.Combine(IO.Path.GetTempPath(), "medidas.pst"))
+            GetType(SLUG.frmSlug).GetMethod("mnuProGuardar_Click", flags).Invoke(fSlug, {Nothing, EventArgs.Empty})
             Assert.Equal(12, a.LasMedidas.Cast(Of funPibe.funDeclara.oMedida).Count(Function(m) m.Util))
         End Sub)
     End Sub
