@@ -14,14 +14,20 @@ Public Class EstadilloTests
         End Using
     End Sub
 
-    ' A piezometer's sheet with readings at 0, 5, 60 and 240 min: the minute of grid row nFila is
-    ' typed as sMinuto and the edit ended by termina. Returns the grid's minutes, then its levels.
-    Private Shared Function EditaMinuto(nFila As Integer, sMinuto As String, termina As Action(Of DataGridView)) As Single()()
+    ' A piezometer's sheet with readings at 0, 5, 60 and 240 min, shown as its caller opens it.
+    Private Shared Function AbreEstadillo() As frmEstadillo
         Dim oEnsayo = ensayoConEscalones(240, 4)
         Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
         oPiezo.LasMedidas = New ArrayList From {medida(0, 47), medida(5, 47.41F), medida(60, 47.66F), medida(240, 47.9F)}
-        Using f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
-            f.Show() : Application.DoEvents()
+        Dim f As New frmEstadillo(oEnsayo, oPiezo, 0, IO.Path.GetTempPath()) With {.ShowInTaskbar = False}
+        f.Show() : Application.DoEvents()
+        Return f
+    End Function
+
+    ' In that sheet the minute of grid row nFila is typed as sMinuto and the edit ended by termina.
+    ' Returns the grid's minutes, then its levels.
+    Private Shared Function EditaMinuto(nFila As Integer, sMinuto As String, termina As Action(Of DataGridView)) As Single()()
+        Using f = AbreEstadillo()
             Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
             grid.CurrentCell = grid.Rows(nFila).Cells("Minuto")
             grid.BeginEdit(True)
@@ -47,5 +53,19 @@ Public Class EstadilloTests
         Dim columnas = EditaMinuto(2, "1", Sub(grid) grid.EditingControl.PreProcessControlMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)))
         Assert.Equal({0, 1, 5, 240}, columnas(0))
         Assert.Equal({47, 47.66F, 47.41F, 47.9F}, columnas(1))
+    End Sub
+
+    ' The Edit menu's item captioned "Insertar medida" inserts a reading: with the 240-min reading
+    ' current, one at 150 min, midway from the reading before.
+    <Fact>
+    Public Sub InsertarMedidaInsertaUnaLectura()
+        Using f = AbreEstadillo()
+            Dim grid = CType(f.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            grid.CurrentCell = grid.Rows(3).Cells("Minuto")
+            grid.Rows(3).Selected = True
+            Dim mnuEdi = CType(CType(f.Controls.Find("MenuStrip1", True)(0), MenuStrip).Items("mnuEdi"), ToolStripMenuItem)
+            mnuEdi.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Insertar medida").PerformClick()
+            Assert.Equal({0, 5, 60, 150, 240}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CSng(r.Cells("Minuto").Value)))
+        End Using
     End Sub
 End Class
