@@ -13,6 +13,7 @@ Imports System.Runtime.InteropServices
 Imports System.Windows.Forms.DataGridView
 
 Public Class frmEstadillo
+	Implements IMessageFilter
 
 	Dim nOpcion As Byte
 	'gestion datos tabla
@@ -1202,12 +1203,15 @@ Public Class frmEstadillo
 			e = limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal, "")
 		End If
 	End Sub
-	Private Sub validar_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+	Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
 		' A minute confirmed by key is written before the grid moves to the next cell, so its row can
 		' move in the Minuto-sorted view while the grid is not yet moving; the key then moves no further.
-		If DataGridView_1.CurrentCell.ColumnIndex = 3 AndAlso (e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab _
-			OrElse e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then DataGridView_1.EndEdit()
-	End Sub
+		' The key is taken as its WM_KEYDOWN message, which every message loop passes here first: Mono raises
+		' no PreviewKeyDown for a key pumped by DoEvents, and the grid takes the arrows before the editor's KeyDown.
+		If m.Msg = &H100 AndAlso DataGridView_1.IsCurrentCellInEditMode AndAlso DataGridView_1.CurrentCell.ColumnIndex = 3 _
+			AndAlso m.HWnd = DataGridView_1.EditingControl.Handle AndAlso (m.WParam = Keys.Enter OrElse m.WParam = Keys.Tab _
+			OrElse m.WParam = Keys.Up OrElse m.WParam = Keys.Down) Then Return DataGridView_1.EndEdit()
+	End Function
 	Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK_0.Click, cmdOK_1.Click
 		Dim nItem As Integer
 		Dim cmdCommand As Button
@@ -1253,6 +1257,7 @@ Public Class frmEstadillo
 		Dim sTextoNu As String
 		nFila = e.RowIndex
 		nColu = e.ColumnIndex
+		Application.RemoveMessageFilter(Me)
 		If bMeMeto Then
 			If nColu = 3 Then dv_1(nFila).EndEdit()
 			If nOpcion = 0 Then
@@ -1297,7 +1302,7 @@ Public Class frmEstadillo
 		Dim miCtrlTexto As TextBox
 		miCtrlTexto = e.Control
 		AddHandler miCtrlTexto.KeyPress, AddressOf validar_Keypress
-		AddHandler miCtrlTexto.PreviewKeyDown, AddressOf validar_PreviewKeyDown
+		If DataGridView_1.CurrentCell.ColumnIndex = 3 Then Application.AddMessageFilter(Me)
 	End Sub
 
 	Private Sub DataGridView_1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView_1.MouseClick

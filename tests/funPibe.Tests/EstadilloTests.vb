@@ -46,11 +46,20 @@ Public Class EstadilloTests
         Assert.Equal({47, 47.41F, 47.9F, 47.66F}, columnas(1))
     End Sub
 
-    ' A minute confirmed with Enter in the grid takes its place among the earlier readings, and
-    ' the other readings keep their minutes.
-    <Fact>
-    Public Sub MinutoConfirmadoConIntroOcupaSuSitio()
-        Dim columnas = EditaMinuto(2, "1", Sub(grid) grid.EditingControl.PreProcessControlMessage(Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)))
+    ' A minute confirmed with Enter or an arrow key, pressed as an X key reaches the grid's editor
+    ' under Mono (queued for it, then dispatched), takes its place among the earlier readings with no
+    ' exception, and the other readings keep their minutes.
+    <Theory, InlineData(Keys.Enter), InlineData(Keys.Down)>
+    Public Sub MinutoConfirmadoConTeclaOcupaSuSitio(tecla As Keys)
+        Dim fallo As Exception = Nothing
+        Dim anota As Threading.ThreadExceptionEventHandler = Sub(s, e) fallo = e.Exception
+        Dim aUI = GetType(Control).Assembly
+        AddHandler Application.ThreadException, anota
+        Dim encola = aUI.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static,
+            Nothing, {GetType(IntPtr), aUI.GetType("System.Windows.Forms.Msg"), GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim columnas = EditaMinuto(2, "1", Sub(grid) encola.Invoke(Nothing, {grid.EditingControl.Handle, &H100, New IntPtr(tecla), IntPtr.Zero}))
+        RemoveHandler Application.ThreadException, anota
+        Assert.Null(fallo)
         Assert.Equal({0, 1, 5, 240}, columnas(0))
         Assert.Equal({47, 47.66F, 47.41F, 47.9F}, columnas(1))
     End Sub
