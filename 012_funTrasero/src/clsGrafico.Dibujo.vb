@@ -4,13 +4,15 @@ Partial Public Class clsGrafico
 
     ''' <summary>
     ''' Draws the whole chart into G inside miAreaL: the title above, the axes inside the borders
-    ''' (they also fix the scale ranges the series use), then every visible series by its kind,
+    ''' (they also fix the scale ranges the series use) with their titles, then every visible series by its kind,
     ''' bars side by side, and the frame. Returns False when nothing could be drawn.
     ''' </summary>
     Public Function dibujarClase(ByVal G As Graphics, ByVal miAreaL As RectangleF, ByVal bRedibuja As Boolean, ByVal miColorSeleccion As Integer, Optional ByVal nModo As Integer = 0) As Boolean Implements funGene.funDeclara.IDibujable.dibujarClase
-        Dim miAreaDibu As New RectangleF(miAreaL.Left + bordeIzquierdo, miAreaL.Top + bordeSuperior,
-                                         miAreaL.Width - bordeIzquierdo - bordeDerecho, miAreaL.Height - bordeSuperior - bordeInferior)
+        ' The plot area and bHayDatos are kept in the fields that punto2Texto reads the cursor by.
+        miAreaDibu = New RectangleF(miAreaL.Left + bordeIzquierdo, miAreaL.Top + bordeSuperior,
+                                    miAreaL.Width - bordeIzquierdo - bordeDerecho, miAreaL.Height - bordeSuperior - bordeInferior)
         If miAreaDibu.Width <= 0 OrElse miAreaDibu.Height <= 0 OrElse misSeries Is Nothing Then Return False
+        bHayDatos = misSeries.Count > 0
         Try
             If _tituloGrafico IsNot Nothing AndAlso _tituloGrafico.Visible Then
                 ' The title is written centred (CC) on the point given: the middle of the top border.
@@ -44,6 +46,15 @@ Partial Public Class clsGrafico
                 oEjeY_2.dibujaMe(G, Me.TratamientoTemporal, CInt(miAreaDibu.Bottom), CInt(miAreaDibu.Top), CInt(miAreaDibu.Right), CInt(miAreaDibu.Left),
                                  False, 5, False, False, lapiz, True)
             End If
+            ' Each axis's title, when shown, is centred in the border beside it: X's below, Y's on the
+            ' left and the second Y's on the right, these two turned to run along their axis.
+            oEjeX.TituloEje.escribeMe(G, miAreaDibu.Left + miAreaDibu.Width / 2, miAreaDibu.Bottom + bordeInferior * 0.7F)
+            For Each eje As clsEje In If(bHayEje2, {oEjeY, oEjeY_2}, {oEjeY})
+                With eje.TituloEje
+                    funGDI.funGDI.pintaTexto(G, If(eje Is oEjeY, miAreaL.Left + bordeIzquierdo * 0.3F, miAreaDibu.Right + bordeDerecho * 0.7F),
+                                             miAreaDibu.Top + miAreaDibu.Height / 2, .Texto, .Font, .ColorFont, .Alineacion, If(eje Is oEjeY, 270, 90), .Visible)
+                End With
+            Next
 
             Dim nOffset As Integer = 0
             For Each miSerie As clsRepresentaSerie In misSeries

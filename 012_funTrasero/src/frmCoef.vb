@@ -69,12 +69,13 @@ Public Class frmCoef
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
-        ' An emptied box raises nothing and leaves OK_Button's state unchanged.
+        ' OK_Button (disabled as the form opens) is enabled only while the box holds a value; an
+        ' emptied box raises nothing.
+        OK_Button.Enabled = TextBox1.Text <> ""
         If TextBox1.Text = "" Then
             Exit Sub
         End If
 
-        OK_Button.Enabled = True
         RaiseEvent CoeficienteEscrito(CSng(TextBox1.Text))
     End Sub
 End Class
