@@ -775,10 +775,11 @@ Public Class frmEstadillo
 		Dim miFila As DataGridViewRow
 
 		miGC = DataGridView_1.BindingContext.Item(dv_1)
-		' Position is -1 when the view has no current row, and this returns -1 then.
+		' The current row's number in the Minuto-sorted grid, counted from 1 (column 0 holds the Sí/No
+		' tick). Position is -1 when the view has no current row, and this returns -1 then.
 		If miGC.Position >= 0 Then
 			miFila = DataGridView_1.Rows.Item(miGC.Position)
-			numDato = miFila.Cells(0).Value
+			numDato = miFila.Index + 1
 		Else
 			numDato = -1
 		End If
@@ -1220,17 +1221,18 @@ Public Class frmEstadillo
 		Dim nMinu As Single
 		cmdCommand = sender
 		nItem = getIndex(cmdCommand.Name)
-		' Only cmdOK_1, for nOpcion 1 with column 2 current, writes back a value. Every button
-		' hides the panel and re-enables the grid.
+		' Only cmdOK_1, for nOpcion 1 with column 2 (Hora) current, writes back a value: the minutes from the
+		' test's start to the time picked, into the row's Minuto. Every button hides the panel and re-enables the grid.
 		If nItem = 1 AndAlso nOpcion = 1 Then
 
 			nFila = DataGridView_1.CurrentCell.RowIndex
 			nColu = DataGridView_1.CurrentCell.ColumnIndex
 			If nColu = 2 Then
 				miData = DateTimePicker_1.Value
-				nMinu = DateDiff(DateInterval.Minute, miData, miEnsayo.FechaInicio)
-				DataGridView_1.CurrentCell.Value = nMinu
+				nMinu = DateDiff(DateInterval.Minute, miEnsayo.FechaInicio, miData)
+				DataGridView_1.Rows(nFila).Cells("Minuto").Value = nMinu
 				Call validaMinutos(nFila)
+				bEstadilloModificado = True
 			End If
 		End If
 		picPuntos.Visible = False
@@ -1307,7 +1309,9 @@ Public Class frmEstadillo
 
 	Private Sub DataGridView_1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView_1.MouseClick
 		If e.Button = MouseButtons.Right Then
-			DataGridView_1.Rows(DataGridView_1.CurrentCell.RowIndex).Selected = True
+			' A click on a row header leaves the current cell where it was (or none), so only a right-click on
+			' a cell, which makes it current, adds its row to the selection.
+			If DataGridView_1.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.Cell Then DataGridView_1.CurrentRow.Selected = True
 			' e.Location is relative to the grid. Panel1.Height is added to show the menu relative
 			' to the form.
 			mnuPop.Show(Me, New Point(e.Location.X, e.Location.Y + Me.Panel1.Height))
@@ -1324,7 +1328,7 @@ Public Class frmEstadillo
 				nColu = DataGridView_1.CurrentCell.ColumnIndex
 				If nColu = 2 Then
 					Call validaMinutos(nFila)
-					nMinu = DataGridView_1.Rows.Item(nFila).Cells(nColu).Value
+					nMinu = DataGridView_1.Rows.Item(nFila).Cells("Minuto").Value
 
 					miData = miEnsayo.FechaInicio.AddMinutes(nMinu)
 					' MinDate is moved to this row's time, so the picker cannot go earlier. The
@@ -1466,9 +1470,11 @@ Public Class frmEstadillo
 		Dim bTengoSeleccion As Boolean
 
 		'Menu EDICION
-		bHayClick = miTabla.Rows.Count > 0 AndAlso DataGridView_1.CurrentCell.ColumnIndex = 2
-		' Row actions need a current row below the first.
-		bHayFila_1 = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCell.RowIndex > 0
+		bHayClick = miTabla.Rows.Count > 0 AndAlso DataGridView_1.CurrentCellAddress.X = 2
+		' Row actions need a current row below the first, or none: the grid has no current cell until a
+		' cell is clicked (not when shown, not after a click on a row header), and rows selected by their
+		' headers then stand alone.
+		bHayFila_1 = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCellAddress.Y <> 0
 		bTengoSeleccion = bHayFila_1 AndAlso DataGridView_1.SelectedRows.Count > 0
 
 		mnuEdiDat_1.Enabled = bHayClick
@@ -1498,7 +1504,7 @@ Public Class frmEstadillo
 		' Item 1 copies the level and then clears it, item 2 only copies it, and item 3 pastes it.
 		' A blank level clears the clipboard.
 		If miItem < 3 Then
-			sValor = miTabla.Rows(nFila - 1).Item("Nivel").ToString
+			sValor = dv_1(nFila - 1).Item("Nivel").ToString
 			If sValor <> "" Then
 				' The clipboard format is keyed by the name "Single". mnuEdi_DropDownOpening
 				' checks the same key to enable paste.
@@ -1515,9 +1521,9 @@ Public Class frmEstadillo
 		End If
 
 		If miItem <> 2 Then
-			miFila = miTabla.Rows(nFila - 1)
+			miFila = dv_1(nFila - 1).Row
 			miFila.BeginEdit()
-			miFila.Item("Nivel") = sValor
+			miFila.Item("Nivel") = If(sValor = "", DBNull.Value, sValor)
 			miFila.EndEdit()
 			Call validaNivel(nFila - 1, 4)
 		End If
@@ -1535,12 +1541,16 @@ Public Class frmEstadillo
 		nItem = getIndex(miItemNom.Name)
 		If nItem = 0 Then
 			' bMeMeto is cleared so the edit handlers do not validate or flag rows while they are
-			' added or removed in code.
+			' added or removed in code. An edit still open (a right-click on the current cell opens one)
+			' is ended first, or the grid writes it into the reading that moves into its row.
+			DataGridView_1.EndEdit()
 			bMeMeto = False
 			' Rows are walked from the bottom up, so removing one does not shift the indexes still
-			' to be visited. The loop stops at 1, so the minute-0 row is never deleted here.
+			' to be visited. The loop stops at 1, so the minute-0 row is never deleted here. The rows
+			' selected are taken first: removing the current row makes the grid drop the selection.
+			Dim aElegidas = (From r As DataGridViewRow In DataGridView_1.SelectedRows Select r.Index).ToList()
 			For nFila = DataGridView_1.Rows.Count - 1 To 1 Step -1
-				If DataGridView_1.Rows(nFila).Selected Then
+				If aElegidas.Contains(nFila) Then
 					nInte = DataGridView_1.Rows(nFila).Cells("Minuto").Value
 					' The grid shows the Minuto-sorted view, so the table row is found by its
 					' minute value, which validaMinutos keeps unique. InvariantCulture keeps a
@@ -1551,7 +1561,7 @@ Public Class frmEstadillo
 			Next
 			bMeMeto = True
 		Else
-			nFila = DataGridView_1.CurrentCell.RowIndex
+			nFila = DataGridView_1.CurrentCellAddress.Y
 			' Insertion needs a current row at index 2 or more.
 			If nFila > 1 Then
 				nAnte = DataGridView_1.Rows(nFila - 1).Cells("Minuto").Value
@@ -1577,7 +1587,7 @@ Public Class frmEstadillo
 				End If
 			End If
 		End If
-		DataGridView_1.Rows(DataGridView_1.CurrentCell.RowIndex).Selected = True
+		If DataGridView_1.CurrentRow IsNot Nothing Then DataGridView_1.CurrentRow.Selected = True
 		bEstadilloModificado = True
 	End Sub
 
@@ -1592,7 +1602,7 @@ Public Class frmEstadillo
 
 		If nItem = 1 Then
 			'para Sel Fila
-			DataGridView_1.CurrentRow.Selected = True
+			If DataGridView_1.CurrentRow IsNot Nothing Then DataGridView_1.CurrentRow.Selected = True
 		Else
 			'para SelTodas
 			For nFila = 0 To miTabla.Rows.Count - 1
@@ -1683,7 +1693,7 @@ Public Class frmEstadillo
 		Dim bTengoSeleccion As Boolean
 
 		'Menu EDICION
-		bHayFila_1 = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCell.RowIndex > 0
+		bHayFila_1 = DataGridView_1.Rows.Count > 1 AndAlso DataGridView_1.CurrentCellAddress.Y <> 0
 		bTengoSeleccion = bHayFila_1 AndAlso DataGridView_1.SelectedRows.Count > 0
 
 		mnuPopInc_0.Enabled = bTengoSeleccion AndAlso Not DataGridView_1.Rows(0).Selected

@@ -178,12 +178,12 @@ Partial Public Class frmGraficoPibe
 				If esaInterpreta.MODO = funDeclara.metodo_interpreta.Thiem Then 'ahora la cota dinámica sigue siendo prehistórica y no hay problemas
 					If sP.aColorPunto.Count > 2 Then
 						For i As Integer = 1 To aCampoR.Length - 1
-							bFlag = Not chkPuntos.Checked
+							bFlag = chkPuntos.Checked
 							Dim k As Integer = aCampoR(i)
 							' aColorPunto is indexed by the point number k, while the measurement
 							' arrays use k - 1, so the two are one apart. A checked chkPuntos
-							' marks the points as excluded (colour 1, not used); unchecked puts
-							' them back (colour 0, used).
+							' marks the points as used (colour 0); unchecked leaves them out
+							' (colour 1, not used).
 							sP.aColorPunto(k) = If(bFlag, 0, 1)
 							If esaInterpreta.bQct Then
 								esaInterpreta.MiEnsayo.misPuntos(k - 1).bUtilizado = bFlag
@@ -212,7 +212,7 @@ Partial Public Class frmGraficoPibe
 						If Puntillo.HayMedidas Then
 							For i As Integer = 1 To aCampoR.Length - 1
 								Dim k As Integer = aCampoR(i)
-								bFlag = Not chkPuntos.Checked
+								bFlag = chkPuntos.Checked
 								sP.aColorPunto(k) = If(bFlag, 0, 1)
 								' The same read, change and replace pattern applies here: the
 								' edited measurement only takes effect through SustituyeMedida.

@@ -56,4 +56,30 @@ Public Class GraficoPibeTests
             RemoveHandler Application.ThreadException, anota
         End Try
     End Sub
+
+    ' A piezometer's readings picked by a drag over the whole chart in Seleccionar mode: Aceptar applies
+    ' the box as shown. All in use, it comes ticked and they stay in use; unticked, they are left out.
+    <Fact>
+    Public Sub PuntosElegidosSiguenLaCasilla()
+        Dim oEnsayo = ensayoConEscalones(60, 5, 120, 10, 180, 15, 600, 20)
+        Dim oPiezo As New clsPuntoObserva(oEnsayo) With {.HayMedidas = True}
+        oPiezo.LasMedidas = New ArrayList
+        For Each nMinu As Single In {0, 10, 30, 60, 90, 120, 150, 180, 300, 600}
+            oPiezo.LasMedidas.Add(medida(nMinu, 18.4F + nMinu / 250))
+        Next
+        Dim oInter As New clsInterpreta(oEnsayo) With {.PuntoObserva = oPiezo}
+        Using f As New frmGraficoPibe(creaGrafico(oEnsayo, oInter, True), False, oInter)
+            f.Show() : Application.DoEvents()
+            Dim mapa = f.Controls.Find("picMapa", True)(0)
+            Dim casilla = CType(f.Controls.Find("chkPuntos", True)(0), CheckBox)
+            For Each bUsada In {True, False}
+                raton(mapa, "MouseDown", MouseButtons.Left, Drawing.Point.Empty)
+                raton(mapa, "MouseUp", MouseButtons.Left, New Drawing.Point(mapa.Width, mapa.Height))
+                Assert.True(casilla.Checked)
+                casilla.Checked = bUsada
+                CType(f.Controls.Find("cmdOK_1", True)(0), Button).PerformClick()
+                Assert.All(oPiezo.LasMedidas.Cast(Of oMedida).Skip(1), Sub(m) Assert.Equal(bUsada, m.Util))
+            Next
+        End Using
+    End Sub
 End Class
