@@ -80,7 +80,7 @@ Partial Public Class frmGrafoPropis
                 nDV = 1
                 'FlujoEntraNodo sobre aportaciones o demandas
                 For Each miSerie In _miGrafo.SeriesTemporales
-                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Caudal Then
+                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Aportaciones Then
                         ' Inflow series whose units contain "/" are rates, for example "m3/h", so
                         ' their value type is set to Maximo. Volume units such as "hm3" keep their
                         ' type.
@@ -92,7 +92,7 @@ Partial Public Class frmGrafoPropis
             Case funGrafos.sTxt_2
                 nDV = 2
                 For Each miSerie In _miGrafo.SeriesTemporales
-                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Otra Then aSeries.Add(miSerie)
+                    If miSerie.TipoSerieTemporal = Tipo_Serie_Temporal.Demandas Then aSeries.Add(miSerie)
                 Next
 
             Case funGrafos.sTxt_3

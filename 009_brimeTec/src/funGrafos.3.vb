@@ -270,7 +270,7 @@ Partial Public Module funGrafos
                            eseArco.Variable(2).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
 
                 sRTF = sRTF & "{\pard\ql\b " & "Volumen máximo de circulación (hm3)}\par " & Chr(13)
-                ' Row i shows VolMax(i) under month name aMeses(i2), where i2 = i + 9 for i <= 3
+                ' Row i shows VolMax(i - 1) under month name aMeses(i2), where i2 = i + 9 for i <= 3
                 ' and i - 3 after that. So i = 1 is labelled aMeses(10), i = 3 is labelled
                 ' aMeses(12) and i = 4 is labelled aMeses(1). The other month loops below use the
                 ' same mapping, and it must stay in step with how VolMax is filled.
@@ -281,7 +281,7 @@ Partial Public Module funGrafos
                         i2 = i - 3
                     End If
                     sRTF = sRTF & "{\pard\ql\b " & aMeses(i2).ToUpper.PadRight(campo1, ".") & Space(5) & _
-                        eseArco.VolMax(i).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
+                        eseArco.VolMax(i - 1).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
 
                 Next
             Case TipoArcos.Conduccion
@@ -296,7 +296,7 @@ Partial Public Module funGrafos
                         i2 = i - 3
                     End If
                     sRTF = sRTF & "{\pard\ql\b " & aMeses(i2).ToUpper.PadRight(campo1, ".") & Space(5) & _
-                        eseArco.VolMax(i).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
+                        eseArco.VolMax(i - 1).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
 
                 Next
             ' Compulsory conductions and river conductions add no rows beyond the general block.
@@ -408,7 +408,7 @@ Partial Public Module funGrafos
                         i2 = i - 3
                     End If
                     sRTF = sRTF & "{\pard\ql\b " & aMeses(i2).ToUpper.PadRight(campo1, ".") & Space(5) & _
-                        eseArco.VolMax(i).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
+                        eseArco.VolMax(i - 1).ToString.PadFillRight(campo2) & "}\par " & Chr(13)
 
                 Next
         End Select

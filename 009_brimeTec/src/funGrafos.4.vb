@@ -67,16 +67,15 @@ Partial Public Module funGrafos
                 Case TipoNodos.Nodo_final, TipoNodos.Aportacion, TipoNodos.Evaporacion
                 Case TipoNodos.Nodo, TipoNodos.Depuradora
                     expRTF = expRTF & "{\pard\ql\b " & "Volumen crítico (hm3)" & "}" & "\par "
-                    ' VolMin, VolMax and VolOtro are read at indices 1 to 12, so each must have an
-                    ' element 12.
+                    ' VolMin, VolMax and VolOtro hold twelve values, 0 to 11, so ele reads ele - 1.
                     For ele = 1 To 12
                         ' The data index ele runs 1 to 12 while the label is rotated. ele 1 to 3
-                        ' take aMeses(10) to aMeses(12), and ele 4 takes aMeses(1). VolMin(1)
+                        ' take aMeses(10) to aMeses(12), and ele 4 takes aMeses(1). VolMin(0)
                         ' therefore prints under the tenth month name. The same mapping repeats in
                         ' every monthly loop below.
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                 ' The monthly headings here are elevations, but the values come from VolMax and
                 ' VolMin. variable(2), (4) and (3) hold the initial, bottom and spillway
@@ -99,13 +98,13 @@ Partial Public Module funGrafos
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                     expRTF = expRTF & "{\pard\ql\b " & "Cota crítica (m.s.n.m.)" & "}" & "\par "
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                 Case TipoNodos.Acuifero
                     ' Aquifers reuse the same variable slots as dams with different meanings. Slot
@@ -136,7 +135,7 @@ Partial Public Module funGrafos
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                 Case TipoNodos.Demanda_agricola, TipoNodos.Demanda_urbana
                     Select Case eseNodo.TipoNodo
@@ -155,26 +154,26 @@ Partial Public Module funGrafos
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                     expRTF = expRTF & "{\pard\ql\b " & "Vol. crítico de demanda (hm3)" & "}" & "\par "
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMin(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                     expRTF = expRTF & "{\pard\ql\b " & "Vol. crítico mensual (hm3)" & "}" & "\par "
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolOtro(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolOtro(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
                 Case TipoNodos.Central_hidroelectrica
                     expRTF = expRTF & "{\pard\ql\b " & "Vol. objetivo a turbinar (hm3)" & "}" & "\par "
                     For ele = 1 To 12
                         nEle = IIf(ele <= 3, ele + 9, ele - 3)
                         expRTF = expRTF & "{\pard\ql\b " & aMeses(nEle).ToUpper.PadRight(nChrs1, ".") & Space(5) _
-                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele).ToString, nChrs2) & "}" & "\par "
+                               & funExtensiones.PadFillRight(eseNodo.VolMax(ele - 1).ToString, nChrs2) & "}" & "\par "
                     Next
             End Select
 

@@ -5,6 +5,7 @@ Imports System.IO
 Imports brimeTec.funCapas
 Imports funGene
 Imports funTrasero.funDeclara
+Imports System.Windows.Forms
 
 Public Class GrafoTests
     ' Nodes are numbered within their own type, and each type keeps its own count.
@@ -102,5 +103,46 @@ Public Class GrafoTests
         Assert.Equal(0, total("URBANO_1_M", "CONDUC_1"))
         Assert.Equal(76, total("NODO_1_M", "C_OBLIGA_1"))
         Assert.Equal(94, total("NODO_FIN_1_M", "TOTAL_E"))
+    End Sub
+
+    ' "Bloc de notas" of a junction's and of an intake's dialog, opened by propiedadesElemento,
+    ' lists their twelve monthly volumes, the first held value under October, the first month.
+    <Fact>
+    Public Sub NotesOfJunctionAndIntakeListTheirTwelveMonths()
+        Dim grafo = RedCuenca()
+        Dim nud = CType(grafo.Item(1), clsGrafoEleNodo)
+        Dim toma = grafo.ListaArcos.Cast(Of clsGrafoEleArco).First(Function(a) a.TipoArco = TipoArcos.Toma)
+        For i = 0 To 11
+            nud.VolMin(i) = i + 1 : toma.VolMax(i) = i + 1
+        Next
+        For Each ele As clsGrafoEle In {nud, toma}
+            propiedadesElemento(Nothing, grafo, ele, False, True)
+            Dim frm = Application.OpenForms.Cast(Of Form).Last
+            Application.DoEvents()
+            CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("ToolStripButton6").PerformClick()
+            Application.DoEvents()
+            Dim notas = Application.OpenForms.OfType(Of braraZo.frmNotas).Single
+            Dim texto = notas.Controls.Find("CtlRichTextBoxPrint1", True)(0).Text
+            notas.Close() : frm.Close()
+            Application.DoEvents()
+            Assert.Matches("OCT\.+ +1\n(.*\n){10}SEP\.+ +12\n", texto)
+        Next
+    End Sub
+
+    ' The network's properties, opened as Capa > Propiedades opens them, show its inflow series on
+    ' the Aportaciones tab and its demand series on the Demandas tab: monthly values and total.
+    <Fact>
+    Public Sub NetworkTabsShowItsInflowAndDemandSeries()
+        Using frm As New frmGrafoPropis(Nothing, RedCuenca(), False, "")
+            frm.Show()
+            Dim valores = Function(grid As String)
+                              Dim dgv = CType(frm.Controls.Find(grid, True)(0), DataGridView)
+                              CType(dgv.Parent.Parent, TabControl).SelectedTab = CType(dgv.Parent, TabPage)
+                              Application.DoEvents()
+                              Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) "" & r.Cells(3).Value).ToArray
+                          End Function
+            Assert.Equal({"50", "44", "94"}, valores("DataGridView_1"))
+            Assert.Equal({"10", "8", "18"}, valores("DataGridView_2"))
+        End Using
     End Sub
 End Class
