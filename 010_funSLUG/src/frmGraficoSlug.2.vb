@@ -272,6 +272,14 @@ Partial Public Class frmGraficoSlug
     End Sub
 
     Private Sub actualizaMenu()
+        ' One item per series, ticked when it is on the second vertical axis; the Tag holds its
+        ' 1-based number, which mnuGraEje2Todas_Click reads.
+        mnuGraEje2.DropDownItems.Clear()
+        For Each repSerie As clsRepresentaSerie In miGrafico.Enumera
+            Dim unMenu As New ToolStripMenuItem(repSerie.SerieDatos.Nombre) With {.Name = "mnuGraEje2Todas_" & repSerie.IDE, .Tag = repSerie.IDE, .Checked = (repSerie.EjeVertical = 2)}
+            AddHandler unMenu.Click, AddressOf mnuGraEje2Todas_Click
+            mnuGraEje2.DropDownItems.Add(unMenu)
+        Next
     End Sub
 
     Public Sub SizeControls(ByVal X As Integer)

@@ -70,10 +70,12 @@ Partial Public Class frmSlug
         Dim fQuePa As brimeTec.clsCapa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
         Dim bHuboCambios As Boolean = ProyectoActual.Vista.HayCambios
 
-        ' fQuePa is not looked up again after the layers are created, so the call that creates
-        ' them returns False.
         If fQuePa Is Nothing Then
             meteCapasPIBE()
+            ' The layer made again after a save (which drops it) becomes the active one, as on a
+            ' view just opened, in place of the dropped layer the view still has as active.
+            fQuePa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
+            ProyectoActual.Vista.capaActiva = fQuePa
         End If
 
         If Not fQuePa Is Nothing Then

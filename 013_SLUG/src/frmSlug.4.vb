@@ -691,6 +691,7 @@ Partial Public Class frmSlug
 
         ' quito todos los botones de pozo
         quitarBotonesGlass()
+        creaTreeView()
 
     End Sub
     Private Sub fDatProyec_VerPozo(esePozo As funSLUG.clsPozoEnsayo) _
@@ -781,6 +782,7 @@ Partial Public Class frmSlug
         Handles fDatPozo.QuitarTodos
 
         quitarBotonesGlass()
+        creaTreeView()
 
     End Sub
     Private Sub fDatPozo_VerItem(eseItem As funSLUG.clsEnsayoSlug) _

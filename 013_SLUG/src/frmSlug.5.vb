@@ -31,6 +31,7 @@ End Sub
 Private Sub fDatEnsayo_QuitarTodos() Handles fDatEnsayo.QuitarTodos
 
     quitarBotonesGlass()
+    creaTreeView()
 
 End Sub
 

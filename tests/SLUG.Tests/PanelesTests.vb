@@ -273,6 +273,69 @@ Public Class PanelesTests
         End Sub)
     End Sub
 
+    ' Two wells with their coordinates, saved with Guardar (which drops the wells layer from the
+    ' view): the active layer of the wells map opened next (Pozos), which Información and Tabla
+    ' read, holds both wells by name, not the placeholder point.
+    <Fact>
+    Public Sub Vista_de_pozos_tras_Guardar_muestra_los_pozos()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim proyecto As clsProyectoSlugTest = campo("ProyectoActual")
+            proyecto.AddPozo(New clsPozoEnsayo(proyecto))
+            For i = 0 To 1
+                CType(proyecto.LosPozos(i), clsPozoEnsayo).Nombre = {"Pozo Alto", "Pozo Bajo"}(i)
+                CType(proyecto.LosPozos(i), clsPozoEnsayo).X_UTM = 400000 + 500 * i
+                CType(proyecto.LosPozos(i), clsPozoEnsayo).Y_UTM = 4500000
+            Next
+            proyecto.Archivo = New funGene.clsArchivo(IO.Path.Combine(IO.Path.GetTempPath(), "pozos.pst"))
+            GetType(SLUG.frmSlug).GetMethod("mnuProGuardar_Click", flags).Invoke(fSlug, {Nothing, EventArgs.Empty})
+            GetType(SLUG.frmSlug).GetMethod("actualizaCapasPibe", flags).Invoke(fSlug, Nothing)
+            Dim capa = CType(proyecto.Vista.capaActiva, brimeTec.clsCapaShape)
+            Assert.Equal(proyecto.LosPozos.Cast(Of clsPozoEnsayo).Select(Function(p) p.ToString), Enumerable.Range(0, capa.Count).Select(Function(i) Trim(capa.devuelveFila(i, Nothing)?("NOMBRE"))))
+        End Sub)
+    End Sub
+
+    ' "Quitar todas" on a test's interpretations: the tree keeps only the fresh interpretation that
+    ' takes their place, so no removed one can be opened from it.
+    <Fact>
+    Public Sub Quitar_todas_deja_en_el_arbol_solo_lo_que_queda()
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim ensayo As clsEnsayoSlug = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0).LosEnsayos(0)
+            CType(campo("_fDatEnsayo"), funGene.funDeclara.IFormuPop).mnuPop(21)
+            Dim nodos = CType(campo("_treeV_1"), TreeView).Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).Where(Function(n) TypeOf n.Tag Is clsInterpretaSlug)
+            Assert.Equal(ensayo.LasInterpretaciones.Cast(Of Object), nodos.Select(Function(n) n.Tag))
+        End Sub)
+    End Sub
+
+    ' The graph as the program opens it: Gráfico, Segundo eje vertical lists one item per series;
+    ' ticking the first puts its series on the second vertical axis, unticking puts it back.
+    <Fact>
+    Public Sub Segundo_eje_vertical_lleva_la_serie_marcada_al_segundo_eje()
+        Dim grafi As funSLUG.frmGraficoSlug = Nothing
+        ConVentanaPrincipal(Sub(fSlug, campo)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+            Dim e As clsEnsayoSlug = CType(campo("ProyectoActual"), clsProyectoSlugTest).LosPozos(0).LosEnsayos(0)
+            e.TipoEnsayo = tipo_ensayo.NivelVar : e.NivelIni = 10 : e.H0 = 0.5 : e.H = 10 : e.LW = 5
+            e.RC = 0.05F : e.RW = 0.1F : e.LI = 2
+            For t = 1 To 8
+                e.AddMedida(New funPibe.funDeclara.oMedida With {.Minu = t, .Nivel = CSng(10 - 0.5 * Math.Exp(-t / 2)), .Util = True, .Observa = ""})
+            Next
+            e.LasInterpretaciones(0).MODO = metodo_interpreta.Hvorslev
+            funCalculos.LlamaCalculos(e, e.LasInterpretaciones(0), False, False, True, 50, 0.001F, 0.00001F, 0.5)
+            GetType(SLUG.frmSlug).GetMethod("muestraGrafico", flags).Invoke(fSlug, {e.LasInterpretaciones(0)})
+            grafi = CType(campo("_fGrafi"), funSLUG.frmGraficoSlug)
+            Dim deGrafi = Function(n As String) GetType(funSLUG.frmGraficoSlug).GetField(n, flags).GetValue(grafi)
+            CType(deGrafi("_mnuGra"), ToolStripMenuItem).ShowDropDown()
+            Dim items = CType(deGrafi("_mnuGraEje2"), ToolStripMenuItem).DropDownItems
+            Assert.Equal(grafi.ElGrafico.Count, items.Count)
+            Dim serie As funTrasero.clsRepresentaSerie = grafi.ElGrafico.Enumera(0)
+            items(0).PerformClick()
+            Assert.Equal(2, CInt(serie.EjeVertical))
+            items(0).PerformClick()
+            Assert.Equal(1, CInt(serie.EjeVertical))
+        End Sub, Sub() grafi?.Dispose())
+    End Sub
+
     ' The interpretation panel's decimal fields, typed into as the user types.
     <Fact>
     Public Sub Interpretacion_B_y_Le_admiten_decimales()
