@@ -121,7 +121,7 @@ Public Class GrafoTests
             Application.DoEvents()
             CType(frm.Controls.Find("ToolStrip1", True)(0), ToolStrip).Items("ToolStripButton6").PerformClick()
             Application.DoEvents()
-            Dim notas = Application.OpenForms.OfType(Of braraZo.frmNotas).Single
+            Dim notas = Application.OpenForms.OfType(Of braraZo.frmNotas).Last
             Dim texto = notas.Controls.Find("CtlRichTextBoxPrint1", True)(0).Text
             notas.Close() : frm.Close()
             Application.DoEvents()
