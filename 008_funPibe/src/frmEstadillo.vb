@@ -772,14 +772,12 @@ Public Class frmEstadillo
 
 	Public Function numDato() As Integer
 		Dim miGC As CurrencyManager
-		Dim miFila As DataGridViewRow
 
 		miGC = DataGridView_1.BindingContext.Item(dv_1)
-		' The current row's number in the Minuto-sorted grid, counted from 1 (column 0 holds the Sí/No
-		' tick). Position is -1 when the view has no current row, and this returns -1 then.
+		' The current row's number in the Minuto-sorted grid (the view's position), counted from 1; column 0
+		' holds the Sí/No tick. Position is -1 when the view has no current row, and this returns -1 then.
 		If miGC.Position >= 0 Then
-			miFila = DataGridView_1.Rows.Item(miGC.Position)
-			numDato = miFila.Index + 1
+			numDato = miGC.Position + 1
 		Else
 			numDato = -1
 		End If
