@@ -384,6 +384,7 @@ namespace funSuiteCH
                         funGene.funGene.MeteFichIni(ref sArchi, ref oOtraPropiedad.Cabecera, ref oOtraPropiedad.Variable, ref oOtraPropiedad.Valor);
                     }
 				}
+				ficheroEscribe = true;
 			}
 			
 			return ficheroEscribe;
