@@ -1,4 +1,0 @@
-Partial Public Class frmNumCurva
-    Inherits braraZo.ctlFormRelleno
-
-End Class
