@@ -354,28 +354,28 @@ Public Class frmArmax_1
       ' index stays 0, and with several matches the last one wins.
       If _listaSerie IsNot Nothing AndAlso _listaSerie.Count > 0 Then
          Me.ComboBox_1.Items.Clear()
-         Dim aa1 As Integer = 0
+         Dim nIndiceImpulso As Integer = 0
          Me.ComboBox_2.Items.Clear()
-         Dim aa2 As Integer = 0
-         Dim xx As Integer = 0
+         Dim nIndiceRespuesta As Integer = 0
+         Dim nIndice As Integer = 0
          For Each miSerie As clsSerieDatosTempo In _listaSerie
             Me.ComboBox_1.Items.Add(New vTipoDuploObjeto(miSerie, miSerie.Nombre))
             Me.ComboBox_2.Items.Add(New vTipoDuploObjeto(miSerie, miSerie.Nombre))
             If miSerie.IDE = Me.nImpulso Then
-               aa1 = xx
+               nIndiceImpulso = nIndice
             End If
             If miSerie.IDE = Me.nRespues Then
-               aa2 = xx
+               nIndiceRespuesta = nIndice
             End If
-            xx += 1
+            nIndice += 1
          Next
          If Me.ComboBox_1.Items.Count > 0 Then
             ' Setting SelectedIndex raises SelectedIndexChanged. That loads the series and
             ' replaces the project dates set above with the input series' range.
-            Me.ComboBox_1.SelectedIndex = aa1
+            Me.ComboBox_1.SelectedIndex = nIndiceImpulso
          End If
          If Me.ComboBox_2.Items.Count > 0 Then
-            Me.ComboBox_2.SelectedIndex = aa2
+            Me.ComboBox_2.SelectedIndex = nIndiceRespuesta
          End If
       End If
 

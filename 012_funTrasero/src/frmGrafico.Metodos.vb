@@ -517,8 +517,8 @@ Partial Public Class frmGrafico
         G.Clear(picFondo_0.BackColor)
         bMeMeto = True
 
-        Dim ggg As Single
-        Dim hhh As Single
+        Dim nXTexto As Single
+        Dim nYTexto As Single
         Dim nSalida As Single
 
         Dim vcActivo As vControlPlus
@@ -539,11 +539,11 @@ Partial Public Class frmGrafico
             chkDis.Visible = True
             chkDis.TabStop = True
 
-            ggg = chkDis.Left + chkDis.Width + 1
-            hhh = chkDis.Top + 1
+            nXTexto = chkDis.Left + chkDis.Width + 1
+            nYTexto = chkDis.Top + 1
 
             sCadena = Trim(otra.SerieDatos.Nombre)
-            textoEnPicPic(G, picLeyenda.Font, Color.Black, ggg, hhh, sCadena, picLeyenda.Width - ggg, 2, nSalida)
+            textoEnPicPic(G, picLeyenda.Font, Color.Black, nXTexto, nYTexto, sCadena, picLeyenda.Width - nXTexto, 2, nSalida)
             nHeight = 40
             chkDis.Tag = CStr(n)
             chkDis.Name = "chkCapas_" & n

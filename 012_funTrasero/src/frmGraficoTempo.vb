@@ -455,12 +455,12 @@ Public Class frmGraficoTempo
     End Sub
 
     Private Sub btnMarcar_Click(sender As System.Object, e As System.EventArgs) Handles btnMarcar_1.Click, btnMarcar_2.Click
-        Dim aa As Button = CType(sender, Button)
+        Dim btnMarcar As Button = CType(sender, Button)
 
         Dim nAsignaCheckg As CheckState
-        Dim bb As Integer = funGene.funMisce.getIndex(aa.Name)
+        Dim nBoton As Integer = funGene.funMisce.getIndex(btnMarcar.Name)
         ' Button index 1 checks every item; any other index unchecks every item.
-        If bb = 1 Then
+        If nBoton = 1 Then
             nAsignaCheckg = CheckState.Checked
         Else
             nAsignaCheckg = CheckState.Unchecked

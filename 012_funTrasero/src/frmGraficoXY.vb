@@ -133,28 +133,28 @@ Public Class frmGraficoXY
                 ' with 9 values.
                 ReDim Vx(0 To nFilas)
                 For i As Integer = 0 To nFilas - 1
-                    Dim xxxx As Object = _miTabla.valor(i, miCampo.Nombre)
-                    Dim cccc As String = If(xxxx Is Nothing, "", xxxx.ToString)
-                    Dim vvvv As Single
+                    Dim oCelda As Object = _miTabla.valor(i, miCampo.Nombre)
+                    Dim sCelda As String = If(oCelda Is Nothing, "", oCelda.ToString)
+                    Dim nValor As Single
 
                     ' Empty cells, and in the general case non-numeric cells, are stored as -9999
                     ' rather than skipped, so Vx stays aligned with the table rows.
-                    If cccc = "" Then
-                        vvvv = -9999
+                    If sCelda = "" Then
+                        nValor = -9999
                     Else
                         Select Case _particular
                             Case 7374
-                                vvvv = cadena2numero(cccc, False)
+                                nValor = cadena2numero(sCelda, False)
                             Case Else
-                                If IsNumeric(cccc) Then
-                                    vvvv = CSng(cccc)
+                                If IsNumeric(sCelda) Then
+                                    nValor = CSng(sCelda)
                                 Else
-                                    vvvv = -9999
+                                    nValor = -9999
                                 End If
                         End Select
                     End If
 
-                    Vx(i + 1) = vvvv
+                    Vx(i + 1) = nValor
                 Next
             End If
         End If
@@ -677,12 +677,12 @@ Public Class frmGraficoXY
         printDocument1.PrinterSettings = clsSetupImpresion.PrinterSettings
         AddHandler printDocument1.PrintPage, AddressOf Print_PrintPage
 
-        Dim vvv As New braraZo.ctlVistaPrevia(PageSettingsGrafico, False)
-        vvv.Document = printDocument1
-        dlgResult = vvv.ShowDialog(Me)
+        Dim miVistaPrevia As New braraZo.ctlVistaPrevia(PageSettingsGrafico, False)
+        miVistaPrevia.Document = printDocument1
+        dlgResult = miVistaPrevia.ShowDialog(Me)
 
         ' The page settings are kept for later previews only when the preview is closed with OK.
-        If dlgResult = DialogResult.OK Then PageSettingsGrafico = vvv.miPageSettings
+        If dlgResult = DialogResult.OK Then PageSettingsGrafico = miVistaPrevia.miPageSettings
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
