@@ -415,7 +415,7 @@ Partial Public Class frmNumCurva
             ' is 324.
             nX1 = aLabel(i).Left + (aLabel(i).Width / 2)
             nY1 = aLabel(i).Top + (aLabel(i).Height / 2)
-            pintaTexto(grafico, nX1, nY1, CStr(aLabel(i).Text), aLabel(i).Font, Color.Black, aModo, 0, True)
+            pintaTexto(grafico, nX1, nY1, aLabel(i).Text, aLabel(i).Font, Color.Black, aModo, 0, True)
         Next i
         ']
         cierraLienzo(panTabla, graBMP, True)

@@ -521,7 +521,7 @@ Partial Public Class frmTransfer
             dFfinCom = redondeaFecha(dFfinCom, _miProyecto.TratamientoTemporal, False)
 
             ' At least a year of data is required: a span of 364 days is refused and 365 passes.
-            If (bOK) And DateDiff(DateInterval.Day, CDate(dFiniCom), CDate(dFfinCom)) < 365 Then
+            If (bOK) And DateDiff(DateInterval.Day, dFiniCom, dFfinCom) < 365 Then
                 MsgBox(APLI_TRASERO_AVISO4, MsgBoxStyle.Exclamation)
                 bOK = False
             End If
