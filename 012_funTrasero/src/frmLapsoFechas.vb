@@ -224,8 +224,7 @@ Public Class frmLapsoFechas
         ' again to stay inside them.
         NumericUpDown_1.Minimum = nValMin
         NumericUpDown_1.Maximum = nValMax
-        Dim nnnn As Integer = fMax(nValMin, fMin(nVal, nValMax))
-        NumericUpDown_1.Value = nnnn
+        NumericUpDown_1.Value = fMax(nValMin, fMin(nVal, nValMax))
         NumericUpDown_1.Increment = 1
 
         bMeMeto = True
