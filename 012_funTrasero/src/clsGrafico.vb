@@ -269,8 +269,7 @@ Partial Public Class clsGrafico
 
     Public Property Orden() As Integer Implements funGene.funDeclara.IDibujable.Orden
         Get
-            Dim nu As Integer = Me.nOrden
-            Return nu
+            Return Me.nOrden
         End Get
         Set(ByVal Value As Integer)
             Me.nOrden = Value
