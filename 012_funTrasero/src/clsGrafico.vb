@@ -893,7 +893,7 @@ ByVal nMax As Single, ByVal nMin As Single, ByVal bEscaLog As Boolean)
 
             ' -9999 or NaN in either coordinate marks a missing value, and the point is skipped.
             ' Data run from index 1 to the count returned by obtenerDatosVector.
-            If Not (ordenadasSerie(i) = -9999 Or objetoSerieDatos(i) = -9999 _
+            If Not (ordenadasSerie(i) = VALOR_NULO Or objetoSerieDatos(i) = VALOR_NULO _
              Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i))) Then
 
                 'calculo el ancho de la barra (dato temporal X)
@@ -997,7 +997,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
             ' A missing value (-9999 or NaN), or an x of zero or less on a logarithmic X axis,
             ' breaks the line. The next valid point starts a new stretch instead of joining the
             ' last one.
-            If ordenadasSerie(i) = -9999 Or objetoSerieDatos(i) = -9999 Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i)) Or (oEjeX.EscalaLogaritmica And objetoSerieDatos(i) <= 0) Then
+            If ordenadasSerie(i) = VALOR_NULO Or objetoSerieDatos(i) = VALOR_NULO Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i)) Or (oEjeX.EscalaLogaritmica And objetoSerieDatos(i) <= 0) Then
                 bPrimera = False
             Else
 
@@ -1123,7 +1123,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
         ultimoY = 0
         For i = 1 To miLista
 
-            If Not (ordenadasSerie(i) = -9999 Or objetoSerieDatos(i) = -9999 Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i))) Then
+            If Not (ordenadasSerie(i) = VALOR_NULO Or objetoSerieDatos(i) = VALOR_NULO Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i))) Then
                 'filtro los puntos sin valor temporal (los FFC) y los que tienen valor 0
                 If oEjeX.EscalaLogaritmica Then
                     ' On a logarithmic X axis, points with x of zero or less are left out.
@@ -1237,7 +1237,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
         ultimoY = 0
         For i = 1 To miLista
 
-            If Not (ordenadasSerie(i) = -9999 Or objetoSerieDatos(i) = -9999 Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i))) Then
+            If Not (ordenadasSerie(i) = VALOR_NULO Or objetoSerieDatos(i) = VALOR_NULO Or IsNaN(ordenadasSerie(i)) Or IsNaN(objetoSerieDatos(i))) Then
                 'filtro los puntos sin valor temporal (los FFC)
 
                 If Not (oEjeX.EscalaLogaritmica And objetoSerieDatos(i) <= 0) Then

@@ -273,7 +273,7 @@ Public Class clsSerieDatosTempo
         ReDim valores(0)
         numDatos = 0
         numDatosOK = 0
-        nValNul = -9999
+        nValNul = VALOR_NULO
         ' Min starts at the largest Single and max at the smallest, so the first real value sets
         ' both.
         nValMin = Single.MaxValue : nValMax = Single.MinValue

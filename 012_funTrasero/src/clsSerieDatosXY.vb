@@ -210,7 +210,7 @@ VBExit: If ficheroLee <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
         insertarDatos = False
         ' The value -9999 marks an undefined point. An undefined X is always rejected, and an
         ' undefined Y is kept only when bConNulos is True.
-        If valorX = -9999 Or (valorY = -9999 And Not bConNulos) Then Exit Function
+        If valorX = VALOR_NULO Or (valorY = VALOR_NULO And Not bConNulos) Then Exit Function
 
         numDatosOK += 1 : numDatos += 1
         ' The arrays grow by one slot per accepted point, keeping index numDatos as the newest
@@ -220,7 +220,7 @@ VBExit: If ficheroLee <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
         nXmin = fMin(nXmin, valorX) : nXmax = fMax(nXmax, valorX)
         ' An undefined Y kept as a null is stored and counted in numDatosOK but never widens the Y
         ' range.
-        If valorY <> -9999 Then nYmin = fMin(nYmin, valorY) : nYmax = fMax(nYmax, valorY)
+        If valorY <> VALOR_NULO Then nYmin = fMin(nYmin, valorY) : nYmax = fMax(nYmax, valorY)
 
         insertarDatos = True
     End Function

@@ -262,7 +262,7 @@ Public Module funTablas
 				For iCampo = 1 To nSeries
 					Valor = CType(misSeries(iCampo - 1), clsSerieDatosTempo)(iSerie)
 					' Cells holding -9999 are left unset instead of being stored.
-					If Valor <> -9999 Then
+					If Valor <> VALOR_NULO Then
 						' OJO !!! En la tabla del campo de la serie se pone en minúsculas para evitar
 						' Problemas con el nombre del campo al bajar la tabla completa.
 						miFila(sCampoSerie & "_" & iCampo.ToString) = Valor

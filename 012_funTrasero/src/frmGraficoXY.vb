@@ -140,7 +140,7 @@ Public Class frmGraficoXY
                     ' Empty cells, and in the general case non-numeric cells, are stored as -9999
                     ' rather than skipped, so Vx stays aligned with the table rows.
                     If sCelda = "" Then
-                        nValor = -9999
+                        nValor = VALOR_NULO
                     Else
                         Select Case _particular
                             Case 7374
@@ -149,7 +149,7 @@ Public Class frmGraficoXY
                                 If IsNumeric(sCelda) Then
                                     nValor = CSng(sCelda)
                                 Else
-                                    nValor = -9999
+                                    nValor = VALOR_NULO
                                 End If
                         End Select
                     End If

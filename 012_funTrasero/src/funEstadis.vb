@@ -56,7 +56,7 @@ Public Module funEstadis
 
         aFin = 0
         For L = 1 To NDAT
-            If DAT(L) <> -9999 Then
+            If DAT(L) <> VALOR_NULO Then
                 aFin = aFin + 1
                 DAT1(aFin) = DAT(L)
             End If
@@ -261,10 +261,10 @@ Salida:
                         ' Orders beyond the model's own are stored as -9999. arimaPaso2 reads up
                         ' to the first -9999 to recover p and q, so no fitted coefficient may
                         ' equal -9999.
-                        If II < L Then RESUL(K, NMOD, L) = -9999 Else RESUL(K, NMOD, L) = PHI(L)
+                        If II < L Then RESUL(K, NMOD, L) = VALOR_NULO Else RESUL(K, NMOD, L) = PHI(L)
                     Next L
                     For L = 1 To Q1
-                        If JJ < L Then RESUL(K, NMOD, L + P1) = -9999 Else RESUL(K, NMOD, L + P1) = TETA(L)
+                        If JJ < L Then RESUL(K, NMOD, L + P1) = VALOR_NULO Else RESUL(K, NMOD, L + P1) = TETA(L)
                     Next L
                     If AICM < AICMIN Then
                         AICMIN = AICM
@@ -300,7 +300,7 @@ Salida:
             PHI(K) = RESUL(DIF, MODELO, K)
             ' Stops at the first -9999 and shrinks PHI so that UBound gives the model's p.
             ' Example: P1 = 3 with row 0.5, 0.2, -9999 keeps 2 terms, and P1 becomes 2.
-            If PHI(K) = -9999 Then
+            If PHI(K) = VALOR_NULO Then
                 ReDim Preserve PHI(K - 1)
                 Exit For
             End If
@@ -310,7 +310,7 @@ Salida:
         ReDim TETA(Q1)
         For K = 1 To Q1
             TETA(K) = RESUL(DIF, MODELO, K + P1)
-            If TETA(K) = -9999 Then
+            If TETA(K) = VALOR_NULO Then
                 ReDim Preserve TETA(K - 1)
                 Exit For
             End If
@@ -390,14 +390,14 @@ Salida:
                     ' are stale. Writing -9999 there keeps them out of RESUL.
                     For L = 1 To P1
                         If II < L Then
-                            RESUL(NMOD, L) = -9999
+                            RESUL(NMOD, L) = VALOR_NULO
                         Else
                             RESUL(NMOD, L) = PHI(L)
                         End If
                     Next L
                     For L = 1 To Q1
                         If JJ < L Then
-                            RESUL(NMOD, L + P1) = -9999
+                            RESUL(NMOD, L + P1) = VALOR_NULO
                         Else
                             RESUL(NMOD, L + P1) = TETA(L)
                         End If
@@ -613,7 +613,7 @@ Salida:
 
         For K = 1 To R1
             ' Row 0 is the model without MA terms.
-            RESUL(0, K) = -9999
+            RESUL(0, K) = VALOR_NULO
         Next K
 
         RES = SIMARMAX(P2, Q2, 0, False, CAUDAL0, False, 0, 0, X, DAT2, DAT1, AUX1)
@@ -647,7 +647,7 @@ Salida:
                 RESUL(RR, K) = TETA(K)
             Next K
             For K = RR + 1 To R1
-                RESUL(RR, K) = -9999
+                RESUL(RR, K) = VALOR_NULO
             Next K
             If AIC(RR) < AICMIN Then
                 AICMIN = AIC(RR)
@@ -756,7 +756,7 @@ Salida:
                 Dim L As Integer
                 Dim NN As Integer = 0
                 For L = 1 To NDAT
-                    If DATOS(L) <> -9999 Then
+                    If DATOS(L) <> VALOR_NULO Then
                         NN = NN + 1
                         DAT(NN) = DATOS(L)
                     End If
@@ -771,12 +771,12 @@ Salida:
 
             ' The reset comes first so that an early exit below leaves -9999 markers rather than
             ' the previous series' values.
-            MED = -9999 : VAR = -9999 : STDEV = -9999 : MIN = -9999 : MAX = -9999
+            MED = VALOR_NULO : VAR = VALOR_NULO : STDEV = VALOR_NULO : MIN = VALOR_NULO : MAX = VALOR_NULO
 
             MED = MEDIA(DAT)
-            If MED = -9999 Then Exit Function
+            If MED = VALOR_NULO Then Exit Function
             VAR = AUTOVAR(0, MED, DAT)
-            If VAR = -9999 Then Exit Function
+            If VAR = VALOR_NULO Then Exit Function
             STDEV = VAR ^ 0.5
             If MAXMIN(DAT, MIN, MAX) = False Then Exit Function
 
@@ -810,48 +810,48 @@ Salida:
             Case funDeclara.Tratamiento_Temporal.anual, funDeclara.Tratamiento_Temporal.año_hidro
                 NDIAS = _ITempo.Intervalo * 365
             Case Else
-                MED1 = -9999
+                MED1 = VALOR_NULO
         End Select
 
-        If MED1 <> -9999 Then
+        If MED1 <> VALOR_NULO Then
             ' Annualized only for series with TipoValor 1.
             If SerieIn.TipoValor = 1 Then
                 MEDAN = MED1 * 365 / NDIAS
             Else
-                MEDAN = -9999
+                MEDAN = VALOR_NULO
             End If
         Else
-            MEDAN = -9999
+            MEDAN = VALOR_NULO
         End If
 
-        If MED1 <> -9999 Then
+        If MED1 <> VALOR_NULO Then
             MIN1 = MIN
             MAX1 = MAX
             RANGO = MAX - MIN
         Else
-            MIN1 = -9999
-            MAX1 = -9999
-            RANGO = -9999
+            MIN1 = VALOR_NULO
+            MAX1 = VALOR_NULO
+            RANGO = VALOR_NULO
         End If
 
-        If MED1 <> -9999 Then
+        If MED1 <> VALOR_NULO Then
             VARI = VAR
             DESTIP = VARI ^ 0.5
-            If MED1 <> 0 Then COFVAR = DESTIP / MED1 Else COFVAR = -9999
+            If MED1 <> 0 Then COFVAR = DESTIP / MED1 Else COFVAR = VALOR_NULO
         Else
-            VARI = -9999
-            DESTIP = -9999
-            COFVAR = -9999
+            VARI = VALOR_NULO
+            DESTIP = VALOR_NULO
+            COFVAR = VALOR_NULO
         End If
 
-        If MED1 <> -9999 And MED1 <> 0 Then
+        If MED1 <> VALOR_NULO And MED1 <> 0 Then
             ' Both need a non-zero mean here. ASIME needs at least 4 values and CURTO at least 5;
             ' otherwise they return -9999.
             ASIM = ASIME(MED1, DESTIP, DAT)
             CUR = CURTO(MED1, DESTIP, DAT)
         Else
-            ASIM = -9999
-            CUR = -9999
+            ASIM = VALOR_NULO
+            CUR = VALOR_NULO
         End If
 
         calculosEstadisticos = True
@@ -950,8 +950,8 @@ Salida:
                 ANTPOS(L, DAT, K1, K2)
                 ' A gap with no value on one side stays missing and is counted in NFAL. Neighbours
                 ' are tested against -9999, while the target is tested against ValorNulo.
-                If serieComple(K1) = -9999 Or serieComple(K2) = -9999 Then
-                    serieComple(L) = -9999
+                If serieComple(K1) = VALOR_NULO Or serieComple(K2) = VALOR_NULO Then
+                    serieComple(L) = VALOR_NULO
                     bHayNulos = True
                     NFAL = NFAL + 1
                 Else
@@ -1054,7 +1054,7 @@ Salida:
         Dim VAR2 As Single = AUTOVAR(L, MED2, DAT2)
 
         ' Needs VAR from calculosIniciales.
-        If VAR = -9999 Or VAR2 = -9999 Then Exit Function
+        If VAR = VALOR_NULO Or VAR2 = VALOR_NULO Then Exit Function
 
         COV0 = Math.Sqrt(VAR * VAR2)
         If COV0 = 0 Then COV0 = 0.00001
@@ -1278,7 +1278,7 @@ Salida:
         If ESTIM = 1 Then funSeries.completaConNulos(_ITempo, SerieIn.FechaInicio, DAT2, NDAT)
 
         MED2 = MEDIA(DAT2)
-        If MED2 = -9999 Then GoTo Salida
+        If MED2 = VALOR_NULO Then GoTo Salida
 
         If EROR = 1 And Not serieOut1 Is Nothing Then
             For L = 1 To nPar
@@ -1563,7 +1563,7 @@ Salida:
         PPMAX = Single.MinValue : IMAX = 1
 
         For L = 1 To NDAT1
-            If DAT1(L) <> -9999 Then
+            If DAT1(L) <> VALOR_NULO Then
                 DIFS = Math.Abs(DAT1(L) - PPTS)
                 DIFM = Math.Abs(DAT1(L) - MED1)
                 DIFH = Math.Abs(DAT1(L) - PPTH)
@@ -1606,10 +1606,10 @@ Salida:
         Dim NN As Integer = UBound(YY, 1)
         K1 = I - 1
         K2 = I + 1
-        Do While InterCerrado(1, K1, NN) AndAlso YY(K1) = -9999
+        Do While InterCerrado(1, K1, NN) AndAlso YY(K1) = VALOR_NULO
             K1 = K1 - 1
         Loop
-        Do While InterCerrado(1, K2, NN) AndAlso YY(K2) = -9999
+        Do While InterCerrado(1, K2, NN) AndAlso YY(K2) = VALOR_NULO
             K2 = K2 + 1
         Loop
     End Sub
@@ -1649,7 +1649,7 @@ Salida:
             ' The AR part comes from the Toeplitz system of autocorrelations at lags 0..p. Any
             ' missing lag returns False.
             For L = 0 To p - 1
-                If AUX2(L) = -9999 Or AUX2(L + 1) = -9999 Then GoTo Salida
+                If AUX2(L) = VALOR_NULO Or AUX2(L + 1) = VALOR_NULO Then GoTo Salida
                 A1(1, L + 1) = AUX2(L)
                 X1(L + 1) = AUX2(L + 1)
             Next L
@@ -1673,13 +1673,13 @@ Salida:
                 RES(L) = 0
             Next L
             For L = p + 1 To NDAT1
-                If DAT1(L) = -9999 Then
-                    RES(L) = -9999
+                If DAT1(L) = VALOR_NULO Then
+                    RES(L) = VALOR_NULO
                 Else
                     RES(L) = DAT1(L)
                     For K = 1 To p
-                        If DAT1(L - K) = -9999 Then
-                            RES(L) = -9999
+                        If DAT1(L - K) = VALOR_NULO Then
+                            RES(L) = VALOR_NULO
                             Exit For
                         End If
                         RES(L) = RES(L) - DAT1(L - K) * PHI(K)
@@ -1691,11 +1691,11 @@ Salida:
         MEDR = MEDIA(RES)
         J = 0
         CX0 = AUTOVAR(J, MEDR, RES)
-        If CX0 = -9999 Then GoTo Salida
+        If CX0 = VALOR_NULO Then GoTo Salida
 
         For J = 0 To q
             CV = AUTOVAR(J, MEDR, RES)
-            If CV = -9999 Then GoTo Salida
+            If CV = VALOR_NULO Then GoTo Salida
             AUTOCO(J) = CV / CX0
         Next J
 
@@ -1730,7 +1730,7 @@ Salida:
         SUMA = 0
         Dim NN As Integer = 0
         For L = 1 To NDAT1
-            If AUX1(L) <> -9999 Then
+            If AUX1(L) <> VALOR_NULO Then
                 SUMA = SUMA + ((AUX1(L) - XMED) / XDEST) ^ 3
                 NN = NN + 1
             End If
@@ -1740,7 +1740,7 @@ Salida:
             ' deviation passed in.
             SUMA = NN * SUMA / ((NN - 1) * (NN - 2))
         Else
-            SUMA = -9999
+            SUMA = VALOR_NULO
         End If
         Return SUMA
     End Function
@@ -1757,8 +1757,8 @@ Salida:
             CV = AUTOVAR(L, XMED, AUX1)
             ' A covariance larger than the variance, meaning |r| > 1 after rounding to 10
             ' decimals, is marked missing.
-            If CV = -9999 Or Math.Abs(Math.Round(CV, 10)) > Math.Abs(Math.Round(CX0, 10)) Then
-                AUTOCO(L) = -9999
+            If CV = VALOR_NULO Or Math.Abs(Math.Round(CV, 10)) > Math.Abs(Math.Round(CX0, 10)) Then
+                AUTOCO(L) = VALOR_NULO
             Else
                 AUTOCO(L) = CV / CX0
             End If
@@ -1778,9 +1778,9 @@ Salida:
         Dim NDAT1 As Integer = UBound(AUX1, 1)
         SUMA = 0
         Dim NN As Integer = 0
-        If XMED <> -9999 Then
+        If XMED <> VALOR_NULO Then
             For L = 1 To NDAT1 - K
-                If AUX1(L) <> -9999 And AUX1(L + K) <> -9999 Then
+                If AUX1(L) <> VALOR_NULO And AUX1(L + K) <> VALOR_NULO Then
                     SUMA = SUMA + (AUX1(L) - XMED) * (AUX1(L + K) - XMED)
                     NN = NN + 1
                 End If
@@ -1789,7 +1789,7 @@ Salida:
         If NN > 1 Then
             SUMA = SUMA / (NN - 1)
         Else
-            SUMA = -9999
+            SUMA = VALOR_NULO
         End If
         Return SUMA
     End Function
@@ -1825,7 +1825,7 @@ Salida:
 
         RES = RESIDUO(p, Q, CALANDA, XMED, DAT1)
         DESANT = ERRORES(RES)
-        If DESANT = -9999 Then GoTo Salida
+        If DESANT = VALOR_NULO Then GoTo Salida
 
         ITER = 0
         DES = DESANT
@@ -1835,7 +1835,7 @@ Salida:
             If SISTEMA(CALNP, A1, X1) = False Then GoTo Salida
             RES = RESIDUO(p, Q, CALANDA, XMED, DAT1)
             DES = ERRORES(RES)
-            If DES = -9999 Then GoTo Salida
+            If DES = VALOR_NULO Then GoTo Salida
             ITER = ITER + 1
         Loop Until DES < TOLDES Or ITER >= ITERMAX Or Math.Abs(DESANT - DES) < TOLDIF
 
@@ -1861,7 +1861,7 @@ Salida:
         ' output.
         For L = 1 To M - 1
             AUY1(L) = DAT2(L)
-            If AUY1(L) <> -9999 Then NN = NN + 1
+            If AUY1(L) <> VALOR_NULO Then NN = NN + 1
         Next L
 
         DES = 0
@@ -1869,13 +1869,13 @@ Salida:
             AUY1(L) = 0
             For K = 1 To M
                 ' A missing input anywhere in the window makes the output missing.
-                If DAT1(L - K + 1) = -9999 Or AUY1(L) = -9999 Then
-                    AUY1(L) = -9999
+                If DAT1(L - K + 1) = VALOR_NULO Or AUY1(L) = VALOR_NULO Then
+                    AUY1(L) = VALOR_NULO
                     Exit For
                 End If
                 AUY1(L) = AUY1(L) + B(K) * DAT1(L - K + 1)
             Next K
-            If Not (AUY1(L) = -9999 Or DAT2(L) = -9999) Then
+            If Not (AUY1(L) = VALOR_NULO Or DAT2(L) = VALOR_NULO) Then
                 DES = DES + (AUY1(L) - DAT2(L)) ^ 2
                 NN = NN + 1
             End If
@@ -1899,15 +1899,15 @@ Salida:
         For L = 1 To NDAT
             AUY1(L) = b(1)
             For K = 2 To M
-                If AUY1(L) <> -9999 And b(K) <> -9999 _
-                     And XDAT(L, K) <> -9999 Then
+                If AUY1(L) <> VALOR_NULO And b(K) <> VALOR_NULO _
+                     And XDAT(L, K) <> VALOR_NULO Then
                     AUY1(L) = AUY1(L) + b(K) * XDAT(L, K)
                 Else
-                    AUY1(L) = -9999
+                    AUY1(L) = VALOR_NULO
                     Exit For
                 End If
             Next K
-            If AUY1(L) <> -9999 And XDAT(L, 1) <> -9999 Then
+            If AUY1(L) <> VALOR_NULO And XDAT(L, 1) <> VALOR_NULO Then
                 DES = DES + (AUY1(L) - XDAT(L, 1)) ^ 2
                 AUX3 = AUX3 + XDAT(L, 1)
                 AUX1 = AUX1 + XDAT(L, 1) ^ 2
@@ -1917,7 +1917,7 @@ Salida:
             End If
             ' Counts rows where the dependent value is missing but a prediction exists; this count
             ' is returned.
-            If XDAT(L, 1) = -9999 And AUY1(L) <> -9999 Then NN2 = NN2 + 1
+            If XDAT(L, 1) = VALOR_NULO And AUY1(L) <> VALOR_NULO Then NN2 = NN2 + 1
         Next L
 
         If NN1 > 0 Then
@@ -1999,10 +1999,10 @@ Salida:
             AUY = RESIDUO(p, q, CALANDA, XMED, DAT1)
             CALANDA(II) = CALANDA(II) - 0.001
             For JJ = 1 To NDAT
-                If AUY1(JJ) <> -9999 And AUY(JJ) <> -9999 Then
+                If AUY1(JJ) <> VALOR_NULO And AUY(JJ) <> VALOR_NULO Then
                     XDAT(JJ, II) = (AUY1(JJ) - AUY(JJ)) / 0.001
                 Else
-                    XDAT(JJ, II) = -9999
+                    XDAT(JJ, II) = VALOR_NULO
                 End If
             Next JJ
         Next II
@@ -2022,7 +2022,7 @@ Salida:
             For JJ = 1 To K
                 NN = 0
                 For II = 1 To NDAT
-                    If XDAT(II, JJ) <> -9999 And XDAT(II, K) <> -9999 Then
+                    If XDAT(II, JJ) <> VALOR_NULO And XDAT(II, K) <> VALOR_NULO Then
                         A(JJ, K) = A(JJ, K) + XDAT(II, JJ) * XDAT(II, K)
                         NN = NN + 1
                     End If
@@ -2035,7 +2035,7 @@ Salida:
         For II = 1 To CALNP
             NN = 0
             For JJ = 1 To NDAT
-                If XDAT(JJ, II) <> -9999 And AUY1(JJ) <> -9999 Then
+                If XDAT(JJ, II) <> VALOR_NULO And AUY1(JJ) <> VALOR_NULO Then
                     A(II, CALNP + 1) = A(II, CALNP + 1) + XDAT(JJ, II) * AUY1(JJ)
                     NN = NN + 1
                 End If
@@ -2104,8 +2104,8 @@ SALCOEFI:
             End If
             CV = CRUZCOV(LUZ, L, DAT1, DAT2, MED1, MED2)
             ' |r| > 1 is marked missing.
-            If CV = -9999 Or Math.Abs(CV) > Math.Abs(COV0) Then
-                COCRU(NN) = -9999
+            If CV = VALOR_NULO Or Math.Abs(CV) > Math.Abs(COV0) Then
+                COCRU(NN) = VALOR_NULO
             Else
                 COCRU(NN) = CV / COV0
             End If
@@ -2126,7 +2126,7 @@ SALCOEFI:
         ' DAT1.
         If LUZ = 1 Then
             For L = 1 To NDAT1 - KK
-                If DAT2(L) <> -9999 And DAT1(L + KK) <> -9999 Then
+                If DAT2(L) <> VALOR_NULO And DAT1(L + KK) <> VALOR_NULO Then
                     SUMA = SUMA + (DAT2(L) - MED2) * (DAT1(L + KK) - MED1)
                     NN = NN + 1
                 End If
@@ -2134,7 +2134,7 @@ SALCOEFI:
         End If
         If LUZ = 2 Then
             For L = 1 To NDAT1 - KK
-                If DAT1(L) <> -9999 And DAT2(L + KK) <> -9999 Then
+                If DAT1(L) <> VALOR_NULO And DAT2(L + KK) <> VALOR_NULO Then
                     SUMA = SUMA + (DAT1(L) - MED1) * (DAT2(L + KK) - MED2)
                     NN = NN + 1
                 End If
@@ -2143,7 +2143,7 @@ SALCOEFI:
         If NN > 1 Then
             SUMA = SUMA / NN
         Else
-            SUMA = -9999
+            SUMA = VALOR_NULO
         End If
         Return SUMA
     End Function
@@ -2154,7 +2154,7 @@ SALCOEFI:
         SUMA = 0
         Dim NN As Integer = 0
         For L = 1 To NDAT1
-            If AUX1(L) <> -9999 Then
+            If AUX1(L) <> VALOR_NULO Then
                 SUMA = SUMA + ((AUX1(L) - XMED) / XDEST) ^ 4
                 NN = NN + 1
             End If
@@ -2164,7 +2164,7 @@ SALCOEFI:
             SUMA = NN * (NN + 1) * SUMA / (CSng(NN - 1) * CSng(NN - 2) * (NN - 3))
             SUMA = SUMA - 3 * (NN - 1) ^ 2 / (CSng(NN - 2) * CSng(NN - 3))
         Else
-            SUMA = -9999
+            SUMA = VALOR_NULO
         End If
         Return SUMA
     End Function
@@ -2184,15 +2184,15 @@ SALCOEFI:
         For K = 1 To M
             JJ = K - 1
             AUX = CRUZCOV(2, JJ, DAT1, DAT1, MED1, MED1)
-            If AUX = -9999 Then
-                b1(1, K) = -9999
+            If AUX = VALOR_NULO Then
+                b1(1, K) = VALOR_NULO
                 GoTo SALDECON
             Else
                 b1(1, K) = AUX
             End If
             AUX = CRUZCOV(2, JJ, DAT1, DAT2, MED1, MED2)
-            If AUX = -9999 Then
-                b2(K) = -9999
+            If AUX = VALOR_NULO Then
+                b2(K) = VALOR_NULO
                 GoTo SALDECON
             Else
                 b2(K) = AUX
@@ -2220,7 +2220,7 @@ SALDECON:
 
         NDAT = UBound(UBnd, 1) : ReDim DESTAC(NDAT)
         For L = 1 To NDAT
-            If UBnd(L) <> -9999 Then
+            If UBnd(L) <> VALOR_NULO Then
                 ' Running sum of deviations from the mean; a missing value repeats the previous
                 ' total. Example: mean 5 with 7, 4, missing, 6 gives 2, 1, 1, 2.
                 DESTAC(L) = DESTAC(L - 1) + (UBnd(L) - XMED)
@@ -2235,8 +2235,8 @@ SALDECON:
         Dim L As Integer, K As Integer
         For K = 1 To D
             For L = 2 To NESTIM
-                If AUX1(L) = -9999 Or AUX1(L - 1) = -9999 Then
-                    AUX1(L) = -9999
+                If AUX1(L) = VALOR_NULO Or AUX1(L - 1) = VALOR_NULO Then
+                    AUX1(L) = VALOR_NULO
                 Else
                     AUX1(L) = AUX1(L) + AUX1(L - 1)
                 End If
@@ -2258,8 +2258,8 @@ SALDECON:
                 ' AUX(0) is always 0, so every pass keeps the first value as it is, and the length
                 ' stays NDAT1. Example: 5, 7, 4 → 5, 2, −3, and a second pass gives 5, −3, −5.
                 ' This is what lets DESDIFER rebuild the series by cumulative sums.
-                If AUX(L) = -9999 Or AUX(L - 1) = -9999 Then
-                    DIFER(L) = -9999
+                If AUX(L) = VALOR_NULO Or AUX(L - 1) = VALOR_NULO Then
+                    DIFER(L) = VALOR_NULO
                 Else
                     DIFER(L) = AUX(L) - AUX(L - 1)
                 End If
@@ -2328,7 +2328,7 @@ SALDECON:
         Dim NDAT1 As Integer = UBound(RES, 1)
         Dim SUMA As Double = 0
         For L = 1 To NDAT1
-            If RES(L) <> -9999 Then SUMA = SUMA + RES(L) ^ 2
+            If RES(L) <> VALOR_NULO Then SUMA = SUMA + RES(L) ^ 2
         Next L
         ' Square root of the sum of squares, not a mean, so it grows with record length.
         SUMA = SUMA ^ 0.5
@@ -2339,10 +2339,10 @@ SALDECON:
         Dim L As Integer, NDAT As Integer, ERRABS As Single, NN As Integer
         NDAT = UBound(AUY1, 1) : ERRABS = 0 : NN = 0
         For L = 1 To NDAT
-            If AUY1(L) <> -9999 Then ERRABS = ERRABS + Math.Abs(AUY1(L)) : NN = NN + 1
+            If AUY1(L) <> VALOR_NULO Then ERRABS = ERRABS + Math.Abs(AUY1(L)) : NN = NN + 1
         Next L
         ' Mean absolute value; -9999 when every entry is missing.
-        If NN > 0 Then ERRABS = ERRABS / NN Else ERRABS = -9999
+        If NN > 0 Then ERRABS = ERRABS / NN Else ERRABS = VALOR_NULO
         Return ERRABS
     End Function
 
@@ -2353,7 +2353,7 @@ SALDECON:
         NDAT = UBound(AUX1, 1) : ERR = 0 : NN = 0
 
         For L = 1 To NDAT
-            If AUX1(L) <> -9999 Then
+            If AUX1(L) <> VALOR_NULO Then
                 ERR = ERR + (AUY1(L) - AUX1(L)) ^ 2
                 NN = NN + 1
             End If
@@ -2426,7 +2426,7 @@ SALDECON:
 
             K = 0
             For M = 1 To NDAT
-                If DAT1(M) <> -9999 Then
+                If DAT1(M) <> VALOR_NULO Then
                     PHI = (L - 1) * (M - 1) * CUOCA1
                     XX = XX + DAT1(M) * Math.Cos(PHI)
                     YY = YY + DAT1(M) * Math.Sin(PHI)
@@ -2621,7 +2621,7 @@ Salidafouri:
         Do While NN < M
             AA = Int(AUX3) : L = K + AA * PAS
             If L > 1 And L < NDAT Then
-                If YY(L) <> -9999 Then
+                If YY(L) <> VALOR_NULO Then
                     NN = NN + 1
                     AUX = (K - L) ^ 2
                     AUX1 = AUX1 + YY(L) / AUX
@@ -2636,7 +2636,7 @@ Salidafouri:
         If AUX2 <> 0 Then
             INCUA = AUX1 / AUX2
         Else
-            INCUA = -9999
+            INCUA = VALOR_NULO
         End If
 
 
@@ -2705,7 +2705,7 @@ Salidafouri:
         MAX = Single.MinValue
 
         For L = 1 To NDAT
-            If AUX1(L) <> -9999 Then
+            If AUX1(L) <> VALOR_NULO Then
                 If MIN > AUX1(L) Then MIN = AUX1(L)
                 If MAX < AUX1(L) Then MAX = AUX1(L)
                 NN = NN + 1
@@ -2714,8 +2714,8 @@ Salidafouri:
 
         ' When every value is missing, MIN and MAX become -9999 and the result is False.
         If NN = 0 Then
-            MIN = -9999
-            MAX = -9999
+            MIN = VALOR_NULO
+            MAX = VALOR_NULO
             MAXMIN = False
         End If
 
@@ -2730,13 +2730,13 @@ Salidafouri:
         AUX = 0 : NNUM = 0
 
         For L = 1 To NDAT
-            If AUX1(L) <> -9999 Then
+            If AUX1(L) <> VALOR_NULO Then
                 AUX = AUX + AUX1(L)
                 NNUM = NNUM + 1
             End If
         Next L
 
-        If NNUM > 0 Then AUX = AUX / NNUM Else AUX = -9999
+        If NNUM > 0 Then AUX = AUX / NNUM Else AUX = VALOR_NULO
 
         Return AUX
 
@@ -2754,7 +2754,7 @@ Salidafouri:
             NN = 0 : AAA(L) = 0
             For M = L - MM To L + MM
                 If M > 0 And M <= N Then
-                    If AUX1(M) <> -9999 Then
+                    If AUX1(M) <> VALOR_NULO Then
                         AAA(L) = AAA(L) + AUX1(M)
                         NN = NN + 1
                     End If
@@ -2764,7 +2764,7 @@ Salidafouri:
             If NN > 0 Then
                 AAA(L) = AAA(L) / NN
             Else
-                AAA(L) = -9999
+                AAA(L) = VALOR_NULO
             End If
         Next L
 
@@ -2781,8 +2781,8 @@ Salidafouri:
         ' MA terms are approximated by the residual autocorrelations at lags 1..R.
         For L = 1 To R
             CV = AUTOVAR(L, MEDR, AUX1)
-            If CV = -9999 Or CX0 = -9999 Then
-                COEF(L) = -9999
+            If CV = VALOR_NULO Or CX0 = VALOR_NULO Then
+                COEF(L) = VALOR_NULO
             Else
                 COEF(L) = CV / CX0
             End If
@@ -2832,7 +2832,7 @@ Salidafouri:
         Dim NDAT1 As Integer = UBound(AUX1, 1)
         Dim ERR1 As Single, ERR2 As Single, ERRMIN As Single
 
-        OPARMA = -9999
+        OPARMA = VALOR_NULO
         NP = P
         Dim RES() As Single, TOLREL As Single, XNEW() As Single, XOPT() As Single
         Dim AUY(NDAT1) As Single
@@ -2901,7 +2901,7 @@ Salida:
         Dim NDAT1 As Integer = UBound(AUX1, 1)
         Dim ERR1 As Single, ERR2 As Single, ERRMIN As Single
 
-        OPARMAX = -9999
+        OPARMAX = VALOR_NULO
         ' P AR terms, Q + 1 transfer weights and R MA terms.
         NP = P + Q + R + 1
         Dim RES() As Single, TOLREL As Single, XNEW() As Single, XOPT() As Single
@@ -3084,7 +3084,7 @@ Salida:
         For L = 1 To NDAT
             NONULO = False
             For K = 1 To M
-                If XDAT(L, K) = -9999 Then NONULO = True : Exit For
+                If XDAT(L, K) = VALOR_NULO Then NONULO = True : Exit For
             Next K
             If NONULO = False Then
                 ' Column 1 is the dependent value. It is swapped for 1 to form the intercept
@@ -3120,14 +3120,14 @@ Salida:
         AUX = XMED * (1 - AUX)
         For L = 1 To MA : RES(L) = 0 : Next L
         For L = MA + 1 To NDAT
-            If DAT1(L) = -9999 Then
-                RES(L) = -9999
+            If DAT1(L) = VALOR_NULO Then
+                RES(L) = VALOR_NULO
             Else
                 RES(L) = DAT1(L) - AUX
                 OK = True
                 For K = 1 To p
-                    If DAT1(L - K) = -9999 Then
-                        RES(L) = -9999
+                    If DAT1(L - K) = VALOR_NULO Then
+                        RES(L) = VALOR_NULO
                         OK = False
                         Exit For
                     Else
@@ -3141,7 +3141,7 @@ Salida:
                 Next K
                 If OK = True Then
                     For K = 1 To q
-                        If RES(L - K) <> -9999 Then
+                        If RES(L - K) <> VALOR_NULO Then
                             RES(L) = RES(L) + CALANDA(p + K) * RES(L - K)
                         End If
                         If Math.Abs(RES(L)) > 1.0E+12 Then
@@ -3173,12 +3173,12 @@ Salida:
         AUX1(1) = CAUDAL0 : RR(1) = 0
 
         For L = 2 To NDAT
-            If AUX2(L) <> -9999 Then
+            If AUX2(L) <> VALOR_NULO Then
                 AUX1(L) = 0 : M = 1
                 For K = 1 To P
                     If L - K > 0 Then
-                        If AUX1(L) <> -9999 And AUX2(L - K) <> -9999 _
-                            And X(M) <> -9999 Then _
+                        If AUX1(L) <> VALOR_NULO And AUX2(L - K) <> VALOR_NULO _
+                            And X(M) <> VALOR_NULO Then _
                             AUX1(L) = AUX1(L) + AUX2(L - K) * X(M)
                     End If
                     M = M + 1
@@ -3190,8 +3190,8 @@ Salida:
                     For K = 1 To Q
                         If L - K > 0 Then
                             AUX = RR(L - K)
-                            If AUX1(L) <> -9999 And AUX <> -9999 _
-                                And X(M) <> -9999 Then _
+                            If AUX1(L) <> VALOR_NULO And AUX <> VALOR_NULO _
+                                And X(M) <> VALOR_NULO Then _
                                 AUX1(L) = AUX1(L) + AUX * X(M)
                         End If
                         M = M + 1
@@ -3200,7 +3200,7 @@ Salida:
                 End If
 
             End If
-            If AUX2(L) = -9999 Or AUX1(L) = -9999 Then
+            If AUX2(L) = VALOR_NULO Or AUX1(L) = VALOR_NULO Then
                 RR(L) = 0
             Else
                 RR(L) = AUX2(L) - AUX1(L)
@@ -3226,13 +3226,13 @@ Salida:
         AUX1(1) = CAUDAL0 : RR(1) = 0
         For L = 2 To NDAT
             ' When the input is missing the step stays at 0, and that 0 feeds later AR terms.
-            If AUX3(L) <> -9999 Then
+            If AUX3(L) <> VALOR_NULO Then
                 AUX1(L) = 0 : M = 1
                 For K = 1 To P
                     ' L − K can be 0 here; AUX1(0) is 0 after the ReDim.
                     If L - K >= 0 Then
-                        If AUX1(L) <> -9999 And AUX1(L - K) <> -9999 _
-                            And X(M) <> -9999 Then _
+                        If AUX1(L) <> VALOR_NULO And AUX1(L - K) <> VALOR_NULO _
+                            And X(M) <> VALOR_NULO Then _
                             AUX1(L) = AUX1(L) + AUX1(L - K) * X(M)
                     End If
                     M = M + 1
@@ -3240,8 +3240,8 @@ Salida:
                 If Math.Abs(AUX1(L)) > 10000000000.0# Then Exit For
                 For K = 0 To Q
                     If L - K > 0 Then
-                        If AUX1(L) <> -9999 And AUX3(L - K) <> -9999 _
-                            And X(M) <> -9999 Then _
+                        If AUX1(L) <> VALOR_NULO And AUX3(L - K) <> VALOR_NULO _
+                            And X(M) <> VALOR_NULO Then _
                             AUX1(L) = AUX1(L) + AUX3(L - K) * X(M)
                     End If
                     M = M + 1
@@ -3250,8 +3250,8 @@ Salida:
                     For K = 1 To R
                         If L - K > 0 Then
                             AUX = RR(L - K)
-                            If AUX1(L) <> -9999 And AUX <> -9999 _
-                                And X(M) <> -9999 Then _
+                            If AUX1(L) <> VALOR_NULO And AUX <> VALOR_NULO _
+                                And X(M) <> VALOR_NULO Then _
                                 AUX1(L) = AUX1(L) + AUX * X(M)
                         End If
                         M = M + 1
@@ -3266,8 +3266,8 @@ Salida:
                 RR(L) = RUIDO
                 AUX1(L) = AUX1(L) - RUIDO
             Else
-                If AUX3(L) = -9999 Or AUX1(L) = -9999 _
-                    Or AUX2(L) = -9999 Then
+                If AUX3(L) = VALOR_NULO Or AUX1(L) = VALOR_NULO _
+                    Or AUX2(L) = VALOR_NULO Then
                     RR(L) = 0
                 Else
                     RR(L) = AUX2(L) - AUX1(L)
@@ -3324,19 +3324,19 @@ Salida:
             If Math.Abs(PIV) <= ZERO Then GoTo Salida
 
             For L = 1 To M
-                If A(K, L) <> -9999 Then A(K, L) = A(K, L) / PIV
+                If A(K, L) <> VALOR_NULO Then A(K, L) = A(K, L) / PIV
             Next L
-            If b(K) <> -9999 Then b(K) = b(K) / PIV
+            If b(K) <> VALOR_NULO Then b(K) = b(K) / PIV
 
             For L = 1 To M
-                If K <> L And A(L, K) <> -9999 Then
+                If K <> L And A(L, K) <> VALOR_NULO Then
                     PIV = A(L, K)
                     For J = 1 To M
-                        If A(L, J) <> -9999 And A(K, J) <> -9999 Then
+                        If A(L, J) <> VALOR_NULO And A(K, J) <> VALOR_NULO Then
                             A(L, J) = A(L, J) - PIV * A(K, J)
                         End If
                     Next J
-                    If b(L) <> -9999 And b(K) <> -9999 Then b(L) = b(L) - PIV * b(K)
+                    If b(L) <> VALOR_NULO And b(K) <> VALOR_NULO Then b(L) = b(L) - PIV * b(K)
                 End If
             Next L
         Next K
@@ -3370,7 +3370,7 @@ Salida:
                     ' SUMA(L, K) sums products of raw values K − L steps apart (not deviations
                     ' from the mean) and scales them by NN/(NN + 2 − L − K). Example: L = 1, K =
                     ' 2, NN = 99 gives ×99/98.
-                    If UBnd(L + M) <> -9999 And UBnd(K + M) <> -9999 Then
+                    If UBnd(L + M) <> VALOR_NULO And UBnd(K + M) <> VALOR_NULO Then
                         SUMA(L, K) = SUMA(L, K) + UBnd(L + M) * UBnd(K + M)
                         NN = NN + 1
                     End If
@@ -3438,8 +3438,8 @@ Salida:
         Dim L As Integer, NDAT As Integer, DAT() As Single
         NDAT = UBound(AUX1, 1) : ReDim DAT(NDAT)
         For L = 1 To NDAT
-            If AUX1(L) = -9999 Then
-                DAT(L) = -9999
+            If AUX1(L) = VALOR_NULO Then
+                DAT(L) = VALOR_NULO
             Else
                 DAT(L) = (AUX1(L) - XMED) / XSTD
             End If
@@ -3454,8 +3454,8 @@ Salida:
         For L = 1 To NDAT
             ' Step 1 reads DAT2(0), which modeloTransfer sets to VALINICIAL. Negative results
             ' become 0.
-            If DAT2(L) = -9999 Or DAT2(L - 1) = -9999 Then
-                DAT(L) = -9999
+            If DAT2(L) = VALOR_NULO Or DAT2(L - 1) = VALOR_NULO Then
+                DAT(L) = VALOR_NULO
             Else
                 DAT(L) = (DAT2(L) - BCOEF * DAT2(L - 1)) * 86.4 / ALFA
                 If DAT(L) < 0 Then DAT(L) = 0
@@ -3469,8 +3469,8 @@ Salida:
         Dim L As Integer, NDAT As Integer, DAT() As Single
         NDAT = UBound(DAT2, 1) : ReDim DAT(NDAT)
         For L = 1 To NDAT
-            If DAT2(L) = -9999 Or DAT2(L - 1) = -9999 Then
-                DAT(L) = -9999
+            If DAT2(L) = VALOR_NULO Or DAT2(L - 1) = VALOR_NULO Then
+                DAT(L) = VALOR_NULO
             Else
                 ' Same previous-value rule as VOLAPOR; negative results become 0.
                 DAT(L) = (DAT2(L) - DAT2(L - 1)) * SUPACU * 1000000 * ALFA + DAT3(L)

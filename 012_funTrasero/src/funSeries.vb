@@ -115,7 +115,7 @@ Public Module funSeries
             ' With a non-negative offset the data are not shifted: they keep their positions and
             ' only the tail is padded.
             For i = UBound(V) + 1 To NDAT
-                miVector(i) = -9999
+                miVector(i) = VALOR_NULO
             Next i
         Else
             '- si el dato es anterior al inicial, como las series 
@@ -130,7 +130,7 @@ Public Module funSeries
             ' V(1) lands in slot 3.
             nItemsCaben = NDAT - nItemsAvance
             For i = 1 To nItemsAvance
-                miVector(i) = -9999
+                miVector(i) = VALOR_NULO
             Next i
 
             ' Control de arrays sin datos en carga de archivo de texto de series:
@@ -142,7 +142,7 @@ Public Module funSeries
             Next i
 
             For i = nItemsAvance + UBound(V) + 1 To NDAT
-                miVector(i) = -9999
+                miVector(i) = VALOR_NULO
             Next i
         End If
 
@@ -219,7 +219,7 @@ Public Module funSeries
                 End If
 
                 If siguienteValor = "" Then
-                    XV(i + 1) = -9999
+                    XV(i + 1) = VALOR_NULO
                 Else
                     XV(i + 1) = CSng(siguienteValor)
                 End If
@@ -308,7 +308,7 @@ Public Module funSeries
                 End If
 
                 If siguienteValor = "" Then
-                    XV(i + 1) = -9999
+                    XV(i + 1) = VALOR_NULO
                 Else
                     XV(i + 1) = CSng(siguienteValor)
                 End If
@@ -676,7 +676,7 @@ Public Module funSeries
         '--------------------------
         For i = 1 To nDatos
             ' -9999 marks a missing Y here; the X is always written.
-            If Vy(i) = -9999 Then
+            If Vy(i) = VALOR_NULO Then
                 col2 = ""
             Else
                 col2 = Vy(i).ToString
@@ -1791,8 +1791,8 @@ TheEnd:
             End If
 
             ' -9999 prints as an empty cell.
-            x_str = If(VX(ii) = -9999, "", CambiaComita2(VX(ii)))
-            y_str = If(VY(ii) = -9999, "", CambiaComita2(VY(ii)))
+            x_str = If(VX(ii) = VALOR_NULO, "", CambiaComita2(VX(ii)))
+            y_str = If(VY(ii) = VALOR_NULO, "", CambiaComita2(VY(ii)))
             Rollete = Rollete & _
                        "\pard\fs17\b " & PadFillRight(x_str, ColX) & "\tab " & PadFillRight(y_str, ColY) & "\par "
 

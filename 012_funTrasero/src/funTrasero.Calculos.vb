@@ -64,6 +64,6 @@ Partial Public Module funTrasero
     Public Function cadena2numero(ByVal sCadena As String, ByVal bMensaje As Boolean) As Single
         Dim d As Double
         If sCadena IsNot Nothing AndAlso Double.TryParse(sCadena.Trim.Replace(","c, "."c), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then Return CSng(d)
-        Return -9999
+        Return VALOR_NULO
     End Function
 End Module
