@@ -1,3 +1,0 @@
-Partial Public Class frmTarifasAntiguas
-    Inherits System.Windows.Forms.Form
-End Class
