@@ -540,11 +540,11 @@ salida:
         nC1 = nCosteIni + CosteTerr + NumCosteConst + VporH + NumConstTerr
         'Paso el Precio total de la obra de fábrica a euros de hoy en dia en V
         nAntigu = 11.467374F
-        nC2 = CSng(nC1 * 0.05F + (nAntigu / (nAntigu - 1)))
+        nC2 = nC1 * 0.05F + (nAntigu / (nAntigu - 1))
         nC3 = CSng(nC2 / esaPresa.nVolumen)
 
-        esaPresa.nAnualidad = CSng(nC2)
-        esaPresa.nCosteAgua = CSng(nC3)
+        esaPresa.nAnualidad = nC2
+        esaPresa.nCosteAgua = nC3
     End Sub
 
     Private Sub calcuPresaPermea(ByRef esaPresa As vPresa)
