@@ -277,7 +277,6 @@ SigoCorta3:
     End Function
 
     Private Function AuxMetePunto(ByVal nIDE As Integer, ByVal p2 As PointF) As punto3DconID
-        Dim elPunto As punto3DconID
         Dim xElPto As Integer, yElPto As Integer, nFila As Integer, nCol As Integer, nCota As Integer
         ' Coordinates are rounded to whole units before the cell lookup, and the rounded
         ' values are the ones stored.
@@ -290,8 +289,7 @@ SigoCorta3:
         ' Elevation is kept in tenths as an integer: a grid value of 523.4 is stored as 5234.
         nCota = aMDT.valor(nFila, nCol) * 10
 
-        elPunto = New punto3DconID(nIDE, xElPto, yElPto, nCota)
-        Return elPunto
+        Return New punto3DconID(nIDE, xElPto, yElPto, nCota)
     End Function
 
     Private Function creaSHPCuerpos() As Boolean

@@ -363,7 +363,6 @@ Partial Public Class frmMDTCorteDeSondeos
     End Sub
 
     Private Function AuxMetePunto(nIDE As Integer, p2 As PointF) As punto3DconID
-        Dim sp As punto3DconID
         Dim Ax, Ay, fila, coluCone, coluArri As Integer
         ' Math.Round rounds halves to even (2.5 becomes 2). The grid row comes from Y and the
         ' column from X.
@@ -371,8 +370,7 @@ Partial Public Class frmMDTCorteDeSondeos
         fila = aMDT.numFila(Ay) : coluCone = aMDT.numColu(Ax)
         ' Ground elevation in tenths, matching the contact elevations in DATOS.
         coluArri = aMDT.valor(fila, coluCone) * 10
-        sp = New punto3DconID(nIDE, Ax, Ay, coluArri)
-        Return sp
+        Return New punto3DconID(nIDE, Ax, Ay, coluArri)
     End Function
 
     Private Sub cmdBuscar_0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBuscar_0.Click

@@ -68,8 +68,7 @@ Public Class clsTarifas
             nContunade += 1
             nombreNuevo = eseNombre & "_" & nContunade.ToString
         End While
-        eseNombre = nombreNuevo
-        Return eseNombre
+        Return nombreNuevo
     End Function
 
     ''' <summary>

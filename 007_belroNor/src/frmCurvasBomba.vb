@@ -612,10 +612,8 @@ Public Class frmCurvasBomba
         Dim cm As CurrencyManager = DirectCast(Me.DataGridView_1.BindingContext(Me.dv_1), CurrencyManager)
 
         If cm.Position >= 0 And cm.Position < miTabla_1.Rows.Count Then
-            Dim nRet As Integer
             Dim oRow As DataGridViewRow = DataGridView_1.Rows(cm.Position)
-            nRet = CInt(oRow.Cells("ID").Value)
-            Return nRet
+            Return CInt(oRow.Cells("ID").Value)
         End If
 
         Return 0
