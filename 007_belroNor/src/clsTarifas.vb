@@ -61,12 +61,12 @@ Public Class clsTarifas
     Public Function compruebaNombre(ByVal eseNombre As String) As String
         ' Suffixes are always added to the original name, never to a suffixed one: with "Base"
         ' and "Base_1" taken, the result is "Base_2".
-        Dim nContunade As Integer
+        Dim nSufijo As Integer
         Dim nombreNuevo As String = eseNombre
 
         While (existeNombre(nombreNuevo) = True)
-            nContunade += 1
-            nombreNuevo = eseNombre & "_" & nContunade.ToString
+            nSufijo += 1
+            nombreNuevo = eseNombre & "_" & nSufijo.ToString
         End While
         Return nombreNuevo
     End Function
