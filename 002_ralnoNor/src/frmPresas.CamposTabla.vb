@@ -257,7 +257,7 @@ Partial Public Class frmPresas
     ''' <summary>
     ''' When sCadena is empty the query is built here and, being ByRef, written back to the caller.
     ''' </summary>
-    Public Sub actualizaTabla(ByRef sCadena As String, ByVal bbb As Boolean, Optional ByVal bSoloLeer As Boolean = True)
+    Public Sub actualizaTabla(ByRef sCadena As String, ByVal bRefrescaCampos As Boolean, Optional ByVal bSoloLeer As Boolean = True)
         Dim myConn As OleDbConnection = New OleDbConnection
         'Carga una tabla Presas
 
@@ -322,7 +322,7 @@ Partial Public Class frmPresas
                 DataGrid1.DataSource = wTablaPresas
                 personalizaTabla()
 
-                If bbb Then
+                If bRefrescaCampos Then
                     'Vuelvo a poner los campos a vacios
                     numLin = -1
                     cambiaLinea(0, False, False)
@@ -338,7 +338,7 @@ Partial Public Class frmPresas
         End If
     End Sub
 
-    Public Sub actualizaTabla(ByVal nTipo As Integer, bbb As Boolean, bLasDefinitivas As Boolean, bSoloLeer As Boolean)
+    Public Sub actualizaTabla(ByVal nTipo As Integer, bRefrescaCampos As Boolean, bLasDefinitivas As Boolean, bSoloLeer As Boolean)
         ' nTipo 0 keeps rows with ELI_MANU = 0. Values 1 to 4 also keep rows whose ELI_MANU is
         ' above nTipo, so nTipo 2 adds 3, 4 and up. Any other value removes the filter. sWhere
         ' must be set before asignaTabla, which reads it.
@@ -359,20 +359,20 @@ Partial Public Class frmPresas
         ' aTablas(nTabla) and aOrden(nTabla). The query just built is used only when nTabla is 0.
         aOrden(0) = "[ID]"
 
-        actualizaTabla("", bbb, bSoloLeer)
+        actualizaTabla("", bRefrescaCampos, bSoloLeer)
     End Sub
 
-    Public Sub actualizaTabla(ByVal r As clsGeoRectangulo, bbb As Boolean)
-        actualizaTabla(r.xMin, r.xMax, r.yMin, r.yMax, bbb)
+    Public Sub actualizaTabla(ByVal r As clsGeoRectangulo, bRefrescaCampos As Boolean)
+        actualizaTabla(r.xMin, r.xMax, r.yMin, r.yMax, bRefrescaCampos)
     End Sub
 
-    Public Sub actualizaTabla(ByVal nX1 As Integer, ByVal nX2 As Integer, ByVal nY1 As Integer, ByVal nY2 As Integer, bbb As Boolean)
+    Public Sub actualizaTabla(ByVal nX1 As Integer, ByVal nX2 As Integer, ByVal nY1 As Integer, ByVal nY2 As Integer, bRefrescaCampos As Boolean)
         asignaMarco(nX1, nX2, nY1, nY2)
 
         ' The frame is stored even with bMapExt off, so it applies to a later load once the flag
         ' is set.
         If bMapExt Then
-            actualizaTabla("", bbb)
+            actualizaTabla("", bRefrescaCampos)
         End If
     End Sub
 

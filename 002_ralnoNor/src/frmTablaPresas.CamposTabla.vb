@@ -151,7 +151,7 @@ Partial Public Class frmTablaPresas
 
     End Sub
 
-    Public Sub actualizaTabla(ByRef sCadena As String, bbb As Boolean, Optional bSoloLeer As Boolean = True)
+    Public Sub actualizaTabla(ByRef sCadena As String, bRefrescaCampos As Boolean, Optional bSoloLeer As Boolean = True)
         Dim wCursor As Cursor = Cursor.Current
 
         ' sCadena is ByRef, so when it comes in empty the caller receives the SQL built here.
@@ -204,7 +204,7 @@ Partial Public Class frmTablaPresas
             If Not wTablaPresas Is Nothing Then
                 Me.DataGrid1.DataSource = wTablaPresas
                 personalizaTabla()
-                If bbb Then
+                If bRefrescaCampos Then
                     ' Setting -1 makes cambiaLinea(0) see a change, so the view refreshes even
                     ' when row 0 was already shown.
                     numLin = -1
@@ -220,7 +220,7 @@ Partial Public Class frmTablaPresas
 
     End Sub
 
-    Public Sub actualizaTabla(nTipo As Integer, bbb As Boolean)
+    Public Sub actualizaTabla(nTipo As Integer, bRefrescaCampos As Boolean)
         Dim nT As Integer = nTabla
         If nT = 0 Then
             ' sWhere must be set before asignaTabla, which reads it into aTablas(0).
@@ -230,31 +230,31 @@ Partial Public Class frmTablaPresas
         End If
 
         If bTiToma Then
-            actualizaTabla("", bbb, True)
+            actualizaTabla("", bRefrescaCampos, True)
         End If
 
     End Sub
 
-    Public Sub actualizaTabla(r As clsGeoRectangulo, bbb As Boolean)
+    Public Sub actualizaTabla(r As clsGeoRectangulo, bRefrescaCampos As Boolean)
 
         ' CInt rounds the rectangle to whole units before the filter is built.
-        actualizaTabla(CInt(r.xMin), CInt(r.xMax), CInt(r.yMin), CInt(r.yMax), bbb)
+        actualizaTabla(CInt(r.xMin), CInt(r.xMax), CInt(r.yMin), CInt(r.yMax), bRefrescaCampos)
 
     End Sub
 
-    Public Sub actualizaTabla(nX1 As Integer, nX2 As Integer, nY1 As Integer, nY2 As Integer, bbb As Boolean)
+    Public Sub actualizaTabla(nX1 As Integer, nX2 As Integer, nY1 As Integer, nY2 As Integer, bRefrescaCampos As Boolean)
         asignaMarco(nX1, nX2, nY1, nY2)
 
         If bMapExt Then
-            actualizaTabla("", bbb, True)
+            actualizaTabla("", bRefrescaCampos, True)
         End If
 
     End Sub
 
-    Public Sub actualizaTabla(acc As vTipoDuplo, bbb As Boolean)
+    Public Sub actualizaTabla(acc As vTipoDuplo, bRefrescaCampos As Boolean)
 
         asignaCombo(acc)
-        actualizaTabla("", bbb, True)
+        actualizaTabla("", bRefrescaCampos, True)
 
     End Sub
 
