@@ -451,7 +451,7 @@ TalMaNoSale:
                                          nJj As Integer,
                                          misPuntosMalla As ArrayList) As vPresa
 
-        Dim bbb, bSignoAreaStd As Boolean
+        Dim bPosible, bSignoAreaStd As Boolean
         Dim misPuntos As New ArrayList
         Dim miPoligono As clsShapePoligono = Nothing
         Dim miVecino As funMDT.vPuntoInt
@@ -507,12 +507,12 @@ TalMaNoSale:
             ' 2.5 km².
             nTamBoxOri = miPoligono.Area / 1000000
 
-            ' With no optimal neighbour, bbb stays False and the basin polygon is Nothing.
-            bbb = (nTamBoxOri > 0)
+            ' With no optimal neighbour, bPosible stays False and the basin polygon is Nothing.
+            bPosible = (nTamBoxOri > 0)
 
         End If
 
-        miCuenca.bPosible = bbb
+        miCuenca.bPosible = bPosible
         miCuenca.nCuenca = nTamBoxOri
         miCuenca.cuenca = miPoligono
 
