@@ -60,7 +60,7 @@ Public Class frmAcaroMain
             ' A single series is returned as the caller's own object, not a copy, so the Nombre
             ' and Tag set below change it wherever else it is held.
             If esasSeriesAux.Count = 1 Then
-                esaSerieSum = esasSeriesAux.Item(CInt(0))
+                esaSerieSum = esasSeriesAux.Item(0)
             Else
                 '
                 ' Crear la serie suma
@@ -641,7 +641,7 @@ Public Class frmAcaroMain
             '
             If aSeriesReser.Count > 0 Then
                 If aSeriesReser.Count = 1 Then
-                    esaSerieReser = CType(aSeriesReser.Item(CInt(0)), clsSerieDatosTempo)
+                    esaSerieReser = CType(aSeriesReser.Item(0), clsSerieDatosTempo)
                     esaSerieReser.Nombre = sNombreSector
                     Return esaSerieReser
                 Else

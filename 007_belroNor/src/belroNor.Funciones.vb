@@ -349,13 +349,13 @@ Public Module belroNor
             Select Case .numPer
                 Case 2
                     ReDim .aPer(4, 24)
-                    For i As Integer = CInt(1) To CInt(12)
+                    For i As Integer = 1 To 12
                         .aPer(1, i) = 2
                         .aPer(2, i) = 2
                     Next
                     .aPer(1, 13) = 1
                     .aPer(2, 13) = 2
-                    For i As Integer = CInt(14) To CInt(22)
+                    For i As Integer = 14 To 22
                         .aPer(1, i) = 1
                         .aPer(2, i) = 1
                     Next
@@ -365,7 +365,7 @@ Public Module belroNor
                     .aPer(2, 24) = 2
                 Case 3
                     ReDim .aPer(4, 24)
-                    For i As Integer = CInt(1) To CInt(8)
+                    For i As Integer = 1 To 8
                         .aPer(1, i) = 3
                         .aPer(2, i) = 3
                     Next
@@ -375,18 +375,18 @@ Public Module belroNor
                         .aPer(1, 1) = 2
                         .aPer(1, 8) = 2
                     End If
-                    For i As Integer = CInt(9) To CInt(11)
+                    For i As Integer = 9 To 11
                         .aPer(1, i) = 2
                         .aPer(2, i) = 2
                     Next
                     If .bEstacion And .bFestivos Then
                         .aPer(2, 11) = 1
                     End If
-                    For i As Integer = CInt(12) To CInt(13)
+                    For i As Integer = 12 To 13
                         .aPer(1, i) = 2
                         .aPer(2, i) = 1
                     Next
-                    For i As Integer = CInt(14) To CInt(16)
+                    For i As Integer = 14 To 16
                         If .bEstacion Then
                             .aPer(1, i) = 2
                         Else
@@ -409,7 +409,7 @@ Public Module belroNor
                     End If
                     .aPer(2, 17) = 2
                     .aPer(2, 18) = 2
-                    For i As Integer = CInt(19) To CInt(22)
+                    For i As Integer = 19 To 22
                         .aPer(1, i) = 1
                         .aPer(2, i) = 2
                     Next
@@ -421,17 +421,17 @@ Public Module belroNor
                     .aPer(2, 23) = 2
                     .aPer(1, 24) = 2
                     .aPer(2, 24) = 2
-                    For i As Integer = CInt(1) To CInt(18)
+                    For i As Integer = 1 To 18
                         .aPer(3, i) = 3
                         .aPer(4, i) = 3
                     Next
-                    For i As Integer = CInt(19) To CInt(24)
+                    For i As Integer = 19 To 24
                         .aPer(3, i) = 2
                         .aPer(4, i) = 2
                     Next
                 Case 6
                     ReDim .aPer(4, 24)
-                    For i As Integer = CInt(1) To CInt(8)
+                    For i As Integer = 1 To 8
                         .aPer(1, i) = 6
                         .aPer(2, i) = 6
                         .aPer(3, i) = 6
@@ -440,15 +440,15 @@ Public Module belroNor
                     .aPer(2, 9) = 4
                     .aPer(1, 10) = 2
                     .aPer(2, 10) = 4
-                    For i As Integer = CInt(11) To CInt(14)
+                    For i As Integer = 11 To 14
                         .aPer(1, i) = 1
                         .aPer(2, i) = 3
                     Next
-                    For i As Integer = CInt(15) To CInt(18)
+                    For i As Integer = 15 To 18
                         .aPer(1, i) = 2
                         .aPer(2, i) = 4
                     Next
-                    For i As Integer = CInt(19) To CInt(22)
+                    For i As Integer = 19 To 22
                         .aPer(1, i) = 1
                         .aPer(2, i) = 3
                     Next
@@ -456,10 +456,10 @@ Public Module belroNor
                     .aPer(2, 23) = 4
                     .aPer(1, 24) = 2
                     .aPer(2, 24) = 4
-                    For i As Integer = CInt(9) To CInt(24)
+                    For i As Integer = 9 To 24
                         .aPer(3, i) = 5
                     Next
-                    For i As Integer = 1 To CInt(24)
+                    For i As Integer = 1 To 24
                         .aPer(4, i) = 6
                     Next
                 ' With one period, or any unlisted count, aPer is left all zeros.
@@ -504,7 +504,7 @@ Public Module belroNor
             .aCostRea(5).nDesde = 0.95
             .aCostRea(5).nHasta = 1.0
 
-            For i As Integer = CInt(1) To CInt(4)
+            For i As Integer = 1 To 4
                 .aCostRea(i).nDatoS = 0.041554
             Next
             .aCostRea(5).nDatoS = 0
