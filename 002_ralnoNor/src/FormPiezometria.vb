@@ -379,7 +379,7 @@ Public Class FormPiezometria
         Return withinThis
     End Function
 
-    Private Sub FormSerie_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormPiezometria_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Cargamos el objeto con Todas las opciones
         Me.DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke
         Me.DataGridView1.AllowUserToOrderColumns = True

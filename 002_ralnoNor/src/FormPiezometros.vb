@@ -491,7 +491,7 @@ siguiente:
     End Sub
 
 
-    Private Sub FormSeriePiezometrica_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FormPiezometros_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If isVisor = True Then
             Me.ToolStripButton1.Dispose()
             Me.ToolStripButton2.Dispose()

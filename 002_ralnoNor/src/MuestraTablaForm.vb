@@ -329,7 +329,7 @@ Public Class MuestraTablaForm
         End If
     End Sub
 
-    Private Sub FormSeriePiezometrica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MuestraTablaForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke
         Me.DataGridView1.AllowUserToOrderColumns = True
 

@@ -362,7 +362,7 @@ Public Class TablaCurvaLlenadoManualForm
 
     End Sub
 
-    Private Sub FormSeriePiezometrica_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TablaCurvaLlenadoManualForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Me.Text & " Cod. Acuífero " & C_acu.codigo
         DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke
         DataGridView1.AllowUserToOrderColumns = False

@@ -152,7 +152,7 @@ Public Class frmAcaroConf
         End Select
     End Sub
 
-    Private Sub frmArchivo_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmAcaroConf_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Only the two buttons set bCerrarForm, so the title-bar close and Alt+F4 are ignored.
         e.Cancel = Not bCerrarForm
     End Sub
@@ -162,7 +162,7 @@ Public Class frmAcaroConf
         If e.KeyCode = Windows.Forms.Keys.Return Then BAceptar_1_Click(sender, e)
     End Sub
 
-    Private Sub frmArchivo_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAcaroConf_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Centres on the primary screen and changes only the location. For example, a 450-wide
         ' form on a 1920 screen gets x = 735.
         Me.SetBounds((System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, Windows.Forms.BoundsSpecified.Location)

@@ -729,11 +729,11 @@ Public Class frmAcaroMain_2
 
     End Sub
 
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmAcaroMain_2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
     End Sub
 
-    Private Sub frmHerramientas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmAcaroMain_2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         elToolTip = New ToolTip
 
         'establecemos el idioma

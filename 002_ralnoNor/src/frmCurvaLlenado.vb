@@ -849,7 +849,7 @@ Public Class frmCurvaLlenado
         End Select
     End Sub
     '===================================
-    Private Sub frmHerramientas_FormClosing( _
+    Private Sub frmCurvaLlenado_FormClosing( _
        ByVal sender As Object, _
        ByVal e As System.Windows.Forms.FormClosingEventArgs _
        ) Handles Me.FormClosing
@@ -865,7 +865,7 @@ Public Class frmCurvaLlenado
 #Region "Inicios"
 
     '===================================
-    Private Sub frmHerramientas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCurvaLlenado_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '===================================
         elToolTip = New ToolTip
 

@@ -320,14 +320,14 @@ BAceptar_1.Click
         ejecutaDepuracion(1, True)
     End Sub
 
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles _
+    Private Sub frmDepPiezometria_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles _
 MyBase.FormClosing
 
         If bCerrarForm Then Exit Sub
 
     End Sub
 
-    Private Sub frmHerramientas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+    Private Sub frmDepPiezometria_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
     MyBase.Load
 
         elToolTip = New ToolTip

@@ -398,10 +398,10 @@ Partial Public Class frmMDTCorteDeSondeos
         DaButi()
     End Sub
 
-    Private Sub frmMDTContactos_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMDTCorteDeSondeos_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
-    Private Sub frmMDTContactos_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMDTCorteDeSondeos_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         iniFormu()
         If bConRespuesta Then
             ' The shorter height cuts off the Aceptar/Cancelar panel, which starts at 446.

@@ -199,7 +199,7 @@ Salida:
 Salida:
     End Sub
 
-    Private Sub frmArchivo_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmPresasConf_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Any close not started by the buttons is cancelled, since only they set bCerrarForm.
         e.Cancel = Not bCerrarForm
     End Sub
@@ -210,7 +210,7 @@ Salida:
         End If
     End Sub
 
-    Private Sub frmArchivo_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPresasConf_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' The form is centred on the primary screen. Width and height are ignored because only X
         ' and Y are specified.
         Me.SetBounds((System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, BoundsSpecified.X Or BoundsSpecified.Y)

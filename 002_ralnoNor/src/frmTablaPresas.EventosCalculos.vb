@@ -23,14 +23,14 @@ Partial Public Class frmTablaPresas
     Private Sub fFotos_Sacabo() Handles fFotos.Sacabo
         Me.optBoton_3.Selected = False
     End Sub
-    Private Sub frmTabla_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmTablaPresas_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The combo is reselected on every activation, not only the first.
         selecCombo(ext_IDEAcuifero, ext_Nombre)
     End Sub
-    Private Sub frmTabla_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmTablaPresas_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         '''' No hay fichero de opciones. Aunque puede predeterminar forma redimensionando.
     End Sub
-    Private Sub frmTabla_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTablaPresas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Kept False while Load sets Top, Left and the table, so the Move and Resize handlers do
         ' not repaint a dam before the data exists.
         bMeMeto = False
@@ -83,11 +83,11 @@ Partial Public Class frmTablaPresas
         CtlBotonBouncingHover1.Image = CtlBotonBouncingHover1.Imagen3
 
     End Sub
-    Private Sub frmTabla_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move
+    Private Sub frmTablaPresas_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move
         If Not bMeMeto Then Exit Sub
         refrescaPintaPresa()
     End Sub
-    Private Sub frmTabla_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmTablaPresas_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Not bMeMeto Then Exit Sub
         refrescaPintaPresa()
     End Sub

@@ -618,7 +618,7 @@ Public Class frmTablasLlenado
 
     End Sub
 
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmTablasLlenado_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Closing with the title bar is handled as Cancel. bCerrarForm stops the Accept/Cancel
         ' path from running twice.
@@ -634,7 +634,7 @@ Public Class frmTablasLlenado
 
     End Sub
 
-    Private Sub frmHerramientas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTablasLlenado_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         elToolTip = New ToolTip
 

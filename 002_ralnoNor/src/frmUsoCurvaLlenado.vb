@@ -379,7 +379,7 @@ Public Class frmUsoCurvaLlenado
         End If
     End Sub
 
-    Private Sub FormSeriePiezometrica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUsoCurvaLlenado_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'propiedades del datagridview
         DataGridView1.AlternatingRowsDefaultCellStyle.BackColor = Color.WhiteSmoke

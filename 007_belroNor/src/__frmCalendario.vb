@@ -280,14 +280,14 @@ Public Class __frmCalendario
         End With
     End Sub
 #End Region
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub __frmCalendario_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing with the window box goes through the cancel path, including the unsaved-changes
         ' question.
         If bCerrarForm = False Then
             BAceptar_Click(Me.BAceptar_0, New System.EventArgs)
         End If
     End Sub
-    Private Sub frmHerramientas_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub __frmCalendario_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' Must exist before Establecer_Idioma, which adds tooltips to it.
         Me.elToolTip = New System.Windows.Forms.ToolTip()
         sIdioma = funGene.funDeclara.IdiomaDeLaLibreria

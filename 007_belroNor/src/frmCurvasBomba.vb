@@ -1284,7 +1284,7 @@ Public Class frmCurvasBomba
     ''' X, is cancelled here and replayed as Cancel, which asks about unsaved changes. bOtraVezNo
     ''' keeps the dialog open after a failed Accept or when the question is answered with Cancel.
     ''' </summary>
-    Private Sub frmHerramientas_FormClosing(sender As Object, _
+    Private Sub frmCurvasBomba_FormClosing(sender As Object, _
                                             e As System.Windows.Forms.FormClosingEventArgs) _
                                         Handles Me.FormClosing
         '***
@@ -1304,7 +1304,7 @@ Public Class frmCurvasBomba
     ''' Establecer_Idioma must run before iniFormu, because the combo items (aItems) and grid
     ''' headers (sRotu_*) come from it.
     ''' </summary>
-    Private Sub frmHerramientas_Load(sender As Object, _
+    Private Sub frmCurvasBomba_Load(sender As Object, _
                                      e As System.EventArgs) _
                                  Handles MyBase.Load
         elToolTip = New ToolTip

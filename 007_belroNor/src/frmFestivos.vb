@@ -290,7 +290,7 @@ Public Class frmFestivos
         Call DaButi()
 
     End Sub
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFestivos_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Not Me.bCerrarForm Then
             ' Closing from the title bar goes through Cancel, so pending changes still raise the
             ' prompt.
@@ -298,7 +298,7 @@ Public Class frmFestivos
         End If
     End Sub
 
-    Private Sub frmHerramientas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFestivos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.elToolTip = New Windows.Forms.ToolTip()
 

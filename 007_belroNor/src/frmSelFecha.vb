@@ -122,7 +122,7 @@ Public Class frmSelFecha : Inherits braraZo.ctlFormRelleno
     End Sub
 
 
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmSelFecha_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Closing with the window's close box goes through the cancel path, so the result is
         ' Cancel.
@@ -135,7 +135,7 @@ Public Class frmSelFecha : Inherits braraZo.ctlFormRelleno
 #End Region
 
 
-    Private Sub frmHerramientas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmSelFecha_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The tooltip must exist before Establecer_Idioma uses it.
         elToolTip = New System.Windows.Forms.ToolTip
         sIdioma = IdiomaDeLaLibreria

@@ -37,7 +37,7 @@ Partial Public Class frmTarifasAntiguas
 			txtTarifaBaja_318.Text = Format(CDbl(CambiaComita2(txtTarifaBaja_118.Text)) + CDbl(CambiaComita2(txtTarifaBaja_218.Text)), sFormato)
 			txtTarifaBaja_319.Text = Format(CDbl(CambiaComita2(txtTarifaBaja_119.Text)) + CDbl(CambiaComita2(txtTarifaBaja_219.Text)), sFormato)
 			txtTarifaBaja_320.Text = Format(CDbl(CambiaComita2(txtTarifaBaja_120.Text)) + CDbl(CambiaComita2(txtTarifaBaja_220.Text)), sFormato)
-			' 121/221 and 123/223 are hidden in frmTarifas_Load, yet they still feed 321 and 323
+			' 121/221 and 123/223 are hidden in frmTarifasAntiguas_Load, yet they still feed 321 and 323
 			' here.
 			txtTarifaBaja_321.Text = Format(CDbl(CambiaComita2(txtTarifaBaja_121.Text)) + CDbl(CambiaComita2(txtTarifaBaja_221.Text)), sFormato)
 			txtTarifaBaja_322.Text = Format(CDbl(CambiaComita2(txtTarifaBaja_122.Text)) + CDbl(CambiaComita2(txtTarifaBaja_222.Text)), sFormato)
@@ -75,7 +75,7 @@ Partial Public Class frmTarifasAntiguas
 	End Sub
 	
 	
-	Private Sub frmTarifas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+	Private Sub frmTarifasAntiguas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Dim result As DialogResult
 		
 		' Yes saves and clears modificado. No closes without saving. Cancel sets e.Cancel so the
@@ -96,7 +96,7 @@ Partial Public Class frmTarifasAntiguas
 	End Sub
 	
 	
-	Private Sub frmTarifas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Private Sub frmTarifasAntiguas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Dim FF As Integer
 		
 		
@@ -162,7 +162,7 @@ Partial Public Class frmTarifasAntiguas
 			If result = DialogResult.Cancel Then
 				Return
 			ElseIf result = DialogResult.No Then
-				' modificado is cleared on No as well, and frmTarifas_FormClosing prompts only
+				' modificado is cleared on No as well, and frmTarifasAntiguas_FormClosing prompts only
 				' while it is True.
 				modificado = False
 			ElseIf result = DialogResult.Yes Then

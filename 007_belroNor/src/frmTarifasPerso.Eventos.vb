@@ -510,7 +510,7 @@ Partial Public Class frmTarifasPerso
 
     End Sub
 
-    Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmTarifasPerso_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' A close that did not come from the toolbar still goes through the close path, so pending
         ' changes are offered for saving.
@@ -520,7 +520,7 @@ Partial Public Class frmTarifasPerso
 
     End Sub
 
-    Private Sub frmHerramientas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTarifasPerso_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         elToolTip = New ToolTip
 
