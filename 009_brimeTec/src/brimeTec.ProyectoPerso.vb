@@ -8,8 +8,6 @@ Imports funGDI.funGDI
 Imports funGDI.clsPaletas
 
 Imports funCapas
-Imports alias_tsDouble = System.Double
-Imports alias_tsInteger = System.Int32
 
 Partial Public Module brimeTec
 
@@ -19,7 +17,7 @@ Partial Public Module brimeTec
     ''' AddCapa report failure, since their results go into vale and are not checked.
     ''' </summary>
     Public Function nuevoProyectoPerso(ByVal eseProyecto As clsProyectoMisSapos, ByVal nnn As Integer) As Boolean
-        Dim i As alias_tsInteger
+        Dim i As Integer
 
         Dim fichero As clsArchivo
 
