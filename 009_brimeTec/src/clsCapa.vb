@@ -887,7 +887,7 @@ Public MustInherit Class clsCapa
                 ' the first overlay it starts at 0.
                 If Not leeApartadoAux Is Nothing Then tipoGrafi = CType(leeApartadoAux.InnerXml, clsMapa.TipoGrafico)
 
-                Select Case CType(tipoGrafi, clsMapa.TipoGrafico)
+                Select Case tipoGrafi
                     Case clsMapa.TipoGrafico.Texto
                         miGrafico = New clsGrafiTexto
                     Case clsMapa.TipoGrafico.Vista
@@ -1301,7 +1301,7 @@ Public MustInherit Class clsCapa
             ' The index is 0-based but the element names are 1-based, to match Simbolo_1..N in
             ' DeSerializaXML.
             For nSimbolo = 0 To Me.MiLeyenda.Count - 1
-                miSimbolo = CType(MiLeyenda.Item(CType(nSimbolo, Integer)), funGDI.clsSimbolo)
+                miSimbolo = CType(MiLeyenda.Item(nSimbolo), funGDI.clsSimbolo)
 
                 '       <Simbolo_X> numero </Simbolo_X>
                 ' Simbolo_X
@@ -1327,7 +1327,7 @@ Public MustInherit Class clsCapa
 
             '        <Sobrecarga_X>
             For nSimbolo = 0 To Me.MisSobrecargas.Count - 1
-                miGrafia = CType(MisSobrecargas.Item(CType(nSimbolo, Integer)), clsGrafiInfo)
+                miGrafia = CType(MisSobrecargas.Item(nSimbolo), clsGrafiInfo)
                 writer.WriteStartElement("Sobrecarga_" & (nSimbolo + 1).ToString)
                 '            <tipo>el tipo es un valor enero corresponde a valor de Tipo enumerado asociado </tipo>
 
@@ -1352,7 +1352,7 @@ Public MustInherit Class clsCapa
                 For nSimbolo = 0 To Me.TablaCapa.misCampos.Count - 1
 
                     '   <Campo_X>
-                    miCampo = CType(TablaCapa.misCampos.Item(CType(nSimbolo, Integer)), funGene.clsCampo)
+                    miCampo = CType(TablaCapa.misCampos.Item(nSimbolo), funGene.clsCampo)
                     writer.WriteStartElement("Campo_" & (nSimbolo + 1).ToString)
                     '      <nombre> algo </nombre>
                     writer.WriteElementString("nombre", miCampo.Nombre)

@@ -205,7 +205,7 @@ Class dxfPolilinea
 
 
         ' Colour is packed as R * 65536 + G * 256 + B.
-        Dim myp As Pen = New Pen(System.Drawing.Color.FromArgb(CInt(255), CInt((Me.color / 65536)) Mod 256, CInt((Me.color / 256)) Mod 256, Me.color Mod 256), Me.grosor)
+        Dim myp As Pen = New Pen(System.Drawing.Color.FromArgb(255, CInt((Me.color / 65536)) Mod 256, CInt((Me.color / 256)) Mod 256, Me.color Mod 256), Me.grosor)
         Dim i As Integer
 
         Dim vert As dxfVertice
@@ -337,7 +337,7 @@ Class dxfPunto
         If Me.color = -1 Then
             Me.color = 0
         End If
-        Concolor = System.Drawing.Color.FromArgb(CInt(255), CInt(Me.color / 65536) Mod 256, (CInt(Me.color / 256)) Mod 256, Me.color Mod 256)
+        Concolor = System.Drawing.Color.FromArgb(255, CInt(Me.color / 65536) Mod 256, (CInt(Me.color / 256)) Mod 256, Me.color Mod 256)
         ' The half size is at least 1, but the rectangle side is grosor itself, so the circle is
         ' centred only when grosor is at least 2.
         halfw = funMates.fMax(1, Me.grosor / 2)
@@ -482,7 +482,7 @@ Class dxfTexto
         ' the Try.
         Dim thefont As Font = New Font("Arial", CSng(textHeight * factor))
         Dim mybrush As SolidBrush
-        mybrush = New SolidBrush(System.Drawing.Color.FromArgb(CInt(255), CInt((Me.color / 65536)) Mod 256, CInt((Me.color / 256)) Mod 256, color Mod 256))
+        mybrush = New SolidBrush(System.Drawing.Color.FromArgb(255, CInt((Me.color / 65536)) Mod 256, CInt((Me.color / 256)) Mod 256, color Mod 256))
 
 
         Try

@@ -511,7 +511,7 @@ Public Class frmProCapa_2
             .RowTemplate.Resizable = DataGridViewTriState.False                                'propiedades de las filas
             .RowTemplate.Height = 25
 
-            .RowsDefaultCellStyle.SelectionBackColor = Color.FromArgb(CInt(255), CInt(236), CInt(255), CInt(221))    'fondo seleccion de celdas
+            .RowsDefaultCellStyle.SelectionBackColor = Color.FromArgb(255, 236, 255, 221)    'fondo seleccion de celdas
             .RowsDefaultCellStyle.SelectionForeColor = Color.Black                             'texto de las celdas seleccionadas
             .RowsDefaultCellStyle.BackColor = Color.WhiteSmoke
             .AlternatingRowsDefaultCellStyle.BackColor = Color.Beige

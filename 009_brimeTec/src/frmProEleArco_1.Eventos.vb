@@ -564,9 +564,9 @@ Partial Public Class frmProEleArco_1
         ' Boxes 1 to 12 fill aVolMax(0..11) and boxes 13 to 24 fill aVolMin(0..11). For example,
         ' txtVol_13 goes to aVolMin(0), one slot per month.
         If nIndice < 13 Then
-            aVolMax(nIndice - 1) = CSng(sValor)
+            aVolMax(nIndice - 1) = sValor
         Else
-            aVolMin(nIndice - 13) = CSng(sValor)
+            aVolMin(nIndice - 13) = sValor
         End If
         Me.bHayCambiosEnEle = Me.bMeMeto And bHayCambiosEnEle
     End Sub

@@ -161,7 +161,7 @@ Partial Public Class frmProEleNodo_2
             ' A DataTable can belong to only one DataSet. Add throws ArgumentException if dt is
             ' already in another one.
             miDS.Tables.Add(dt)
-            Dim TableName As String = DirectCast(dt, DataTable).TableName
+            Dim TableName As String = dt.TableName
             oGrid.SetDataBinding(miDS, TableName)
 
             funGrafos.agregarEstiloGrid(oGrid)
@@ -193,7 +193,7 @@ Partial Public Class frmProEleNodo_2
 
         If dt IsNot Nothing Then
             miDS.Tables.Add(dt)
-            Dim TableName As String = DirectCast(dt, DataTable).TableName
+            Dim TableName As String = dt.TableName
             oGrid.SetDataBinding(miDS, TableName)
             funGrafos.agregarEstiloGrid(oGrid)
             bOk = True

@@ -87,7 +87,7 @@ Partial Public Module funGrafoMuni
             For Each unNodo As clsGrafoEleNodo In _miGrafo.ListaNodos
                 If TypeOf (unNodo.Tag) Is clsGrafoEleNodo Then
                     If DirectCast(unNodo.Tag, clsGrafoEleNodo).IDE _
-                        = DirectCast(nodoIni, clsGrafoEleNodo).IDE Then
+                        = nodoIni.IDE Then
                         nodoIniReal = unNodo
                         Exit For
                     End If
@@ -96,7 +96,7 @@ Partial Public Module funGrafoMuni
             For Each unNodo As clsGrafoEleNodo In _miGrafo.ListaNodos
                 If TypeOf (unNodo.Tag) Is clsGrafoEleNodo Then
                     If DirectCast(unNodo.Tag, clsGrafoEleNodo).IDE _
-                        = DirectCast(nodoFin, clsGrafoEleNodo).IDE Then
+                        = nodoFin.IDE Then
                         nodoFinReal = unNodo
                         Exit For
                     End If

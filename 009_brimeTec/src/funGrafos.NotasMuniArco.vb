@@ -93,7 +93,7 @@ Partial Public Module funGrafos
                 End If
 
                 cadena = cadena & "{" & "\pard\ql\b " & "Curva característica ".PadRight(longVariable, "."c) & _
-                                Space(5) & PadFillRight(CStr(cad), columnVariable) & "}" & "\par "
+                                Space(5) & PadFillRight(cad, columnVariable) & "}" & "\par "
 
                 If eseArco.CurvaRendimiento > 0 Then
                     laCurva = eseArco.CurvaRendimiento - 1
@@ -103,7 +103,7 @@ Partial Public Module funGrafos
                 End If
 
                 cadena = cadena & "{" & "\pard\ql\b " & "Curva rendimiento ".PadRight(longVariable, "."c) & _
-                                Space(5) & PadFillRight(CStr(cad), columnVariable) & "}" & "\par "
+                                Space(5) & PadFillRight(cad, columnVariable) & "}" & "\par "
             End If
 
 
