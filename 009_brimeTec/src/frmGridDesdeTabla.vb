@@ -97,9 +97,7 @@ Public Class frmGridDesdeTabla
     End Sub
 
     Function DaButi() As Boolean
-        Dim bOk As Boolean = False
-
-        Return bOk
+        Return False
     End Function
 
     Private Sub iniFormu()

@@ -403,8 +403,7 @@ Public Class frmVistaSimple
         Dim puntUTM As PointF = miVista.fPunto2UTM(CDbl(nX), CDbl(nY))
         ' Both coordinates are rounded to whole units with group separators, e.g. 452318.6 gives
         ' 452,319 under an English culture.
-        Dim elTexto As String = Format(puntUTM.X, "###,##0") & " - " & Format(puntUTM.Y, "#,###,##0")
-        Return elTexto
+        Return Format(puntUTM.X, "###,##0") & " - " & Format(puntUTM.Y, "#,###,##0")
     End Function
 
     Public Sub mueveCapa(ByVal nnn As Integer, Optional ByVal bCapaActiva As Boolean = True)

@@ -22,8 +22,7 @@ Partial Public Module funGrafoMuni
         ' Dividing the natural log by 2.302585 gives log10. With Y = 0.1 and X = 0.0001,
         ' log10(3710) ≈ 3.569, so f ≈ 1/7.139² ≈ 0.0196. A ratio 3.71*Y/X equal to 1 makes the
         ' denominator zero.
-        Dim friccion As Double = 1 / (2 * (Math.Log(3.71 * Y / X) / 2.302585)) ^ 2
-        Return friccion
+        Return 1 / (2 * (Math.Log(3.71 * Y / X) / 2.302585)) ^ 2
 
     End Function
 

@@ -8,8 +8,7 @@ Partial Public Module funGrafos
     ''' Normal and Conduccion_obligatoria arcs are not included.
     ''' </summary>
     Public Function restriccionVistaEnMove(ByVal eseEleAux As clsGrafoEle) As Boolean
-        Dim restriccion As Boolean = eseEleAux.TipoNodo = TipoNodos.Aportacion Or eseEleAux.TipoNodo = TipoNodos.Evaporacion Or eseEleAux.TipoNodo = TipoNodos.Sondeo Or eseEleAux.TipoArco = TipoArcos.Conduccion Or eseEleAux.TipoArco = TipoArcos.Toma Or eseEleAux.TipoArco = TipoArcos.Toma_ecologica Or eseEleAux.TipoArco = TipoArcos.Conduccion_rio Or eseEleAux.TipoArco = TipoArcos.Descarga_natural
-        Return restriccion
+        Return eseEleAux.TipoNodo = TipoNodos.Aportacion Or eseEleAux.TipoNodo = TipoNodos.Evaporacion Or eseEleAux.TipoNodo = TipoNodos.Sondeo Or eseEleAux.TipoArco = TipoArcos.Conduccion Or eseEleAux.TipoArco = TipoArcos.Toma Or eseEleAux.TipoArco = TipoArcos.Toma_ecologica Or eseEleAux.TipoArco = TipoArcos.Conduccion_rio Or eseEleAux.TipoArco = TipoArcos.Descarga_natural
     End Function
 
     ''' <summary>

@@ -558,9 +558,7 @@ Partial Public Module funGrafos
 
     Public Function creaCapaGrafo(ByVal nombreCapa As String) As clsCapaGrafo
         ' The layer holds lines and points together.
-        Dim miNuevaCapa As clsCapaGrafo = nuevaCapaDefecto(TipoCapa.tipoGrafo, nombreCapa, TipoFormas.Lineas_Puntos)
-
-        Return miNuevaCapa
+        Return nuevaCapaDefecto(TipoCapa.tipoGrafo, nombreCapa, TipoFormas.Lineas_Puntos)
     End Function
 
     Public Function ejecutaCalculoGrafo(ByVal laBarraHerra As frmHerraGrafo, ByVal _miCapaGrafo As clsCapaGrafo, ByVal nOpcion As TipoGrafo) As Boolean

@@ -670,15 +670,13 @@ Public Module funVistas
         ' This maps nMin..nMax linearly onto nXY1..nXY2. Example: 500 on 0..1000 onto 0..799 gives
         ' 399.5. Equal nMin and nMax divide by zero and give a non-finite Single, not an
         ' exception.
-        Dim Resultado As Single = nXY1 + (nXY2 - nXY1) / (nMax - nMin) * (xxx - nMin)
-        Return Resultado
+        Return nXY1 + (nXY2 - nXY1) / (nMax - nMin) * (xxx - nMin)
     End Function
 
     Public Function CalUtmXY(xxx As Single, nXY1 As Single, nXY2 As Single, nMin As Integer, nMax As Integer) As Integer
         ' This is the inverse mapping, rounded by CInt to whole map units, so sub-unit precision
         ' is lost.
-        Dim Resultado As Integer = CInt(nMin + (xxx - nXY1) * (nMax - nMin) / (nXY2 - nXY1))
-        Return Resultado
+        Return CInt(nMin + (xxx - nXY1) * (nMax - nMin) / (nXY2 - nXY1))
     End Function
 
     Public Function fPunto2UTM(nX As Double, nY As Double, picPic As PictureBox, ByVal recReal As clsGeoRectangulo) As clsPunto
