@@ -519,13 +519,13 @@ Imports System.xml
         End If
     End Sub
 
-    Public Sub selectTodo(ByVal bbb As Boolean) Implements IConElementos.selectTodo
+    Public Sub selectTodo(ByVal bSeleccionado As Boolean) Implements IConElementos.selectTodo
         For Each laCapa As clsGeoRectangulo In Enumera()
-            laCapa.Seleccionado = bbb
+            laCapa.Seleccionado = bSeleccionado
         Next
         ' Selecting all sets the counter to Count and marks the criterion as " * ". Clearing
         ' empties both.
-        If bbb Then
+        If bSeleccionado Then
             numSelectos = Count()
             sCriSelec = " * "
         Else
@@ -545,10 +545,10 @@ Imports System.xml
         Return True
     End Function
 
-    Public Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bbb As Boolean) Implements IConElementos.visibleItem
-        If eseEle.Visible <> bbb Then
-            eseEle.Visible = bbb
-            If bbb Then
+    Public Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
+        If eseEle.Visible <> bVisible Then
+            eseEle.Visible = bVisible
+            If bVisible Then
                 numVisibles += 1
             Else
                 numVisibles -= 1
@@ -556,7 +556,7 @@ Imports System.xml
         End If
     End Sub
 
-    Public Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bbb As Boolean) Implements IConElementos.visibleItem
+    Public Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
         If Me.Count > 0 Then
             '
             ' puede que el ID mostrado no sea el usual
@@ -568,7 +568,7 @@ Imports System.xml
             nPos = miTabla.buscaID(sCampo, CDbl(nID), 0)
             If nPos >= 0 Then
                 eseEle = Item(nPos)
-                visibleItem(eseEle, bbb)
+                visibleItem(eseEle, bVisible)
             Else
                 ' no esta
             End If
@@ -576,13 +576,13 @@ Imports System.xml
     End Sub
 
 
-    Public Sub visibleTodo(ByVal bbb As Boolean) Implements IConElementos.visibleTodo
+    Public Sub visibleTodo(ByVal bVisible As Boolean) Implements IConElementos.visibleTodo
         For Each laCapa As clsGeoRectangulo In Enumera()
-            laCapa.Visible = bbb
+            laCapa.Visible = bVisible
         Next
         ' Showing all sets the counter to Count and marks sCriTabla as " * ". Hiding all empties
         ' both.
-        If bbb Then
+        If bVisible Then
             numVisibles = Count()
             sCriTabla = " * "
         Else

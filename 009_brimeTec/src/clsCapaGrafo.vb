@@ -2300,17 +2300,17 @@ Partial Public Class clsCapaGrafo
         End If
     End Sub
 
-    Public Sub selectTodo(ByVal bbb As Boolean) Implements IConElementos.selectTodo
+    Public Sub selectTodo(ByVal bSeleccionado As Boolean) Implements IConElementos.selectTodo
         Dim nNumSele As Integer = 0
         For Each eseEle As clsGrafoEle In Me.aElementos
             ' Only selectable elements are counted, so numSelectos can be lower than Count.
             If eseEle.Seleccionable Then
-                eseEle.Seleccionado = bbb
-                eseEle.Shape.Seleccionado = bbb
+                eseEle.Seleccionado = bSeleccionado
+                eseEle.Shape.Seleccionado = bSeleccionado
                 nNumSele += 1
             End If
         Next
-        If bbb Then
+        If bSeleccionado Then
             Me.numSelectos = nNumSele
             Me.sCriSelec = " * "
         Else
@@ -2405,30 +2405,30 @@ Partial Public Class clsCapaGrafo
         Return lMax
     End Function
 
-    Public Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bbb As Boolean) Implements IConElementos.visibleItem
+    Public Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
         ' nID goes straight to Item, so it is read as a position or as IDE - 1.
         Dim esEle As clsGrafoEle = CType(Me.Item(nID), clsGrafoEle)
-        Me.visibleItem(CType(esEle, clsGeoRectangulo), bbb)
+        Me.visibleItem(CType(esEle, clsGeoRectangulo), bVisible)
     End Sub
 
-    Public Overloads Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bbb As Boolean) Implements IConElementos.visibleItem
+    Public Overloads Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
         Dim esEle As clsGrafoEle = CType(eseEle, clsGrafoEle)
-        esEle.Visible = bbb
-        esEle.Shape.Visible = bbb
-        If bbb Then numVisibles += 1 Else numVisibles -= 1
+        esEle.Visible = bVisible
+        esEle.Shape.Visible = bVisible
+        If bVisible Then numVisibles += 1 Else numVisibles -= 1
     End Sub
 
-    Public Overloads Sub visibleItem(ByVal eseEle As clsShape, ByVal bbb As Boolean)
+    Public Overloads Sub visibleItem(ByVal eseEle As clsShape, ByVal bVisible As Boolean)
         Dim esEle As clsGrafoEle = CType(Me.Item(CType(eseEle, clsGeoRectangulo)), clsGrafoEle)
-        Me.visibleItem(CType(esEle, clsGeoRectangulo), bbb)
+        Me.visibleItem(CType(esEle, clsGeoRectangulo), bVisible)
     End Sub
 
-    Public Sub visibleTodo(ByVal bbb As Boolean) Implements IConElementos.visibleTodo
+    Public Sub visibleTodo(ByVal bVisible As Boolean) Implements IConElementos.visibleTodo
         For Each eseEle As clsGrafoEle In Me.aElementos
-            eseEle.Visible = bbb
-            eseEle.Shape.Visible = bbb
+            eseEle.Visible = bVisible
+            eseEle.Shape.Visible = bVisible
         Next
-        If bbb Then
+        If bVisible Then
             ' Showing all elements sets the visible count to the total.
             Me.numVisibles = Me.Count
             Me.sCriTabla = " * "

@@ -1342,12 +1342,12 @@ Public Class clsCapaShape
     End Sub
 
 
-    Public Sub selectTodo(ByVal bbb As Boolean) Implements IConElementos.selectTodo
+    Public Sub selectTodo(ByVal bSeleccionado As Boolean) Implements IConElementos.selectTodo
         For Each eseEle As clsGeoRectangulo In Enumera()
-            eseEle.Seleccionado = bbb
+            eseEle.Seleccionado = bSeleccionado
         Next
         ' " * " marks a select-all criterion and "" marks no selection.
-        If bbb = True Then
+        If bSeleccionado = True Then
             numSelectos = Count()
             sCriSelec = " * "
         Else
@@ -1369,11 +1369,11 @@ Public Class clsCapaShape
 
     End Function
 
-    Public Overloads Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bbb As Boolean) Implements IConElementos.visibleItem
+    Public Overloads Sub visibleItem(ByVal eseEle As clsGeoRectangulo, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
         ' The same rule applies to numVisibles: it is counted only on a real change.
-        If eseEle.Visible <> bbb Then
-            eseEle.Visible = bbb
-            If bbb Then
+        If eseEle.Visible <> bVisible Then
+            eseEle.Visible = bVisible
+            If bVisible Then
                 numVisibles += 1
             Else
                 numVisibles -= 1
@@ -1382,7 +1382,7 @@ Public Class clsCapaShape
     End Sub
 
 
-    Public Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bbb As Boolean) Implements IConElementos.visibleItem
+    Public Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bVisible As Boolean) Implements IConElementos.visibleItem
         If Count() > 0 Then
             If (miTablaDBF.existeCampo(sCampo)) = False Then
                 sCampo = miTablaDBF.campoID
@@ -1390,18 +1390,18 @@ Public Class clsCapaShape
             Dim nIndice As Integer = miTablaDBF.buscaID(sCampo, nID, 0)
             If nIndice >= 0 Then
                 Dim eseEle As clsGeoRectangulo = Item(nIndice)
-                visibleItem(eseEle, bbb)
+                visibleItem(eseEle, bVisible)
             End If
         End If
     End Sub
 
-    Public Sub visibleTodo(ByVal bbb As Boolean) Implements IConElementos.visibleTodo
+    Public Sub visibleTodo(ByVal bVisible As Boolean) Implements IConElementos.visibleTodo
         For Each eseEle As clsGeoRectanguloConOffset In Enumera()
-            eseEle.Visible = bbb
+            eseEle.Visible = bVisible
         Next
 
         ' " * " is also the criterion for "no table filter", the same value iniciaClase sets.
-        If bbb = True Then
+        If bVisible = True Then
             numVisibles = Count()
             sCriTabla = " * "
         Else

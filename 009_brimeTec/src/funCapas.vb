@@ -99,12 +99,12 @@ Public Module funCapas
         Overloads Sub selItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bSel As Boolean)
         Overloads Sub selItem(ByVal nID As Integer, ByVal bASEL As Boolean, ByVal bSel As Boolean)
         Overloads Sub selItem(ByVal eseEle As funGene.clsGeoRectangulo, ByVal bASEL As Boolean, ByVal bSel As Boolean)
-        Sub selectTodo(ByVal bbb As Boolean)
+        Sub selectTodo(ByVal bSeleccionado As Boolean)
 
         '' como visibles 
-        Overloads Sub visibleItem(ByVal eseEle As funGene.clsGeoRectangulo, ByVal bbb As Boolean)
-        Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bbb As Boolean)
-        Sub visibleTodo(ByVal bbb As Boolean)
+        Overloads Sub visibleItem(ByVal eseEle As funGene.clsGeoRectangulo, ByVal bVisible As Boolean)
+        Overloads Sub visibleItem(ByVal nID As Integer, ByVal sCampo As String, ByVal bVisible As Boolean)
+        Sub visibleTodo(ByVal bVisible As Boolean)
     End Interface
 
     Public Enum TipoGrafo
