@@ -37,11 +37,11 @@ Public Class clsShapePunto
         iniciaClase()
     End Sub
 
-    Public Sub New(ByVal xxx As Single, ByVal yyy As Single)
+    Public Sub New(ByVal nX As Single, ByVal nY As Single)
         Me.New()
         ' A point is stored as a zero-size extent, with min equal to max on both axes.
-        xMin = xxx : xMax = xxx
-        yMin = yyy : yMax = yyy
+        xMin = nX : xMax = nX
+        yMin = nY : yMax = nY
     End Sub
 
     Public Sub New(ByVal miPunto As Drawing.PointF)

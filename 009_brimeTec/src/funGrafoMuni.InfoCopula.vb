@@ -167,12 +167,12 @@ Partial Public Module funGrafoMuni
         ' Fixed mode shows a modal copy owned by the control window and ignores its result.
         ' Otherwise the shared output window is reused or recreated.
         If bModoFijo = True Then
-            Dim ggg As New frmGrafoSalida
-            ggg.Tablas(misTablasGrafo)
-            If ggg.ShowDialog(fControl) = Windows.Forms.DialogResult.OK Then
+            Dim fSalida As New frmGrafoSalida
+            fSalida.Tablas(misTablasGrafo)
+            If fSalida.ShowDialog(fControl) = Windows.Forms.DialogResult.OK Then
             End If
-            ggg.Close()
-            ggg.Dispose()
+            fSalida.Close()
+            fSalida.Dispose()
             fControl.BringToFront()
         Else
             If Not misTablasGrafo Is Nothing Then
@@ -188,12 +188,12 @@ Partial Public Module funGrafoMuni
     End Sub
 
     Private Sub fControl_MostrarTablasMinu(elMandaor As System.Windows.Forms.Form, misTablas As clsGrafoSalida, bModoFijo As Boolean) Handles fControl.MostrarTablasMinu
-        Dim ggg As New frmGrafoSalida
-        ggg.Tablas(misTablas)
-        If ggg.ShowDialog(fControl) = Windows.Forms.DialogResult.OK Then
+        Dim fSalida As New frmGrafoSalida
+        fSalida.Tablas(misTablas)
+        If fSalida.ShowDialog(fControl) = Windows.Forms.DialogResult.OK Then
         End If
-        ggg.Close()
-        ggg.Dispose()
+        fSalida.Close()
+        fSalida.Dispose()
         fControl.BringToFront()
     End Sub
 
