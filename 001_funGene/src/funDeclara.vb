@@ -980,9 +980,7 @@ Public Module funDeclara
         ''' set to 0.
         ''' </summary>
         Public Shared Narrowing Operator CType(ByVal miPunto As System.Drawing.PointF) As punto3D
-            Dim nPunto As punto3D
-            nPunto = New punto3D(miPunto.X, miPunto.Y, 0)
-            Return nPunto
+            Return New punto3D(miPunto.X, miPunto.Y, 0)
         End Operator
 
         ''' <summary>
@@ -990,9 +988,7 @@ Public Module funDeclara
         ''' comes back as (1, 2, 0).
         ''' </summary>
         Public Shared Narrowing Operator CType(ByVal miPunto As punto3D) As System.Drawing.PointF
-            Dim nPunto As System.Drawing.PointF
-            nPunto = New System.Drawing.PointF(miPunto.x, miPunto.y)
-            Return nPunto
+            Return New System.Drawing.PointF(miPunto.x, miPunto.y)
         End Operator
     End Structure
 

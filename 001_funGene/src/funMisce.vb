@@ -538,9 +538,7 @@ L0:
 	End Function
 	Public Function grabaMap2Imagen(ByVal miFormMapa As funDeclara.IDibujable, _
 															 Optional ByVal nTipo As Byte = 0) As Image
-		Dim miIma As Image
-		miIma = miFormMapa.generaImagen(False, nTipo)
-		Return miIma
+		Return miFormMapa.generaImagen(False, nTipo)
 	End Function
 	''' <summary>
 	''' Returns an empty array on failure, so callers should test Length for 0.

@@ -150,11 +150,9 @@ Public Class Node
     ' BoxBounds
     Public ReadOnly Property BoxBounds() As Rectangle
         Get
-            Dim r As Rectangle
             ' An 8×8 box placed 12 px left of the row and 4 px down. Bounds (38,76) give a box at
             ' (26,80), inside the indent.
-            r = New Rectangle(mBounds.X - 12, mBounds.Y + 4, 8, 8)
-            Return r
+            Return New Rectangle(mBounds.X - 12, mBounds.Y + 4, 8, 8)
         End Get
     End Property
 

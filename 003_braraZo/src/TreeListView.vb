@@ -110,11 +110,9 @@ Partial Public Class TreeListView
 
     Private Function GetNodeBounds(ByVal n As Node, ByVal LinesDrawn As Integer) As Rectangle
         ' EEN LANGE formule !!!!
-        Dim r As Rectangle
         ' Example: Indent 19, Depth 1, HeaderHeight 20, RowHeight 18, LinesDrawn 3, no scrolling
         ' gives X 38, Y 20+1+54+1 = 76, width Columns(0).Width − 39 and height 16.
-        r = New Rectangle(mIndent * (n.Depth + 1) - Me.HScroll.Value, HeaderHeight + 1 + LinesDrawn * RowHeight - Me.VScroll.Value + 1, Me.Columns(0).Width - mIndent * (n.Depth + 1) - 1, RowHeight - 2)
-        Return r
+        Return New Rectangle(mIndent * (n.Depth + 1) - Me.HScroll.Value, HeaderHeight + 1 + LinesDrawn * RowHeight - Me.VScroll.Value + 1, Me.Columns(0).Width - mIndent * (n.Depth + 1) - 1, RowHeight - 2)
     End Function
 
     Private Sub DrawLines(ByVal n As Node, ByVal g As Graphics)

@@ -119,12 +119,8 @@ Public Class ctlDataGridTextBoxColumn
     'Devuelve el texto de la celda
     Public Function ContenidoCelda(ByVal origen As CurrencyManager, ByVal numFila As Integer) As String
 
-        Dim sValor As String
-
         ' The text uses the same rules as the displayed cell, so DBNull returns NullText.
-        sValor = GetText(GetColumnValueAtRow(origen, numFila))
-
-        Return sValor
+        Return GetText(GetColumnValueAtRow(origen, numFila))
 
     End Function
 
@@ -541,11 +537,7 @@ Public Class ctlDataGridImageColumn
 
     'Devuelve el tamaño preferido de la celda
     Protected Overrides Function GetPreferredSize(ByVal g As Graphics, ByVal value As Object) As System.Drawing.Size
-        Dim objTam As System.Drawing.Size
-
-        objTam = New Drawing.Size(objTamImagen.Width + 2, objTamImagen.Height + 2)
-
-        Return objTam
+        Return New Drawing.Size(objTamImagen.Width + 2, objTamImagen.Height + 2)
 
     End Function 'GetPreferredSize
 

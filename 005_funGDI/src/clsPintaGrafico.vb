@@ -120,9 +120,7 @@ Public Class clsPintaGrafico
 
     Public Property Orden As Integer Implements funGene.funDeclara.IDibujable.Orden
         Get
-            Dim c = nOrden
-
-            Return c
+            Return nOrden
         End Get
         Set(Value As Integer)
             nOrden = Value
@@ -166,9 +164,7 @@ Public Class clsPintaGrafico
 
     Public Property ColorSeleccion() As Integer
         Get
-            Dim c = nMapColorSel
-
-            Return c
+            Return nMapColorSel
         End Get
         Set(Value As Integer)
             nMapColorSel = Value

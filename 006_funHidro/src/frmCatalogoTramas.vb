@@ -154,11 +154,7 @@ Public Class frmCatalogoTramas
     End Sub
 
     Public Function daButi() As Boolean
-        Dim bResul As Boolean
-
-        bResul = bHayCambios
-
-        Return bResul
+        Return bHayCambios
     End Function
 
     Private Sub iniFormu()

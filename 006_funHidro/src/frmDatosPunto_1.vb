@@ -186,9 +186,7 @@ Friend Class frmDatosPunto_1
     ''' Always returns True.
     ''' </summary>
     Public Function comprobar() As Boolean Implements funGene.funDeclara.IFormuChild.comprobar
-        Dim bCorrecto As Boolean = False
-        bCorrecto = True
-        Return bCorrecto
+        Return True
     End Function
 
     ''' <summary>
@@ -512,9 +510,7 @@ Friend Class frmDatosPunto_1
     ''' Always returns True.
     ''' </summary>
     Public Function validar() As Boolean Implements funGene.funDeclara.IFormuChild.validar
-        Dim bValido As Boolean = True
-
-        Return bValido
+        Return True
     End Function
     Private Sub chkDatos_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDatos_1.CheckedChanged
         If bMeMeto Then
