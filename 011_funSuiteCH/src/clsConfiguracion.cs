@@ -150,10 +150,8 @@ namespace funSuiteCH
             // objects keep separate lists. The OtraPropiedad values are structs, so they are
             // copied by value.
             _propiedades.Clear();
-			funDeclara.OtraPropiedad oOtraPropiedad;
-            foreach (funDeclara.OtraPropiedad oOtraPropiedad_loopVariable in oClaseOri._propiedades)
+            foreach (funDeclara.OtraPropiedad oOtraPropiedad in oClaseOri._propiedades)
             {
-                oOtraPropiedad = oOtraPropiedad_loopVariable;
                 _propiedades.Add(oOtraPropiedad);
             }
 		}
@@ -236,9 +234,8 @@ namespace funSuiteCH
 				CompruebaIni=true;
 			}
 			
-			catch ( Exception e_catch_loopVariable )
+			catch ( Exception e )
 			{
-				Exception e=e_catch_loopVariable;
                 ProjectData.SetProjectError(e);
                 ProjectData.ClearProjectError();
 			}
@@ -263,8 +260,7 @@ namespace funSuiteCH
             this.wUsuMDB = laConexionBD.UsuarioAccess;
             this.wPasMDB = laConexionBD.ContraseñaAccess;
 
-			bool conexionMete=false;
-			return conexionMete;
+			return false;
 		}
 		
 		public funGene.clsConexBD conexionSaca()
@@ -496,9 +492,8 @@ namespace funSuiteCH
 					return true;					
 				}
 				
-				catch ( Exception e_catch_loopVariable )
+				catch ( Exception e )
 				{
-					Exception e=e_catch_loopVariable;
                     ProjectData.SetProjectError(e);
                     ProjectData.ClearProjectError();
 				}
