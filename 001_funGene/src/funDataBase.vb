@@ -158,7 +158,7 @@ Partial Public Module funDataBase
                 Dim hoy As Date = Date.Today
                 bw.Write(CByte(3))
                 bw.Write(CByte(hoy.Year Mod 100)) : bw.Write(CByte(hoy.Month)) : bw.Write(CByte(hoy.Day))
-                bw.Write(CInt(dt.Rows.Count))
+                bw.Write(dt.Rows.Count)
                 bw.Write(CShort(nLargoCabe))
                 bw.Write(CShort(nLargoFila))
                 bw.Write(New Byte(19) {})

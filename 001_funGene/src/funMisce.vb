@@ -405,7 +405,7 @@ L0:
 			If (fuentes IsNot Nothing) Then
 				' New Byte(n) has n + 1 elements, so one trailing zero byte is passed on as well.
 				Dim arrFont As Byte() = New Byte(fuentes.Length) {}
-				fuentes.Read(arrFont, 0, Int(CInt(fuentes.Length)))
+				fuentes.Read(arrFont, 0, CInt(fuentes.Length))
 				Dim intPtrFont As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(GetType(Byte)) * arrFont.Length)
 				Marshal.Copy(arrFont, 0, intPtrFont, arrFont.Length)
 				getFont.AddMemoryFont(intPtrFont, arrFont.Length)

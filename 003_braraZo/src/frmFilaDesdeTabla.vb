@@ -331,13 +331,13 @@ Public Class frmFilaDesdeTabla
         End If
 
         For i As Integer = nDesde To Me.DataGridView1.RowCount - 1
-            dgvr = Me.DataGridView1.Rows(CInt(i))
+            dgvr = Me.DataGridView1.Rows(i)
             If Not IsDBNull(dgvr.Cells(Campo).Value) Then
                 Dim prueba As String = CStr(dgvr.Cells(Campo).Value).ToUpper
                 If prueba Like (Me.ToolStripTextBox2.Text + "*").ToUpper Then
                     Me.DataGridView1.ClearSelection()
                     dgvr.Selected = True
-                    Me.DataGridView1.FirstDisplayedScrollingRowIndex = CInt(dgvr.Index)
+                    Me.DataGridView1.FirstDisplayedScrollingRowIndex = dgvr.Index
 
                     Dim cm As CurrencyManager = DirectCast(Me.DataGridView1.BindingContext(dv), System.Windows.Forms.CurrencyManager)
 

@@ -1294,7 +1294,7 @@ Public Module funRelleno
         miBrochaNoLineal.CenterColor = colorFondo1
         miBrochaNoLineal.SurroundColors = New Color() {colorFondo2}
 
-        miBrochaNoLineal.SetBlendTriangularShape(0.5, CSng(dblEscape))
+        miBrochaNoLineal.SetBlendTriangularShape(0.5, dblEscape)
         miPath.Dispose()
         Return miBrochaNoLineal
 
