@@ -8,29 +8,29 @@ Public Module funFechas
     ''' Converts "YYYYMMDD" to "DD/MM/YYYY". Strings shorter than 8 come back unchanged, and
     ''' characters after the eighth are dropped.
     ''' </summary>
-    Public Function CadenaFecha(ByRef fff As String) As String
+    Public Function CadenaFecha(ByRef sFecha As String) As String
         '----------
         'MySql->VB
         '----------
-        If Len(fff) >= 8 Then
-            CadenaFecha = Mid$(fff, 7, 2) & "/" & Mid$(fff, 5, 2) & "/" & Mid$(fff, 1, 4)
+        If Len(sFecha) >= 8 Then
+            CadenaFecha = Mid$(sFecha, 7, 2) & "/" & Mid$(sFecha, 5, 2) & "/" & Mid$(sFecha, 1, 4)
         Else
-            CadenaFecha = fff
+            CadenaFecha = sFecha
         End If
     End Function
     '-----------------------------------------------------------------------------------------------------------------
-    Public Function FechaCadena(ByRef fff As String) As String
+    Public Function FechaCadena(ByRef sFecha As String) As String
         '----------
         '=>MySql
         '----------
         'dandole formato a la fecha para la cadena SQL
-        If Len(fff) = 9 Then
-            ' Input is "DD/MM/YYYY", and 9 characters means a one-digit day. Because fff is ByRef,
+        If Len(sFecha) = 9 Then
+            ' Input is "DD/MM/YYYY", and 9 characters means a one-digit day. Because sFecha is ByRef,
             ' the caller's string is padded too.
-            fff = "0" & fff
+            sFecha = "0" & sFecha
         End If
         ' Output is "YYYYMMDD".
-        FechaCadena = Mid$(fff, 7, 4) & Mid$(fff, 4, 2) & Mid$(fff, 1, 2)
+        FechaCadena = Mid$(sFecha, 7, 4) & Mid$(sFecha, 4, 2) & Mid$(sFecha, 1, 2)
     End Function
     '-----------------------------------------------------------------------------------------------------------------
     Public Function ValFecha(ByRef fecha As String) As Long

@@ -310,19 +310,19 @@ Public Class clsPintaGrafico
 #End Region
 
     Public Sub borraLienzo()
-        Dim bjt As Bitmap
+        Dim miMapaBits As Bitmap
         Dim lienzoI As Graphics
 
         ' The bitmap takes the picture box's current size. A zero width or height makes the
         ' Bitmap constructor throw ArgumentException.
-        bjt = New Bitmap(picMapa.Width, picMapa.Height)
+        miMapaBits = New Bitmap(picMapa.Width, picMapa.Height)
 
-        lienzoI = preparaLienzo(bjt, False)
+        lienzoI = preparaLienzo(miMapaBits, False)
         lienzoI.Clear(Lienzo.BackColor)
-        cierraLienzo(picMapa, bjt, False)
+        cierraLienzo(picMapa, miMapaBits, False)
 
         lienzoI.Dispose()
-        bjt.Dispose()
+        miMapaBits.Dispose()
     End Sub
 
     '-------------------------------------------------
@@ -368,7 +368,7 @@ Public Class clsPintaGrafico
         Dim alto As Single
         Dim ancho As Single
         Dim unLienzo As Graphics
-        Dim bjt As Bitmap = Nothing
+        Dim miMapaBits As Bitmap = Nothing
 
         Dim altoResalteReal As Single
         Dim factorResalte As Single = factorAumento
@@ -392,9 +392,9 @@ Public Class clsPintaGrafico
 
         '-------------------------
         If bDobleBuffer Then
-            bjt = New Bitmap(CType(anchoResalteReal, Integer), CType(altoResalteReal, Integer))
+            miMapaBits = New Bitmap(CType(anchoResalteReal, Integer), CType(altoResalteReal, Integer))
 
-            unLienzo = funGDI.preparaLienzo(bjt, bCalidadDibu)
+            unLienzo = funGDI.preparaLienzo(miMapaBits, bCalidadDibu)
         Else
             ' Without a buffer, drawing goes straight onto the control's Graphics, using
             ' quality level 2 or 0.
@@ -419,14 +419,14 @@ Public Class clsPintaGrafico
         ' the box's size (factorAumento draws it larger). The direct path has already drawn on screen.
         If bDobleBuffer Then
             ' At factor 1 the buffer already has the box's size and goes as it is.
-            Dim bjtCaja As Bitmap = If(factorResalte = 1, bjt, New Bitmap(bjt, CInt(ancho), CInt(alto)))
-            funGDI.cierraLienzo(picMapa, bjtCaja, True)
-            If bjtCaja IsNot bjt Then bjtCaja.Dispose()
+            Dim miMapaBitsCaja As Bitmap = If(factorResalte = 1, miMapaBits, New Bitmap(miMapaBits, CInt(ancho), CInt(alto)))
+            funGDI.cierraLienzo(picMapa, miMapaBitsCaja, True)
+            If miMapaBitsCaja IsNot miMapaBits Then miMapaBitsCaja.Dispose()
         End If
 
         unLienzo.Dispose()
-        If bjt IsNot Nothing Then
-            bjt.Dispose()
+        If miMapaBits IsNot Nothing Then
+            miMapaBits.Dispose()
         End If
 
         Return True
@@ -492,7 +492,7 @@ Public Class clsPintaGrafico
         Dim aTrabajo As System.Drawing.RectangleF
         Dim anchoTrabajo As Single
         Dim altoTrabajo As Single
-        Dim bjtTrabajo As System.Drawing.Bitmap
+        Dim miMapaBitsTrabajo As System.Drawing.Bitmap
         Dim graTrabajo As System.Drawing.Graphics
 
         Dim compostura As System.Drawing.Drawing2D.CompositingQuality
@@ -517,9 +517,9 @@ Public Class clsPintaGrafico
         anchoTrabajo *= factorFidelidadPrint
         altoTrabajo *= factorFidelidadPrint
 
-        bjtTrabajo = New Bitmap(CType(anchoTrabajo, Integer), CType(altoTrabajo, Integer))
+        miMapaBitsTrabajo = New Bitmap(CType(anchoTrabajo, Integer), CType(altoTrabajo, Integer))
 
-        graTrabajo = Graphics.FromImage(bjtTrabajo)
+        graTrabajo = Graphics.FromImage(miMapaBitsTrabajo)
 
         graTrabajo.CompositingQuality = compostura
         graTrabajo.SmoothingMode = suavisa
@@ -537,11 +537,11 @@ Public Class clsPintaGrafico
         ' The target starts at the left and top printer margins. Its width and height are the
         ' page size minus the right and bottom margins. With the defaults on an 850x1100 page,
         ' that is 835x1085 placed at (10,10).
-        e.Graphics.DrawImage(bjtTrabajo, Me.bordeIzquierdoImpresora, Me.bordeSuperiorImpresora, _
+        e.Graphics.DrawImage(miMapaBitsTrabajo, Me.bordeIzquierdoImpresora, Me.bordeSuperiorImpresora, _
                              anchoTrabajo / factorFidelidadPrint - bordeDerechoImpresora, altoTrabajo / factorFidelidadPrint - Me.bordeInferiorImpresora)
 
         graTrabajo.Dispose()
-        bjtTrabajo.Dispose()
+        miMapaBitsTrabajo.Dispose()
 
         ' Everything fits on one page, so printing always stops after it.
         e.HasMorePages = False
