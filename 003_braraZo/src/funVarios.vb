@@ -684,9 +684,7 @@ Salida:
 
             Dim oVistaPre As New ctlVistaPrevia(PageSettingsTablas, False)
             oVistaPre.Document = esteDocumento
-            Dim sKk As DialogResult
-            sKk = oVistaPre.ShowDialog
-            If sKk = DialogResult.OK Then
+            If oVistaPre.ShowDialog() = DialogResult.OK Then
                 esteDocumento.Print()
                 Return True
             End If
