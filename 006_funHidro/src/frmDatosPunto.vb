@@ -290,9 +290,9 @@ Public Class frmDatosPunto
         If Not e.Cancel Then
             ' The sub-panels are closed in reverse order of creation.
             For i As Integer = misFormus.Count - 1 To 0 Step -1
-                Dim fff As funDeclara.IFormuChildHidro = misFormus.Item(i)
-                fff.cerrarMe()
-                fff = Nothing
+                Dim miFormu As funDeclara.IFormuChildHidro = misFormus.Item(i)
+                miFormu.cerrarMe()
+                miFormu = Nothing
             Next
         End If
     End Sub

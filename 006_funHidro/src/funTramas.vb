@@ -161,27 +161,27 @@ Public Module funTramas
         ' passes this check, but its only block has pattern 0, so the list comes back empty.
         If sCadenaTrama.Trim.Length > 12 Then
             Dim c As Char = sCadenaTrama.Substring(0, 1).ToLower
-            Dim aa As String
-            Dim nn0 As Integer = 0
+            Dim sBloques As String
+            Dim nPos As Integer = 0
 
             Select Case c
                 Case "a", "b"
                     Dim nNumBloq As Integer
-                    aa = sCadenaTrama.Substring(1)
-                    If aa.Length Mod 12 = 0 Then
-                        nNumBloq = aa.Length \ 12
+                    sBloques = sCadenaTrama.Substring(1)
+                    If sBloques.Length Mod 12 = 0 Then
+                        nNumBloq = sBloques.Length \ 12
 
-                        Dim mm As String
+                        Dim sBloque As String
                         Dim vParte As vTrama
                         For n As Integer = 1 To nNumBloq
-                            mm = aa.Substring(nn0, 12)
-                            vParte = cortaCadenaParteTrama(mm)
+                            sBloque = sBloques.Substring(nPos, 12)
+                            vParte = cortaCadenaParteTrama(sBloque)
                             ' Parsing stops at the first block with pattern 0 or a parse error.
                             ' Blocks before it are kept; blocks after it are dropped even if
                             ' valid.
                             If vParte.numTrama > 0 Then
                                 miLista.Add(vParte)
-                                nn0 += 12
+                                nPos += 12
                                 Continue For
                             End If
                             Exit For
