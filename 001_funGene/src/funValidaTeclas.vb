@@ -45,7 +45,7 @@ Public Module funValidaTeclas
         Personalizado = 10
     End Enum
     Public Function limitaTeclasSolo(sender As Object, e As System.Windows.Forms.KeyPressEventArgs, ByVal nTipo As RestriccionTeclas, sLista As String) As System.Windows.Forms.KeyPressEventArgs
-        If e.KeyChar = ChrW(8) Then Return e
+        If e.KeyChar = ControlChars.Back Then Return e
         If compruebaTecla(e.KeyChar, nTipo, sLista) = False Then
             e.Handled = True
         End If
