@@ -565,7 +565,7 @@ Partial Public Class frmGraficoPibe
                         picPuntos.Visible = False
                     End If
                 Case 1, 2, 4
-                    bHayCampo = DoAccion(nOpcion, pPunto1, pPunto2, CType(Me, IConGrafico))
+                    bHayCampo = DoAccion(nOpcion, pPunto1, pPunto2, Me)
                     If bHayCampo Then
                         Me.refrescar(True, True)
                     End If
@@ -596,11 +596,11 @@ Partial Public Class frmGraficoPibe
                     ' Right-clicks on the margins open axis properties. The left margin is tested
                     ' first, so a click in the bottom-left corner opens the Y axis.
                     If e.X < miGrafico.bordeIzquierdo Then
-                        propiedadesEje(CType(Me, IConGrafico), miGrafico.EjeY)
+                        propiedadesEje(Me, miGrafico.EjeY)
                         Exit Sub
                     End If
                     If e.Y > miGrafico.Lienzo.Height - miGrafico.bordeInferior Then
-                        propiedadesEje(CType(Me, IConGrafico), miGrafico.EjeX)
+                        propiedadesEje(Me, miGrafico.EjeX)
                         Exit Sub
                     End If
 
@@ -608,7 +608,7 @@ Partial Public Class frmGraficoPibe
                     ' Otherwise the click does nothing.
                     If e.X > miGrafico.Lienzo.Width - miGrafico.bordeDerecho Then
                         If miGrafico.b2EjeY_conSeries Then
-                            propiedadesEje(CType(Me, IConGrafico), miGrafico.SegundoEjeVertical)
+                            propiedadesEje(Me, miGrafico.SegundoEjeVertical)
                             Exit Sub
                         End If
                     End If

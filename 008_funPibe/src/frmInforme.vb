@@ -164,7 +164,7 @@ Public Class frmInforme
 
         ' Centres on the primary screen. Location keeps the designer size, so the zero width and
         ' height are ignored. A 600-pixel form on a 1920 screen lands at x = 660.
-        CType(Me, Form).SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2,
+        Me.SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2,
                                         (Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2,
                                         0, 0, BoundsSpecified.Location)
 

@@ -671,7 +671,7 @@ FinLectura:
         'que se grabe el mapa
         If Not compruebaTodoGrabado() Then Return False
 
-        Return funSlug.guardaProyecto(CType(Me, clsProyectoSlugTest))
+        Return funSlug.guardaProyecto(Me)
 
     End Function
 
@@ -682,7 +682,7 @@ FinLectura:
         Dim _hayCambios As Boolean = compruebaCambios()
 
         ' Passes whether the project, its view or any pozo has pending changes.
-        Return funSlug.confirCerrar(CType(Me, IConNombre_Guarda), _
+        Return funSlug.confirCerrar(Me, _
                             _hayCambios, _
                             APLI_GENE_AVISO80 & "." & vbCrLf & APLI_GENE_AVISO80_1)
 

@@ -124,7 +124,7 @@ Friend Class frmDatosEnsayo
 			Dim miRsx As New ResourceManager(GetType(frmDatosEnsayo))
 			' This changes the UI culture of the whole UI thread, not only this form.
 			Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(funDeclara.idiomaAplicacion)
-			CType(Me, Form).Text = miRsx.GetString("titulo")
+			Me.Text = miRsx.GetString("titulo")
 
 			lblIndice_1.Text = funGene.funExtensiones.ToUpperFirst(funGene.funDeclara.APLI_GENE_ITEM_PROYECTO)
 			lblIndice_3.Text = funGene.funExtensiones.ToUpperFirst(funHidro.funDeclara.APLI_HIDRO_ITEM_POZO)
