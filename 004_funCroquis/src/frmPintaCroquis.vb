@@ -100,9 +100,7 @@ Public Class frmPintaCroquis
     End Sub
 
     Public Function daButi() As Boolean
-        Dim bDaButi As Boolean = True
-
-        Return bDaButi
+        Return True
     End Function
 
     ''' <summary>

@@ -66,8 +66,7 @@ Partial Public Class frmInfo_1
     End Sub
 
     Public Function DaButi() As Boolean
-        Dim bRes As Boolean = False
-        Return bRes
+        Return False
     End Function
 
     Private Sub iniFormu()

@@ -15,11 +15,9 @@ Partial Module funSlug
     ''' case the user is asked for a name.
     ''' </summary>
     Public Function guardaProyecto(ByRef eseProyecto As clsProyectoSlugTest) As Boolean
-        Dim bSalida As Boolean
 
         If InStr(eseProyecto.Archivo.NombreArchivo(), APLI_SLUG_NUEVOPROYECTO) > 0 OrElse eseProyecto.Archivo.NombreArchivo() = "" Then
-            bSalida = guardaProyectoComo(eseProyecto)
-            Return bSalida
+            Return guardaProyectoComo(eseProyecto)
         End If
 
         Return eseProyecto.ficheroEscribe()
