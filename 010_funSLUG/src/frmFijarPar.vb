@@ -220,7 +220,7 @@ Public Class frmFijarPar
         '
 salir:
         ' Enter is swallowed and moves focus on, like Tab.
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Enter Then
             e.Handled = True
             System.Windows.Forms.SendKeys.Send("{TAB}")
         End If

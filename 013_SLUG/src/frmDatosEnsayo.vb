@@ -968,7 +968,7 @@ Friend Class frmDatosEnsayo
         End If
 
         ' Enter moves focus to the next control. Handled stops the key from reaching the text box.
-        If KeyAscii = 13 Then 'Que avance al pulsar RETURN
+        If KeyAscii = Keys.Enter Then 'Que avance al pulsar RETURN
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
