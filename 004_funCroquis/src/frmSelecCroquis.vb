@@ -608,7 +608,7 @@ Public Class frmSelecCroquis
 
                 Case Else '----------------------------------> FILTRAR
                     'tengo que filtrar por columna y según el tipo de datos
-                    lacm = If(CType(Me.dv_1, DataView).Table.Rows.Count = Me.DataGridView_1.Rows.Count, True, False)
+                    lacm = If(Me.dv_1.Table.Rows.Count = Me.DataGridView_1.Rows.Count, True, False)
                     filtroRegular(lacm)
             End Select
         End If
