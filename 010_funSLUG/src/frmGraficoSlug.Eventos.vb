@@ -667,16 +667,16 @@ Partial Public Class frmGraficoSlug
         If miGrafico.SituacionNotas.Visible Then muestraNotas()
         RefresBarEstado()
     End Sub
-    Private Sub frmGraficoPibe_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move
+    Private Sub frmGraficoSlug_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move
         llamaRecuadroEleLeye()
     End Sub
-    Private Sub frmGraficoPibe_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmGraficoSlug_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         llamaRecuadroEleLeye()
 
         refresEleGraf(2, True)
 
     End Sub
-    Private Sub frmGraficoPibe_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmGraficoSlug_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Not bMeMeto Then Exit Sub
         ' A minimised form has no usable client size to lay controls out with.
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
