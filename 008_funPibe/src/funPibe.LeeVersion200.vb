@@ -14,7 +14,7 @@ Partial Public Module funPibe
     ''' returns Nothing, or any step throws, so a partly filled object is never returned.
     ''' </summary>
     Private Function sacaVar_2(esaConexion As clsConexBD, nIde As Integer, nIdp As Integer) As clsEnsayoBombeo
-        Dim lSeqI As New clsEnsayoBombeo(esaConexion)
+        Dim lEnsayo As New clsEnsayoBombeo(esaConexion)
         Dim sSql As String
         Dim MiReg As DataRow
         Dim nSeq As Integer = 0
@@ -36,36 +36,36 @@ Partial Public Module funPibe
             tmpTabla = sacaTabla(esaConexion.Conexion, sSql)
             If tmpTabla IsNot Nothing AndAlso tmpTabla.Rows.Count > 0 Then
                 MiReg = tmpTabla.Rows(0)
-                lSeqI.IDE = MiReg("ID")
-                lSeqI.Nombre = chequeaValorNulo(tmpTabla, MiReg, "NOMBRE")
-                lSeqI.PozoBombeo.Hoja = MiReg("C_HOJA")
-                lSeqI.PozoBombeo.Octante = MiReg("C_OCT")
-                lSeqI.PozoBombeo.Punto = MiReg("C_TOMA")
+                lEnsayo.IDE = MiReg("ID")
+                lEnsayo.Nombre = chequeaValorNulo(tmpTabla, MiReg, "NOMBRE")
+                lEnsayo.PozoBombeo.Hoja = MiReg("C_HOJA")
+                lEnsayo.PozoBombeo.Octante = MiReg("C_OCT")
+                lEnsayo.PozoBombeo.Punto = MiReg("C_TOMA")
                 ' A missing start date falls back to the current moment rather than leaving the
                 ' date unset.
-                lSeqI.FechaInicio = If(IsDBNull(MiReg("F_INICIO")), Now, MiReg("F_INICIO"))
-                lSeqI.sPaga = chequeaValorNulo(tmpTabla, MiReg, "PAGA")
-                lSeqI.sRealiza = chequeaValorNulo(tmpTabla, MiReg, "REALIZA")
-                lSeqI.sControla = chequeaValorNulo(tmpTabla, MiReg, "CONTROLA")
-                lSeqI.nGrupo = compruebaNulo(MiReg("P_KWA"), Data.OleDb.OleDbType.Integer)
-                lSeqI.sGrupo = chequeaValorNulo(tmpTabla, MiReg, "M_KWA")
-                lSeqI.nBomba = compruebaNulo(MiReg("P_CV"), Data.OleDb.OleDbType.Integer)
-                lSeqI.sBomba = chequeaValorNulo(tmpTabla, MiReg, "M_CV")
-                lSeqI.nAspira = compruebaNulo(MiReg("PROF_A"), Data.OleDb.OleDbType.Single)
-                lSeqI.nDiam = compruebaNulo(MiReg("DIAME"), Data.OleDb.OleDbType.Integer)
-                lSeqI.sObserva = chequeaValorNulo(tmpTabla, MiReg, "OBSERVACION")
-                lSeqI.sProye = chequeaValorNulo(tmpTabla, MiReg, "PROYECTO")
+                lEnsayo.FechaInicio = If(IsDBNull(MiReg("F_INICIO")), Now, MiReg("F_INICIO"))
+                lEnsayo.sPaga = chequeaValorNulo(tmpTabla, MiReg, "PAGA")
+                lEnsayo.sRealiza = chequeaValorNulo(tmpTabla, MiReg, "REALIZA")
+                lEnsayo.sControla = chequeaValorNulo(tmpTabla, MiReg, "CONTROLA")
+                lEnsayo.nGrupo = compruebaNulo(MiReg("P_KWA"), Data.OleDb.OleDbType.Integer)
+                lEnsayo.sGrupo = chequeaValorNulo(tmpTabla, MiReg, "M_KWA")
+                lEnsayo.nBomba = compruebaNulo(MiReg("P_CV"), Data.OleDb.OleDbType.Integer)
+                lEnsayo.sBomba = chequeaValorNulo(tmpTabla, MiReg, "M_CV")
+                lEnsayo.nAspira = compruebaNulo(MiReg("PROF_A"), Data.OleDb.OleDbType.Single)
+                lEnsayo.nDiam = compruebaNulo(MiReg("DIAME"), Data.OleDb.OleDbType.Integer)
+                lEnsayo.sObserva = chequeaValorNulo(tmpTabla, MiReg, "OBSERVACION")
+                lEnsayo.sProye = chequeaValorNulo(tmpTabla, MiReg, "PROYECTO")
             Else
                 Return Nothing
             End If
             tmpTabla = Nothing
-            MiPuntoDalronia = funInventario.buscaToma(esaConexion, lSeqI.PozoBombeo)
+            MiPuntoDalronia = funInventario.buscaToma(esaConexion, lEnsayo.PozoBombeo)
             If MiPuntoDalronia IsNot Nothing Then
-                lSeqI.PozoBombeo.Nombre = MiPuntoDalronia.Nombre
-                lSeqI.PozoBombeo.Provincia = MiPuntoDalronia.Provincia
-                lSeqI.PozoBombeo.Municipio = MiPuntoDalronia.Municipio
-                lSeqI.PozoBombeo.X_UTM = MiPuntoDalronia.X_UTM
-                lSeqI.PozoBombeo.Y_UTM = MiPuntoDalronia.Y_UTM
+                lEnsayo.PozoBombeo.Nombre = MiPuntoDalronia.Nombre
+                lEnsayo.PozoBombeo.Provincia = MiPuntoDalronia.Provincia
+                lEnsayo.PozoBombeo.Municipio = MiPuntoDalronia.Municipio
+                lEnsayo.PozoBombeo.X_UTM = MiPuntoDalronia.X_UTM
+                lEnsayo.PozoBombeo.Y_UTM = MiPuntoDalronia.Y_UTM
             End If
             sSql = "SELECT * FROM [IPA_AFO] "
             sSql += " WHERE [ID_AF]  = " + Str(nIde)
@@ -80,8 +80,8 @@ Partial Public Module funPibe
                     MiReg = tmpTabla.Rows(0)
                     ' Only the first IPA_AFO row is read, so the test always ends up with exactly
                     ' one interpretation.
-                    lSeqI.ClearInterpretaciones()
-                    UnaInterp = New clsInterpreta(lSeqI)
+                    lEnsayo.ClearInterpretaciones()
+                    UnaInterp = New clsInterpreta(lEnsayo)
                     UnaInterp.IDE = nIdp
                     UnaInterp.ORDEN = chequeaValorNulo(tmpTabla, MiReg, "ORDEN")
                     UnaInterp.nTT = chequeaValorNulo(tmpTabla, MiReg, "TT")
@@ -124,25 +124,25 @@ Partial Public Module funPibe
                     UnaInterp.bESTRA = (chequeaValorNulo(tmpTabla, MiReg, "ESTRA") = 1)
                     UnaInterp.bCAMPO = (chequeaValorNulo(tmpTabla, MiReg, "CAMPO") = 1)
                     UnaInterp.bOptiIni = True
-                    lSeqI.AddInterpretacion(UnaInterp)
+                    lEnsayo.AddInterpretacion(UnaInterp)
                     UnaInterp = Nothing
                     nPunto = chequeaValorNulo(tmpTabla, MiReg, "POZO")
-                    lSeqI.bCICLO = (chequeaValorNulo(tmpTabla, MiReg, "CICLO") = 1)
-                    lSeqI.numAgnus = chequeaValorNulo(tmpTabla, MiReg, "ENANO")
-                    lSeqI.bPozoRecarga = (chequeaValorNulo(tmpTabla, MiReg, "RECARGA") = 1)
+                    lEnsayo.bCICLO = (chequeaValorNulo(tmpTabla, MiReg, "CICLO") = 1)
+                    lEnsayo.numAgnus = chequeaValorNulo(tmpTabla, MiReg, "ENANO")
+                    lEnsayo.bPozoRecarga = (chequeaValorNulo(tmpTabla, MiReg, "RECARGA") = 1)
                     ' Alimentación del pozo al rio 
-                    lSeqI.aHoraMes(1) = chequeaValorNulo(tmpTabla, MiReg, "H_ENE")
-                    lSeqI.aHoraMes(2) = chequeaValorNulo(tmpTabla, MiReg, "H_FEB")
-                    lSeqI.aHoraMes(3) = chequeaValorNulo(tmpTabla, MiReg, "H_MAR")
-                    lSeqI.aHoraMes(4) = chequeaValorNulo(tmpTabla, MiReg, "H_ABR")
-                    lSeqI.aHoraMes(5) = chequeaValorNulo(tmpTabla, MiReg, "H_MAY")
-                    lSeqI.aHoraMes(6) = chequeaValorNulo(tmpTabla, MiReg, "H_JUN")
-                    lSeqI.aHoraMes(7) = chequeaValorNulo(tmpTabla, MiReg, "H_JUL")
-                    lSeqI.aHoraMes(8) = chequeaValorNulo(tmpTabla, MiReg, "H_AGO")
-                    lSeqI.aHoraMes(9) = chequeaValorNulo(tmpTabla, MiReg, "H_SEP")
-                    lSeqI.aHoraMes(10) = chequeaValorNulo(tmpTabla, MiReg, "H_OCT")
-                    lSeqI.aHoraMes(11) = chequeaValorNulo(tmpTabla, MiReg, "H_NOV")
-                    lSeqI.aHoraMes(12) = chequeaValorNulo(tmpTabla, MiReg, "H_DIC")
+                    lEnsayo.aHoraMes(1) = chequeaValorNulo(tmpTabla, MiReg, "H_ENE")
+                    lEnsayo.aHoraMes(2) = chequeaValorNulo(tmpTabla, MiReg, "H_FEB")
+                    lEnsayo.aHoraMes(3) = chequeaValorNulo(tmpTabla, MiReg, "H_MAR")
+                    lEnsayo.aHoraMes(4) = chequeaValorNulo(tmpTabla, MiReg, "H_ABR")
+                    lEnsayo.aHoraMes(5) = chequeaValorNulo(tmpTabla, MiReg, "H_MAY")
+                    lEnsayo.aHoraMes(6) = chequeaValorNulo(tmpTabla, MiReg, "H_JUN")
+                    lEnsayo.aHoraMes(7) = chequeaValorNulo(tmpTabla, MiReg, "H_JUL")
+                    lEnsayo.aHoraMes(8) = chequeaValorNulo(tmpTabla, MiReg, "H_AGO")
+                    lEnsayo.aHoraMes(9) = chequeaValorNulo(tmpTabla, MiReg, "H_SEP")
+                    lEnsayo.aHoraMes(10) = chequeaValorNulo(tmpTabla, MiReg, "H_OCT")
+                    lEnsayo.aHoraMes(11) = chequeaValorNulo(tmpTabla, MiReg, "H_NOV")
+                    lEnsayo.aHoraMes(12) = chequeaValorNulo(tmpTabla, MiReg, "H_DIC")
                 End If
                 ' POZO 0 becomes 11 (first piezometer, position 1) and POZO 1 becomes 10 (pumping
                 ' well, position 0). Values 2 to 10 pass through unchanged.
@@ -180,9 +180,9 @@ Partial Public Module funPibe
                         ' The first '9' row only supplies coordinates to the existing pumping
                         ' well. It is never added to misPuntos here.
                         If nSeq = 0 Then
-                            UnPunto = lSeqI.PozoBombeo
+                            UnPunto = lEnsayo.PozoBombeo
                         Else
-                            UnPunto = New clsPuntoObserva(lSeqI)
+                            UnPunto = New clsPuntoObserva(lEnsayo)
                             UnPunto.IDE = nSeq + 1
                             UnPunto.Nombre = APLI_PIBE_ITEM_PIEZOMETRO + " " + nSeq.ToString
                             UnPunto.Hoja = chequeaValorNulo(tmpTabla, MiReg, "C_HOJA_M")
@@ -194,10 +194,10 @@ Partial Public Module funPibe
                         ' Links interpretation 0 to the point at position nPunto - 10. For
                         ' example, nPunto 11 picks the first piezometer.
                         If nSeq = nPunto - 10 Then
-                            lSeqI(0).PuntoObserva = UnPunto
+                            lEnsayo(0).PuntoObserva = UnPunto
                         End If
                         If nSeq > 0 Then
-                            lSeqI.misPuntos.Add(UnPunto)
+                            lEnsayo.misPuntos.Add(UnPunto)
                             UnPunto = Nothing
                         End If
                         nSeq += 1
@@ -214,13 +214,13 @@ Partial Public Module funPibe
                             ' Read without a null check. A null QQQ fails the conversion and the
                             ' whole load returns Nothing. This rate is later replaced by the first
                             ' step rate.
-                            lSeqI.PozoBombeo.Caudal = MiReg.Item("QQQ")
-                            lSeqI.PozoBombeo.InicioBombeo = 0
+                            lEnsayo.PozoBombeo.Caudal = MiReg.Item("QQQ")
+                            lEnsayo.PozoBombeo.InicioBombeo = 0
                         Else
-                            UnPunto = New clsPuntoObserva(lSeqI)
+                            UnPunto = New clsPuntoObserva(lEnsayo)
                             ' misPuntos.Count grows as wells are added, so IDE values keep
                             ' climbing past the piezometers.
-                            UnPunto.IDE = nSeq + lSeqI.misPuntos.Count
+                            UnPunto.IDE = nSeq + lEnsayo.misPuntos.Count
                             UnPunto.Nombre = APLI_PIBE_ITEM_BOMBEO + " " + nSeq.ToString
                             UnPunto.Hoja = chequeaValorNulo(tmpTabla, MiReg, "C_HOJA_M")
                             UnPunto.Octante = chequeaValorNulo(tmpTabla, MiReg, "C_OCT_M")
@@ -231,12 +231,12 @@ Partial Public Module funPibe
                             UnPunto.InicioBombeo = chequeaValorNulo(tmpTabla, MiReg, "INI")
                             ' A well already in the list only gets its rate and start time
                             ' updated, so it is not added twice.
-                            j = lSeqI.estaElPunto(UnPunto)
+                            j = lEnsayo.estaElPunto(UnPunto)
                             If j >= 0 Then
-                                lSeqI.misPuntos(j).Caudal = UnPunto.Caudal
-                                lSeqI.misPuntos(j).InicioBombeo = UnPunto.InicioBombeo
+                                lEnsayo.misPuntos(j).Caudal = UnPunto.Caudal
+                                lEnsayo.misPuntos(j).InicioBombeo = UnPunto.InicioBombeo
                             Else
-                                lSeqI.misPuntos.Add(UnPunto)
+                                lEnsayo.misPuntos.Add(UnPunto)
                             End If
                             UnPunto = Nothing
                         End If
@@ -257,13 +257,13 @@ Partial Public Module funPibe
             If tmpTabla IsNot Nothing Then
                 If tmpTabla.Rows.Count > 0 Then
                     MiReg = tmpTabla.Rows(0)
-                    UnPunto = lSeqI(0).PuntoObserva
-                    nSeq = lSeqI.estaElPunto(UnPunto)
+                    UnPunto = lEnsayo(0).PuntoObserva
+                    nSeq = lEnsayo.estaElPunto(UnPunto)
                     ' A point that is not found falls back to index 0, so the check below always
                     ' passes.
                     nSeq = fMax(0, nSeq)
                     If nSeq >= 0 Then
-                        UnPunto = lSeqI.misPuntos(nSeq)
+                        UnPunto = lEnsayo.misPuntos(nSeq)
                         UnPunto.LasMedidas.Clear()
                         nSeq = 0
                         i = 0
@@ -342,15 +342,15 @@ Partial Public Module funPibe
                         Next
                         UnPunto.HayMedidas = (nSeq > 0)
                         ' The test duration is the running minute of the last reading taken.
-                        lSeqI.nDuracion = dMinAnt
+                        lEnsayo.nDuracion = dMinAnt
                         ' The step list is replaced only when at least one rate was found;
                         ' otherwise aBombeo keeps what it already held.
                         If i >= 1 Then
-                            lSeqI.aBombeo.Clear()
+                            lEnsayo.aBombeo.Clear()
                             ' The last step stays open until the end of the readings.
                             aBomDes(i - 1).nHasta = dMinAnt
                             For nSeq = 0 To i - 1
-                                lSeqI.aBombeo.Add(aBomDes(nSeq))
+                                lEnsayo.aBombeo.Add(aBomDes(nSeq))
                             Next
                         End If
                     End If
@@ -367,9 +367,9 @@ Partial Public Module funPibe
                 If tmpTabla.Rows.Count > 0 Then
                     MiReg = tmpTabla.Rows(0)
                     ' Only the first IPA_AFC row is used.
-                    lSeqI.nAACc = chequeaValorNulo(tmpTabla, MiReg, "AA")
-                    lSeqI.nBBCc = chequeaValorNulo(tmpTabla, MiReg, "BB")
-                    lSeqI.nNNCc = chequeaValorNulo(tmpTabla, MiReg, "NN")
+                    lEnsayo.nAACc = chequeaValorNulo(tmpTabla, MiReg, "AA")
+                    lEnsayo.nBBCc = chequeaValorNulo(tmpTabla, MiReg, "BB")
+                    lEnsayo.nNNCc = chequeaValorNulo(tmpTabla, MiReg, "NN")
                 End If
             Else
                 Return Nothing
@@ -381,7 +381,7 @@ Partial Public Module funPibe
             tmpTabla = sacaTabla(esaConexion.Conexion, sSql)
             If tmpTabla IsNot Nothing Then
                 If tmpTabla.Rows.Count > 0 Then
-                    lSeqI.PozoBombeo.aCauDes.Clear()
+                    lEnsayo.PozoBombeo.aCauDes.Clear()
                     For Each MiReg In tmpTabla.Rows
                         stVarTemp = New vDatos
                         ' Rows whose flow or drawdown cannot be converted are skipped silently.
@@ -390,7 +390,7 @@ Partial Public Module funPibe
                             stVarTemp.nDesde = MiReg.Item("CAUDAL")
                             stVarTemp.nHasta = CSng(MiReg.Item("DEPRESION"))
                             stVarTemp.bUtil = True
-                            lSeqI.PozoBombeo.aCauDes.Add(stVarTemp)
+                            lEnsayo.PozoBombeo.aCauDes.Add(stVarTemp)
                         Catch ex As Exception
 
                         End Try
@@ -407,7 +407,7 @@ Partial Public Module funPibe
             tmpTabla = sacaTabla(esaConexion.Conexion, sSql)
             If tmpTabla IsNot Nothing Then
                 If tmpTabla.Rows.Count > 0 Then
-                    lSeqI.misEstratos.Clear()
+                    lEnsayo.misEstratos.Clear()
                     For Each MiReg In tmpTabla.Rows
                         UnEstrato = New clsAcuiEstra()
                         ' Layers with unconvertible values are skipped silently and the rest are
@@ -416,7 +416,7 @@ Partial Public Module funPibe
                             UnEstrato.Transmisividad = MiReg.Item("TT")
                             UnEstrato.CoefAlmacena = MiReg.Item("SS")
                             UnEstrato.ProfMuro = MiReg.Item("PP")
-                            lSeqI.misEstratos.Add(UnEstrato)
+                            lEnsayo.misEstratos.Add(UnEstrato)
                         Catch ex As Exception
 
                         End Try
@@ -428,22 +428,22 @@ Partial Public Module funPibe
             End If
             tmpTabla = Nothing
             ' Renumbering runs after all piezometers and extra wells have been added.
-            lSeqI.renumeraPuntos()
+            lEnsayo.renumeraPuntos()
             ' The cyclic rate is the first step's rate, or 0 when there are no steps.
-            If lSeqI.aBombeo.Count > 0 Then
-                If IsNumeric(lSeqI.aBombeo.Item(0).nDatoS) Then
-                    lSeqI.caudalCiclico = lSeqI.aBombeo.Item(0).nDatoS
+            If lEnsayo.aBombeo.Count > 0 Then
+                If IsNumeric(lEnsayo.aBombeo.Item(0).nDatoS) Then
+                    lEnsayo.caudalCiclico = lEnsayo.aBombeo.Item(0).nDatoS
                 Else
-                    lSeqI.caudalCiclico = 0
+                    lEnsayo.caudalCiclico = 0
                 End If
             Else
-                lSeqI.caudalCiclico = 0
+                lEnsayo.caudalCiclico = 0
             End If
             ' This overwrites the QQQ rate set earlier, so the main well's rate matches the first
             ' step.
-            lSeqI.PozoBombeo.Caudal = lSeqI.caudalCiclico
+            lEnsayo.PozoBombeo.Caudal = lEnsayo.caudalCiclico
             ' Carga las series de medidas . 
-            For Each UnaInterp In lSeqI.misInterpreta
+            For Each UnaInterp In lEnsayo.misInterpreta
                 ' Series are loaded only for interpretations whose point received readings.
                 If UnaInterp.PuntoObserva.HayMedidas Then
                     UnaInterp.cargaSerieMedida(True)
@@ -452,7 +452,7 @@ Partial Public Module funPibe
         Catch ex As Exception
             Return Nothing
         End Try
-        Return lSeqI
+        Return lEnsayo
     End Function
 
 End Module

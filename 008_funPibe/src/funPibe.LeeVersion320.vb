@@ -22,12 +22,12 @@ Partial Public Module funPibe
 
         Dim nord As Integer, i As Integer, nDesdeCol1 As Single, sVista As String
         Dim oArchivo As clsArchivo
-        Dim SIGUE As String
+        Dim sSql As String
 
         Try
-            SIGUE = "SELECT * FROM [IPA_AF] "
-            SIGUE = SIGUE & " WHERE [ID] = " & nIde.ToString
-            mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+            sSql = "SELECT * FROM [IPA_AF] "
+            sSql = sSql & " WHERE [ID] = " & nIde.ToString
+            mDataTable = SacaTabla(esaConexion.Conexion, sSql)
             With oEnsayo
                 If Not (mDataTable Is Nothing) Then
                     If mDataTable.Rows.Count > 0 Then
@@ -82,10 +82,10 @@ Partial Public Module funPibe
                         .PozoBombeo.Y_UTM = oTomaPozo.Y_UTM
                     End If
 
-                    SIGUE = "SELECT * FROM [IPA_AFC] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ;"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFC] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ;"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     ' IPA_AFC may have no row. Only a failed read stops the load.
                     If Not (mDataTable Is Nothing) Then
                         If mDataTable.Rows.Count > 0 Then
@@ -101,10 +101,10 @@ Partial Public Module funPibe
                     mDataTable = Nothing
 
                     'estratos
-                    SIGUE = "SELECT * FROM [IPA_AFE] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ORDER BY [ORDEN];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFE] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ORDER BY [ORDEN];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         ' The list is emptied first, so it holds only the strata read here.
                         .misEstratos.Clear()
@@ -127,10 +127,10 @@ Partial Public Module funPibe
 
                     mDataTable = Nothing
                     'bombeo 1º
-                    SIGUE = "SELECT * FROM [IPA_AFB1] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ;"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFB1] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ;"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         If mDataTable.Rows.Count > 0 Then
                             mDataRow = mDataTable.Rows(0)
@@ -159,10 +159,10 @@ Partial Public Module funPibe
 
                     mDataTable = Nothing
                     'bombeo 2º
-                    SIGUE = "SELECT * FROM [IPA_AFB2] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ORDER BY [ESCALON];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFB2] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ORDER BY [ESCALON];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         .aBombeo.Clear()
                         nDesdeCol1 = 0
@@ -201,10 +201,10 @@ Partial Public Module funPibe
 
                     mDataTable = Nothing
                     'puntos de observacion
-                    SIGUE = "SELECT * FROM [IPA_AFP] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ORDER BY [ID_AFP];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFP] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ORDER BY [ID_AFP];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         If mDataTable.Rows.Count > 0 Then
                             Dim bManantial As Boolean, nPieza As Integer = 0
@@ -272,12 +272,12 @@ Partial Public Module funPibe
                     End If
 
                     'puntos de medida
-                    SIGUE = "SELECT * FROM [IPA_AFM] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = "SELECT * FROM [IPA_AFM] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
                     ' Sorting by point and then by time keeps each point's measurements in time
                     ' order.
-                    SIGUE = SIGUE & " ORDER BY [ID_AFP],[TR_MIN];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = sSql & " ORDER BY [ID_AFP],[TR_MIN];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         ' Measurements are read for the points in misPuntos and then for the
                         ' spring, if there is one.
@@ -297,10 +297,10 @@ Partial Public Module funPibe
                     End If
 
                     'interpretaciones
-                    SIGUE = "SELECT * FROM [IPA_AFO] "
-                    SIGUE = SIGUE & " WHERE [ID_AF]  = " & Str(nIde)
-                    SIGUE = SIGUE & " ORDER BY [ID_AFP],[ORDEN];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFO] "
+                    sSql = sSql & " WHERE [ID_AF]  = " & Str(nIde)
+                    sSql = sSql & " ORDER BY [ID_AFP],[ORDEN];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         ' Existing interpretations are removed so that only the stored ones
                         ' remain.
@@ -424,10 +424,10 @@ Partial Public Module funPibe
                     End If
 
                     'caudalx_descensos
-                    SIGUE = "SELECT * FROM [IPA_AFQ] "
-                    SIGUE = SIGUE & " WHERE [ID_AF] = " & Str(nIde)
-                    SIGUE = SIGUE & " ORDER BY [ORDEN];"
-                    mDataTable = SacaTabla(esaConexion.Conexion, SIGUE)
+                    sSql = "SELECT * FROM [IPA_AFQ] "
+                    sSql = sSql & " WHERE [ID_AF] = " & Str(nIde)
+                    sSql = sSql & " ORDER BY [ORDEN];"
+                    mDataTable = SacaTabla(esaConexion.Conexion, sSql)
                     If Not (mDataTable Is Nothing) Then
                         For Each oPunto In .misPuntos
                             ' The point's pairs are emptied first, so a point with no stored pairs
