@@ -67,21 +67,21 @@ Partial Public Class frmSlug
     End Sub
     Private Function actualizaCapasPibe() As Boolean
 
-        Dim fQuePa As brimeTec.clsCapa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
+        Dim fCapa As brimeTec.clsCapa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
         Dim bHuboCambios As Boolean = ProyectoActual.Vista.HayCambios
 
-        If fQuePa Is Nothing Then
+        If fCapa Is Nothing Then
             meteCapasPIBE()
             ' The layer made again after a save (which drops it) becomes the active one, as on a
             ' view just opened, in place of the dropped layer the view still has as active.
-            fQuePa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
-            ProyectoActual.Vista.capaActiva = fQuePa
+            fCapa = ProyectoActual.Vista.buscaPorInfoEle("_capaSlug_puntos_")
+            ProyectoActual.Vista.capaActiva = fCapa
         End If
 
-        If Not fQuePa Is Nothing Then
+        If Not fCapa Is Nothing Then
             ProyectoActual.Vista.Nombre = sTituloVista
 
-            With CType(fQuePa, brimeTec.clsCapaShape)
+            With CType(fCapa, brimeTec.clsCapaShape)
                 .ModoEdicion = True
                 .RemoveAll()
 
@@ -103,11 +103,11 @@ Partial Public Class frmSlug
                 Dim bParaBorrarCapa As Boolean = .bParaBorrar
                 .ficheroCapaEscribe()
 
-                fQuePa.bParaBorrar = bParaBorrarCapa
+                fCapa.bParaBorrar = bParaBorrarCapa
                 CType(.TablaCapa, brimeTec.clsTablaDBF).recargaCabecera()
                 .cargaLeyenda()
 
-                fQuePa.HayCambios = False
+                fCapa.HayCambios = False
 
                 ' The view opens on the layer's bounds widened by 1000 (ExtentPlus returns a new rectangle).
                 ProyectoActual.Vista.RecuadroActual = .BND.ExtentPlus(1000)
