@@ -596,7 +596,6 @@ Public Class frmSelecCroquis
                                                                                                         cmdBoton_22.Click
         Dim elBoton As ToolStripButton = DirectCast(sender, ToolStripButton)
         Dim ind As Integer = getIndex(elBoton.Name)
-        Dim lacm As Boolean
 
         If Me.DataGridView_1.Rows.Count > 0 Then
 
@@ -608,8 +607,7 @@ Public Class frmSelecCroquis
 
                 Case Else '----------------------------------> FILTRAR
                     'tengo que filtrar por columna y según el tipo de datos
-                    lacm = If(Me.dv_1.Table.Rows.Count = Me.DataGridView_1.Rows.Count, True, False)
-                    filtroRegular(lacm)
+                    filtroRegular(If(Me.dv_1.Table.Rows.Count = Me.DataGridView_1.Rows.Count, True, False))
             End Select
         End If
 

@@ -215,12 +215,8 @@ Partial Public Class frmSlug
     ' DaButi
     ' *****************************************************
     Private Function DaButi() As Boolean
-        Dim bRes As Boolean = False
-
         ' Always returns True.
-        bRes = True
-
-        Return bRes
+        Return True
     End Function
 
     ' *****************************************************
