@@ -191,7 +191,7 @@ Partial Public Class frmTablaPresas
         End Select
     End Sub
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
-        e = limitaTeclas(sender, e, 3, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
     Private Sub TextBox3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.LostFocus
         ' Clamps to the range 1000 to 1000000. Non-numeric text gives Val = 0, so it becomes

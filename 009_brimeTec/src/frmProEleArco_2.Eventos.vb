@@ -414,9 +414,9 @@ Partial Public Class frmProEleArco_2
         Dim n As Integer = getIndex(oTBox.Name)
 
         Select Case n
-            Case 1, 2 : e = limitaTeclas(sender, e, 4, "") 'solo admite numeros, pto y signo menos
-            Case 7, 21, 33, 34 : e = limitaTeclas(sender, e, 3, "")
-            Case 8, 12, 22, 23, 24, 25, 31, 32 : e = limitaTeclas(sender, e, 2, "") 'solo admite numeros y pto.
+            Case 1, 2 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "") 'solo admite numeros, pto y signo menos
+            Case 7, 21, 33, 34 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
+            Case 8, 12, 22, 23, 24, 25, 31, 32 : e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "") 'solo admite numeros y pto.
         End Select
     End Sub
 

@@ -1209,7 +1209,7 @@ Partial Public Class frmCalcuETP
     End Sub
 
     Private Sub txtDatos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress, txtDatos_2.KeyPress, txtDatos_3.KeyPress, txtDatos_4.KeyPress, txtDatos_5.KeyPress
-        e = limitaTeclas(sender, e, 2, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtDatos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus, txtDatos_2.LostFocus, txtDatos_3.LostFocus, txtDatos_4.LostFocus, txtDatos_5.LostFocus
@@ -1236,7 +1236,7 @@ Partial Public Class frmCalcuETP
     End Sub
 
     Private Sub txtCoef_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCoef_1.KeyPress, txtCoef_2.KeyPress, txtCoef_3.KeyPress
-        e = limitaTeclas(sender, e, 2, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
     End Sub
 
     Private Sub txtCoef_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCoef_1.LostFocus, txtCoef_2.LostFocus, txtCoef_3.LostFocus
@@ -1250,7 +1250,7 @@ Partial Public Class frmCalcuETP
     End Sub
 
     Private Sub txtEtapa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEtapa_1.KeyPress, txtEtapa_2.KeyPress, txtEtapa_3.KeyPress, txtEtapa_4.KeyPress
-        e = limitaTeclas(sender, e, 3, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtEtapa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEtapa_1.LostFocus, txtEtapa_2.LostFocus, txtEtapa_3.LostFocus, txtEtapa_4.LostFocus
@@ -1264,7 +1264,7 @@ Partial Public Class frmCalcuETP
     End Sub
 
     Private Sub txtLat_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLat_1.KeyPress, txtLat_2.KeyPress, txtLat_3.KeyPress
-        e = limitaTeclas(sender, e, 3, "")
+        e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros, "")
     End Sub
 
     Private Sub txtLat_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtLat_1.LostFocus
