@@ -315,7 +315,7 @@ Partial Public Class frmTablaPresas
     Public Sub calculaPresasVista(nXX As Double, nYY As Double)
         Dim oro As Data.DataRow
         Dim area As clsGeoRectangulo = Nothing
-        Dim sss As ArrayList
+        Dim aPresasNuevas As ArrayList
         Dim Ca As Integer, nradio As Integer
 
         ' Needs at least two dam entries, since the upper bound must be above zero.
@@ -334,13 +334,13 @@ Partial Public Class frmTablaPresas
                     ' mark stays even when no dam is generated.
                     g.DibujarCirculo(_miFormularioVista.fUTM2Punto(nXX, nYY), nradio, New Pen(Color.Blue), New SolidBrush(Color.Blue))
                     g.Actualizar()
-                    sss = calculaPresas(Ca, nXX, nYY, aPresas, True)
-                    If sss Is Nothing Then
+                    aPresasNuevas = calculaPresas(Ca, nXX, nYY, aPresas, True)
+                    If aPresasNuevas Is Nothing Then
                         MsgBox("No se ha podido generar presa en X: " & nXX & " Y: " & nYY)
                         Exit Sub
                     End If
                     ' Each generated dam is saved on its own.
-                    For Each embs As vPresa In sss
+                    For Each embs As vPresa In aPresasNuevas
                         presaGraba(embs)
                     Next embs
 
@@ -353,7 +353,7 @@ Partial Public Class frmTablaPresas
     End Sub
 
     Public Sub cambiaLinea(nnn As Integer, Optional bRecuadroEstudio As Boolean = False, Optional bMeMeto As Boolean = False)
-        Dim xmi As Single, ymi As Single, xma As Single, yma As Single, rrr As clsGeoRectangulo
+        Dim xmi As Single, ymi As Single, xma As Single, yma As Single, elRecuadro As clsGeoRectangulo
         Dim escala As Integer
         Dim nX As Single, nY As Single
         Dim nFase As Integer
@@ -372,10 +372,10 @@ Partial Public Class frmTablaPresas
                 ymi = CSng(wTablaPresas.Rows(numLin)("YMIN")) - 250
                 xma = CSng(wTablaPresas.Rows(numLin)("XMAX")) + 250
                 yma = CSng(wTablaPresas.Rows(numLin)("YMAX")) + 250
-                rrr = New clsGeoRectangulo(xmi, ymi, xma, yma)
-                _miFormularioVista.RecuadroElemento = rrr
+                elRecuadro = New clsGeoRectangulo(xmi, ymi, xma, yma)
+                _miFormularioVista.RecuadroElemento = elRecuadro
                 If CheckBox1.Checked Then
-                    _miFormularioVista.SetRecuadroMapa(rrr, True, True, True, False)
+                    _miFormularioVista.SetRecuadroMapa(elRecuadro, True, True, True, False)
                     ' CInt throws on non-numeric text. A scale of 1000 or less keeps the zoom set
                     ' by SetRecuadroMapa.
                     escala = CInt(TextBox3.Text)
@@ -422,7 +422,7 @@ Partial Public Class frmTablaPresas
 
     Public Sub escribeTitulo()
         Dim sCadena As String = ""
-        Dim sss As String
+        Dim sTitulo As String
 
         Select Case nTabla
             Case 0
@@ -431,25 +431,25 @@ Partial Public Class frmTablaPresas
         ' If wTablaPresas is Nothing or the grid has no current cell, the caption falls back to
         ' the connection message.
         Try
-            sss = ""
-            sss = sss & "Tabla: "
-            sss = sss & sCadena
-            sss = sss & Space(5)
-            sss = sss & "registro: "
+            sTitulo = ""
+            sTitulo = sTitulo & "Tabla: "
+            sTitulo = sTitulo & sCadena
+            sTitulo = sTitulo & Space(5)
+            sTitulo = sTitulo & "registro: "
             If (wTablaPresas.Rows.Count > 0) Then
                 ' Clamped because the current grid row can point past the end after the table is
                 ' replaced.
-                sss = sss & CStr(fMin(DataGrid1.CurrentCell.RowNumber + 1, wTablaPresas.Rows.Count))
-                sss = sss & " de " & CStr(wTablaPresas.Rows.Count)
+                sTitulo = sTitulo & CStr(fMin(DataGrid1.CurrentCell.RowNumber + 1, wTablaPresas.Rows.Count))
+                sTitulo = sTitulo & " de " & CStr(wTablaPresas.Rows.Count)
             Else
-                sss = sss & "no hay registros"
+                sTitulo = sTitulo & "no hay registros"
             End If
         Catch ex As Exception
-            sss = ""
-            sss = sss & "No se ha podido conectar con la tabla "
-            sss = sss & sCadena
+            sTitulo = ""
+            sTitulo = sTitulo & "No se ha podido conectar con la tabla "
+            sTitulo = sTitulo & sCadena
         End Try
-        Me.DataGrid1.CaptionText = sss
+        Me.DataGrid1.CaptionText = sTitulo
 
     End Sub
 
