@@ -21,10 +21,10 @@ Public Class frmDatosPunto
 #Region "Entradas / Salidas"
     Public Property HayCambios As Boolean
         Get
-            For Each fff As funDeclara.IFormuChildHidro In misFormus
+            For Each miFormu As funDeclara.IFormuChildHidro In misFormus
                 ' The flag is sticky: once any sub-panel reports a change it stays True until the
                 ' setter clears it. Reading this before Load has built misFormus fails.
-                bHayCambios = bHayCambios Or fff.HayCambios
+                bHayCambios = bHayCambios Or miFormu.HayCambios
             Next
             Return bHayCambios
         End Get
@@ -118,8 +118,8 @@ Public Class frmDatosPunto
 #End Region
 #Region "Funciones Privadas"
     Private Sub descartaCambios()
-        For Each fff As funGene.funDeclara.IFormuChild In misFormus
-            fff.HayCambios = False
+        For Each miFormu As funGene.funDeclara.IFormuChild In misFormus
+            miFormu.HayCambios = False
         Next
         HayCambios = False
     End Sub
@@ -144,8 +144,8 @@ Public Class frmDatosPunto
             esePunto = Nothing
         End If
 
-        For Each fff In misFormus
-            fff.meteDatos(esePunto)
+        For Each miFormu In misFormus
+            miFormu.meteDatos(esePunto)
         Next
 
         bMeMeto = True
@@ -190,8 +190,8 @@ Public Class frmDatosPunto
                     End If
 
                     If bOK Then
-                        For Each fff In misFormus
-                            fff.sacaDatos()
+                        For Each miFormu In misFormus
+                            miFormu.sacaDatos()
                         Next
                         bCerrarForm = True
                         DialogResult = System.Windows.Forms.DialogResult.OK
