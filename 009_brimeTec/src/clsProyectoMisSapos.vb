@@ -417,7 +417,7 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
         End If
     End Function
     '==========================================================================================
-    Function nuevoItem(ByVal fff As funGene.funDeclara.IProyectoDocu, ByVal sTexto As String, _
+    Function nuevoItem(ByVal esteDocu As funGene.funDeclara.IProyectoDocu, ByVal sTexto As String, _
         ByVal bOpen As Boolean, ByVal nX As Integer, ByVal nY As Integer, _
         ByVal nAncho As Integer, ByVal nAlto As Integer) As funGene.funDeclara.IProyectoDocu
         ' Orden is the item's position in FEstado, because nOrden grows by one after each Add.
@@ -425,7 +425,7 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
         ' empty. Example: adding the project, two vistas and then a mapa gives Orden 0, 1, 2, 3
         ' and Index 0, 1, 2, 1.
         Dim nCta As Integer
-        Select Case TypeName(fff)
+        Select Case TypeName(esteDocu)
             Case "clsProyecto"
                 nOrden = 0
                 nCta = 0
@@ -434,30 +434,30 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
                 ReDim Preserve misVistas(nVistas)
                 ' Vistas take their limit from the current external connection. That is why the
                 ' constructor replaces the connection before any file is read.
-                CType(fff, clsVista).MapexLimitado = miConexionExterna.ext_LimitoVistas
-                misVistas(nVistas) = CType(fff, clsVista)
+                CType(esteDocu, clsVista).MapexLimitado = miConexionExterna.ext_LimitoVistas
+                misVistas(nVistas) = CType(esteDocu, clsVista)
                 nCta = nVistas
             Case "clsMapa"
                 nMapas += 1
                 ReDim Preserve misMapas(nMapas)
-                misMapas(nMapas) = CType(fff, clsMapa)
+                misMapas(nMapas) = CType(esteDocu, clsMapa)
                 nCta = nMapas
         End Select
         ' Every added item starts unchanged, visible and not marked for deletion, whatever its
         ' loaded state.
-        fff.Orden = nOrden
-        fff.Index = nCta
-        fff.Nombre = sTexto
-        fff.HayCambios = False
-        fff.Borra = False
-        fff.Visible = True
-        fff.Left = nX
-        fff.Top = nY
-        fff.Width = nAncho
-        fff.Height = nAlto
-        FEstado.Add(fff)
+        esteDocu.Orden = nOrden
+        esteDocu.Index = nCta
+        esteDocu.Nombre = sTexto
+        esteDocu.HayCambios = False
+        esteDocu.Borra = False
+        esteDocu.Visible = True
+        esteDocu.Left = nX
+        esteDocu.Top = nY
+        esteDocu.Width = nAncho
+        esteDocu.Height = nAlto
+        FEstado.Add(esteDocu)
         nOrden += 1
-        Return fff
+        Return esteDocu
     End Function
     Function nuevoItem(ByVal fff As funGene.funDeclara.IProyectoDocu, ByVal sTexto As String, _
         ByVal bOpen As Boolean, ByVal miRect As funGene.clsGeoRectangulo) As funGene.funDeclara.IProyectoDocu
