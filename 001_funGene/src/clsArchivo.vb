@@ -228,8 +228,8 @@ Public Class clsArchivo
         Dim p1%, sPathExplora$, sPathCompleto$
 
         ' A path over 255 characters is read as two views. The first 255 characters give the
-        ' drive and folder, and the last 255 give the file name and extension. For a
-        ' 300-character path these are characters 0-254 and 45-299.
+        ' drive, and the last 255 give the file name and extension; the folder is taken from
+        ' the full path. For a 300-character path these are characters 0-254 and 45-299.
         If sCadena.Length > 255 Then
             p1 = sCadena.Length
             sPathExplora = sCadena.Substring(0, 255)
@@ -254,7 +254,11 @@ Public Class clsArchivo
                 sDisco = ""
             End If
 
-            sPath = System.IO.Path.GetDirectoryName(sPathExplora)
+            If sCadena.Length > 255 Then
+                sPath = sCadena.Substring(0, Math.Max(0, sCadena.LastIndexOfAny(New Char() {"\"c, "/"c})))
+            Else
+                sPath = System.IO.Path.GetDirectoryName(sPathExplora)
+            End If
             If sPath = "" OrElse sPath.Substring(sPath.Length - 1, 1) = "\" Then
                 sPathBar = sPath
             Else
