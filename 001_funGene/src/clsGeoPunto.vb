@@ -2,6 +2,7 @@ Option Strict On
 Option Explicit On
 
 Imports System.Drawing
+Imports System.Globalization
 Imports System.Xml
 
 ''' <summary>
@@ -419,9 +420,8 @@ Public Class clsGeoPunto
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "fechaDatos")
             If Not xmlNode Is Nothing Then
-                ' The date is read with CDate in the current culture, while SerializaXML
-                ' writes day/month/year.
-                FechaDatos = CDate(xmlNode.InnerXml)
+                ' The date is read as day/month/year, the order SerializaXML writes.
+                FechaDatos = DateTime.ParseExact(xmlNode.InnerXml, New String() {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, CultureInfo.CurrentCulture, DateTimeStyles.None)
             End If
             Return True
         Catch ex As Exception
