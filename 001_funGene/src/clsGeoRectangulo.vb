@@ -346,7 +346,7 @@ Public Class clsGeoRectangulo
             Else
                 red = CType(obj, RectangleF)
             End If
-            Return xMin = red.X And yMax = red.Y And Ancho() = red.Width And Alto() = red.Height
+            Return xMin = red.X And yMin = red.Y And Ancho() = red.Width And Alto() = red.Height
         End If
         Return False
     End Function
