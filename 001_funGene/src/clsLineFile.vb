@@ -121,6 +121,7 @@ salida:
                PrintLine(numArchivo, Mid(sCadena, nDesde, l - nDesde))
                nDesde = l + 1
             Loop
+            If nDesde <= Len(sCadena) Then PrintLine(numArchivo, Mid(sCadena, nDesde))
 
             ' The closer goes alone on its own line, which is the form the reader needs to end
             ' a multi-line record.
@@ -143,13 +144,15 @@ salida:
          If InStr(cad, sLlaveFin, CompareMethod.Binary) = 0 Then           'Ha entrado en un dato que salta mas de una linea
             Do While Not EOF(numArchivo)
                cad = LineInput(numArchivo)
-               sCadena = sCadena & sFinLinea & cad
                ' Only a line that is exactly the closer ends the record; a closer inside longer
                ' text is kept as data. At end of file the record ends where it is.
                If (InStr(cad, sLlaveFin, CompareMethod.Binary) > 0) And Len(cad) = 1 Then Exit Do
+               sCadena = sCadena & sFinLinea & cad
             Loop
+         Else
+            sCadena = Left(sCadena, Len(sCadena) - 1)
          End If
-         sCadena = Trim(Left(sCadena, Len(sCadena) - 1))
+         sCadena = Trim(sCadena)
          LeeEntreParentesis = sCadena
       End If
    End Function
