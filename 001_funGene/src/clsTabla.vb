@@ -449,7 +449,7 @@ Public Class clsTabla
 
         If Not existeCampo(eseCampo.Nombre) Then 'nombre de campo valido
             Dim campoAux As clsCampo = eseCampo.clonaClase 'detine la sucesiva carga de datos a partir de los tipos
-            addCampo(campoAux) 'anyadimos el campo al objeto en memoria (temporales: primero PrimerID porque se ha fijado antes)
+            If Not addCampo(campoAux) Then Return False 'anyadimos el campo al objeto en memoria (temporales: primero PrimerID porque se ha fijado antes)
             If Filas() = 0 Then ' !! ojo, es reseteo
                 'no existe ningún dato previo, copiamos la otra entera
                 Dim miTabla As New DataTable
@@ -897,6 +897,7 @@ L0:
         Dim j As Integer
         Dim suma As Double = 0
         Dim cont As Integer
+        nDatos = 0
         If bAbierto AndAlso existeCampo(eseCampo.Nombre) AndAlso eseCampo.SoyNumerico AndAlso eseCampo.TipoTotalizacion > 0 Then 'campos numericos
             Dim miValor As Object = Nothing 'aunque es numerico lo trato genericamente
             Dim valAux As Double
@@ -921,6 +922,7 @@ L0:
                 End If
                 suma = suma + valAux
             Next
+            nDatos = cont
             ' If the column has no non-null value, the result is Nothing rather than 0.
             If cont <= 0 Then Return Nothing
             If eseCampo.TipoTotalizacion = 2 Then
@@ -987,9 +989,9 @@ L0:
                 Dim v1, v2 As Double
                 v1 = x
                 v2 = y
-                If v1 >= v2 Then
+                If v1 > v2 Then
                     Return 1
-                Else
+                ElseIf v1 < v2 Then
                     Return -1
                 End If
             End If
