@@ -341,7 +341,7 @@ Public Module funADO
 
 
             ' Genero la sentencia sql
-            sSQL = "SELECT * INTO " & sNombreTabla & " IN '" & oArchiDes.NombreCompleto & "' FROM " & sNombreTabla
+            sSQL = "SELECT * INTO [" & sNombreTabla & "] IN '" & oArchiDes.NombreCompleto & "' FROM [" & sNombreTabla & "]"
             If bConDatos = True Then
                 sSQL &= ";"
             Else
@@ -642,6 +642,7 @@ Public Module funADO
         Dim miSched As System.Data.DataView = miTabla.DefaultView
         miSched.Sort = "COLUMN_NAME"
         Dim nIndex As Integer = miSched.Find(sCampo)
+        If nIndex < 0 Then Return Nothing
 
         Return miSched.Item(nIndex).Row
 
@@ -749,7 +750,7 @@ Public Module funADO
                     'Recorro todas las columnas de la tabla insertada
                     nCo = 0
                     For Each miCol In miTabla.Columns
-                        sCadena &= miCol.ColumnName & ","
+                        sCadena &= "[" & miCol.ColumnName & "],"
                         sCadenaVal &= "?,"
                         aNombCamp(nCo) = miCol.ColumnName
                         nCo += 1
@@ -885,6 +886,9 @@ Public Module funADO
 
             cat.Create(sCadenaConex)
 
+            ' Cierra la conexión activa del catálogo
+            CObj(cat).ActiveConnection.Close()
+
             ' Retorna verdadero si todo sale bien
             Return True
 
@@ -893,6 +897,7 @@ Public Module funADO
 
         Finally
             'Libera la referencia
+            If Marshal.IsComObject(cat) Then Marshal.ReleaseComObject(cat)
             cat = Nothing
 
         End Try
