@@ -68,14 +68,14 @@ Partial Public Module funApi
 	''' days (2^31 ms).
 	''' </summary>
 	Public Declare Function timeGetTime Lib "winmm.dll" () As Int32
-	Public Declare Function GetExitCodeProcess Lib "kernel32" (hProcess As Int32, lpExitCode As Int32) As Int32
+	Public Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Int32, ByRef lpExitCode As Int32) As Int32
 	Public Declare Function GetCurrentProcess Lib "kernel32" () As Int32
 	''' <summary>
 	''' A nonzero fAttach attaches the two threads' input and 0 detaches them. Each attach needs a
 	''' matching detach.
 	''' </summary>
 	Public Declare Function AttachThreadInput Lib "user32" (ByVal idAttach As Int32, ByVal idAttachTo As Int32, ByVal fAttach As Int32) As Int32
-	Public Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Int32, lpdwprocessid As Int32) As Int32
+	Public Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Int32, ByRef lpdwprocessid As Int32) As Int32
 	Public Declare Function GetCurrentThreadId Lib "kernel32" () As Int32
 	Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Int32) As Int32
 	Public Declare Function GetForegroundWindow Lib "user32" () As Int32
