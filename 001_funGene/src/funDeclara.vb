@@ -660,7 +660,7 @@ Public Module funDeclara
         APLI_GENE_AVISO107 = "No se encuentra la carpeta"
         APLI_GENE_AVISO108 = "debe estar entre"
         APLI_GENE_AVISO109 = "Selección del valor más cercano"
-        APLI_GENE_AVISO110 = "Elegir fichero"
+        APLI_GENE_AVISO110 = "Elegir Fichero"
         APLI_GENE_AVISO111 = "No es correcto el archivo"
         APLI_GENE_AVISO112 = "Hay que guardar el Proyecto para continuar"
         APLI_GENE_AVISO113 = "¿Crear nuevo directorio?"
@@ -777,7 +777,7 @@ Public Module funDeclara
         APLI_GENE_ITEM_ERROR = "error"
         APLI_GENE_ITEM_OBSERVA = "Observaciones"
         APLI_GENE_ITEM_PRIORIDAD = "prioridad"
-        APLI_GENE_ITEM_PROYECTO = "Proyecto"
+        APLI_GENE_ITEM_PROYECTO = "proyecto"
         APLI_GENE_ITEM_RECOMENDADO = "recomendado"
 
         APLI_GENE_ITEM_ALIAS = "alias"
@@ -1124,10 +1124,12 @@ Public Module funDeclara
             If TypeOf x Is IConNombre And TypeOf y Is IConNombre Then
                 Dim nIda As Integer = CType(x, IConNombre).IDE
                 Dim nIdb As Integer = CType(y, IConNombre).IDE
-                If nIda >= nIdb Then
+                If nIda > nIdb Then
                     Return 1
-                Else
+                ElseIf nIda < nIdb Then
                     Return -1
+                Else
+                    Return ccInt
                 End If
             Else
                 ' If either argument is not an IConNombre, including Nothing, the result is 0.
