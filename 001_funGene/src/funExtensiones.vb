@@ -67,7 +67,7 @@ Public Module funExtensiones
         Dim sCadena As String
 
         sCadena = sCadenaIni
-        If sCadena.Trim.Length > 1 Then
+        If sCadena.Trim.Length > 0 Then
             aux = sCadena.Substring(0, 1)
             sCadena = aux.ToUpper & sCadena.Substring(1)
         End If
