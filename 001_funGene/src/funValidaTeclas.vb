@@ -10,7 +10,7 @@ Public Module funValidaTeclas
     'OJO: Aqui si marcan cosas de type i, es por el value de la tecla
     Private aCadena_0 As String = Space(10)
     'SOLO_FLECHAS = 1
-    Private aCadena_1 As String = "|" & nSepa.ToString & "|8|37|38|39|40|35|36|"
+    Private aCadena_1 As String = "|" & nSepa.ToString & "|8|"
     'SOLO_DECIMALES]
     Private aCadena_3 As String = "|48|49|50|51|52|53|54|55|56|57|"
     ''' <summary>
@@ -57,7 +57,7 @@ Public Module funValidaTeclas
     ''' </summary>
     Public Function limitaTeclas(sender As Object, e As System.Windows.Forms.KeyPressEventArgs, ByVal nTipo As RestriccionTeclas, Optional sLista As String = "") As System.Windows.Forms.KeyPressEventArgs
         Dim Expresion As Boolean, sResult As String, iKey As Integer, nCursor As Integer, nLong As Integer, nSelec As Integer
-        Dim nEntera As Integer
+        Dim nEntera As Double
         Dim cAlgo As Control = CType(sender, Control)
         iKey = AscW(e.KeyChar)
         nLong = cAlgo.Text.Length
@@ -68,7 +68,7 @@ Public Module funValidaTeclas
             End If
             If TypeOf (cAlgo) Is TextBoxBase Then
                 nCursor = CType(cAlgo, TextBoxBase).SelectionStart
-                nEntera = CInt(Int(Val(cAlgo.Text.Substring(0, nCursor))))
+                nEntera = Int(Val(cAlgo.Text.Substring(0, nCursor)))
                 nSelec = CType(cAlgo, TextBoxBase).SelectionLength
                 ' The keypress replaces any selection, so sResult is the text with the selected
                 ' part removed.
@@ -94,14 +94,14 @@ Public Module funValidaTeclas
                     Else
                         sResult = cAlgo.Text.Substring(0, nSelec)
                     End If
-                    nEntera = CInt(Int(Val(sResult)))
+                    nEntera = Int(Val(sResult))
                 End If
 
             Else
                 ' No caret position is known, so the cursor checks below treat the key as going
                 ' before the text.
                 nCursor = -1
-                nEntera = CInt(Int(Val(cAlgo.Text)))
+                nEntera = Int(Val(cAlgo.Text))
                 sResult = cAlgo.Text
             End If
 
@@ -123,7 +123,7 @@ Public Module funValidaTeclas
                         ' With a separator present, a zero stays subject to the leading-zero block
                         ' only where it would add a redundant zero; "0" before ".5" or "-.5" is
                         ' allowed.
-                        Expresion = ((nCursor > 0 And nCursor < nSelec And nEntera = 0) OrElse (nCursor = 0 And nLong > 0 AndAlso sResult.Substring(0, 1) <> ".") OrElse (nCursor = 1 And nLong > 1 AndAlso sResult.Substring(0, 2) <> "-."))
+                        Expresion = ((nCursor > 0 And nCursor < nSelec And nEntera = 0 AndAlso Not (nCursor = 1 AndAlso sResult.Substring(0, 1) = "-")) OrElse (nCursor = 0 And nLong > 0 AndAlso sResult.Substring(0, 1) <> "." AndAlso sResult.Substring(0, 1) <> ",") OrElse (nCursor = 1 And nLong > 1 AndAlso sResult.Substring(0, 2) <> "-." AndAlso sResult.Substring(0, 2) <> "-,"))
                     End If
                 End If
 
@@ -141,7 +141,7 @@ Public Module funValidaTeclas
             End If
             If Expresion Then 'Es el cero
                 ' Blocks zeros such as "0"+"0", "012" or "-05".
-                If (nEntera = 0 And nLong > 0) OrElse ((nCursor = 0 And nLong > 0) OrElse (nCursor = 1 And nLong > 1 AndAlso sResult.Substring(0, 1) = "-")) Then e.Handled = True
+                If (nEntera = 0 And nLong > 0 AndAlso Not (soyDecimal(nTipo) AndAlso nCursor = 1 AndAlso sResult.Substring(0, 1) = "-")) OrElse ((nCursor = 0 And nLong > 0) OrElse (nCursor = 1 And nLong > 1 AndAlso sResult.Substring(0, 1) = "-")) Then e.Handled = True
             End If
             If compruebaTecla(e.KeyChar, nTipo, sLista) = False Then e.Handled = True
         Catch ex As Exception
