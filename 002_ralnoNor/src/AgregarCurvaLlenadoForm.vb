@@ -86,19 +86,20 @@ Public Class AgregarCurvaLlenadoForm
                         With r.Table
                             Dim i As Integer = .Columns.Count
                             Dim contin As Boolean = False
-                            ' Only the last odd-numbered column from 5 on decides whether the row
-                            ' is kept, because each pass overwrites contin. With 8 columns,
-                            ' columns 5 and 7 are read and column 7 alone counts. With fewer than
-                            ' 6 columns the loop never runs and every row is skipped.
+                            ' Every odd-numbered column from 5 on must be set for the row to be
+                            ' kept. With 8 columns, columns 5 and 7 are read and both count. With
+                            ' fewer than 6 columns the loop never runs and every row is skipped.
                             For j As Integer = 5 To i - 1 Step 2
                                 If Not r(j).ToString = "" Then
                                     If CBool(r(j)) Then
                                         contin = True
                                     Else
                                         contin = False
+                                        Exit For
                                     End If
                                 Else
                                     contin = False
+                                    Exit For
                                 End If
                             Next
 
@@ -154,6 +155,7 @@ Public Class AgregarCurvaLlenadoForm
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Throw
         End Try
 
     End Sub
@@ -260,6 +262,10 @@ Public Class AgregarCurvaLlenadoForm
                 End Select
             Catch ex As Exception
                 MessageBox.Show("Por favor especifique correctamente todos los parámetros.", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                milista.Dispose()
+                cmd.Dispose()
+                cbalt.Dispose()
+                cnx.Dispose()
                 Exit Sub
             End Try
 
