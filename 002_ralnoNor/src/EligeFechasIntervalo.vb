@@ -56,9 +56,9 @@ Public Class EligeFechasIntervalo
                 datafechafinal = DateTimePicker2.Value
             End If
 
-            ' Both date bounds are exclusive, so readings on a period's first or last day are left
-            ' out. Single quotes in the keys are doubled.
-            Dim consulta As String = "SELECT  [toma].[z]-[ipa2].[pnp] AS Expr1 " & " FROM TOMA INNER JOIN IPA2 ON (TOMA.C_TOMA = IPA2.C_TOMA) AND (TOMA.C_OCT = IPA2.C_OCT) AND (TOMA.C_HOJA = IPA2.C_HOJA)" & " WHERE (((TOMA.C_HOJA)='" & Replace(hoja, "'", "''") & "') AND ((TOMA.C_OCT)='" & Replace(octante, "'", "''") & "') AND ((TOMA.C_TOMA)='" & Replace(toma, "'", "''") & "') AND ((IPA2.FECHA)>'" & Datafechainicial.ToString & "' And (IPA2.FECHA)<'" & datafechafinal.ToString & "'));"
+            ' Both date bounds are inclusive, so readings on a period's first or last day are
+            ' counted. Single quotes in the keys are doubled.
+            Dim consulta As String = "SELECT  [toma].[z]-[ipa2].[pnp] AS Expr1 " & " FROM TOMA INNER JOIN IPA2 ON (TOMA.C_TOMA = IPA2.C_TOMA) AND (TOMA.C_OCT = IPA2.C_OCT) AND (TOMA.C_HOJA = IPA2.C_HOJA)" & " WHERE (((TOMA.C_HOJA)='" & Replace(hoja, "'", "''") & "') AND ((TOMA.C_OCT)='" & Replace(octante, "'", "''") & "') AND ((TOMA.C_TOMA)='" & Replace(toma, "'", "''") & "') AND ((IPA2.FECHA)>='" & Datafechainicial.ToString & "' And (IPA2.FECHA)<='" & datafechafinal.ToString & "'));"
 
 
             Dim tablaresultado As DataSet = funAcaro.ejecutaSQL(consulta)
@@ -85,7 +85,7 @@ Public Class EligeFechasIntervalo
             End If
 
             Datafechainicial = datafechafinal.AddDays(1)
-            datafechafinal = datafechafinal.AddDays(NumericUpDown1.Value)
+            datafechafinal = Datafechainicial.AddDays(NumericUpDown1.Value)
 
         End While
 
