@@ -89,7 +89,7 @@ Public Module Estima_Reserva
 
         Dim longitud As Integer = 0
 
-        ' When npl lies above pt, only the ss part above pt remains usable.
+        ' When npl lies above pt, only the ss part above npl remains usable.
         If npl <= pt Then
             For i = 1 To raster.Filas
                 For j = 1 To raster.Colus
@@ -123,7 +123,7 @@ Public Module Estima_Reserva
                     If valor = raster.ValorNulo Then Continue For
 
                     'calculamos npt
-                    valorNpT = valor - pt
+                    valorNpT = valor - npl
                     If valorNpT < 0 Then valorNpT = 0
 
                     volumenS += valorNpT * ss * distancia * distancia
@@ -301,12 +301,13 @@ Public Module Estima_Reserva
 
         Dim superficie As Single = 0
 
+        Dim longitud2 As Integer = rastercotas.Filas / rasterpiezo.Filas
 
         For i = 1 To rasterpiezo.Filas
             For j = 1 To rasterpiezo.Colus
 
                 valor = rasterpiezo.valor(i, j)
-                valor2 = rastercotas.valor(i, j)
+                valor2 = rastercotas.valor(i * longitud2, j * longitud2)
                 If (valor <> rasterpiezo.ValorNulo) And (valor2 <> rastercotas.ValorNulo) Then
 
                     ' The lower limit is whichever is higher, npl or the cell's base. For example,
