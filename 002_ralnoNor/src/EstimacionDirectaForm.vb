@@ -86,9 +86,9 @@ Public Class EstimacionDirectaForm
 
         Dim reservafin As Single
         Try
-            reservafin = CSng(filasuperior("Reserva_hm³"))
+            If filasuperior IsNot Nothing Then reservafin = CSng(filasuperior("Reserva_hm³"))
         Catch ex As Exception
-
+            MessageBox.Show("La reserva de la fila superior no es un número válido", "El resultado obtenido", MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
         End Try
 
 
@@ -105,6 +105,7 @@ Public Class EstimacionDirectaForm
 
             ' Above the highest level, the value is extrapolated along the line through the two
             ' highest rows.
+            If filaylanual Is Nothing Then MessageBox.Show("No hay datos suficientes para extrapolar", "El resultado obtenido", MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
             Dim a As Single = CSng(filaylanual("Reserva_hm³"))
             resultado = a + (cota - reservaMenor) * (reservaInicio - a) / (cotamenorync - reservaMenor)
 
