@@ -224,12 +224,15 @@ Public Class FormFichaPiezometria
                 .Parameters.AddWithValue("?", If(octante, String.Empty))
                 .Parameters.AddWithValue("?", If(toma, String.Empty))
             End With
-            conexionBD.Open()
-            ' ahora insertar el registro
-            generaSentencia.ExecuteNonQuery()
-            ' Set only after the UPDATE has run. It holds the display text, not the code written.
-            situacion = ComboBox1.SelectedItem.ToString
-            conexionBD.Close()
+            Try
+                conexionBD.Open()
+                ' ahora insertar el registro
+                generaSentencia.ExecuteNonQuery()
+                ' Set only after the UPDATE has run. It holds the display text, not the code written.
+                situacion = Convert.ToString(ComboBox1.SelectedItem)
+            Finally
+                conexionBD.Close()
+            End Try
             ' Hiding instead of disposing keeps the public fields readable by whoever opened the
             ' form.
             Me.Hide()
