@@ -125,6 +125,9 @@ Public Class FormFichaPiezometro
         ' ACEPTAR cambiado el tipo de entidad de cambios
         Dim tip As Integer
         tip = ComboBox1.SelectedIndex
+        If tip < 0 Then
+            Exit Sub
+        End If
         Dim orden As String
         Dim Cadena As String
         Dim Conexion As OleDbConnection
