@@ -407,7 +407,9 @@ Public Class FormPiezometria
         Dim fmedida As New FormFichaPiezometria(mhoja, moctante, mtoma, dfecha)
         fmedida.ShowDialog()
         If fmedida.situacion <> "" Then
+            dv.AllowEdit = True
             Me.DataGridView1.Item(3, currencyManager1.Position).Value = fmedida.situacion
+            dv.AllowEdit = False
         End If
         fmedida.Dispose()
     End Sub
@@ -422,6 +424,7 @@ Public Class FormPiezometria
             Dim img As Image = My.Resources.Header
             ' Kolom koppen en breedtes bijstellen
             TekenAchtergrond(e.Graphics, img, e.CellBounds, 1)
+            img.Dispose()
             Dim sf As New StringFormat()
             sf.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
 
@@ -480,7 +483,7 @@ Public Class FormPiezometria
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         'Menú contestual
         If e.Button = MouseButtons.Right Then
-            Me.ContextMenuStrip1.Show(Me, e.Location)
+            Me.ContextMenuStrip1.Show(Me.DataGridView1, e.Location)
         End If
     End Sub
 
@@ -518,12 +521,15 @@ Public Class FormPiezometria
         Dim mhoja As String, moctante As String, mtoma As String
         Dim msituacion As String
         mhoja = Me.hoja : moctante = Me.octante : mtoma = Me.toma
+        If currencyManager1.Position < 0 Then Exit Sub
         dfecha = CDate(Me.DataGridView1.Item(0, currencyManager1.Position).Value)
         msituacion = ""
         Dim fmedida As New FormFichaPiezometria(mhoja, moctante, mtoma, dfecha)
         fmedida.ShowDialog()
         If fmedida.situacion <> "" Then
+            dv.AllowEdit = True
             Me.DataGridView1.Item(3, currencyManager1.Position).Value = fmedida.situacion
+            dv.AllowEdit = False
         End If
         fmedida.Dispose()
     End Sub
@@ -577,7 +583,7 @@ Public Class FormPiezometria
             End If
             Dim field As String = Me.ToolStripComboBox1.Text
             If field = "" Or field Is Nothing Then Exit Sub
-            If CType(dvx.Cells(field).Value, String).ToUpper Like _
+            If CStr(If(IsDBNull(dvx.Cells(field).Value), "", dvx.Cells(field).Value)).ToUpper Like _
                 (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                 Me.DataGridView1.ClearSelection()
                 dvx.Selected = True
@@ -668,7 +674,7 @@ Public Class FormPiezometria
         For Each dvx In Me.DataGridView1.Rows
             Dim field As String = Me.ToolStripComboBox1.Text
             If field = "" Or field Is Nothing Then Exit Sub
-            If CType(dvx.Cells(field).Value, String).ToUpper Like _
+            If CStr(If(IsDBNull(dvx.Cells(field).Value), "", dvx.Cells(field).Value)).ToUpper Like _
                 (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                 Me.DataGridView1.ClearSelection()
                 dvx.Selected = True
