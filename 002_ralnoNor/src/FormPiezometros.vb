@@ -423,7 +423,7 @@ siguiente:
         Dim dlg1 As New FormFichaPiezometro(hoja, octante, toma)
         dlg1.ShowDialog()
         If dlg1.tipificado <> "" Then
-            Me.DataGridView1(10, cm.Position).Value = dlg1.tipificado
+            dv(cm.Position).Row.Item(9) = dlg1.tipificado
         End If
         dlg1.Dispose()
     End Sub
@@ -443,11 +443,13 @@ siguiente:
                 Dim rtrg As Rectangle = HAlignWithin(Size.Ceiling(e.Graphics.MeasureString(e.Value.ToString, Me.Font, New SizeF(e.CellBounds.Width, e.CellBounds.Height), drawFormat)), e.CellBounds, System.Drawing.ContentAlignment.MiddleCenter)
                 rtrg = VAlignWithin(Size.Ceiling(e.Graphics.MeasureString(e.Value.ToString, Me.Font, New SizeF(e.CellBounds.Width, e.CellBounds.Height), drawFormat)), rtrg, System.Drawing.ContentAlignment.MiddleCenter)
                 'Taken over From DataGridViewTextBoxCell (and modified):
+                drawFormat.Dispose()
                 drawFormat = New StringFormat
                 drawFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
                 Dim hBrush As New SolidBrush(Color.FromArgb(21, 66, 139))
                 e.Graphics.DrawString(e.Value.ToString, Me.Font, hBrush, rtrg, drawFormat)
                 hBrush.Dispose()
+                drawFormat.Dispose()
 
                 'paint the bottom border
                 Dim bordeRect As New Rectangle(.X - 1, e.CellBounds.Y, e.CellBounds.Width, e.CellBounds.Height - 1)
@@ -486,7 +488,7 @@ siguiente:
 
     Private Sub DataGridView1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Me.ContextMenuStrip1.Show(Me, e.Location)
+            Me.ContextMenuStrip1.Show(Me.DataGridView1, e.Location)
         End If
     End Sub
 
@@ -543,7 +545,7 @@ siguiente:
 
         dlg1.ShowDialog()
         If dlg1.tipificado <> "" Then
-            Me.DataGridView1(10, cm.Position).Value = dlg1.tipificado
+            dv(cm.Position).Row.Item(9) = dlg1.tipificado
         End If
         dlg1.Dispose()
     End Sub
@@ -754,6 +756,7 @@ siguiente:
 
     Private Sub ToolStripTextBox3_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripTextBox3.TextChanged
         Dim expresion As String = ""
+        If Not dv.Table.Columns.Contains(ToolStripComboBox1.Text) Then Exit Sub
         If dv.Table.Columns(ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             expresion = "[" & ToolStripComboBox1.Text & "] like '" & Me.ToolStripTextBox3.Text & "%'"
         ElseIf Me.ToolStripTextBox3.Text.Trim.Length > 0 Then
