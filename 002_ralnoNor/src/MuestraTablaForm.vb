@@ -266,6 +266,7 @@ Public Class MuestraTablaForm
 
         Dim imgBkgrnd As Image = My.Resources.Header
         TekenAchtergrond(e.Graphics, imgBkgrnd, e.CellBounds, 1)
+        If imgBkgrnd IsNot Nothing Then imgBkgrnd.Dispose()
 
 
         Dim nFormato As New StringFormat()
@@ -273,6 +274,7 @@ Public Class MuestraTablaForm
         ' Measuring and drawing both use HotkeyPrefix.Show, so an & in a header underlines the
         ' next letter and the measured size matches what is drawn.
         Dim nTamaño As SizeF = e.Graphics.MeasureString(e.Value.ToString(), Me.Font, New SizeF(e.CellBounds.Width, e.CellBounds.Height), nFormato)
+        nFormato.Dispose()
         Dim tamañoTexto As New Size()
         ' Rounding up keeps the text rectangle from being a fraction of a pixel too small to hold
         ' the text.
@@ -293,6 +295,7 @@ Public Class MuestraTablaForm
         e.Graphics.DrawString(e.Value.ToString, Me.Font, brush, rct, sf)
 
         brush.Dispose()
+        sf.Dispose()
         Dim celBorde As Rectangle
         ' DrawRectangle covers Width + 1 by Height + 1 pixels. A cell at X=100, W=80, Y=0, H=22
         ' gets lines at x=99 and x=179, y=0 and y=21.
@@ -325,7 +328,7 @@ Public Class MuestraTablaForm
 
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Me.ContextMenuStrip1.Show(Me, e.Location)
+            Me.ContextMenuStrip1.Show(Me.DataGridView1, e.Location)
         End If
     End Sub
 
@@ -398,7 +401,7 @@ Public Class MuestraTablaForm
             End If
             ' This is a case-insensitive prefix match: typed "pz" matches "PZ-12". Like wildcards
             ' typed into the box, such as ? # [ ], still act as wildcards.
-            If CType(rx.Cells(campobusca).Value, String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
+            If CType(If(IsDBNull(rx.Cells(campobusca).Value), "", rx.Cells(campobusca).Value), String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                 ' eure! ese es el registro
                 Me.DataGridView1.ClearSelection()
                 rx.Selected = True
@@ -435,7 +438,7 @@ Public Class MuestraTablaForm
             If campobusca = "" Or campobusca Is Nothing Then
                 Exit Sub
             End If
-            If CType(rx.Cells(campobusca).Value, String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
+            If CType(If(IsDBNull(rx.Cells(campobusca).Value), "", rx.Cells(campobusca).Value), String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                 ' eure! ese es el registro
                 Me.DataGridView1.ClearSelection()
                 rx.Selected = True
@@ -452,6 +455,7 @@ Public Class MuestraTablaForm
     Private Sub ToolStripTextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox3.TextChanged
         ' este textbox define el filtro
         Dim mifiltro As String = ""
+        If dv.Table.Columns(Me.ToolStripComboBox1.Text) Is Nothing Then Exit Sub
         If dv.Table.Columns(Me.ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             ' Text fields filter by prefix. An empty box gives LIKE '%', which keeps every row
             ' with a value in that field. Brackets allow field names with spaces.
