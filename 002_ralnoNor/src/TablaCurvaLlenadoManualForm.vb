@@ -420,7 +420,7 @@ Public Class TablaCurvaLlenadoManualForm
 
         ventana.ShowDialog()
         ' nombrescol is kept only when the dialog returns a list.
-        If ventana.nombrescol Is Nothing Then Exit Sub
+        If ventana.nombrescol Is Nothing Then ventana.Dispose() : Exit Sub
 
         nombrescol = ventana.nombrescol
         ventana.Dispose()
@@ -503,7 +503,7 @@ Public Class TablaCurvaLlenadoManualForm
                 conta = 0
                 Dim filawork As DataRow
                 For Each filawork In dataswork.Tables(0).Rows
-                    cota = cota + CType(filawork.Item(0), Integer)
+                    cota = cota + CType(filawork.Item(0), Single)
                     conta = conta + 1
                 Next
                 ' A window with no readings gives 0/0 in Single arithmetic, which is NaN. The
@@ -579,7 +579,7 @@ Public Class TablaCurvaLlenadoManualForm
             If campo = "" Or campo Is Nothing Then Exit Sub
             ' This is a case-insensitive prefix match through Like. Characters such as ?, # and [
             ' in the search text act as Like wildcards, not literals.
-            If CType(fila.Cells(campo).Value, String).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
+            If Convert.ToString(fila.Cells(campo).Value).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
                 ' posiciona
                 DataGridView1.ClearSelection()
                 fila.Selected = True
@@ -608,7 +608,7 @@ Public Class TablaCurvaLlenadoManualForm
         Next
 
         formulario_eliminar.ShowDialog()
-        If formulario_eliminar.nombrescol Is Nothing Then Exit Sub
+        If formulario_eliminar.nombrescol Is Nothing Then formulario_eliminar.Dispose() : Exit Sub
         nombrescol = formulario_eliminar.nombrescol
         formulario_eliminar.Dispose()
         For Each cadena_columnas As String In nombrescol
