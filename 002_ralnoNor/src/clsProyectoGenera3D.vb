@@ -153,8 +153,8 @@ Public Class clsProyectoGenera3D
         Return oClase
     End Function
     ''' <summary>
-    ''' The source's _miArchivo, miRect, misPerfiles, oArchiContac and oArchiCuerpo must not be
-    ''' Nothing. The layers may be Nothing.
+    ''' The source's _miArchivo, misPerfiles, oArchiContac and oArchiCuerpo must not be
+    ''' Nothing. miRect and the layers may be Nothing.
     ''' </summary>
     Public Sub copiaClase(ByVal oClaseOri As clsProyectoGenera3D, _
             ByVal bClonaDatos As Boolean)
@@ -167,7 +167,11 @@ Public Class clsProyectoGenera3D
         PasoMalla = oClaseOri.PasoMalla
         PasoDef = oClaseOri.PasoDef
         PasoCon = oClaseOri.PasoCon
-        miRect = oClaseOri.miRect.clonaClase
+        If oClaseOri.miRect Is Nothing Then
+            miRect = Nothing
+        Else
+            miRect = oClaseOri.miRect.clonaClase
+        End If
 
         ' The list and every profile are rebuilt, so editing profiles on the copy leaves the
         ' source alone.
@@ -306,15 +310,16 @@ Public Class clsProyectoGenera3D
         Dim bSalvado As Boolean = False
 
         Try
-            Dim fs As New FileStream(eseArchivo.NombreCompleto, FileMode.Create)
-            ' Construct an instance of the XmlSerializer with the type
-            ' of object that is being serialized.
-            Dim mySerializer As New XmlSerializer(Me.GetType)
-            ' Call the Serialize method and pass over the file stream and the object
-            ' to be serialized.
-            mySerializer.Serialize(fs, Me)
+            Using fs As New FileStream(eseArchivo.NombreCompleto, FileMode.Create)
+                ' Construct an instance of the XmlSerializer with the type
+                ' of object that is being serialized.
+                Dim mySerializer As New XmlSerializer(Me.GetType)
+                ' Call the Serialize method and pass over the file stream and the object
+                ' to be serialized.
+                mySerializer.Serialize(fs, Me)
 
-            fs.Close()
+                fs.Close()
+            End Using
             bSalvado = True
         Catch ex As Exception
             bSalvado = False
@@ -343,73 +348,74 @@ Public Class clsProyectoGenera3D
         Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
         Try
             Dim oProy As New clsProyectoGenera3D
-            Dim fs As New FileStream(eseArchi.NombreCompleto, _
-                                     FileMode.Open, FileAccess.Read)
-            Dim mySerializer As New XmlSerializer(oProy.GetType)
-            Dim oArchi As New clsArchivo
-            Dim ajustesXml As New XmlReaderSettings
-            ' No DTD is processed and no external resource is fetched while the project XML is
-            ' read.
-            ajustesXml.DtdProcessing = DtdProcessing.Prohibit
-            ajustesXml.XmlResolver = Nothing
-            oProy = mySerializer.Deserialize(XmlReader.Create(fs, ajustesXml))
+            Using fs As New FileStream(eseArchi.NombreCompleto, _
+                                         FileMode.Open, FileAccess.Read)
+                Dim mySerializer As New XmlSerializer(oProy.GetType)
+                Dim oArchi As New clsArchivo
+                Dim ajustesXml As New XmlReaderSettings
+                ' No DTD is processed and no external resource is fetched while the project XML is
+                ' read.
+                ajustesXml.DtdProcessing = DtdProcessing.Prohibit
+                ajustesXml.XmlResolver = Nothing
+                oProy = mySerializer.Deserialize(XmlReader.Create(fs, ajustesXml))
 
-            If eseArchi.Nombre.Trim <> "" Then
-                oProy.Nombre = eseArchi.Nombre
-            Else
-                oProy.Nombre = eseArchi.NombreArchivo
-            End If
+                If eseArchi.Nombre.Trim <> "" Then
+                    oProy.Nombre = eseArchi.Nombre
+                Else
+                    oProy.Nombre = eseArchi.NombreArchivo
+                End If
 
-            ' Layer paths that no longer exist are cleared, so the project still opens without
-            ' those layers.
-            If oProy.nombreCapa1 = "" OrElse _
-                    buscaDir(oProy.nombreCapa1, vbNormal) = "" Then
-                oProy.nombreCapa1 = ""
-            End If
-            If oProy.nombreCapa2 = "" OrElse _
-                    buscaDir(oProy.nombreCapa2, vbNormal) = "" Then
-                oProy.nombreCapa2 = ""
-            End If
-            If oProy.oDirZona = "" Or buscaDir(oProy.oDirZona, vbDirectory) = "" Then
-                oProy.oDirZona = eseArchi.PathBarra
-            End If
-            ' A linked file that has moved is looked up by its name under an "Archivos" folder
-            ' next to the project file. If it is not found there either, its path is cleared.
-            If oProy.oArchiContac.NombreCompleto = "" OrElse _
-                    buscaDir(oProy.oArchiContac.NombreCompleto, vbNormal) = "" Then
-                ' oArchi is reused for both linked files. Taking a clone keeps the two project
-                ' members separate.
-                oArchi.NombreCompleto = _
-                    eseArchi.PathBarra & "Archivos\" & _
-                    oProy.oArchiContac.NombreArchivoExtension
-                If oArchi.NombreCompleto <> "" AndAlso _
-                   buscaDir(oArchi.NombreCompleto, vbNormal) <> "" Then
-                    oProy.oArchiContac = oArchi.clonaClase
-                Else
-                    oProy.oArchiContac.NombreCompleto = ""
+                ' Layer paths that no longer exist are cleared, so the project still opens without
+                ' those layers.
+                If oProy.nombreCapa1 = "" OrElse _
+                        buscaDir(oProy.nombreCapa1, vbNormal) = "" Then
+                    oProy.nombreCapa1 = ""
                 End If
-            End If
-            If oProy.oArchiCuerpo.NombreCompleto = "" OrElse _
-                    buscaDir(oProy.oArchiCuerpo.NombreCompleto, vbNormal) = "" Then
-                oArchi.NombreCompleto = _
-                    eseArchi.PathBarra & "Archivos\" & _
-                    oProy.oArchiCuerpo.NombreArchivoExtension
-                If oArchi.NombreCompleto <> "" AndAlso _
-                   buscaDir(oArchi.NombreCompleto, vbNormal) <> "" Then
-                    oProy.oArchiCuerpo = oArchi.clonaClase
-                Else
-                    oProy.oArchiCuerpo.NombreCompleto = ""
+                If oProy.nombreCapa2 = "" OrElse _
+                        buscaDir(oProy.nombreCapa2, vbNormal) = "" Then
+                    oProy.nombreCapa2 = ""
                 End If
-            End If
-            eseArchi.Nombre = oProy.Nombre
-            eseArchi.Descripcion = oProy.Descripcion
-            eseArchi.Filtro = oProy.Filtro
-            ' The date comes from the file on disk, not from the time of reading.
-            eseArchi.Fecha = dameLaFecha(eseArchi.NombreCompleto)
-            ' copiaClase clones _miArchivo, so it must be set on oProy before that call.
-            oProy._miArchivo = eseArchi.clonaClase
-            copiaClase(oProy, True)
-            fs.Close()
+                If oProy.oDirZona = "" Or buscaDir(oProy.oDirZona, vbDirectory) = "" Then
+                    oProy.oDirZona = eseArchi.PathBarra
+                End If
+                ' A linked file that has moved is looked up by its name under an "Archivos" folder
+                ' next to the project file. If it is not found there either, its path is cleared.
+                If oProy.oArchiContac.NombreCompleto = "" OrElse _
+                        buscaDir(oProy.oArchiContac.NombreCompleto, vbNormal) = "" Then
+                    ' oArchi is reused for both linked files. Taking a clone keeps the two project
+                    ' members separate.
+                    oArchi.NombreCompleto = _
+                        eseArchi.PathBarra & "Archivos\" & _
+                        oProy.oArchiContac.NombreArchivoExtension
+                    If oArchi.NombreCompleto <> "" AndAlso _
+                       buscaDir(oArchi.NombreCompleto, vbNormal) <> "" Then
+                        oProy.oArchiContac = oArchi.clonaClase
+                    Else
+                        oProy.oArchiContac.NombreCompleto = ""
+                    End If
+                End If
+                If oProy.oArchiCuerpo.NombreCompleto = "" OrElse _
+                        buscaDir(oProy.oArchiCuerpo.NombreCompleto, vbNormal) = "" Then
+                    oArchi.NombreCompleto = _
+                        eseArchi.PathBarra & "Archivos\" & _
+                        oProy.oArchiCuerpo.NombreArchivoExtension
+                    If oArchi.NombreCompleto <> "" AndAlso _
+                       buscaDir(oArchi.NombreCompleto, vbNormal) <> "" Then
+                        oProy.oArchiCuerpo = oArchi.clonaClase
+                    Else
+                        oProy.oArchiCuerpo.NombreCompleto = ""
+                    End If
+                End If
+                eseArchi.Nombre = oProy.Nombre
+                eseArchi.Descripcion = oProy.Descripcion
+                eseArchi.Filtro = oProy.Filtro
+                ' The date comes from the file on disk, not from the time of reading.
+                eseArchi.Fecha = dameLaFecha(eseArchi.NombreCompleto)
+                ' copiaClase clones _miArchivo, so it must be set on oProy before that call.
+                oProy._miArchivo = eseArchi.clonaClase
+                copiaClase(oProy, True)
+                fs.Close()
+            End Using
 
             ' A project just read counts as unchanged.
             bCambiaProyecto = False
