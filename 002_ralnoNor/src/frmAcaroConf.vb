@@ -48,6 +48,7 @@ Public Class frmAcaroConf
                 sMDE25 = ostmp.NombreCompleto
             Case 2
                 Dim ssDiaria() As String
+                If Not IO.Directory.Exists(txtBuscar_2.Text) Then Exit Function
                 ssDiaria = IO.Directory.GetFiles(txtBuscar_2.Text, "*.txt")
                 ' A folder with no .txt series fails.
                 If ssDiaria.Count <= 0 Then Exit Function
