@@ -101,6 +101,25 @@ Public Class frmAcaroMain
         Return esaSerieSum
     End Function
 
+    ''' <summary>
+    ''' Returns a new monthly reserve series holding the same values as laSerie.
+    ''' </summary>
+    Private Function copiaSerie(ByVal laSerie As clsSerieDatosTempo) As clsSerieDatosTempo
+        Dim laCopia As New funTrasero.clsSerieDatosTempo
+        laCopia.TipoSerieTemporal = Tipo_Serie_Temporal.Otra
+        laCopia.TipoValor = TipoValorSerie.VALOR_TIPO_Reserva
+        laCopia.TratamientoTemporal = Tratamiento_Temporal.Mensual
+        laCopia.Intervalo = 1
+        laCopia.FechaInicio = laSerie.FechaInicio
+        laCopia.Unidades = "hm³"
+        Dim vDatos(laSerie.NumeroDatos) As Single
+        For i As Integer = 1 To laSerie.NumeroDatos
+            vDatos(i) = laSerie.valor(i)
+        Next i
+        laCopia.insertarDatosVector(vDatos)
+        Return laCopia
+    End Function
+
     Public Sub New(ByVal oVista As clsVista, ByVal eseDirec As frmDirector)
 
         ' Llamada necesaria para el Diseñador.
@@ -110,7 +129,7 @@ Public Class frmAcaroMain
         _miFormularioVista = oVista
         fDirec = eseDirec
         ' eseDirec must already have an Owner, or this line throws.
-        eseDirec.Owner.AddOwnedForm(fDirec)
+        eseDirec.Owner.AddOwnedForm(Me)
     End Sub
 
     Private Sub frmAcaroMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -160,6 +179,7 @@ Public Class frmAcaroMain
                     elTema = fDirec.linSelect("Acuífero", False)
                     If Not elTema Is Nothing Then
                         If Not funDeclara.controlConexionBD Then
+                            .FileClose()
                             Exit Sub
                         End If
                         Dim fecha1 As Date
@@ -232,7 +252,7 @@ Public Class frmAcaroMain
                 Else
                     MessageBox.Show("La capa y el desplegable activos deben ser los de acuíferos", "Capa activa incorrecta", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
-                ' The shape file is closed after every branch above except the early Exit Sub.
+                ' The shape file is closed after every branch above.
                 .FileClose()
             End With
         Else
@@ -360,6 +380,7 @@ Public Class frmAcaroMain
                                 ' Confección de la serie suma
                                 '
                                 If aSeriesAux.Count > 0 Then
+                                    If aSeriesAux.Count = 1 Then aSeriesAux(0) = copiaSerie(CType(aSeriesAux(0), clsSerieDatosTempo))
                                     esaSerieReser = sumaSeries(aSeriesAux, fecha1, fecha2, laFila)
                                     If Not esaSerieReser Is Nothing Then
                                         esaSerieReser.Nombre = "TE_" & codAcuifero
@@ -395,6 +416,7 @@ Public Class frmAcaroMain
                                 ' Confección de la serie suma
                                 '
                                 If aSeriesAux.Count > 0 Then
+                                    If aSeriesAux.Count = 1 Then aSeriesAux(0) = copiaSerie(CType(aSeriesAux(0), clsSerieDatosTempo))
                                     esaSerieReser = sumaSeries(aSeriesAux, fecha1, fecha2, laFila)
                                     If Not esaSerieReser Is Nothing Then
                                         esaSerieReser.Nombre = "TE_" & codAcuifero
