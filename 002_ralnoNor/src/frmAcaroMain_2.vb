@@ -60,7 +60,7 @@ Public Class frmAcaroMain_2
         Me.fDirec = eseDirec
 
         ' eseDirec must already have an Owner, or this line throws.
-        eseDirec.Owner.AddOwnedForm(Me.fDirec)
+        eseDirec.Owner.AddOwnedForm(Me)
     End Sub
 
     ''' <summary>
@@ -360,34 +360,28 @@ Public Class frmAcaroMain_2
                                     Dim serieResU As funTrasero.clsSerieDatosTempo
 
                                     ' Each accepted level series is converted twice, total then
-                                    ' usable. A conversion that returns Nothing drops only that
-                                    ' one series, so both conversions have to succeed for the two
-                                    ' lists to stay paired.
+                                    ' usable. A conversion that returns Nothing drops that level
+                                    ' series from both lists, so the two lists stay paired.
                                     For Each serieCota In laListaCota
                                         serieCota2 = funAcaro.cota2Reservas(serieCota, miConex, True)
-                                        If Not serieCota2 Is Nothing Then
-                                            listaSeriReserT.Add(serieCota2)
-                                        End If
-                                        serieCota2 = Nothing
-
                                         serieResU = funAcaro.cota2Reservas(serieCota, miConex, False)
-                                        If Not serieResU Is Nothing Then
+                                        If Not serieCota2 Is Nothing AndAlso Not serieResU Is Nothing Then
+                                            listaSeriReserT.Add(serieCota2)
                                             listaSeriReserU.Add(serieResU)
                                         End If
+                                        serieCota2 = Nothing
                                         serieResU = Nothing
                                     Next
                                     'las sumamos
                                     serieResT = funTrasero.funSeries.sumaSeries(listaSeriReserT, dFecIniUni, dFecFinUni)
-                                    If Not serieResT Is Nothing Then
+                                    serieResU = funTrasero.funSeries.sumaSeries(listaSeriReserU, dFecIniUni, dFecFinUni)
+                                    If Not serieResT Is Nothing AndAlso Not serieResU Is Nothing Then
                                         serieResT.Nombre = "TE_" & sIDAcu
                                         listaSeriReserT.Add(serieResT)
-                                    End If
-                                    serieResT = Nothing
-                                    serieResU = funTrasero.funSeries.sumaSeries(listaSeriReserU, dFecIniUni, dFecFinUni)
-                                    If Not serieResU Is Nothing Then
                                         serieResU.Nombre = "TE_" & sIDAcu
                                         listaSeriReserU.Add(serieResU)
                                     End If
+                                    serieResT = Nothing
                                     serieResU = Nothing
 
                                 End If
@@ -430,15 +424,12 @@ Public Class frmAcaroMain_2
                                             Dim serieResU As funTrasero.clsSerieDatosTempo
 
                                             serieCota2 = funAcaro.cota2Reservas(serieCota, miConex, True)
-                                            If Not serieCota2 Is Nothing Then
-                                                listaSeriReserT.Add(serieCota2)
-                                            End If
-                                            serieCota2 = Nothing
-
                                             serieResU = funAcaro.cota2Reservas(serieCota, miConex, False)
-                                            If Not serieResU Is Nothing Then
+                                            If Not serieCota2 Is Nothing AndAlso Not serieResU Is Nothing Then
+                                                listaSeriReserT.Add(serieCota2)
                                                 listaSeriReserU.Add(serieResU)
                                             End If
+                                            serieCota2 = Nothing
                                             serieResU = Nothing
                                         End If
 
