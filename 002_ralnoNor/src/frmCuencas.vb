@@ -208,7 +208,9 @@ Public Class frmCuencas
        InterAbierto(CDbl(eseRectangulo.yMin), Val(Me.txtDatosY.Text), CDbl(eseRectangulo.yMax)) Then
 
       Dim n As Integer = 3
-      funVistas.pintaPunto(_miFormularioVista, G, "1", CSng(Me.txtDatosX.Text), CSng(Me.txtDatosY.Text), 0, n, False, New Pen(Color.Blue), New SolidBrush(Color.Blue))
+      Using miLapiz As New Pen(Color.Blue), miBrocha As New SolidBrush(Color.Blue)
+        funVistas.pintaPunto(_miFormularioVista, G, "1", CSng(Me.txtDatosX.Text), CSng(Me.txtDatosY.Text), 0, n, False, miLapiz, miBrocha)
+      End Using
       Return True
     End If
 
@@ -218,14 +220,15 @@ Public Class frmCuencas
 
   Public Function pintaPunto() As Boolean
     ' Drawing goes straight onto the canvas, so the next repaint of the map erases it.
-    Dim G As Graphics = _miFormularioVista.Lienzo.CreateGraphics
-
-    Return pintaPunto(G)
+    Using G As Graphics = _miFormularioVista.Lienzo.CreateGraphics
+      Return pintaPunto(G)
+    End Using
   End Function
 
   Public Function pintaTodo() As Boolean
-    Dim G As Graphics = _miFormularioVista.Lienzo.CreateGraphics
-    Return pintaTodo(G)
+    Using G As Graphics = _miFormularioVista.Lienzo.CreateGraphics
+      Return pintaTodo(G)
+    End Using
   End Function
 
   Public Function pintaTodo(ByVal G As System.Drawing.Graphics) As Boolean
@@ -250,12 +253,16 @@ Public Class frmCuencas
           i = i + 1
 
 
-          funVistas.pintaCirculo(_miFormularioVista, G, i.ToString, miX, miY, CInt(miDiametro), True, New Pen(Color.Blue), Nothing)
+          Using miLapiz As New Pen(Color.Blue)
+            funVistas.pintaCirculo(_miFormularioVista, G, i.ToString, miX, miY, CInt(miDiametro), True, miLapiz, Nothing)
+          End Using
         End If
 
       Next
+      Return True
     End If
 
+    Return False
   End Function
 #End Region
 
@@ -278,6 +285,7 @@ Public Class frmCuencas
     miFila("X") = 0
     miFila("Y") = 0
     miFila("Diametro") = 100
+    miTabla.Rows.Add(miFila)
     actualizaTabla()
 
   End Sub
@@ -315,8 +323,8 @@ Public Class frmCuencas
     miPresa.bPosible = False
     miPresa.nCuenca = 0
 
-    If InterAbierto(miRecuadro.xMin, CSng(Me.txtDatosX.Text), miRecuadro.xMax) And _
-       InterAbierto(miRecuadro.yMin, CSng(Me.txtDatosY.Text), miRecuadro.yMax) Then
+    If InterAbierto(CDbl(miRecuadro.xMin), Val(Me.txtDatosX.Text), CDbl(miRecuadro.xMax)) And _
+       InterAbierto(CDbl(miRecuadro.yMin), Val(Me.txtDatosY.Text), CDbl(miRecuadro.yMax)) Then
 
       'Desactivamos el abandono manual
       Me.chkUtil_1.Checked = False
