@@ -288,8 +288,8 @@ Public Class frmCurvaLlenado
                     aDatoBruto(nFila, 0) = ""
                     aDatoBruto(nFila, 1) = ""
                 Else
-                    aDatoBruto(nFila, 0) = Math.Round(CSng(miFila(0)), 3)
-                    aDatoBruto(nFila, 1) = Math.Round(CSng(miFila(1)), 3)
+                    aDatoBruto(nFila, 0) = If(IsDBNull(miFila(0)), "", CObj(Math.Round(CSng(miFila(0)), 3)))
+                    aDatoBruto(nFila, 1) = If(IsDBNull(miFila(1)), "", CObj(Math.Round(CSng(miFila(1)), 3)))
                 End If
             Next
 
@@ -355,11 +355,11 @@ Public Class frmCurvaLlenado
         '===================================
         Try
             If Not oExcelApli Is Nothing Then
-                If oExcelApli.ActiveWorkbook IsNot Nothing Then
-                    ' Closing with False discards the workbook without a save prompt. Excel quits
+                Do While oExcelApli.ActiveWorkbook IsNot Nothing
+                    ' Closing with False discards each workbook without a save prompt. Excel quits
                     ' before its objects are released.
                     CType(oExcelApli.ActiveWorkbook, Microsoft.Office.Interop.Excel._Workbook).Close(False)
-                End If
+                Loop
                 oExcelApli.Quit()
                 Marshal.ReleaseComObject(oExcelHoja)
                 Marshal.ReleaseComObject(oExcelLibro)
@@ -586,7 +586,7 @@ Public Class frmCurvaLlenado
             vMin = fMin(jMin, jMax)
             vMax = fMax(jMin, jMax)
 
-            tP = New PointF(rMin, jMin)
+            tP = New PointF(miGrafico.EjeX.Valor(pPunto.X), miGrafico.EjeY.Valor(pPunto.Y))
 
             nDis = Single.MaxValue
 
@@ -802,6 +802,8 @@ Public Class frmCurvaLlenado
                     If oExcelApli Is Nothing Then
                         oExcelApli = New Excel.Application
                     End If
+                    If oExcelHoja IsNot Nothing AndAlso Marshal.IsComObject(oExcelHoja) Then Marshal.ReleaseComObject(oExcelHoja)
+                    If oExcelLibro IsNot Nothing AndAlso Marshal.IsComObject(oExcelLibro) Then Marshal.ReleaseComObject(oExcelLibro)
                     oExcelLibro = oExcelApli.Workbooks.Add
                     oExcelHoja = CType(oExcelLibro.Sheets(1), Excel.Worksheet)
 
