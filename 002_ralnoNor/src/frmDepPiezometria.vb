@@ -101,7 +101,7 @@ Public Class frmDepPiezometria
         Dim cWaitCursor As System.Windows.Forms.Cursor = Cursor
         Dim odo As System.Data.OleDb.OleDbConnection = creaConexion(oArchiLlena.NombreCompleto, 0, "")
         If odo Is Nothing Then Exit Sub
-        If LaLista.Count <= 0 Then Exit Sub
+        If LaLista.Count <= 0 Then odo.Close() : Exit Sub
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -116,6 +116,7 @@ Public Class frmDepPiezometria
         Dim sql As String = "SELECT * FROM INFO WHERE C_ACU = '" & sCodi.Replace("'", "''") & "' AND ORDEN > 0 ORDER BY ORDEN;"
         Dim listaSeries As List(Of clsSerieDatosTempo) = sacaSeriesTemp(odo, sql)
         If listaSeries.Count <= 0 Then
+            odo.Close()
             Me.Cursor = cWaitCursor
             Exit Sub
         End If
@@ -230,15 +231,18 @@ Public Class frmDepPiezometria
 
                 Dim fDesde As Date = fechaMin
                 Do While fDesde <= fechaMax
+                    Dim bHayValor As Boolean = False
+                    Dim valTotal As Single = 0
                     For Each serr As clsSerieDatosTempo In listaReservas
                         Dim valValor As Single = serr.valorPorFecha(fDesde)
                         ' Each series is compared with its own ValorNulo. A month where every
                         ' series is null gets no entry in the total.
                         If valValor <> serr.ValorNulo Then
-                            listaTotales.insertarDatos(fDesde, valValor)
-                            Exit For
+                            valTotal += valValor
+                            bHayValor = True
                         End If
                     Next
+                    If bHayValor Then listaTotales.insertarDatos(fDesde, valTotal)
                     ' AddMonths clamps the day to the month length, so 31 January steps to 28 or
                     ' 29 February.
                     fDesde = fDesde.AddMonths(nnIntervalo)
@@ -251,6 +255,8 @@ Public Class frmDepPiezometria
             End If
 
         End If
+
+        odo.Close()
 
         ' An open chart window is reused with the new chart. A new one is only created when there
         ' is none or it was disposed.
