@@ -284,6 +284,9 @@ Public Class frmEvolTemp
         Catch ex As Exception
             MessageBox.Show("Error en Fill:" & ControlChars.CrLf _
                             & ex.Message)
+            Exit Sub
+        Finally
+            conn.Dispose()
         End Try
 
         ' Create a DataView using the DataSet.
@@ -304,6 +307,7 @@ Public Class frmEvolTemp
                                & cm.Count.ToString
 
         ToolStripComboBox1.Items.Clear()
+        ContextMenuStrip1.Items.Clear()
 
         Dim columnaActual As DataColumn
         Dim menuMostrarColumna As ToolStripMenuItem
@@ -375,6 +379,7 @@ Public Class frmEvolTemp
             ' We draw the header background image and then
             ' we draw the text on top of it
             TekenAchtergrond(e.Graphics, imagen, e.CellBounds, 1)
+            imagen.Dispose()
 
             Dim textFormat As New StringFormat()
             textFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
@@ -395,9 +400,9 @@ Public Class frmEvolTemp
                 textSize = Size.Ceiling(textSizeF)
 
                 ' shrinks bounds of the rectangle by specified amounts
-                e.CellBounds.Inflate(-4, -4)
-
                 Dim rect As Rectangle = e.CellBounds
+                rect.Inflate(-4, -4)
+
                 rect = HAlignWithin(textSize, rect, ContentAlignment.MiddleCenter)
                 rect = VAlignWithin(textSize, rect, ContentAlignment.MiddleCenter)
 
@@ -538,6 +543,8 @@ Public Class frmEvolTemp
 
         End Select
 
+        conn.Dispose()
+
 
     End Sub
 
@@ -667,7 +674,7 @@ Public Class frmEvolTemp
         ' The aggregate returns a single row, so this sets the default start of the range to the
         ' first reading of the current well.
         For Each row As DataRow In datosFechas.Tables(0).Rows()
-            frmFecha.DateTimePicker1.Value = row(0)
+            If Not IsDBNull(row(0)) Then frmFecha.DateTimePicker1.Value = row(0)
         Next
 
         consulta_sql = "SELECT Max(IPA2.FECHA) AS MaxDeFECHA " _
@@ -680,7 +687,7 @@ Public Class frmEvolTemp
 
         ' The default end of the range is the last reading of the current well.
         For Each row As DataRow In datosFechas.Tables(0).Rows()
-            frmFecha.DateTimePicker2.Value = row(0)
+            If Not IsDBNull(row(0)) Then frmFecha.DateTimePicker2.Value = row(0)
         Next
 
         'Seleccion del intervalo
@@ -739,12 +746,12 @@ Public Class frmEvolTemp
                     & "AND (IPA2.C_OCT = TOMA.C_OCT) " _
                     & "AND (IPA2.C_TOMA = TOMA.C_TOMA)  " _
                     & "WHERE(((IPA1.C_ACU) =  " & TextoSQL(row.Cells("C_ACU").Value.ToString) _
-                    & ")   AND ((IPA2.C_HOJA) = " & TextoSQL(row.Cells("PIEZOMETRO_HOJA").Value.ToString) _
-                    & ")   AND ((IPA2.C_OCT) =  " & TextoSQL(row.Cells("PIEZOMETRO_OCT").Value.ToString) _
-                    & ")   AND ((IPA2.C_TOMA) = " & TextoSQL(row.Cells("PIEZOMETRO_TOMA").Value.ToString) _
-                    & ") And ((IPA2.SITUACION) = 'E' Or (IPA2.SITUACION) = 'G' Or (IPA2.SITUACION) = 'M1') And ((Year([ipa2].[fecha])) = '" _
-                    & fechaini.Year.ToString & "') And ((Month([ipa2].[fecha])) = '" _
-                    & fechaini.Month.ToString & "'))"
+                    & ")   AND ((IPA2.C_HOJA) = " & NumeroSQL(row.Cells("PIEZOMETRO_HOJA").Value.ToString) _
+                    & ")   AND ((IPA2.C_OCT) =  " & NumeroSQL(row.Cells("PIEZOMETRO_OCT").Value.ToString) _
+                    & ")   AND ((IPA2.C_TOMA) = " & NumeroSQL(row.Cells("PIEZOMETRO_TOMA").Value.ToString) _
+                    & ") And ((IPA2.SITUACION) = 'E' Or (IPA2.SITUACION) = 'G' Or (IPA2.SITUACION) = 'M1') And ((Year([ipa2].[fecha])) = " _
+                    & fechaini.Year.ToString & ") And ((Month([ipa2].[fecha])) = " _
+                    & fechaini.Month.ToString & "))"
 
                     ' One query runs per selected row per month, which makes the run time grow
                     ' with both.
@@ -799,6 +806,8 @@ Public Class frmEvolTemp
                 If row1(1) Is DBNull.Value Then
 
                 Else
+
+                    reserva_A = 0 : volumen_A = 0 : reserva_B = 0 : volumen_B = 0 : reserva_C = 0 : volumen_C = 0
 
                     ' The filling table always comes from the current row, even when several rows
                     ' are selected.
@@ -979,7 +988,7 @@ Public Class frmEvolTemp
                     objadapada.Dispose()
                     objbuilder.Dispose()
 
-                    ' The connection is released only after a successful update.
+                    ' The connection is released after a successful update.
                     conn.Dispose()
 
                 End If
@@ -989,6 +998,7 @@ Public Class frmEvolTemp
             End Try
 
         End If
+        conn.Dispose()
         '*************************************************************************
         'FIN DE LA PARTE DE ELIMINACION DE CAMPOS VACIOS VARIOS
         '********************************************************************************
@@ -1089,7 +1099,7 @@ Public Class frmEvolTemp
 
                 ' This is a case-insensitive prefix match with Like, so ?, # and [ typed by the
                 ' user act as wildcards.
-                If CStr(fila.Cells(campo).Value).ToUpper() Like (ToolStripTextBox2.Text & "*").ToUpper() Then
+                If Convert.ToString(fila.Cells(campo).Value).ToUpper() Like (ToolStripTextBox2.Text & "*").ToUpper() Then
 
                     DataGridView1.ClearSelection()
                     fila.Selected = True
@@ -1163,7 +1173,7 @@ Public Class frmEvolTemp
                 Exit Sub
             End If
 
-            If CStr(fila.Cells(campo).Value).ToUpper() Like (ToolStripTextBox2.Text & "*").ToUpper() Then
+            If Convert.ToString(fila.Cells(campo).Value).ToUpper() Like (ToolStripTextBox2.Text & "*").ToUpper() Then
 
                 DataGridView1.ClearSelection()
                 fila.Selected = True
