@@ -50,7 +50,7 @@ Public Class frmFotoAmpliada
 	''' <summary>
 	''' Moving the pointer out closes the viewer, the same as a click.
 	''' </summary>
-	Private Sub frmFotoAmpliada_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave
+	Private Sub frmFotoAmpliada_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave, picFoto.MouseLeave
 		cierraForm()
 	End Sub
 
