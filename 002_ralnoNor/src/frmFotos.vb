@@ -65,7 +65,10 @@ Public Class frmFotos
 
         ' Remove from the end so the remaining indexes do not shift.
         For miIndex = picFotos.Controls.Count - 1 To 0 Step -1
-            picFotos.Controls.Remove(picFotos.Controls.Item(miIndex))
+            Dim oCtl As Control = picFotos.Controls.Item(miIndex)
+            picFotos.Controls.Remove(oCtl)
+            If TypeOf oCtl Is PictureBox AndAlso DirectCast(oCtl, PictureBox).Image IsNot Nothing Then DirectCast(oCtl, PictureBox).Image.Dispose()
+            oCtl.Dispose()
         Next miIndex
 
         Try
@@ -79,24 +82,31 @@ Public Class frmFotos
         misFotos = New ArrayList
         susTitus = New ArrayList
 
-        While mySR.EndOfStream = False
-            strLinea = mySR.ReadLine
-            nPos = InStr(strLinea, ":", CompareMethod.Binary)
-            ' Only lines with a colon in positions 1 to 9 are read, so the name before it has at
-            ' most 8 characters. For example, "03: Presa" gives PathBarra() & "03.jpg" with the
-            ' caption "Presa".
-            If nPos > 0 AndAlso nPos < 10 Then
-                esaRuta = miArchivo.PathBarra() & Trim(Mid(strLinea, 1, nPos - 1)) & ".jpg"
-                strTitu = Trim(Mid(strLinea, nPos + 1))
-                ' A photo is added only when buscaDir finds its file, and its caption is added
-                ' with it, so index i matches in misFotos and susTitus.
-                If Trim(esaRuta) <> "" AndAlso buscaDir(esaRuta, FileAttribute.Normal) <> "" Then
-                    laFoto = Image.FromFile(esaRuta)
-                    misFotos.Add(laFoto)
-                    susTitus.Add(strTitu)
+        Try
+            While mySR.EndOfStream = False
+                strLinea = mySR.ReadLine
+                nPos = InStr(strLinea, ":", CompareMethod.Binary)
+                ' Only lines with a colon in positions 1 to 9 are read, so the name before it has at
+                ' most 8 characters. For example, "03: Presa" gives PathBarra() & "03.jpg" with the
+                ' caption "Presa".
+                If nPos > 0 AndAlso nPos < 10 Then
+                    esaRuta = miArchivo.PathBarra() & Trim(Mid(strLinea, 1, nPos - 1)) & ".jpg"
+                    strTitu = Trim(Mid(strLinea, nPos + 1))
+                    ' A photo is added only when buscaDir finds its file, and its caption is added
+                    ' with it, so index i matches in misFotos and susTitus.
+                    If Trim(esaRuta) <> "" AndAlso buscaDir(esaRuta, FileAttribute.Normal) <> "" Then
+                        laFoto = Image.FromFile(esaRuta)
+                        misFotos.Add(laFoto)
+                        susTitus.Add(strTitu)
+                    End If
                 End If
-            End If
-        End While
+            End While
+        Catch
+            Cursor.Current = miCursor
+            Throw
+        Finally
+            mySR.Close()
+        End Try
 
         If misFotos.Count > 0 Then
             ' This flag lets picFotos_Resize, fired by the Height change below, recompute the
@@ -183,6 +193,7 @@ Public Class frmFotos
             ' that.
             mh4 = fMax(1, h1 \ 10)
             VScroll1.LargeChange = mh4
+            VScroll1.Maximum = h1 + mh4 - 1
             VScroll1.SmallChange = fMax(1, CInt(Math.Round(VScroll1.LargeChange / 10)))
         Else
             VScroll1.Visible = False
