@@ -115,8 +115,8 @@ Public Class frmMDT2Poly
 
                         'ahora beo las características de cada polígono si es que lo hago con suavizados
                         For Each eseDataRow In miTabla.Rows
-                            desdeX = CStr(eseDataRow(0)).ToNumber
-                            desdeY = CStr(eseDataRow(1)).ToNumber
+                            desdeX = eseDataRow(0).ToString.ToNumber
+                            desdeY = eseDataRow(1).ToString.ToNumber
                             j += 1
                             If desdeY > desdeX Then
                                 m = 0
@@ -316,8 +316,8 @@ Public Class frmMDT2Poly
             ReDim aDistri(miTabla.Rows.Count - 1)
             j = 0
             For Each miDataRow In miTabla.Rows
-                aDistri(j).x = CStr(miDataRow(0)).ToNumber
-                aDistri(j).y = CStr(miDataRow(1)).ToNumber
+                aDistri(j).x = miDataRow(0).ToString.ToNumber
+                aDistri(j).y = miDataRow(1).ToString.ToNumber
                 j += 1
             Next
             ' These counts run over the full loaded grid, while calcula counts on the filtered
@@ -429,7 +429,7 @@ Public Class frmMDT2Poly
         If Not aMDT Is Nothing Then
             ' Cell count times cell area, in km² with the step in metres: 100 cells at 25 m give
             ' 100 × 625 / 1,000,000 = 0.0625 km².
-            Dim losKm As Double = NumericUpDown_1.Value * (aMDT.PasoMallaX ^ 2) / 1000000.0
+            Dim losKm As Double = NumericUpDown_1.Value * (NumericUpDown_2.Value ^ 2) / 1000000.0
             TextBox1.Text = Format(losKm, "#,##0.000")
         Else
             TextBox1.Text = ""
@@ -603,8 +603,8 @@ Public Class frmMDT2Poly
 
         esaDirActual = dirActual()
 
-        If eseMiArchivo.NombreCompleto <> "" Then
-            esaDir = eseMiArchivo.PathArchivo()
+        If eseMDT.NombreCompleto <> "" Then
+            esaDir = eseMDT.PathArchivo()
         Else
             esaDir = sMDE25
         End If
@@ -718,7 +718,7 @@ Public Class frmMDT2Poly
         DaButi()
     End Sub
 
-    Private Sub NumericUpDown_1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_1.ValueChanged
+    Private Sub NumericUpDown_1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_1.ValueChanged, NumericUpDown_2.ValueChanged
         dameLosKm()
     End Sub
 
