@@ -252,11 +252,13 @@ SigoCorta2:
                                         ventana.BarraRotulo = lPartes.ToString() & " %"
                                         '
                                     Next elPunto
-' Reached after the last row or after a cancel during step 3. Both mark the project as changed and
-' the step as done, and the rows inserted so far stay in the table.
+' Reached after the last row or after a cancel during step 3. Only the first marks the project as
+' changed and the step as done; after a cancel the rows inserted so far stay in the table.
 SigoCorta3:
-                                    ElProyecto3D.HayCambios = True
-                                    aEstado(0) = True
+                                    If bCorta = False Then
+                                        ElProyecto3D.HayCambios = True
+                                        aEstado(0) = True
+                                    End If
                                 End If
                             End If
                         End If
@@ -267,8 +269,8 @@ SigoCorta3:
                 End If
             End If
         End If
-        ' The status icon reflects aEstado(0), which becomes True only once step 3 has been
-        ' reached.
+        ' The status icon reflects aEstado(0), which becomes True only once step 3 has
+        ' completed.
         If aEstado(0) = True Then
             picEstado_1.BackgroundImage = My.Resources.gear_ok
         Else
@@ -532,7 +534,7 @@ SigoCorta3:
     Public Function meteDato(ByVal esaCapa As clsCapaShape, ByVal miLista As DataRow) As Boolean
         ' Rows are only collected while a new-record operation is pending and the clicked
         ' record belongs to the contact layer, compared by reference.
-        If TabControl1.TabIndex = 1 And nOperacion = PendienteOperacion.RECORDOnuevo And esaCapa Is Nothing = False AndAlso ElProyecto3D.CapaLin Is Nothing = False AndAlso esaCapa Is ElProyecto3D.CapaLin() Then
+        If TabControl1.SelectedIndex = 1 And nOperacion = PendienteOperacion.RECORDOnuevo And esaCapa Is Nothing = False AndAlso ElProyecto3D.CapaLin Is Nothing = False AndAlso esaCapa Is ElProyecto3D.CapaLin() Then
             ' With the lock box checked no row is added, but the grid still moves to an
             ' existing one.
             Dim bRta As Boolean = (True And chkCandado_1.Checked = False)
