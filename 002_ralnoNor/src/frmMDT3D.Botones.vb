@@ -227,60 +227,63 @@ Partial Public Class frmMDT3D
             ' by its duplicate lines.
             elWriter.WriteLine(miRepes.PathArchivo)
             elWriter.WriteLine(miRepes.NombreArchivoExtension)
+            Try
 
-            For Each miPerfil As clsPerfil In ElProyecto3D.misPerfiles
-                aMDB = ElProyecto3D.oDirZona + "Archivos\" + miPerfil.ArchiMDB.NombreArchivoExtension
-                If buscaDir(aMDB, FileAttribute.Normal) <> "" Then
-                    aSQL = ""
-                    aSQL += "Provider=Microsoft.Jet.OLEDB.4.0;"
-                    aSQL += "Data Source=" + aMDB + ";"
-                    cxion = New OleDbConnection(aSQL)
+                For Each miPerfil As clsPerfil In ElProyecto3D.misPerfiles
+                    aMDB = ElProyecto3D.oDirZona + "Archivos\" + miPerfil.ArchiMDB.NombreArchivoExtension
+                    If buscaDir(aMDB, FileAttribute.Normal) <> "" Then
+                        aSQL = ""
+                        aSQL += "Provider=Microsoft.Jet.OLEDB.4.0;"
+                        aSQL += "Data Source=" + aMDB + ";"
+                        cxion = New OleDbConnection(aSQL)
 
-                    miStr = "SELECT SONDEOS.ID, X, Y, LITO, DATOS.COTA FROM SONDEOS INNER JOIN DATOS ON SONDEOS.ID = DATOS.ID ORDER BY DATOS.ID, DATOS.COTA DESC;"
-                    laTabla = SacaTabla(cxion, miStr)
-                    If laTabla IsNot Nothing Then
-                        elWriter.WriteLine(miPerfil.ArchiMDB.NombreArchivo)
-                        For Each oFila In laTabla.Rows
-                            lID = CType(oFila("ID"), Integer)
-                            oLito = CType(oFila("LITO"), Integer)
-                            If oLito > 0 Then
+                        miStr = "SELECT SONDEOS.ID, X, Y, LITO, DATOS.COTA FROM SONDEOS INNER JOIN DATOS ON SONDEOS.ID = DATOS.ID ORDER BY DATOS.ID, DATOS.COTA DESC;"
+                        laTabla = SacaTabla(cxion, miStr)
+                        If laTabla IsNot Nothing Then
+                            elWriter.WriteLine(miPerfil.ArchiMDB.NombreArchivo)
+                            For Each oFila In laTabla.Rows
+                                lID = CType(oFila("ID"), Integer)
+                                oLito = CType(oFila("LITO"), Integer)
+                                If oLito > 0 Then
 
-                                miMalla = CType(misMallas.Item(oLito.ToString), clsMallaByte)
+                                    miMalla = CType(misMallas.Item(oLito.ToString), clsMallaByte)
 
-                                miY = CType(oFila("Y"), Double)
-                                miX = CType(oFila("X"), Double)
-                                miFila = miMalla.numFila(miY)
-                                miColu = miMalla.numColu(miX)
-                                ' Each cell counts the borehole records of that lithology that
-                                ' fall in it. The first gets 1, so a value above 1 means a
-                                ' repeated position, which is logged.
-                                miMalla.aMatriz(miFila, miColu) += 1
-                                If miMalla.aMatriz(miFila, miColu) > 1 Then
-                                    MiMsg = String.Format("ID:{0,5}", lID.ToString) + " " + _
-                                            String.Format("Lito: {0,5}", oLito.ToString) + " " + _
-                                            String.Format("{0,5} veces", miMalla.aMatriz(miFila, miColu).ToString)
+                                    miY = CType(oFila("Y"), Double)
+                                    miX = CType(oFila("X"), Double)
+                                    miFila = miMalla.numFila(miY)
+                                    miColu = miMalla.numColu(miX)
+                                    ' Each cell counts the borehole records of that lithology that
+                                    ' fall in it. The first gets 1, so a value above 1 means a
+                                    ' repeated position, which is logged.
+                                    miMalla.aMatriz(miFila, miColu) += 1
+                                    If miMalla.aMatriz(miFila, miColu) > 1 Then
+                                        MiMsg = String.Format("ID:{0,5}", lID.ToString) + " " + _
+                                                String.Format("Lito: {0,5}", oLito.ToString) + " " + _
+                                                String.Format("{0,5} veces", miMalla.aMatriz(miFila, miColu).ToString)
 
-                                    elWriter.WriteLine(MiMsg)
+                                        elWriter.WriteLine(MiMsg)
+                                    End If
+
+                                    oFil = miTablaPuntos.NewRow
+                                    oFil("LITO") = oLito
+                                    ' ORDEN keeps the running count: the first point in a cell has 1,
+                                    ' the second 2, and so on, following the query order by ID and
+                                    ' descending COTA.
+                                    oFil("ORDEN") = miMalla.aMatriz(miFila, miColu)
+                                    ' X and Y hold grid column and row indices, not coordinates.
+                                    oFil("X") = miColu
+                                    oFil("Y") = miFila
+                                    oFil("COTA") = CType(oFila("COTA"), Integer)
+                                    miTablaPuntos.Rows.Add(oFil)
+                                    oFil = Nothing
                                 End If
-
-                                oFil = miTablaPuntos.NewRow
-                                oFil("LITO") = oLito
-                                ' ORDEN keeps the running count: the first point in a cell has 1,
-                                ' the second 2, and so on, following the query order by ID and
-                                ' descending COTA.
-                                oFil("ORDEN") = miMalla.aMatriz(miFila, miColu)
-                                ' X and Y hold grid column and row indices, not coordinates.
-                                oFil("X") = miColu
-                                oFil("Y") = miFila
-                                oFil("COTA") = CType(oFila("COTA"), Integer)
-                                miTablaPuntos.Rows.Add(oFil)
-                                oFil = Nothing
-                            End If
-                        Next
+                            Next
+                        End If
                     End If
-                End If
-            Next
-            elWriter.Close()
+                Next
+            Finally
+                elWriter.Close()
+            End Try
 
             Dim elProcess As Process
 
@@ -298,10 +301,10 @@ Partial Public Class frmMDT3D
                 If laTabla IsNot Nothing Then
                     For Each oFila In laTabla.Rows
                         oLito = CType(oFila("LITO"), Integer)
-                        If oLito > 0 Then
+                        If oLito > 0 AndAlso aLitos.Contains(oLito) Then
 
                             ' Grids exist only for codes found in the profiles' DATOS tables, so
-                            ' each positive contact LITO must appear there too.
+                            ' contact codes without a grid are skipped.
                             miMalla = CType(misMallas.Item(oLito.ToString), clsMallaByte)
 
                             miY = CType(oFila("Y"), Double)
