@@ -586,6 +586,8 @@ Public Class frmMDTContactos
 
         If oArchivo.NombreArchivo <> "" And oArchivo.ExtensionArchivo.ToLower = "mdb" Then
             txtBuscar_0.Text = oArchivo.NombreCompleto
+        Else
+            txtBuscar_0.Text = ""
         End If
         DaButi()
     End Sub
