@@ -104,10 +104,13 @@ Partial Public Class frmMDTCorteDeSondeos
                 ' Each validation also copies the spin value into the profile, so Button2_Click
                 ' uses the current spacing.
                 miPerfil.PasoSondeo = CInt(NumericUpDown_1.Value)
-                ' X must lie in 100000..900000 and Y in 1000000..9000000. Paper end must exceed
-                ' paper start, and the top must exceed the bottom in both paper and elevation.
+                ' X must lie in 100000..900000 and Y in 1000000..9000000, and both ends inside the
+                ' loaded DEM. Paper end must exceed paper start, and the top must exceed the bottom
+                ' in both paper and elevation.
                 If bSalida AndAlso InterCerrado(100000, xDesde, 900000) AndAlso InterCerrado(1000000, yDesde, 9000000) AndAlso InterCerrado(100000, xHasta, 900000) AndAlso InterCerrado(1000000, yHasta, 9000000) _
-                   AndAlso papelHasta > papelDesde AndAlso papelArriba > papelAbajo AndAlso cotaArriba > cotaAbajo Then
+                   AndAlso papelHasta > papelDesde AndAlso papelArriba > papelAbajo AndAlso cotaArriba > cotaAbajo _
+                   AndAlso InterCerrado(aMDT.xMin, xDesde, aMDT.xMax) AndAlso InterCerrado(aMDT.yMin, yDesde, aMDT.yMax) _
+                   AndAlso InterCerrado(aMDT.xMin, xHasta, aMDT.xMax) AndAlso InterCerrado(aMDT.yMin, yHasta, aMDT.yMax) Then
                     bSalida = True
                 Else
                     bSalida = False
