@@ -222,8 +222,8 @@ Public Class frmMDTOpera
                                         fila = laCapaPoly.devuelveFila(nRow, esaFormaPoligono)
                                         If fila IsNot Nothing Then
                                             esaFormaPoligonoMalla = funMDT.delimitaPoligono(esaFormaPoligono, nValor)
-                                            esaFormaPoligonoMalla.ValorNulo = miMalla.ValorNulo
                                             If Not esaFormaPoligonoMalla Is Nothing Then
+                                                esaFormaPoligonoMalla.ValorNulo = miMalla.ValorNulo
                                                 nIDE = fila("IDE") 'Consulto a la tabla
                                                 v = tabla.Select("IDE = " & nIDE.ToString)
 
@@ -488,6 +488,9 @@ Public Class frmMDTOpera
                 Case 1
                     ' Saves esaMalla_0 as it is held in memory, including any edits made through
                     ' frmMDTEdi.
+                    If esaMalla_0.aMatriz Is Nothing Then
+                        esaMalla_0 = funMDT.lecturaDatosBinaria(eseArchiMDT_0.NombreCompleto, esaMalla_0)
+                    End If
                     funMDT.grabaMalla(esaMalla_0)
             End Select
         End If
