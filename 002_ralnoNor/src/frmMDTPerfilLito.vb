@@ -179,7 +179,10 @@ Public Class frmMDTPerfilLito
       nX2 = txtDatos_21.Text.ToNumber
       nY2 = txtDatos_22.Text.ToNumber
       dMDT = funGene.funTopo.distPuntoPunto(nX1, nY1, nX2, nY2)
-      If dMDT <= 0 Then Exit Sub
+      If dMDT <= 0 Then
+        Me.Cursor = Cursors.Default
+        Exit Sub
+      End If
 
       ' The grid X spacing is used as the step in both directions and also as the chart distance
       ' between samples.
@@ -300,9 +303,8 @@ Public Class frmMDTPerfilLito
               serieMDT.IDE = infoSup.X
 
               colPerfiles.Add(serieMDT, infoSup.X.ToString & "_" & numTotal.ToString)
-              lPuntosFicha.Remove(infoSup)
               infoSup.Y = 1
-              lPuntosFicha.Add(infoSup)
+              lPuntosFicha.Item(numPuntos) = infoSup
             End If
           End If
         Next
