@@ -58,9 +58,9 @@ Public Class frmMDTinfo
     muestraValorMDT(pPunto.X, pPunto.Y)
   End Sub
   Private Sub CtlBotonBouncingHover2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CtlBotonBouncingHover2.Click
-    ' Val reads only the leading number, always with a period as the decimal mark, and gives 0 for
-    ' text that does not start with a number.
-    muestraValorMDT(Val(txtDatos_1.Text), Val(txtDatos_2.Text))
+    ' The key filter turns a typed point or comma into the local decimal mark; ToNumber reads
+    ' either, and gives 0 for text that does not start with a number.
+    muestraValorMDT(txtDatos_1.Text.ToNumber, txtDatos_2.Text.ToNumber)
   End Sub
 
   Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
