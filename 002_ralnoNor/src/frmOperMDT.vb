@@ -481,6 +481,8 @@ Public Class frmOperMDT
 
         End If
 
+        Objet_Gra.Dispose()
+
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
