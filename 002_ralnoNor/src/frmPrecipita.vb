@@ -83,7 +83,7 @@ Public Class frmPrecipita
     ''' Returns True only after the results are shown, and after the file is written if one was
     ''' asked for. It returns False when the element is missing or not a polygon, CheckBox3 is off,
     ''' the start date is not before the end date, or calcuCuencaAporta fails. Any exception is
-    ''' swallowed by the empty Catch and also gives False.
+    ''' reported to the user in a message box and also gives False.
     ''' </summary>
     Public Function Calcula(ByVal eseEle As clsShape) As Boolean
         ' Static in an instance method, so the last folder survives between calls on this form
@@ -210,7 +210,7 @@ Public Class frmPrecipita
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Private Sub iniciaControles()
