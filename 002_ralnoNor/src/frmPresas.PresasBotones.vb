@@ -31,8 +31,11 @@ Partial Public Class frmPresas
                 Dim miPrese As vPresa
                 ' Marks the clicked point before the calculation, so the user sees where sites are
                 ' being computed.
-                myG.DibujarCirculo(_miFormularioVista.fUTM2Punto(nXX, nYY), nRad, New Pen(Color.Blue), New SolidBrush(Color.Blue))
-                myG.Actualizar()
+                Using miPenCirc As New Pen(Color.Blue), miBrushCirc As New SolidBrush(Color.Blue)
+                    myG.DibujarCirculo(_miFormularioVista.fUTM2Punto(nXX, nYY), nRad, miPenCirc, miBrushCirc)
+                    myG.Actualizar()
+                End Using
+                myG.Dispose()
                 miPresa.bPosible = False
                 Dim wColec As ArrayList
                 wColec = funPresas.calculaPresas(nCuenca, nXX, nYY, aPresas, True)
@@ -263,8 +266,9 @@ Partial Public Class frmPresas
     End Function
 
     Sub refrescaPintaPresa()
-        Dim miG As Graphics = _miFormularioVista.Lienzo.CreateGraphics
-        refrescaPintaPresa(miG)
+        Using miG As Graphics = _miFormularioVista.Lienzo.CreateGraphics
+            refrescaPintaPresa(miG)
+        End Using
     End Sub
 
     Sub refrescaPintaPresa(ByVal g As Graphics)
@@ -308,12 +312,12 @@ Partial Public Class frmPresas
                     nXM = wTablaPresas.Rows(numLin).Item("X_IZDA")
                     nYM = wTablaPresas.Rows(numLin).Item("Y_IZDA")
 
-                    miC = Color.FromArgb(255, 0, 0, 192) : miPen = New Pen(miC, 3)
+                    miPen.Dispose() : miC = Color.FromArgb(255, 0, 0, 192) : miPen = New Pen(miC, 3)
                     brimeTec.funVistas.pintaLinea(_miFormularioVista, g, sIdentif, nXI2, nYI2, nXM, nYM, miPen)
 
                     nXI1 = wTablaPresas.Rows(numLin).Item("X_PUNTO")
                     nYI1 = wTablaPresas.Rows(numLin).Item("Y_PUNTO")
-                    miC = Color.FromArgb(255, 192, 192, 0) : miPen = New Pen(miC, 1)
+                    miPen.Dispose() : miBrush.Dispose() : miC = Color.FromArgb(255, 192, 192, 0) : miPen = New Pen(miC, 1)
                     miBrush = New SolidBrush(miC)
                     ' Draws the point of every record that lies inside the map box, all labelled
                     ' with the current record's identifier.
@@ -419,6 +423,10 @@ Partial Public Class frmPresas
                 bSELE = 1
             ElseIf Me.optFase_2.Checked Then
                 bSELE = 2
+            ElseIf Me.optFase_3.Checked Then
+                bSELE = 3
+            ElseIf Me.optFase_4.Checked Then
+                bSELE = 4
             Else
                 bSELE = 0
             End If
