@@ -332,8 +332,11 @@ Partial Public Class frmTablaPresas
                     nradio = 3
                     ' The clicked point is drawn and flushed before calculaPresas runs, so the
                     ' mark stays even when no dam is generated.
-                    g.DibujarCirculo(_miFormularioVista.fUTM2Punto(nXX, nYY), nradio, New Pen(Color.Blue), New SolidBrush(Color.Blue))
-                    g.Actualizar()
+                    Using pnCirculo As New Pen(Color.Blue), brCirculo As New SolidBrush(Color.Blue)
+                        g.DibujarCirculo(_miFormularioVista.fUTM2Punto(nXX, nYY), nradio, pnCirculo, brCirculo)
+                        g.Actualizar()
+                    End Using
+                    g.Dispose()
                     aPresasNuevas = calculaPresas(Ca, nXX, nYY, aPresas, True)
                     If aPresasNuevas Is Nothing Then
                         MsgBox("No se ha podido generar presa en X: " & nXX & " Y: " & nYY)
@@ -376,9 +379,9 @@ Partial Public Class frmTablaPresas
                 _miFormularioVista.RecuadroElemento = elRecuadro
                 If CheckBox1.Checked Then
                     _miFormularioVista.SetRecuadroMapa(elRecuadro, True, True, True, False)
-                    ' CInt throws on non-numeric text. A scale of 1000 or less keeps the zoom set
-                    ' by SetRecuadroMapa.
-                    escala = CInt(TextBox3.Text)
+                    ' Non-numeric text leaves the scale at 0. A scale of 1000 or less keeps the
+                    ' zoom set by SetRecuadroMapa.
+                    If IsNumeric(TextBox3.Text) Then escala = CInt(TextBox3.Text)
                     If escala > 1000 Then
                         _miFormularioVista.EscalaVista = escala
                     End If
