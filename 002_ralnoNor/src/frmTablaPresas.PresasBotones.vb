@@ -17,6 +17,7 @@ Partial Public Class frmTablaPresas
                 Me.DataGrid1.UnSelect(Me.DataGrid1.CurrentCell.RowNumber)
                 Me.DataGrid1.CurrentCell = New DataGridCell(i, 0)
                 Me.DataGrid1.Select(i)
+                localizaElemento = True
                 Exit For
             End If
         Next
@@ -126,6 +127,7 @@ Partial Public Class frmTablaPresas
         g = _miFormularioVista.Lienzo.CreateGraphics()
 
         refrescaPintaPresa(g)
+        g.Dispose()
     End Sub
 
     Sub refrescaPintaPresa(ByVal g As Graphics)
@@ -135,77 +137,81 @@ Partial Public Class frmTablaPresas
         Dim y As Single, y_dcha As Single, y_izda As Single
         Dim pluma As Pen
 
-        ' bMeMeto works as a reentrancy guard. It is cleared here and restored only at salir, so
-        ' every exit after this point must go through salir, or painting stays off for good.
+        ' bMeMeto works as a reentrancy guard. It is cleared here and restored in the Finally
+        ' block, so painting resumes after every exit from this point on.
         If bMeMeto = False Then Exit Sub
         bMeMeto = False
+        Try
 
-        If wTablaPresas Is Nothing Then GoTo salir
-        If wTablaPresas.Rows.Count <= 0 Then GoTo salir
+            If wTablaPresas Is Nothing Then GoTo salir
+            If wTablaPresas.Rows.Count <= 0 Then GoTo salir
 
-        If IsDBNull(wTablaPresas.Rows(numLin).Item("XMIN")) = True Then
-            x = 0
-        Else
-            x = wTablaPresas.Rows(numLin).Item("XMIN")
-        End If
-
-        If IsDBNull(wTablaPresas.Rows(numLin).Item("YMIN")) = True Then
-            y = 0
-        Else
-            y = wTablaPresas.Rows(numLin).Item("YMIN")
-        End If
-
-        ' A null XMIN or YMIN counts as 0, so a dam with either coordinate missing is skipped.
-        ' Coordinates of opposite sign give a negative product and are skipped too.
-        If Not (x * y > 0) Then GoTo salir
-        If bManual And (Not Me.CheckBox2.Checked) Then GoTo salir
-
-        Dim sDepo As String, sCoorDepo As String, cColor As Color
-
-        sDepo = wTablaPresas.Rows(numLin).Item("ITEM")
-        sCoorDepo = wTablaPresas.Rows(numLin).Item("X_Y")
-
-        ' The reservoir polygon is drawn with alpha 128 so the map underneath stays visible. The
-        ' crest line between the right and left abutments follows, opaque and 3 px wide.
-        cColor = Color.FromArgb(128, 0, 0, 192)
-        pluma = New Pen(cColor, 1)
-        brocha = New SolidBrush(cColor)
-
-        brimeTec.funVistas.pintaPoligono(_miFormularioVista, g, sDepo, x, y, sCoorDepo, pluma, brocha)
-
-        x_dcha = wTablaPresas.Rows(numLin).Item("X_DCHA")
-        y_dcha = wTablaPresas.Rows(numLin).Item("Y_DCHA")
-        x_izda = wTablaPresas.Rows(numLin).Item("X_IZDA")
-        y_izda = wTablaPresas.Rows(numLin).Item("Y_IZDA")
-
-        cColor = Color.FromArgb(255, 0, 0, 192)
-        pluma = New Pen(cColor, 3)
-        brimeTec.funVistas.pintaLinea(_miFormularioVista, g, sDepo, x_dcha, y_dcha, x_izda, y_izda, pluma)
-
-        x = wTablaPresas.Rows(numLin).Item("X_PUNTO")
-        y = wTablaPresas.Rows(numLin).Item("Y_PUNTO")
-
-        pluma = New Pen(cColor, 1)
-
-        cColor = Color.FromArgb(255, 192, 192, 0)
-        pluma = New Pen(cColor, 1)
-        brocha = New SolidBrush(cColor)
-
-        'el resto
-        For i = 0 To wTablaPresas.Rows.Count - 1
-            x = wTablaPresas.Rows(i).Item("X_PUNTO")
-            y = wTablaPresas.Rows(i).Item("Y_PUNTO")
-
-            If funTopo.puntoDentro(x, y, _miFormularioVista.GetRecuadroMapa(PROYECTO.funVistas.TipoRecuadroVista.Actual)) = True Then
-                brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sDepo, x, y, 0, 10, True, pluma, brocha)
+            If IsDBNull(wTablaPresas.Rows(numLin).Item("XMIN")) = True Then
+                x = 0
+            Else
+                x = wTablaPresas.Rows(numLin).Item("XMIN")
             End If
-        Next
 
-        pluma.Dispose()
-        brocha.Dispose()
+            If IsDBNull(wTablaPresas.Rows(numLin).Item("YMIN")) = True Then
+                y = 0
+            Else
+                y = wTablaPresas.Rows(numLin).Item("YMIN")
+            End If
+
+            ' A null XMIN or YMIN counts as 0, so a dam with either coordinate missing is skipped.
+            ' Coordinates of opposite sign give a negative product and are skipped too.
+            If Not (x * y > 0) Then GoTo salir
+            If bManual And (Not Me.CheckBox2.Checked) Then GoTo salir
+
+            Dim sDepo As String, sCoorDepo As String, cColor As Color
+
+            sDepo = wTablaPresas.Rows(numLin).Item("ITEM")
+            sCoorDepo = wTablaPresas.Rows(numLin).Item("X_Y")
+
+            ' The reservoir polygon is drawn with alpha 128 so the map underneath stays visible. The
+            ' crest line between the right and left abutments follows, opaque and 3 px wide.
+            cColor = Color.FromArgb(128, 0, 0, 192)
+            pluma = New Pen(cColor, 1)
+            brocha = New SolidBrush(cColor)
+
+            brimeTec.funVistas.pintaPoligono(_miFormularioVista, g, sDepo, x, y, sCoorDepo, pluma, brocha)
+            pluma.Dispose()
+            brocha.Dispose()
+
+            x_dcha = wTablaPresas.Rows(numLin).Item("X_DCHA")
+            y_dcha = wTablaPresas.Rows(numLin).Item("Y_DCHA")
+            x_izda = wTablaPresas.Rows(numLin).Item("X_IZDA")
+            y_izda = wTablaPresas.Rows(numLin).Item("Y_IZDA")
+
+            cColor = Color.FromArgb(255, 0, 0, 192)
+            pluma = New Pen(cColor, 3)
+            brimeTec.funVistas.pintaLinea(_miFormularioVista, g, sDepo, x_dcha, y_dcha, x_izda, y_izda, pluma)
+            pluma.Dispose()
+
+            x = wTablaPresas.Rows(numLin).Item("X_PUNTO")
+            y = wTablaPresas.Rows(numLin).Item("Y_PUNTO")
+
+            cColor = Color.FromArgb(255, 192, 192, 0)
+            pluma = New Pen(cColor, 1)
+            brocha = New SolidBrush(cColor)
+
+            'el resto
+            For i = 0 To wTablaPresas.Rows.Count - 1
+                x = wTablaPresas.Rows(i).Item("X_PUNTO")
+                y = wTablaPresas.Rows(i).Item("Y_PUNTO")
+
+                If funTopo.puntoDentro(x, y, _miFormularioVista.GetRecuadroMapa(PROYECTO.funVistas.TipoRecuadroVista.Actual)) = True Then
+                    brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sDepo, x, y, 0, 10, True, pluma, brocha)
+                End If
+            Next
+
+            pluma.Dispose()
+            brocha.Dispose()
 
 salir:
-        bMeMeto = True
+        Finally
+            bMeMeto = True
+        End Try
 
     End Sub
 
