@@ -390,80 +390,83 @@ SIGUIENTE:
         ' The report is overwritten on each run. Encoding.Default is the system ANSI code page,
         ' which is used for "€" and the accented header.
         writer = New System.IO.StreamWriter("D:\Coste132.txt", False, System.Text.Encoding.Default)
+        Try
 
-        '''' 1.- Conecto a la base de datos.
-        Dim sCadenaConexionOLEDB As String
-        sCadenaConexionOLEDB = ""
-        sCadenaConexionOLEDB &= "Provider=Microsoft.Jet.OLEDB.4.0;"
-        sCadenaConexionOLEDB &= "Data Source=" & oArchiPresas.NombreCompleto & ";"
+            '''' 1.- Conecto a la base de datos.
+            Dim sCadenaConexionOLEDB As String
+            sCadenaConexionOLEDB = ""
+            sCadenaConexionOLEDB &= "Provider=Microsoft.Jet.OLEDB.4.0;"
+            sCadenaConexionOLEDB &= "Data Source=" & oArchiPresas.NombreCompleto & ";"
 
-        Dim sSelect As String
-        sSelect = "SELECT * FROM PRESAS_ORD WHERE ELI_MANU = 0 OR ELI_MANU = 5 OR ELI_MANU = 6 ORDER BY ID;"
-        dataCommand = New System.Data.OleDb.OleDbDataAdapter(sSelect, sCadenaConexionOLEDB)
+            Dim sSelect As String
+            sSelect = "SELECT * FROM PRESAS_ORD WHERE ELI_MANU = 0 OR ELI_MANU = 5 OR ELI_MANU = 6 ORDER BY ID;"
+            dataCommand = New System.Data.OleDb.OleDbDataAdapter(sSelect, sCadenaConexionOLEDB)
 
-        Dim cb As System.Data.OleDb.OleDbCommandBuilder
-        cb = New System.Data.OleDb.OleDbCommandBuilder(dataCommand)
-        dataCommand.UpdateCommand = cb.GetUpdateCommand
+            Dim cb As System.Data.OleDb.OleDbCommandBuilder
+            cb = New System.Data.OleDb.OleDbCommandBuilder(dataCommand)
+            dataCommand.UpdateCommand = cb.GetUpdateCommand
 
-        dataCommand.InsertCommand = cb.GetInsertCommand
-        tabla = New DataTable
-        dataCommand.Fill(tabla)
+            dataCommand.InsertCommand = cb.GetInsertCommand
+            tabla = New DataTable
+            dataCommand.Fill(tabla)
 
 
-        writer.WriteLine("Fecha y Hora       ID Anualidad  Aportación  Coste_1        Regulado    Coste_2       Regulación")
-        For Each unaFila In tabla.Rows
-            nCuenca = Val(unaFila("CUENCA"))
-            nAlto = unaFila("ALTO")
-            oPunto.X = unaFila("X_PUNTO")
-            oPunto.Y = unaFila("Y_PUNTO")
-            x1 = CInt(unaFila("XMIN"))
-            y1 = CInt(unaFila("YMIN"))
+            writer.WriteLine("Fecha y Hora       ID Anualidad  Aportación  Coste_1        Regulado    Coste_2       Regulación")
+            For Each unaFila In tabla.Rows
+                nCuenca = Val(unaFila("CUENCA"))
+                nAlto = unaFila("ALTO")
+                oPunto.X = unaFila("X_PUNTO")
+                oPunto.Y = unaFila("Y_PUNTO")
+                x1 = CInt(unaFila("XMIN"))
+                y1 = CInt(unaFila("YMIN"))
 
-            ReDim vAlto(0)
-            vAlto(0) = nAlto
-            lista = calculaPresas(nCuenca, oPunto.X, oPunto.Y, vAlto, True)
-            If lista Is Nothing Then
-                Stop
-                GoTo SIGUIENTE
-            End If
-            unaPresa = lista(0)
+                ReDim vAlto(0)
+                vAlto(0) = nAlto
+                lista = calculaPresas(nCuenca, oPunto.X, oPunto.Y, vAlto, True)
+                If lista Is Nothing Then
+                    Stop
+                    GoTo SIGUIENTE
+                End If
+                unaPresa = lista(0)
 
-            ' X_Y_CUEN is set to an empty string for every processed row.
-            sXYCuenca = ""
+                ' X_Y_CUEN is set to an empty string for every processed row.
+                sXYCuenca = ""
 
-            sRestriccion = restriccionesPresa(unaPresa.nRestric)
+                sRestriccion = restriccionesPresa(unaPresa.nRestric)
 
-            ' Same Byte percentage as in the geometry batch. Example: 1,200,000 m3 regulated of
-            ' 2,000,000 m3 gives 60. A zero nAporta or a result above 255 throws
-            ' OverflowException.
-            nRegul = unaPresa.nRegulacion * 100 / unaPresa.nAporta
-            '</NO CAMBIADA; NO HAY CAMBIO DE ESTRUCTURA; Ni aprovecho el cálculo del tipo de presa.>
+                ' Same Byte percentage as in the geometry batch. Example: 1,200,000 m3 regulated of
+                ' 2,000,000 m3 gives 60. A zero nAporta or a result above 255 throws
+                ' OverflowException.
+                nRegul = unaPresa.nRegulacion * 100 / unaPresa.nAporta
+                '</NO CAMBIADA; NO HAY CAMBIO DE ESTRUCTURA; Ni aprovecho el cálculo del tipo de presa.>
 
-            unaFila.BeginEdit()
-            unaFila("APORTACION") = unaPresa.nAporta
+                unaFila.BeginEdit()
+                unaFila("APORTACION") = unaPresa.nAporta
 
-            unaFila("V_REGULADO") = unaPresa.nRegulacion
-            unaFila("V_REBOSADO") = unaPresa.nAporta - unaPresa.nRegulacion
+                unaFila("V_REGULADO") = unaPresa.nRegulacion
+                unaFila("V_REBOSADO") = unaPresa.nAporta - unaPresa.nRegulacion
 
-            unaFila("REGULACION") = nRegul
-            unaFila("DIAS_AGUA") = unaPresa.nConAgua
-            unaFila("PRECIPITAC") = unaPresa.nPrecipita
-            unaFila("C_ESCORREN") = unaPresa.nCoefEscor
-            unaFila("COSTE") = unaPresa.nCosteAgua
-            unaFila("X_Y_CUEN") = sXYCuenca
+                unaFila("REGULACION") = nRegul
+                unaFila("DIAS_AGUA") = unaPresa.nConAgua
+                unaFila("PRECIPITAC") = unaPresa.nPrecipita
+                unaFila("C_ESCORREN") = unaPresa.nCoefEscor
+                unaFila("COSTE") = unaPresa.nCosteAgua
+                unaFila("X_Y_CUEN") = sXYCuenca
 
-            unaFila.EndEdit()
+                unaFila.EndEdit()
+
+
+                ' The last figure is cost per regulated cubic metre, cost divided by the regulated
+                ' fraction. Example: 0.20 €/m3 at nRegul 50 gives 0.20 / 50 * 100 = 0.40 €/m3. The
+                ' first figure is nCosteAgua times nAporta.
+                sLinea = Format(Now, "dd/MM/yyyy HH:mm") & " - " & CStr(unaFila("ID")) & " " & (unaPresa.nCosteAgua * unaPresa.nAporta) & " € " & unaPresa.nAporta & " m3 " & unaPresa.nCosteAgua & " €/m3 " & unaPresa.nRegulacion & " m3 " & (unaPresa.nCosteAgua / nRegul * 100) & " €/m3    " & nRegul & "%"
+                writer.WriteLine(sLinea)
 SIGUIENTE:
+            Next
 
-
-            ' The last figure is cost per regulated cubic metre, cost divided by the regulated
-            ' fraction. Example: 0.20 €/m3 at nRegul 50 gives 0.20 / 50 * 100 = 0.40 €/m3. The
-            ' first figure is nCosteAgua times nAporta.
-            sLinea = Format(Now, "dd/MM/yyyy HH:mm") & " - " & CStr(unaFila("ID")) & " " & (unaPresa.nCosteAgua * unaPresa.nAporta) & " € " & unaPresa.nAporta & " m3 " & unaPresa.nCosteAgua & " €/m3 " & unaPresa.nRegulacion & " m3 " & (unaPresa.nCosteAgua / nRegul * 100) & " €/m3    " & nRegul & "%"
-            writer.WriteLine(sLinea)
-        Next
-
-        writer.Close()
+        Finally
+            writer.Close()
+        End Try
 
         dataCommand.Update(tabla)
         tabla.AcceptChanges()
@@ -622,6 +625,7 @@ SIGUIENTE:
         If wTablaPresas IsNot Nothing Then
             If wTablaPresas.Rows.Count <= 0 Then
                 '''' No hay ninguna presa seleccionada en la tabla.
+                writer.Close()
                 Exit Sub
             End If
 
@@ -645,8 +649,8 @@ SIGUIENTE:
 
             Next
             writer.WriteLine("END")
-            writer.Close()
         End If
+        writer.Close()
     End Sub
     Private Sub ChapuAportacionesCuencas()
         Dim unaFila As DataRow
