@@ -35,7 +35,6 @@ Partial Public Class frmTablaPresas
 
         Dim arrPointsCirc() As PointF
 
-        Dim CoordEmbalseX, CoordEmbalseY As Single
         Dim vPresaV As vPresa
         Dim nombreFich As String
 
@@ -109,7 +108,7 @@ Partial Public Class frmTablaPresas
             ' Sites that fail are reported and skipped. Later sites still run, and no file is
             ' written for the failed one.
             If vPresaV.bPosible = False Then
-                MsgBox("No se ha podido generar presa en X: " & CoordEmbalseX & " Y: " & CoordEmbalseY)
+                MsgBox("No se ha podido generar presa en X: " & arrPoints(indice).X & " Y: " & arrPoints(indice).Y)
                 Continue For
             End If
 
