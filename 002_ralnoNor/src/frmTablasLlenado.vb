@@ -64,14 +64,14 @@ Public Class frmTablasLlenado
 
         If miConexion IsNot Nothing Then
 
-            ' NPL and RESERVA_MAX go in as unquoted literals, so they depend on the LostFocus
-            ' formatting having left numeric text. The text columns double single quotes.
+            ' NPL and RESERVA_MAX go in as unquoted literals written with the invariant culture.
+            ' The text columns double single quotes.
             sSql = "UPDATE [INFO] SET " & _
             "  [PIEZOMETRO_HOJA] = '" & Replace(lblDatos_1.Text, "'", "''") & "'," & _
             "[PIEZOMETRO_OCT]  = '" & Replace(lblDatos_2.Text, "'", "''") & "'," & _
             "[PIEZOMETRO_TOMA] = '" & Replace(lblDatos_3.Text, "'", "''") & "'," & _
-            "[NPL]             = " & txtDatos_3.Text & "," & _
-            "[RESERVA_MAX]     = " & txtDatos_4.Text & "," & _
+            "[NPL]             = " & CSng(txtDatos_3.Text.ToNumber).ToString(Globalization.CultureInfo.InvariantCulture) & "," & _
+            "[RESERVA_MAX]     = " & CSng(txtDatos_4.Text.ToNumber).ToString(Globalization.CultureInfo.InvariantCulture) & "," & _
             "[TABLA_LLENADO]   = '" & Replace(lblDatos_7.Text, "'", "''") & "'," & _
             "[ARCHIVO_PIEZO]   = '" & Replace(txtBuscar_0.Text, "'", "''") & "'" & _
             " WHERE [C_ACU]  = '" & Replace(sCodiAcu, "'", "''") & "'" & _
@@ -125,7 +125,8 @@ Public Class frmTablasLlenado
                             comd.InsertCommand = icb.GetInsertCommand()
                             ' The table was just created empty, so Fill adds no rows. Update then
                             ' inserts the rows of laTablaAux whose RowState is Added, using the
-                            ' builder's insert command. Any exception ends in a False return.
+                            ' builder's insert command. Any exception is shown and ends in a False
+                            ' return.
                             comd.Fill(laTablaAux)
 
                             comd.Update(laTablaAux)
@@ -133,6 +134,7 @@ Public Class frmTablasLlenado
                             Return True
 
                         Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                     End If
 
@@ -326,9 +328,9 @@ Public Class frmTablasLlenado
             sCodiAcu = vTipo.oDato("C_ACU").ToString
             txtDatos_2.Text = sCodiAcu
 
+            cmbDatos_2.Items.Clear()
             If vTipo.oDato("ACUIFERO").ToString <> "" Then
 
-                cmbDatos_2.Items.Clear()
                 sSql = "SELECT SECTOR, REGION FROM SECTORES WHERE C_ACU = '" & Replace(sCodiAcu, "'", "''") & "' ORDER BY SECTOR;"
                 tablaSector = funGene.funADO.SacaTabla(sSql, funAcaro.oArchiLlena.NombreCompleto, 0, "")
 
