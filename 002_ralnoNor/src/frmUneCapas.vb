@@ -468,11 +468,12 @@ Public Class frmUneCapas
 
         'buscamos un fichero
         opeBusqueda = "ESRI Shapefiles (*.shp)|*.shp"
-        oArchivoSHP = New funGene.clsArchivo
+        Dim oArchivoElegido As funGene.clsArchivo = New funGene.clsArchivo
 
-        oArchivoSHP = funGene.funGene.buscaArchivo(False, oArchivoSHP, "Fichero ShapeFile destino...", opeBusqueda, 1, False)(0)
+        oArchivoElegido = funGene.funGene.buscaArchivo(False, oArchivoElegido, "Fichero ShapeFile destino...", opeBusqueda, 1, False)(0)
 
-        If oArchivoSHP.NombreArchivo <> "" And oArchivoSHP.ExtensionArchivo.ToLower = "shp" Then
+        If oArchivoElegido.NombreArchivo <> "" And oArchivoElegido.ExtensionArchivo.ToLower = "shp" Then
+            oArchivoSHP = oArchivoElegido
             Me.txtBuscar_0.Text = oArchivoSHP.NombreCompleto
 
         End If
