@@ -318,6 +318,7 @@ Public Class frmUsoCurvaLlenado
 
             Dim img As System.Drawing.Image = My.Resources.Resources.Header
             Me.TekenAchtergrond(e.Graphics, img, e.CellBounds, 1)
+            img.Dispose()
 
 
             Dim strFormat As StringFormat = New StringFormat()
@@ -374,7 +375,7 @@ Public Class frmUsoCurvaLlenado
 
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)
+            ContextMenuStrip1.Show(DataGridView1, e.Location)
 
         End If
     End Sub
@@ -451,6 +452,9 @@ Public Class frmUsoCurvaLlenado
         Catch ex As Exception
             MessageBox.Show("Error en la importación de la tabla:" & vbCrLf & ex.Message)
 
+        Finally
+            ' openConnection gives Nothing when the file cannot be opened.
+            If connection IsNot Nothing Then connection.Close()
         End Try
     End Sub
 
@@ -542,7 +546,7 @@ Public Class frmUsoCurvaLlenado
                 End If
                 ' The match is a case-insensitive prefix match: "ab" becomes the pattern "AB*".
                 ' Like wildcards typed by the user, such as ?, # and [..], also act as patterns.
-                If CType(mirow.Cells(mystring).Value, String).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
+                If Convert.ToString(mirow.Cells(mystring).Value).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
                     'Clear selected items
                     DataGridView1.ClearSelection()
                     'I change the selection of a line from datagridview
@@ -641,7 +645,12 @@ Public Class frmUsoCurvaLlenado
         'hay que rellenarlo con la tabla de la fuente de origen de datos para tener la estructura de la tabla 
         '(nombre y tipo de las columnas)
         'pero si no se pasan datos, en el datatable no hay nada y luego no se pueden añadir filas a la BBDD
-        dataadapter.Fill(mydataTable)
+        Try
+            dataadapter.Fill(mydataTable)
+        Catch
+            connection.Close()
+            Throw
+        End Try
         'una vez rellenada la estructura, podemos añadir filas
 
         Dim myNewRow As DataRow = mydataTable.NewRow()
@@ -661,6 +670,7 @@ Public Class frmUsoCurvaLlenado
 
         Catch ex As Exception
             MessageBox.Show("Por favor especifique correctamente el parametro NPL", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            connection.Close()
             Exit Sub
 
         End Try
@@ -670,11 +680,12 @@ Public Class frmUsoCurvaLlenado
             ' Fill accepts the rows it loads, so they stay Unchanged. The new row is the only one
             ' Update sends as an insert.
             dataadapter.Update(mydataTable)
-            connection.Close()
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
 
+        Finally
+            connection.Close()
         End Try
     End Sub
 
@@ -695,7 +706,7 @@ Public Class frmUsoCurvaLlenado
 
             ' Every keystroke searches again from the first row and selects the first prefix
             ' match. Empty text gives the pattern "*", which matches the first row.
-            If CType(mirow.Cells(mystring).Value, String).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
+            If Convert.ToString(mirow.Cells(mystring).Value).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
                 'Clear selected items
                 DataGridView1.ClearSelection()
                 'I change the selection of a line from datagridview
