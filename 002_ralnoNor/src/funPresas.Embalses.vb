@@ -401,24 +401,24 @@ Partial Public Module funPresas
                                         row.EndEdit()
 
                                     Else
-                                        MsgBox("No se ha podido grabar la capa con la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont + 1) & "/" & dt.Rows.Count)
+                                        MsgBox("No se ha podido grabar la capa con la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont) & "/" & dt.Rows.Count)
                                     End If
 
                                 Else
-                                    MsgBox("No se ha podido crear el polígono " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont + 1) & "/" & dt.Rows.Count)
+                                    MsgBox("No se ha podido crear el polígono " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont) & "/" & dt.Rows.Count)
                                 End If
 
 
                             Else
-                                MsgBox("No se ha podido calcular la aportación " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont + 1) & "/" & dt.Rows.Count)
+                                MsgBox("No se ha podido calcular la aportación " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont) & "/" & dt.Rows.Count)
                             End If
 
                         Else
-                            MsgBox("No se ha podido calcular la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont + 1) & "/" & dt.Rows.Count)
+                            MsgBox("No se ha podido calcular la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont) & "/" & dt.Rows.Count)
                         End If
 
                     Else
-                        MsgBox("No se ha podido generar la presa " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont + 1) & "/" & dt.Rows.Count)
+                        MsgBox("No se ha podido generar la presa " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & sNomPre & ") " & CStr(nCont) & "/" & dt.Rows.Count)
                     End If
 
                 End If
@@ -431,10 +431,11 @@ Partial Public Module funPresas
             dt.AcceptChanges()
 
         Catch ex As Exception
+            MsgBox("No se han podido grabar los cambios de las presas: " & ex.Message)
 
         End Try
 
-        ' Runs whether or not the Try failed, because the Catch swallows the exception.
+        ' Runs whether or not the Try failed, because the Catch handles the exception.
         Cursor.Current = cursorAnt
 
     End Sub
