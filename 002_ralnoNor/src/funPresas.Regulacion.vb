@@ -151,9 +151,9 @@ Partial Public Module funPresas
                 '
                 chapuCalculaRegulaPresa(nId, nCapa, aPlanoAporta, aPlanoMDemanda, aPlanoRegula, aPlanoRebosa, aPlanoCap, numDias)
                 If bGrabaTabla Then
-                    ' The name has only minute resolution, so an existing table with the same name
-                    ' is dropped before it is created again.
-                    sTabla = "SALIDA_" & Format(Now(), "yyyyMMdd_HHmm")
+                    ' The name holds the dam and has only minute resolution, so an existing table
+                    ' with the same name is dropped before it is created again.
+                    sTabla = "SALIDA_" & sArchiTemp & "_" & Format(Now(), "yyyyMMdd_HHmm")
                     If funADO.existeTabla(oCon, sTabla) Then
                         funADO.borraTabla(oCon, sTabla)
                     End If
