@@ -232,6 +232,7 @@ Partial Public Module funPresas
             Catch ex As Exception
                 ' A missing file or a bad line skips the rest of that basin. Rows already read
                 ' from it stay in dtPresas and are still saved.
+                If leexml IsNot Nothing Then leexml.Close()
                 Continue For
             End Try
         Next
@@ -402,6 +403,6 @@ Partial Public Module funPresas
         capa = creaCapaShape(eseTipo, nomCapa, cbd, colFichs, listaConValores)
 
         rutaCapa = oArchi.NombreCompleto
-        capa.ficheroCapaEscribe(New clsArchivo(rutaCapa, "", "", ""))
+        Return capa.ficheroCapaEscribe(New clsArchivo(rutaCapa, "", "", ""))
     End Function
 End Module
