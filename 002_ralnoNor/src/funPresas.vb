@@ -177,8 +177,8 @@ Partial Public Module funPresas
         ' drop out instead of appearing with NUMDATOS 0.
         miSQL &= "FROM CL_EST_CLIMAT LEFT JOIN CL_PRECIP_DIARIA "
         miSQL &= "  ON CL_EST_CLIMAT.C_CLIMA = CL_PRECIP_DIARIA.C_CLIMA "
-        miSQL &= "WHERE FH_MEDIDA >= " & sComilla & sFechaIni & sComilla & " "
-        miSQL &= "  AND FH_MEDIDA <= " & sComilla & sFechaFin & sComilla & " "
+        miSQL &= "WHERE FH_MEDIDA >= " & sComilla & sFechaIni.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " "
+        miSQL &= "  AND FH_MEDIDA <= " & sComilla & sFechaFin.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " "
         miSQL &= "GROUP BY "
         miSQL &= "CL_EST_CLIMAT.C_CLIMA,"
         miSQL &= "CL_EST_CLIMAT.NOMBRE_EST,"
@@ -647,6 +647,7 @@ TalMaNoSale:
             '--------------------------------------------------------
             If miDistanciaMin = 1000 Then
                 ' If no chord was found in the sweep, the refinement is skipped.
+                miListaDePuntosAux = New ArrayList
                 GoTo Vacio
             Else
                 If Incr_I > 1 Then
@@ -717,6 +718,7 @@ TalMaNoSale:
                 Incr_I = -Incr_I
             Case Else
                 System.Diagnostics.Debugger.Break()
+                miListaDePuntosAux = New ArrayList
                 GoTo Vacio
         End Select
         '
