@@ -23,8 +23,8 @@ Partial Public Module funPresas
         ' For each row of PRESAS_DEFINITIVAS_2008_09 with ELI_MANU = 0 and ID below 1000, this
         ' builds the dam and its catchment, simulates daily storage and writes the results back
         ' into that row. Every row is saved by the one Update after the loop. Any exception goes
-        ' to the empty Catch, so Update is skipped and no row from the run is saved. The cursor is
-        ' still restored afterwards.
+        ' to the Catch, which shows it; Update is skipped and no row from the run is saved. The
+        ' cursor is still restored afterwards.
         Dim captura As Cursor = Cursor.Current
 
         Dim aListaCuencas As New ArrayList
@@ -218,7 +218,7 @@ Partial Public Module funPresas
                                 vPresaOrig.nRegulacion = nRegula
 
 
-                                vPresaOrig.nConAgua = Round(nDias * 100 / aOriPRIM3_2008.Length - 1, 1)
+                                vPresaOrig.nConAgua = Round(nDias * 100 / (aOriPRIM3_2008.Length - 1), 1)
 
                                 'Debo generar la cuenca...
                                 Dim aListas2 As New ArrayList
@@ -338,25 +338,25 @@ Partial Public Module funPresas
                                         ' Failures only show a message, which waits until
                                         ' dismissed, and the loop then continues with the next
                                         ' dam.
-                                        MsgBox("No se ha podido grabar la capa con la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                                        MsgBox("No se ha podido grabar la capa con la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
 
                                     End If
                                 Else
-                                    MsgBox("No se ha podido crear el polígono " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                                    MsgBox("No se ha podido crear el polígono " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
 
                                 End If
                             Else
-                                MsgBox("No se ha podido cargar la demanda " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                                MsgBox("No se ha podido cargar la demanda " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
                             End If
                         Else
-                            MsgBox("No se ha podido calcular la aportación " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                            MsgBox("No se ha podido calcular la aportación " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
                         End If
                     Else
-                        MsgBox("No se ha podido calcular la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                        MsgBox("No se ha podido calcular la cuenca " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
 
                     End If
                 Else
-                    MsgBox("No se ha podido generar la presa " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos + 1 & "/" & oDataTable.Rows.Count)
+                    MsgBox("No se ha podido generar la presa " & Format(Now, "dd/MM/yyyy HH:mm") & " - (" & nombPresa & ") " & nPos & "/" & oDataTable.Rows.Count)
 
                 End If
 siguePresa:
@@ -368,7 +368,7 @@ siguePresa:
             oDataTable.AcceptChanges()
 
         Catch ex As Exception
-
+            MsgBox("No se han podido calcular las presas " & Format(Now, "dd/MM/yyyy HH:mm") & " - " & ex.Message)
         End Try
 
         Cursor.Current = captura
