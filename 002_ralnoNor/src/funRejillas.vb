@@ -61,8 +61,9 @@ Public Module funRejillas
 
             Next
         Next
-        brimeTec.funMDT.EscrituraBinaria(oArchiPen.NombreCompleto, oMDTpen)
-        brimeTec.funMDT.EscrituraBinaria(oArchiOri.NombreCompleto, oMDTori)
+        ' And, not AndAlso: both grids are written even when the first write fails.
+        Return brimeTec.funMDT.EscrituraBinaria(oArchiPen.NombreCompleto, oMDTpen) And
+               brimeTec.funMDT.EscrituraBinaria(oArchiOri.NombreCompleto, oMDTori)
 
     End Function
 #End Region
@@ -283,20 +284,18 @@ Public Module funRejillas
                 ReDim dato(vectorAlti.Count)
 
                 nPos = 1
-                paso = nOrigen
-                ' The abscissa starts at nOrigen and grows by the X or Y part of each step, not by
+                ' The abscissa is nOrigen plus the point's X or Y offset from the first point, not
                 ' the distance walked. Example: at 45 degrees with a step of 10, each point adds
-                ' about 7.07.
-                If bEsY Then
-                    nPasoX = nDy
-                Else
-                    nPasoX = nDx
-                End If
+                ' about 7.07, and a point dropped outside the grid leaves its gap.
                 For Each punDeQuien In vectorAlti
+                    If bEsY Then
+                        paso = nOrigen + CType(puntos(nPos - 1), Drawing.PointF).Y - CType(puntos(0), Drawing.PointF).Y
+                    Else
+                        paso = nOrigen + CType(puntos(nPos - 1), Drawing.PointF).X - CType(puntos(0), Drawing.PointF).X
+                    End If
                     alt(nPos) = paso
                     dato(nPos) = punDeQuien.z
                     nPos = nPos + 1
-                    paso = paso + nPasoX
                 Next
 
                 ' Creo la serie
