@@ -59,6 +59,7 @@ Imports System.Collections
 
     Public Sub Remove(ByVal value As Column)
         List.Remove(value)
+        RemoveHandler value.Changed, AddressOf OnChanged
         OnChanged(Me, New EventArgs)
     End Sub
 
