@@ -68,12 +68,14 @@
     'Insert
     Public Sub Insert(ByVal index As Integer, ByVal value As Item)
         List.Insert(index, value)
+        AddHandler value.MouseDown, AddressOf OnMouseDown
         Call OnChanged(Me, New EventArgs)
     End Sub
 
     'Remove
     Public Sub Remove(ByVal value As Item)
         List.Remove(value)
+        RemoveHandler value.MouseDown, AddressOf OnMouseDown
         Call OnChanged(Me, New EventArgs)
     End Sub
 
@@ -86,6 +88,9 @@
     Public Shadows Sub Clear()
         ' Shadows only hides the base Clear. A call through CollectionBase skips the Changed
         ' event.
+        For Each o As Item In Me.InnerList
+            RemoveHandler o.MouseDown, AddressOf OnMouseDown
+        Next
         Call MyBase.Clear()
         Call OnChanged(Me, New EventArgs)
     End Sub
