@@ -96,6 +96,8 @@
     'Insert
     Public Sub Insert(ByVal index As Integer, ByVal value As Node)
         List.Insert(index, value)
+        AddHandler value.Changed, AddressOf OnChanged
+        AddHandler value.MouseDown, AddressOf OnMouseDown
         Call OnChanged(Me, New EventArgs)
     End Sub
 
@@ -110,6 +112,8 @@
         ' without a view skip this, and SelectedNodes itself is such a collection.
         If mView IsNot Nothing Then value.Selected = False
         List.Remove(value)
+        RemoveHandler value.Changed, AddressOf OnChanged
+        RemoveHandler value.MouseDown, AddressOf OnMouseDown
         Call OnChanged(Me, New EventArgs)
     End Sub
 
@@ -117,6 +121,11 @@
     Public Shadows Sub Clear()
         ' Shadows only hides the base Clear. A call made through a CollectionBase reference runs
         ' the base Clear, with no Changed event.
+        For Each o As Node In Me.InnerList.ToArray()
+            If mView IsNot Nothing Then o.Selected = False
+            RemoveHandler o.Changed, AddressOf OnChanged
+            RemoveHandler o.MouseDown, AddressOf OnMouseDown
+        Next
         Call MyBase.Clear()
         Call OnChanged(Me, New EventArgs)
     End Sub

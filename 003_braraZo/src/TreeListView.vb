@@ -124,11 +124,11 @@ Partial Public Class TreeListView
 
     'Clear
     Public Sub Clear()
-        ' The root Clear does not deselect nodes one by one, so both selection lists are emptied
-        ' here directly.
+        ' The root Clear deselects only the root nodes, so both selection lists are emptied here
+        ' afterwards.
+        mNodes.Clear()
         mSelectedNodes.Clear()
         mSelectedItems.Clear()
-        mNodes.Clear()
         Me.Invalidate()
     End Sub
 
