@@ -138,9 +138,9 @@ Partial Public Class __ctlCalendario
     ' is valid.
     dFec = New Date(dPrimero.Year, dPrimero.Month, dPrimero.Day + 6)
     k = i + (nAnchoCelda * 8)
-    ' The next first Monday lies in row one when the date literal falls on a Monday, else in row
-    ' two. k jumps eight cell widths, past this month's seven columns into the next month.
-    If (#2/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    ' The next first Monday lies in row one when that month's 1st in elYear falls on a Monday, else
+    ' in row two. k jumps eight cell widths, past this month's seven columns into the next month.
+    If (New Date(elYear, 2, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -151,7 +151,7 @@ Partial Public Class __ctlCalendario
     '--El primer Mes
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#3/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 3, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -163,7 +163,7 @@ Partial Public Class __ctlCalendario
     '--El Segundo Mes
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#4/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 4, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -228,7 +228,7 @@ Partial Public Class __ctlCalendario
 
     dFec = New Date(aPrimerLunes(5).Year, aPrimerLunes(5).Month, aPrimerLunes(5).Day + 6)
     k = i + (nAnchoCelda * 8)
-    If (#6/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 6, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -241,7 +241,7 @@ Partial Public Class __ctlCalendario
     '--El Segundo Mes
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#7/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 7, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -252,7 +252,7 @@ Partial Public Class __ctlCalendario
     '--El Tercer Mes
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#8/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 8, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -315,7 +315,7 @@ Partial Public Class __ctlCalendario
 
     dFec = New Date(aPrimerLunes(9).Year, aPrimerLunes(9).Month, aPrimerLunes(9).Day + 6)
     k = i + (nAnchoCelda * 8)
-    If (#10/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 10, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -326,7 +326,7 @@ Partial Public Class __ctlCalendario
 
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#11/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 11, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -338,7 +338,7 @@ Partial Public Class __ctlCalendario
 
     dFec = New Date(dFec.Year, dFec.Month, dFec.Day + 6)
     k = punto.X + (nAnchoCelda * 8)
-    If (#12/1/2015#.DayOfWeek = DayOfWeek.Monday) Then
+    If (New Date(elYear, 12, 1).DayOfWeek = DayOfWeek.Monday) Then
       punto = buscaPrimerLunes(ppYUlt, ppYUlt, k, k + 100, dFec)
     Else
       punto = buscaPrimerLunes(ppYUlt1, ppYUlt1, k, k + 100, dFec)
@@ -438,6 +438,7 @@ Partial Public Class __ctlCalendario
     ' Every resize re-imposes 4 by 3, since iniciaControl steps across four months per band and
     ' down three bands.
     Me.CalendarDimensions = New Size(4, 3)
+    MyBase.OnSizeChanged(e)
 
   End Sub
 
@@ -483,8 +484,9 @@ Partial Public Class __ctlCalendario
     ' Runs after the base has handled WM_PAINT, so pintaMe handlers draw over the finished native
     ' painting across the whole control.
     If m.Msg = WM_PAINT Then
-      Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
-      OnPaint(New PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+      Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+        OnPaint(New PaintEventArgs(g, New Rectangle(0, 0, Me.Width, Me.Height)))
+      End Using
 
     End If
   End Sub
