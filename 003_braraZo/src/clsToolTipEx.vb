@@ -59,7 +59,10 @@ Public Class clsToolTipEx
         If (Me.IsBalloon) Then
             '-- no change
         Else
-            Dim textSize As SizeF = e.AssociatedControl.CreateGraphics().MeasureString(GetToolTip(e.AssociatedControl), miLetra)
+            Dim textSize As SizeF
+            Using g As Graphics = e.AssociatedControl.CreateGraphics()
+                textSize = g.MeasureString(GetToolTip(e.AssociatedControl), miLetra)
+            End Using
             ' Padding example: measured text of 100x20 becomes a 120x22 tooltip.
             e.ToolTipSize = New Size(Convert.ToInt32(textSize.Width * 1.2), Convert.ToInt32(textSize.Height * 1.1))
         End If
