@@ -152,6 +152,7 @@ Private mSelectedImage As Image
             ' A 1-pixel pen draws the right and bottom edges at x+width and y+height. Subtracting
             ' 1 keeps them inside the client area.
             g.DrawRectangle(borderPen, 0, 0, Width - 1, Height - 1)
+            borderPen.Dispose()
         End If
 
         useImage = Nothing
@@ -308,6 +309,8 @@ Private mSelectedImage As Image
         End If
 
         Dim rectText As RectangleF = New RectangleF(pf.X, pf.Y, textSize.Width, textSize.Height)
+        Dim hoverBrush As New SolidBrush(HoverForeColor)
+        Dim textBrush As New SolidBrush(usetextColor)
 
         ' A disabled button draws embossed text in the Control colour inside rectText, whatever
         ' the hover state.
@@ -322,39 +325,41 @@ Private mSelectedImage As Image
                 If Not HoverForeColor.Equals(Color.Empty) Then
                     If mouseOverControl AndAlso Not leftMouseClick Then
                         'Draw raised text
-                        e.Graphics.DrawString(usetext, Font, New SolidBrush(HoverForeColor), pf.X - 1, pf.Y - 3)
+                        e.Graphics.DrawString(usetext, Font, hoverBrush, pf.X - 1, pf.Y - 3)
                     ElseIf mouseOverControl AndAlso leftMouseClick Then
                         'Draw normal text
-                        g.DrawString(usetext, Font, New SolidBrush(HoverForeColor), pf)
+                        g.DrawString(usetext, Font, hoverBrush, pf)
                     ElseIf mouseOverControl AndAlso Not blnClicked Then
                         'Draw raised text
-                        e.Graphics.DrawString(usetext, Font, New SolidBrush(HoverForeColor), pf.X - 1, pf.Y - 3)
+                        e.Graphics.DrawString(usetext, Font, hoverBrush, pf.X - 1, pf.Y - 3)
                     ElseIf Not mouseOverControl Then
                         'Draw normal text
-                        g.DrawString(usetext, Font, New SolidBrush(HoverForeColor), pf)
+                        g.DrawString(usetext, Font, hoverBrush, pf)
                     End If
                 Else
                     ' The raised text is offset 1 px left and 3 px up, compared with 1 px up for
                     ' the image.
                     If mouseOverControl AndAlso Not leftMouseClick Then
                         'Draw raised text
-                        e.Graphics.DrawString(usetext, Font, New SolidBrush(usetextColor), pf.X - 1, pf.Y - 3)
+                        e.Graphics.DrawString(usetext, Font, textBrush, pf.X - 1, pf.Y - 3)
                     ElseIf mouseOverControl AndAlso leftMouseClick Then
                         'Draw normal text
-                        g.DrawString(usetext, Font, New SolidBrush(usetextColor), pf)
+                        g.DrawString(usetext, Font, textBrush, pf)
                     ElseIf mouseOverControl AndAlso Not blnClicked Then
                         'Draw raised text
-                        e.Graphics.DrawString(usetext, Font, New SolidBrush(usetextColor), pf.X - 1, pf.Y - 3)
+                        e.Graphics.DrawString(usetext, Font, textBrush, pf.X - 1, pf.Y - 3)
                     ElseIf Not mouseOverControl Then
                         'Draw normal text
-                        g.DrawString(usetext, Font, New SolidBrush(usetextColor), pf)
+                        g.DrawString(usetext, Font, textBrush, pf)
                     End If
                 End If
             Else
                 'Draw forecolor text
-                g.DrawString(usetext, Font, New SolidBrush(usetextColor), pf)
+                g.DrawString(usetext, Font, textBrush, pf)
             End If
         End If
+        hoverBrush.Dispose()
+        textBrush.Dispose()
     End Sub
 
     ''' <summary>
