@@ -20,6 +20,7 @@ Partial Public Class ctlBotonPer
     Private mGradiente As tipoGradiente = tipoGradiente.Estrella
     Private bDegradado As Boolean
     Private tipoBoton As FormaBoton
+    Private mPadreAnterior As Control
 
     Public Sub New()
         ' Repaints on resize, and does all drawing in OnPaint through a double buffer to avoid
@@ -29,7 +30,7 @@ Partial Public Class ctlBotonPer
     End Sub
 
     '' ---------------------------------------------------------------------------------
-    <System.ComponentModel.Browsable(True), DefaultValue(GetType(Color), "InactiveCaptionText")> _
+    <System.ComponentModel.Browsable(True), DefaultValue(GetType(Color), "221, 236, 254")> _
     Public Property BackColor1 As Color
         Get
             Return Me.mBackColor1
@@ -43,7 +44,7 @@ Partial Public Class ctlBotonPer
     End Property
 
     '' ---------------------------------------------------------------------------------
-    <System.ComponentModel.Browsable(True), DefaultValue(GetType(Color), "InactiveCaption")> _
+    <System.ComponentModel.Browsable(True), DefaultValue(GetType(Color), "129, 169, 226")> _
     Public Property BackColor2 As Color
         Get
             Return Me.mBackColor2
@@ -93,7 +94,7 @@ Partial Public Class ctlBotonPer
     '' DESCRIPCION: Propiedad que indica el tipo de Boton
     '' Usada para definir el tipo de boton a crear
     '' ----------------------------------------------------------------------------------
-    <System.ComponentModel.Browsable(True), DefaultValue(GetType(Boolean), "1")> _
+    <System.ComponentModel.Browsable(True), DefaultValue(GetType(FormaBoton), "Normal")> _
     Public Property Tipo As FormaBoton
         Get
             Return Me.tipoBoton
@@ -140,6 +141,10 @@ Partial Public Class ctlBotonPer
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         ' The background is copied from the parent, so this control must repaint whenever the
         ' parent repaints the area underneath it.
+        If mPadreAnterior IsNot Nothing Then
+            RemoveHandler mPadreAnterior.Invalidated, AddressOf Me.Parent_Invalidated
+        End If
+        mPadreAnterior = Me.Parent
         If Me.Parent IsNot Nothing Then
             AddHandler Me.Parent.Invalidated, AddressOf Me.Parent_Invalidated
         End If
@@ -288,16 +293,19 @@ Partial Public Class ctlBotonPer
             End If 'Me.buttonPressed = True
 
             ' Dibuja el borde
-            Dim lb As New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, c, c1, 45.0F)
-            gDibuja(e.Graphics, New Pen(lb, grosorBorde), r)
+            Using lb As New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, c, c1, 45.0F)
+                gDibuja(e.Graphics, New Pen(lb, grosorBorde), r)
+            End Using
 
             ' Mostrando la sombra en las esquinas
             If Me.buttonCheked Then
                 gDibuja(e.Graphics, New Pen(Color.FromArgb(125, System.Drawing.Color.Yellow)), r)
-                e.Graphics.FillEllipse(New SolidBrush(Color.AliceBlue), r.X, r.Y, 1, 1)
-                e.Graphics.FillEllipse(New SolidBrush(Color.AliceBlue), r.X, r.Height, 1, 1)
-                e.Graphics.FillEllipse(New SolidBrush(Color.AliceBlue), r.Width, r.Y, 1, 1)
-                e.Graphics.FillEllipse(New SolidBrush(Color.Blue), r.Width, r.Height, 1, 1)
+                Using bAlice As New SolidBrush(Color.AliceBlue), bAzul As New SolidBrush(Color.Blue)
+                    e.Graphics.FillEllipse(bAlice, r.X, r.Y, 1, 1)
+                    e.Graphics.FillEllipse(bAlice, r.X, r.Height, 1, 1)
+                    e.Graphics.FillEllipse(bAlice, r.Width, r.Y, 1, 1)
+                    e.Graphics.FillEllipse(bAzul, r.Width, r.Height, 1, 1)
+                End Using
             End If
             colorTexto = Me.ForeColor
         Else
