@@ -96,9 +96,10 @@ Public Class frmNotas
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Try
-            ' Any printing error is discarded without notice.
+            ' Any printing error is reported to the user.
             CtlRichTextBoxPrint1.Print()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -106,10 +107,11 @@ Public Class frmNotas
         Me.ShowInTaskbar = False
         Establecer_Idioma()
         ' The stored rectangle is applied again on load. If Ventana was never set or every value
-        ' was rejected, this applies the default empty rectangle over the designer location and
-        ' size.
-        Me.Location = New Point(_rectangulo.X, _rectangulo.Y)
-        Me.Size = New Size(_rectangulo.Width, _rectangulo.Height)
+        ' was rejected, the designer location and size are kept.
+        If Not _rectangulo.IsEmpty Then
+            Me.Location = New Point(_rectangulo.X, _rectangulo.Y)
+            Me.Size = New Size(_rectangulo.Width, _rectangulo.Height)
+        End If
     End Sub
 
     Private Sub frmNotas_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
