@@ -147,26 +147,30 @@ Public Class frmArchivo
                 End If
             Case 2
                 oDialF = New FolderBrowserDialog
-                ' The current directory is saved before the folder dialog so it can be restored
-                ' when bRestoreDirectory is set.
-                sCadVaria = CurDir()
-                oDialF.Description = APLI_GENE_AVISO104 & "..."
-                oDialF.ShowNewFolderButton = False
-                oDialF.RootFolder = Environment.SpecialFolder.MyComputer
-                miResult = oDialF.ShowDialog(Me)
-                If miResult = DialogResult.Cancel Then : Return
-                Else
-                    If miResult <> DialogResult.OK Or oDialF.SelectedPath = "" Then : Return
+                Try
+                    ' The current directory is saved before the folder dialog so it can be restored
+                    ' when bRestoreDirectory is set.
+                    sCadVaria = CurDir()
+                    oDialF.Description = APLI_GENE_AVISO104 & "..."
+                    oDialF.ShowNewFolderButton = False
+                    oDialF.RootFolder = Environment.SpecialFolder.MyComputer
+                    miResult = oDialF.ShowDialog(Me)
+                    If miResult = DialogResult.Cancel Then : Return
+                    Else
+                        If miResult <> DialogResult.OK Or oDialF.SelectedPath = "" Then : Return
+                        End If
                     End If
-                End If
 
-                If bRestoreDirectory Then
-                    ChDir(sCadVaria)
-                End If
+                    If bRestoreDirectory Then
+                        ChDir(sCadVaria)
+                    End If
 
-                oArchivo.NombreCompleto = oDialF.SelectedPath
-                txtBuscar(Index).Text = oArchivo.NombreCompleto
-                RenomBoton()
+                    oArchivo.NombreCompleto = oDialF.SelectedPath
+                    txtBuscar(Index).Text = oArchivo.NombreCompleto
+                    RenomBoton()
+                Finally
+                    oDialF.Dispose()
+                End Try
         End Select
     End Sub
     Private Sub frmArchivo_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
