@@ -34,6 +34,7 @@ Public Class frmAviso
 
             Dim miG As Drawing.Graphics = Me.CreateGraphics
             nAnchoTexto = CInt(miG.MeasureString(sTexto.Texto, Me.Font).Width)
+            miG.Dispose()
 
             ' The width is clamped between 100 and the screen width, and the height is one fifth
             ' of it. For example, text 600 px wide gives a 600x120 form, and text 50 px wide gives
