@@ -192,7 +192,9 @@ Public Class frmColorPicker
         g.Clear(Me.picColores.BackColor)
         ' The frame lies 2 pixels outside each edge: a 25-pixel swatch at (10, 10) gets a 29 by 29
         ' frame at (8, 8).
-        g.DrawRectangle(New Pen(Color.Black, 2), CInt(picPic.Left - 2), CInt(picPic.Top - 2), CInt(picPic.Width + 4), CInt(picPic.Height + 4))
+        Using p As New Pen(Color.Black, 2)
+            g.DrawRectangle(p, CInt(picPic.Left - 2), CInt(picPic.Top - 2), CInt(picPic.Width + 4), CInt(picPic.Height + 4))
+        End Using
         ' Para que se libere la memoria 
         g.Dispose()
     End Sub
@@ -204,22 +206,22 @@ Public Class frmColorPicker
 
         Dim nH As Integer = 25
         Dim nW As Integer = nH
-        Me.Left = nH
-        Me.Top = nH
+        Dim nLeft As Integer = nH
+        Dim nTop As Integer = nH
         Dim i As Integer
         For i = 0 To numPic - 1
 
             ' Eight swatches per row, 25 pixels square with a 5-pixel gap, starting at 10. For
             ' example, swatch 9 sits at (40, 40).
             If i Mod 8 = 0 Then
-                Me.Left = 10
+                nLeft = 10
             Else
-                Me.Left = Me.Left + (nH + 5)
+                nLeft = nLeft + (nH + 5)
             End If
-            Me.Top = 10 + (i \ 8) * (nH + 5)
+            nTop = 10 + (i \ 8) * (nH + 5)
             Dim oPictureBox As New PictureBox
             With oPictureBox
-                .Left = Me.Left : .Top = Me.Top : .Width = nH : .Height = nW
+                .Left = nLeft : .Top = nTop : .Width = nH : .Height = nW
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 ' Load looks up "picColor_0" by this name, and recuadraPic takes the index from
                 ' it.
