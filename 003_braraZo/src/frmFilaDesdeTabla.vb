@@ -334,7 +334,13 @@ Public Class frmFilaDesdeTabla
             dgvr = Me.DataGridView1.Rows(i)
             If Not IsDBNull(dgvr.Cells(Campo).Value) Then
                 Dim prueba As String = CStr(dgvr.Cells(Campo).Value).ToUpper
-                If prueba Like (Me.ToolStripTextBox2.Text + "*").ToUpper Then
+                Dim coincide As Boolean
+                Try
+                    coincide = prueba Like (Me.ToolStripTextBox2.Text + "*").ToUpper
+                Catch ex As ArgumentException
+                    Exit Sub
+                End Try
+                If coincide Then
                     Me.DataGridView1.ClearSelection()
                     dgvr.Selected = True
                     Me.DataGridView1.FirstDisplayedScrollingRowIndex = dgvr.Index
@@ -442,7 +448,7 @@ Public Class frmFilaDesdeTabla
 
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)  ' e.Location es donde ha pinchado el ratón
+            ContextMenuStrip1.Show(Me.DataGridView1, e.Location)  ' e.Location es donde ha pinchado el ratón
         End If
     End Sub
 
@@ -491,7 +497,9 @@ Public Class frmFilaDesdeTabla
 
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
         ' Needs a current row; the search starts one row below it.
-        busquedaRegular(Me.DataGridView1.CurrentRow.Index + 1)
+        If Not Me.DataGridView1.CurrentRow Is Nothing Then
+            busquedaRegular(Me.DataGridView1.CurrentRow.Index + 1)
+        End If
     End Sub
 
     Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton9.Click
@@ -511,6 +519,9 @@ Public Class frmFilaDesdeTabla
     Private Sub ToolStripTextBox3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripTextBox3.TextChanged
         Dim criterio As String = ""
 
+        If Me.dv Is Nothing Then
+            Exit Sub
+        End If
 
         ' String columns get a prefix LIKE with single quotes doubled, e.g. O'Br gives [Nombre]
         ' like 'O''Br%'. Other types compare with = against the raw text, and empty text clears
