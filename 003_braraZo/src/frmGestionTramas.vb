@@ -132,6 +132,7 @@ Public Class frmGestionTramas
                     If Opc = System.Windows.Forms.DialogResult.Yes Then
                         ' Saving reuses the Accept path.
                         btnAceptar_Click(btnAceptar_1, e)
+                        Exit Sub
                     ElseIf Opc = System.Windows.Forms.DialogResult.Cancel Then
                         ' Keeps the dialog open; FormClosing sees this flag and cancels the close.
                         bOtraVezNo = True
