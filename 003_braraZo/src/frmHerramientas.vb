@@ -79,6 +79,7 @@ Public Class frmHerramientas
                 bReturn = MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 If bReturn = DialogResult.Yes Then
                     cerrarFormu(True)
+                    Exit Sub
                 ElseIf bReturn = DialogResult.Cancel Then
                     bOtraVezNo = True
                     Exit Sub
