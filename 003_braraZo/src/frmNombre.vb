@@ -109,9 +109,9 @@ Public Class frmNombre
             .SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, BoundsSpecified.Location)
         End With
 
-        ' The box is read-only, but setting it in iniFormu still raises TextChanged, which
+        ' The box is editable, and setting it in iniFormu raises TextChanged, which
         ' refreshes the Accept button.
-        txtDatos_1.ReadOnly = True
+        txtDatos_1.ReadOnly = False
         txtDatos_1.BackColor = SystemColors.Info
 
         iniFormu()
