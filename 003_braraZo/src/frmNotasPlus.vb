@@ -171,7 +171,7 @@ Public Class frmNotasPlus
                 Clipboard.SetText(sInforme)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End If
 
@@ -182,6 +182,7 @@ Public Class frmNotasPlus
         Try
             CtlRichTextBoxPrint1.Print()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
