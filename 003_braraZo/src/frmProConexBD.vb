@@ -234,7 +234,8 @@ Public Class frmProConexBD
     End Sub
 
     Private Sub TB_TextChanged(sender As Object, e As EventArgs) Handles TBbasedatos.TextChanged, TBficheroMDB.TextChanged, _
-            TBpassword_1.TextChanged, TBpassword_2.TextChanged, TBservidor.TextChanged, TBusuario_1.TextChanged, TBusuario_2.TextChanged
+            TBpassword_1.TextChanged, TBpassword_2.TextChanged, TBservidor.TextChanged, TBusuario_1.TextChanged, TBusuario_2.TextChanged, _
+            TBConexion.TextChanged
         cambiaBoton(True)
     End Sub
 End Class
