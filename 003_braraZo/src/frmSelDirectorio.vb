@@ -119,7 +119,8 @@ SalirdeAcet:
         My.Computer.FileSystem.CreateDirectory(dir2)
       Else
         ' Declining creation falls back to the parent folder, e.g. "C:\Datos\Nuevo" gives
-        ' "C:\Datos", but "C:\Datos\" gives "C:\Datos".
+        ' "C:\Datos", and "C:\Datos\Nuevo\" also gives "C:\Datos".
+        dir2 = dir2.TrimEnd("\"c)
         dir2 = dir2.Substring(0, dir2.LastIndexOf("\"))
       End If
     End If
@@ -147,6 +148,8 @@ SalirdeAcet:
       End With
 
     End If
+
+    dlg.Dispose()
 
     ' An empty result stays empty, so DaButi below disables Accept.
     If dir2.Length > 0 Then
