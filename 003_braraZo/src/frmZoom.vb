@@ -43,6 +43,7 @@ Public Class frmZoom
         XX = factorEscala    'GUARDAR EL VALOR ANTERIOR
         XX = funGene.funMates.fMax(CSng(TrackBar1.Minimum), funGene.funMates.fMin(XX, CSng(TrackBar1.Maximum)))
         TrackBar1.Value = CInt(XX)
+        Return True
     End Function
     Private Sub validaText1()
         Dim YypeFactor1 As Single
