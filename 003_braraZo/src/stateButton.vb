@@ -14,8 +14,8 @@ Public Class stateButton
         Disabled
     End Enum
 
-    Private Shared mStatus As stat = stat.Normal
-    Private Shared mColorFondo As Color = Color.FromKnownColor(KnownColor.Control)
+    Private mStatus As stat = stat.Normal
+    Private mColorFondo As Color = Color.FromKnownColor(KnownColor.Control)
 
     Sub New()
         ' Llamada necesaria para el diseñador.
@@ -85,7 +85,7 @@ Public Class stateButton
                     PictureBox1.Left = -PictureBox1.Image.Width * 3 / 4
             End Select
         End If
-        e.Graphics.Dispose()
+        MyBase.OnPaint(e)
     End Sub
 
     ' Let's manage the states of the button with some events
@@ -181,7 +181,7 @@ Public Class stateButton
         For n As Integer = 0 To ctrl.Controls.Count - 1
             If TypeOf ctrl.Controls(n) Is stateButton Then
                 nctrl = ctrl.Controls(n)
-                nctrl.Status = stat.Normal
+                If nctrl.Status <> stat.Disabled Then nctrl.Status = stat.Normal
                 nctrl.Refresh()
             End If
         Next
