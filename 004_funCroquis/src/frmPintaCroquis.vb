@@ -178,6 +178,8 @@ Public Class frmPintaCroquis
                     ' passed back to the next preview.
                     PageSettingsImagen = mdlgPreview.miPageSettings
                 End If
+                mdlgPreview.Dispose()
+                pd.Dispose()
             Case 6
                 ' Each step scales by 25%. For example, a height of 400 becomes 500 here and 300
                 ' when shrinking. Shrinking and then enlarging does not return to the start: 400
@@ -235,6 +237,13 @@ Public Class frmPintaCroquis
         bMeMeto = True
 
         daButi()
+    End Sub
+
+    Private Sub frmPintaCroquis_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If elToolTip IsNot Nothing Then
+            elToolTip.Dispose()
+            elToolTip = Nothing
+        End If
     End Sub
 
     Private Sub frmPintaCroquis_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
