@@ -657,7 +657,7 @@ Public Class frmSelecCroquis
 
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView_1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)
+            ContextMenuStrip1.Show(DataGridView_1, e.Location)
         End If
     End Sub
 
@@ -777,6 +777,16 @@ Public Class frmSelecCroquis
                                         modificaPunto(miProyecto, elCroquis)
 
                                         miProyecto.sustituyeCroquis(indi - 1, elCroquis, False)
+
+                                        bMeMeto = False
+                                        Me.cargaTabla()
+                                        If DataGridView_1.Rows.Count > 0 Then
+                                            ind = fMax(Of Integer)(0, fMin(Of Integer)(ind, DataGridView_1.Rows.Count - 1))
+                                            DataGridView_1.CurrentCell = DataGridView_1.Item(1, ind)
+                                            DataGridView_1.CurrentRow.Selected = True
+                                        End If
+                                        bMeMeto = True
+                                        Me.escribeEnTSTB(CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager))
 
                                         miProyecto.HayCambios = True
 
