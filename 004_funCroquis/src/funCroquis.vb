@@ -302,7 +302,6 @@ Public Module funCroquis
                     ' match exactly to join.
                     For j = 0 To nTubos - 1
                         If aTubos(j).nDesde = nHasta And aTubos(j).nEntubo = 0 Then
-                            nOrden = CByte(nOrden + 1)
                             bSeguido = False
 
                             ' A casing piece of the same diameter extends the string, and the scan
@@ -312,12 +311,14 @@ Public Module funCroquis
                             Select Case aTubos(j).nTipo
                                 Case 1, Is > 10
                                     If aTubos(j).nDiam = nDiam Then
+                                        nOrden = CByte(nOrden + 1)
                                         aTubos(j).nEntubo = nEntubo
                                         aTubos(j).nOrdenTubo = nOrden
                                         bSeguido = True
                                     End If
                                 Case 5
                                     If aTubos(j).nDiam = nDiam Then
+                                        nOrden = CByte(nOrden + 1)
                                         aTubos(j).nEntubo = nEntubo
                                         aTubos(j).nOrdenTubo = nOrden
                                     End If
@@ -353,7 +354,7 @@ Public Module funCroquis
                 ' largest diameter, rounded. Example: pieces of 150, 200 and 300 get 1, 2 and 3.
                 For i = nDiamMin To nDiamMax
                     For j = 0 To nTubos - 1
-                        If aTubos(j).nDiam = i And (aTubos(j).nTipo = 1 Or aTubos(j).nTipo > 10) And aTubos(j).nInterior = 0 Then
+                        If Math.Round(aTubos(j).nDiam) = i And (aTubos(j).nTipo = 1 Or aTubos(j).nTipo > 10) And aTubos(j).nInterior = 0 Then
                             nSuperior += 1
                             aTubos(j).nInterior = CByte(nSuperior)
                         End If
@@ -480,7 +481,7 @@ Public Module funCroquis
                     Case 3
                         nDiamIni1 = tuberia.nDiam
                     Case 4
-                        nDiamIni1 = laListaTubos(nUltimo - 1).nDiam
+                        nDiamIni1 = laListaTubos(nUltimo).nDiam
                     Case 5
                         nDiamIni1 = 0
                 End Select
@@ -528,9 +529,8 @@ Public Module funCroquis
                 End If
 
                 ' Cramer's rule gives the meeting point of the two lines: nCorteX is a diameter
-                ' and nCorteY a depth. A determinant that is not positive leaves the point at (0,
-                ' 0).
-                If nDy1 * nDx2 - nDy2 * nDx1 > 0 Then
+                ' and nCorteY a depth. A zero determinant leaves the point at (0, 0).
+                If nDy1 * nDx2 - nDy2 * nDx1 <> 0 Then
                     nCorteX = (nDx1 * nC2 - nDx2 * nC1) / (nDy1 * nDx2 - nDy2 * nDx1)
                     nCorteY = (nC1 * nDy2 - nC2 * nDy1) / (nDy1 * nDx2 - nDy2 * nDx1)
                 Else
@@ -764,8 +764,8 @@ Public Module funCroquis
                                     "','" & Replace(elCroquis.Punto, "'", "''") & _
                                     "','" & Replace(elCroquis.Nombre, "'", "''") & _
                                     "','" & Replace(elCroquis.NombreCroquis, "'", "''") & _
-                                    "'," & elCroquis.ProfundidadPozo.ToString & _
-                                     "," & elCroquis.NivelPiezometrico.ToString & _
+                                    "'," & elCroquis.ProfundidadPozo.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+                                     "," & elCroquis.NivelPiezometrico.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                                     ",'" & Replace(elCroquis.ObservacionesCroquis, "'", "''") & _
                                     "','" & Format(elCroquis.FechaCroquis, "yyyyMMdd") & _
                                     "');"
@@ -778,8 +778,8 @@ Public Module funCroquis
                             "',[C_TOMA] = '" & Replace(elCroquis.Punto, "'", "''") & _
                             "',[NOMBRE] = '" & Replace(elCroquis.Nombre, "'", "''") & _
                             "',[NOMBRE_CROQUIS] = '" & Replace(elCroquis.NombreCroquis, "'", "''") & _
-                            "',[PROF_PERFO]  =  " & elCroquis.ProfundidadPozo.ToString & _
-                            ",[PROF_NIVEL]  =  " & elCroquis.NivelPiezometrico.ToString & _
+                            "',[PROF_PERFO]  =  " & elCroquis.ProfundidadPozo.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
+                            ",[PROF_NIVEL]  =  " & elCroquis.NivelPiezometrico.ToString(System.Globalization.CultureInfo.InvariantCulture) & _
                             ",[OBSERVACIONES] = '" & Replace(elCroquis.ObservacionesCroquis, "'", "''") & _
                             "',[FECHA_CROQUIS] = '" & Format(elCroquis.FechaCroquis, "yyyyMMdd") & "'" & _
                         " WHERE [ID]      = " & nIDP.ToString & _
@@ -1279,7 +1279,6 @@ Public Module funCroquis
                 bCorrecto = sacaCroquisTablasSecundarias(cnn, N_VERSION, elCroquis)
             End If
 
-            bCorrecto = True
         Catch ex As Exception
 
         End Try
@@ -2056,7 +2055,7 @@ Public Module funCroquis
                                 ' Below version 200, only a nature of 4 is translated, and it is
                                 ' looked up as IDE 1.
                                 Case Else
-                                    If miTubo.nNatu = 4 Then nNatu = 1
+                                    nNatu = If(miTubo.nNatu = 4, 1, 0)
                             End Select
 
                             sComando = "SELECT * FROM [" & sTablaAux & _
@@ -2213,7 +2212,7 @@ Public Module funCroquis
         ' Writes every sketch of another database into a new file chosen by the user, not into the
         ' project database. The new file gets the project's table structure and CONFIG row, and
         ' sketches are numbered 1, 2, 3… in source ID order. Returns Nothing when the file is not
-        ' created or an exception interrupts the copy.
+        ' created or an exception or a failed write interrupts the copy.
         Dim laConexionImportar As New funGene.clsConexBD(oArchiBDImportar, "admin", "")
         Dim laConexionProyecto As New funGene.clsConexBD(eseProyecto.ArchiBDCroquis, "admin", "")
         Dim miConexionInventario As New funGene.clsConexBD(eseProyecto.ArchiBDInventario, "admin", "")
@@ -2314,7 +2313,10 @@ Public Module funCroquis
                         If elCroquis IsNot Nothing Then
                             laConta += 1
                             elCroquis.IDE = laConta
-                            meteCroquisBD(laConexionBDCroquis, elCroquis, True)
+                            If meteCroquisBD(laConexionBDCroquis, elCroquis, True) = False Then
+                                oArchiBDCroquis = Nothing
+                                Exit For
+                            End If
                         End If
                     Next
 
