@@ -118,7 +118,7 @@ Public Module funDeclara
     Private Sub meLoPongaEnEspañol()
         APLI_CROQUIS_PROYECTO = "Proyecto de Croquis de Pozos"
         APLI_CROQUIS_NUEVOPROYECTO = "Nuevo proyecto de Croquis de Pozos"
-        APLI_CROQUIS_FILTROPROYECTO = "Proyectos de CROQUIS (*.p_cro)|*.p_cro"
+        APLI_CROQUIS_FILTROPROYECTO = "Proyectos de Croquis (*.p_cro)|*.p_cro"
         APLI_CROQUIS_NOMBRE = "Croquis de Pozo"
         APLI_CROQUIS_NUEVOCROQUIS = "Nuevo croquis"
         APLI_CROQUIS_ABRIRCROQUIS = "Abrir croquis"
