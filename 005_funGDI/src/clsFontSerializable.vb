@@ -113,7 +113,9 @@ Public Class clsFontSerializable
     End Sub
 
     Private Sub iniciaClase()
-        Font = New Font("Arial", 11, FontStyle.Regular)
+        Using fuenteIni As New Font("Arial", 11, FontStyle.Regular)
+            Font = fuenteIni
+        End Using
         cFontColor = New clsColorSerializable(System.Drawing.Color.Black)
     End Sub
 
