@@ -143,24 +143,27 @@ Public Class clsGrafico
     'Sobrecaraga que permite pasar el archivo de imagen que se va a cargar
     Public Sub DibujarImagen(ByVal x As Integer, ByVal y As Integer, ByVal fichImagen As String)
         ' The file is loaded on every call, and a missing or unreadable file throws here.
-        Dim Imagen As New Bitmap(fichImagen)
-        DibujarImagen(x, y, Imagen)
+        Using Imagen As New Bitmap(fichImagen)
+            DibujarImagen(x, y, Imagen)
+        End Using
     End Sub
 
     'Sobrecaraga que permite pasar el archivo de imagen que se va a cargar
     Public Sub DibujarImagen(ByVal punto As PointF, ByVal fichImagen As String)
-        Dim Imagen As New Bitmap(fichImagen)
-        DibujarImagen(punto.X, punto.Y, Imagen)
+        Using Imagen As New Bitmap(fichImagen)
+            DibujarImagen(punto.X, punto.Y, Imagen)
+        End Using
     End Sub
 
     '********************************************************************************************************************
     'DIBUJA UNA IMAGEN  en las coordenadas suministradas con el tamaño de la imagen y con un ancho, un alto y una imagen concretos
     Public Sub DibujarImagen(ByVal x As Integer, ByVal y As Integer, ByVal ancho As Integer, ByVal alto As Integer, ByVal fichImagen As String)
         ' The image is stretched to exactly ancho by alto, whatever its aspect ratio.
-        Dim Imagen As New Bitmap(fichImagen)
-        ' Drawing goes straight to the buffer rather than through the Image overload, because that
-        ' overload has no size.
-        GraficoBuffer.DrawImage(Imagen, x, y, ancho, alto)
+        Using Imagen As New Bitmap(fichImagen)
+            ' Drawing goes straight to the buffer rather than through the Image overload, because that
+            ' overload has no size.
+            GraficoBuffer.DrawImage(Imagen, x, y, ancho, alto)
+        End Using
     End Sub
 
     '********************************************************************************************************************
@@ -192,10 +195,11 @@ Public Class clsGrafico
     'DIBUJA UN RECTÁNGULO EN LA PANTALLA  con un único color
     Public Sub DibujarRectangulo(ByVal x As Integer, ByVal y As Integer, ByVal ancho As Integer, ByVal alto As Integer, ByVal color As Color)
         'Creo la brocha con la que se va a rellenar el rectangulo y su tamaño
-        Dim miBrocha As New SolidBrush(color)
+        Using miBrocha As New SolidBrush(color)
 
-        'dibujo el rectangulo
-        GraficoBuffer.FillRectangle(miBrocha, x, y, ancho, alto)
+            'dibujo el rectangulo
+            GraficoBuffer.FillRectangle(miBrocha, x, y, ancho, alto)
+        End Using
 
     End Sub
 
@@ -207,10 +211,11 @@ Public Class clsGrafico
         Dim elRectangulo As New Rectangle(x, y, ancho, alto)
         ' In Vertical mode color1 is at the top edge and color2 at the bottom. A rectangle with
         ' zero width or height makes this brush throw.
-        Dim miBrocha As New Drawing2D.LinearGradientBrush(elRectangulo, color1, color2, Drawing2D.LinearGradientMode.Vertical)
+        Using miBrocha As New Drawing2D.LinearGradientBrush(elRectangulo, color1, color2, Drawing2D.LinearGradientMode.Vertical)
 
-        'dibujo el rectangulo
-        GraficoBuffer.FillRectangle(miBrocha, elRectangulo)
+            'dibujo el rectangulo
+            GraficoBuffer.FillRectangle(miBrocha, elRectangulo)
+        End Using
 
     End Sub
 
@@ -264,11 +269,12 @@ Public Class clsGrafico
 
         '*************************************************************************
         'TAMAÑO EN PIXEL [GraphicsUnit.Pixel]
-        Dim miFuente As New Font("Arial", tamano, GraphicsUnit.Pixel)
+        Using miFuente As New Font("Arial", tamano, GraphicsUnit.Pixel)
 
-        ' tamano is in pixels because of GraphicsUnit.Pixel, so 12 gives a 12-pixel em height at
-        ' any screen DPI.
-        Escribir(Texto, x, y, miFuente, color)
+            ' tamano is in pixels because of GraphicsUnit.Pixel, so 12 gives a 12-pixel em height at
+            ' any screen DPI.
+            Escribir(Texto, x, y, miFuente, color)
+        End Using
 
     End Sub
 
@@ -276,10 +282,11 @@ Public Class clsGrafico
     Public Sub Escribir(ByVal Texto As String, ByVal x As Integer, ByVal y As Integer, ByVal fuente As Font, ByVal color As Color)
         'el color de letra siempre es utilizar brocha en el objeto de graphics
 
-        Dim Brocha As New SolidBrush(color)
+        Using Brocha As New SolidBrush(color)
 
-        'pinto el caracter con la propia brocha
-        GraficoBuffer.DrawString(Texto, fuente, Brocha, x, y)
+            'pinto el caracter con la propia brocha
+            GraficoBuffer.DrawString(Texto, fuente, Brocha, x, y)
+        End Using
 
     End Sub
 End Class
