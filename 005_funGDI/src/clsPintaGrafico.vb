@@ -14,6 +14,7 @@ Public Class clsPintaGrafico
     Private sNombre As String
     Private numID As Integer
     Private picMapa As PictureBox
+    Private picPropio As PictureBox
     Private nOrden As Integer
 
     Private bHeCambiado As Boolean
@@ -257,6 +258,7 @@ Public Class clsPintaGrafico
         sNombre = ""
         numID = 0
         picMapa = New PictureBox
+        picPropio = picMapa
         ' A 100x100 bitmap is placed here so that dibuja and generaImagen find an image to
         ' read bounds from or copy before anything has been drawn.
         picMapa.Image = New Bitmap(100, 100)
@@ -269,7 +271,9 @@ Public Class clsPintaGrafico
         nAlto = 100
         nAncho = 100
 
-        _tituloGrafico = New clsTexto(0, 0, "", New Font("Arial", 12, FontStyle.Bold), Color.Black, AlineacionesTexto.CC, 0)
+        Using fuenteTitulo As New Font("Arial", 12, FontStyle.Bold)
+            _tituloGrafico = New clsTexto(0, 0, "", fuenteTitulo, Color.Black, AlineacionesTexto.CC, 0)
+        End Using
 
         nMapColorSel = Color.FromArgb(255, 128, 255, 255).ToArgb
         '--------------------------------------
@@ -294,6 +298,12 @@ Public Class clsPintaGrafico
     ' IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
+            If disposing AndAlso picPropio IsNot Nothing Then
+                If picPropio.Image IsNot Nothing Then
+                    picPropio.Image.Dispose()
+                End If
+                picPropio.Dispose()
+            End If
         End If
         Me.disposedValue = True
     End Sub
@@ -482,6 +492,8 @@ Public Class clsPintaGrafico
             RaiseEvent dibujaResto(GG, nTipoSobrecarga)
         End If
 
+        GG.Dispose()
+
         ' The caller receives the copied bitmap.
         Return picImagen.Image
     End Function
@@ -508,9 +520,9 @@ Public Class clsPintaGrafico
 
         ' PaperSize is in hundredths of an inch. This matches the default Display unit of a
         ' printer Graphics, so the values can be used as drawing sizes directly.
-        anchoTrabajo = e.PageSettings.PaperSize.Width
+        anchoTrabajo = If(e.PageSettings.Landscape, e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
 
-        altoTrabajo = e.PageSettings.PaperSize.Height
+        altoTrabajo = If(e.PageSettings.Landscape, e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
 
         ' The page is rendered at twice its size and scaled down when drawn, for finer lines.
         ' For example, an 850x1100 page becomes a 1700x2200 bitmap.
