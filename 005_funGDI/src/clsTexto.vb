@@ -229,9 +229,9 @@ Public Class clsTexto
         Me.sTexto = eseTextoOri.sTexto
         Me.nXX = eseTextoOri.nXX
         Me.nYY = eseTextoOri.nYY
-        ' The font is copied by reference, so changing ColorFont on the copy also changes the
-        ' source's colour.
-        Me.miFuente = eseTextoOri.miFuente
+        ' The font is copied into a new object, so changing ColorFont on the copy leaves the
+        ' source's colour as it was.
+        Me.miFuente = eseTextoOri.miFuente.clonaClase
         Me.sAlineacion = eseTextoOri.sAlineacion
         Me.nRotacion = eseTextoOri.nRotacion
         Me.bVisible = eseTextoOri.bVisible
