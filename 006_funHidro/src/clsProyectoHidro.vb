@@ -662,22 +662,22 @@ Imports funGene.funMisce
             Dim sRuta As String = ruta & "/Datos/"
 
             nodo = doc.SelectSingleNode(sRuta & "clave")
-            If Not nodo Is Nothing Then Me.sClave = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sClave = nodo.InnerText
 
             nodo = doc.SelectSingleNode(sRuta & "localizacion")
-            If Not nodo Is Nothing Then Me.sLocalizacion = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sLocalizacion = nodo.InnerText
 
             nodo = doc.SelectSingleNode(sRuta & "resumen")
-            If Not nodo Is Nothing Then Me.sResumen = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sResumen = nodo.InnerText
 
             nodo = doc.SelectSingleNode(sRuta & "organismo")
-            If Not nodo Is Nothing Then Me.sContrata = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sContrata = nodo.InnerText
 
             nodo = doc.SelectSingleNode(sRuta & "director")
-            If Not nodo Is Nothing Then Me.sDirector = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sDirector = nodo.InnerText
 
             nodo = doc.SelectSingleNode(sRuta & "empresa")
-            If Not nodo Is Nothing Then Me.sEmpresa = nodo.InnerXml
+            If Not nodo Is Nothing Then Me.sEmpresa = nodo.InnerText
 
         Catch ex As Exception
             Return False
