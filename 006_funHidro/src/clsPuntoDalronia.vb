@@ -202,12 +202,12 @@ Imports System
 
             nodo = doc.SelectSingleNode(cabecera & "diametroPozo")
             If Not nodo Is Nothing Then
-                Me.Diametro = nodo.InnerXml
+                Me.Diametro = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "nivelAgua")
             If Not nodo Is Nothing Then
-                Me.Nivel = nodo.InnerXml
+                Me.Nivel = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "instalado")
@@ -220,31 +220,31 @@ Imports System
 
             nodo = doc.SelectSingleNode(cabecera & "profundidadBomba")
             If Not nodo Is Nothing Then
-                Me.ProfundidadBomba = nodo.InnerXml
+                Me.ProfundidadBomba = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "potenciaBomba")
             If Not nodo Is Nothing Then
-                Me.PotenciaBomba = nodo.InnerXml
+                Me.PotenciaBomba = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "caudalBomba")
             If Not nodo Is Nothing Then
-                Me.CaudalBomba = nodo.InnerXml
+                Me.CaudalBomba = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "marcaBomba")
             If Not nodo Is Nothing Then
-                Me.MarcaBomba = nodo.InnerXml
+                Me.MarcaBomba = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "propietario")
             If Not nodo Is Nothing Then
-                Me.Propietario = nodo.InnerXml
+                Me.Propietario = nodo.InnerText
             End If
             nodo = doc.SelectSingleNode(cabecera & "contratista")
             If Not nodo Is Nothing Then
-                Me.Contratista = nodo.InnerXml
+                Me.Contratista = nodo.InnerText
             End If
 
             nodo = doc.SelectSingleNode(cabecera & "usoUrbano")
@@ -274,7 +274,7 @@ Imports System
 
             nodo = doc.SelectSingleNode(cabecera & "autor")
             If Not nodo Is Nothing Then
-                Me.Autor = nodo.InnerXml
+                Me.Autor = nodo.InnerText
             End If
 
             DeSerializaXML = True
