@@ -91,7 +91,10 @@ Public Class frmBocetoTrama
                 vbS_N_C = MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & _
                     APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, _
                     MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-                If vbS_N_C = vbYes Then cerrarFormu(True)
+                If vbS_N_C = vbYes Then
+                    cerrarFormu(True)
+                    Exit Sub
+                End If
                 If vbS_N_C = vbCancel Then
                     ' Cancel in the prompt keeps the form open.
                     bOtraVezNo = True
@@ -119,10 +122,13 @@ Public Class frmBocetoTrama
         Dim elGr As Graphics
 
         elBitmap = New Bitmap(CInt(picTrama_1.Width), CInt(picTrama_1.Height))
+        Dim imgVieja As Image = picTrama_1.BackgroundImage
         picTrama_1.BackgroundImage = elBitmap
+        If imgVieja IsNot Nothing Then imgVieja.Dispose()
         elGr = Graphics.FromImage(picTrama_1.BackgroundImage)
 
         dibuTrama(elGr, 0, 0, CInt(picTrama_1.Width), CInt(picTrama_1.Height), laTrama)
+        elGr.Dispose()
     End Sub
 
     Private Sub iniFormu()
