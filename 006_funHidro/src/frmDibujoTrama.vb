@@ -159,6 +159,7 @@ Public Class frmDibujoTrama
 
     Private Sub actualizaTramaModificada()
         'Actualizar la trama en curso
+        bHayCambios = True
         pintaTrama(nFlag)
         controlTramaAlternante()
 
@@ -514,13 +515,16 @@ Public Class frmDibujoTrama
         If e.Index >= 0 Then
             If e.Index < miListaTramas.Count Then
                 tamImage = New Size(80, 40)
-                ' A new scaled bitmap is created on every draw.
+                ' A new scaled bitmap is created on every draw and released once drawn.
                 miBmp = New Bitmap(miListaTramas.Item(e.Index), tamImage)
                 e.Graphics.DrawImage(miBmp, New PointF(e.Bounds.Left, e.Bounds.Top))
+                miBmp.Dispose()
             End If
-            e.Graphics.DrawString(cmbDatos_1.Items(e.Index).ToString(),
-                                   e.Font, New SolidBrush(e.ForeColor),
-                                   e.Bounds.Left + 80, e.Bounds.Top + 10)
+            Using elPincel As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(cmbDatos_1.Items(e.Index).ToString(),
+                                       e.Font, elPincel,
+                                       e.Bounds.Left + 80, e.Bounds.Top + 10)
+            End Using
         End If
     End Sub
 
@@ -542,10 +546,13 @@ Public Class frmDibujoTrama
                 tamImage = New Size(40, 20)
                 miBmp = New Bitmap(miListaColores.Item(e.Index), tamImage)
                 e.Graphics.DrawImage(miBmp, New PointF(e.Bounds.Left, e.Bounds.Top))
+                miBmp.Dispose()
             End If
-            e.Graphics.DrawString(cmbDatos_2.Items(e.Index).ToString(),
-                                   e.Font, New SolidBrush(e.ForeColor),
-                                   e.Bounds.Left + 40, e.Bounds.Top + 3)
+            Using elPincel As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(cmbDatos_2.Items(e.Index).ToString(),
+                                       e.Font, elPincel,
+                                       e.Bounds.Left + 40, e.Bounds.Top + 3)
+            End Using
         End If
 
     End Sub
@@ -723,14 +730,14 @@ Public Class frmDibujoTrama
     End Sub
 
     Private Sub mnuPop_Opening(sender As Object, e As CancelEventArgs) Handles mnuPop.Opening
-        ' Checks the active part, not the part under the menu. All three items are disabled while
-        ' the active part is empty.
+        ' Checks the active part, not the part under the menu. Cut and copy are disabled while
+        ' the active part is empty; paste is also enabled while the clipboard holds a part.
         Dim bHab As Boolean = Not sTrama(nFlag).Equals(TRAMA_NULA)
 
 
         mnuPop_1.Enabled = bHab
         mnuPop_2.Enabled = bHab
-        mnuPop_3.Enabled = bHab
+        mnuPop_3.Enabled = bHab Or Not sTramaCortaPega.Equals(TRAMA_NULA)
     End Sub
 
 #End Region
