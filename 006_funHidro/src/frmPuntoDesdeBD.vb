@@ -356,7 +356,7 @@ Public Class frmPuntoDesdeBD
 
     Private Sub DataGridView_1_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView_1.ColumnHeaderMouseClick
         If Me.bMeMeto Then
-            If Me.DataGridView_1.Rows.Count > 0 Then
+            If Me.DataGridView_1.Rows.Count > 0 AndAlso Not Me.DataGridView_1.CurrentRow Is Nothing Then
                 Me.DataGridView_1.CurrentRow.Selected = True
             End If
         End If
@@ -477,7 +477,7 @@ Public Class frmPuntoDesdeBD
             If bEsAlta Then
                 bModifica = True
             Else
-                If miTabla.Rows.Count > 0 Then
+                If miTabla.Rows.Count > 0 AndAlso Not Me.DataGridView_1.CurrentCell Is Nothing Then
                     nF = Me.DataGridView_1.CurrentCell.RowIndex
                     unPunto = buscaToma(Me.elProyecto, Me.DataGridView_1.Rows(nF))
                     bModifica = Not unPunto Is Nothing
@@ -578,8 +578,9 @@ Public Class frmPuntoDesdeBD
 
         If miTabla Is Nothing Then Exit Sub
         If miTabla.Rows.Count <= 0 Then Exit Sub
+        If Me.DataGridView_1.CurrentCell Is Nothing Then Exit Sub
 
-        mB = MsgBox(APLI_GENE_AVISO86, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
+        mB = MsgBox(APLI_GENE_AVISO86, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
         If mB <> MsgBoxResult.Yes Then Exit Sub
 
         ' Blocks CurrentCellChanged handling while the row is removed and the grid rebinds.
@@ -622,7 +623,7 @@ Public Class frmPuntoDesdeBD
         If Me.DataGridView_1.Rows.Count > 0 Then
             ' The search starts just after the current row, so repeated clicks step through the
             ' matches.
-            busquedaRegular(Me.DataGridView_1.CurrentRow.Index + 1)
+            busquedaRegular(If(Me.DataGridView_1.CurrentRow Is Nothing, 0, Me.DataGridView_1.CurrentRow.Index + 1))
         End If
     End Sub
 
