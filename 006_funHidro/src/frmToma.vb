@@ -205,6 +205,7 @@ salirAceptar:
 
     Private Sub ComboBox_1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_1.SelectedIndexChanged
         If Not bMeMeto Then Exit Sub
+        If Me.ComboBox_1.SelectedIndex < 0 Then Exit Sub
         Dim sSql As String
         sSql = "SELECT [C_TM],[C_TM] + ' ' + [DESCRI] AS DESCRI2 FROM TM "
         sSql = sSql & "WHERE [C_PROV] = '" & CStr(Me.ComboBox_1.SelectedValue).Replace("'", "''") & "' "
