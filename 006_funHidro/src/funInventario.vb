@@ -473,6 +473,7 @@ Public Module funInventario
   Public Sub cargaTablasDBInventario(ByVal elProyecto As clsProyectoHidro)
 
     cargaTablasDBInventario(elProyecto.ConexionBDInventario)
+    elProyecto.ConexionBDInventario.closeConex()
 
   End Sub
 
@@ -552,7 +553,7 @@ Public Module funInventario
 
     resultado = SacaTabla(esaConexion.Conexion, cSql)
 
-    If Not resultado Is Nothing AndAlso resultado.Rows.Count <= 0 Then Return False
+    If resultado Is Nothing OrElse resultado.Rows.Count <= 0 Then Return False
 
     Return True
 
@@ -915,6 +916,7 @@ Public Module funInventario
         If Not compruebaEscrituraBD_Inventario(miConexion, nVer) Then
           MessageBox.Show(APLI_GENE_AVISO95.ToUpperFirst & ".", APLI_GENE_AVISO_SOLO_LECTURA.ToUpperFirst, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        miConexion.closeConex()
       End If
     Catch ex As Exception
 
@@ -1113,7 +1115,7 @@ Public Module funInventario
     Dim fila As DataRow
     Dim nIDP As Integer
 
-    cSql = "SELECT [IDP] FROM [PUNTO_AGUA] WHERE " _
+    cSql = "SELECT [ID] FROM [PUNTO_AGUA] WHERE " _
     & "[C_HOJA] = '" & comillasSQL(sHoja) & "' " _
       & " AND " & "[C_OCT]  = '" & comillasSQL(sOcta) & "' " _
       & " AND " & "[C_TOMA] = '" & comillasSQL(sToma) & "'"
@@ -1130,8 +1132,8 @@ Public Module funInventario
 
     If Not tabla Is Nothing AndAlso tabla.Rows.Count > 0 Then
       fila = tabla.Rows(0)
-      nIDP = fila.Item("IDP")
-      ' Only the first matching row is used. Its IDP selects the photos to delete.
+      nIDP = fila.Item("ID")
+      ' Only the first matching row is used. Its ID selects the photos to delete.
       borraPunto = borraPunto(elProyecto, nIDP, sHoja, sOcta, sToma, sNombre)
     End If
 
@@ -1410,7 +1412,7 @@ Public Module funInventario
     resultado = SacaTabla(esaConexion.Conexion, cSql)
 
     ' An empty table leaves miID at 0, so callers start numbering at 1.
-    If Not resultado Is Nothing And resultado.Rows.Count > 0 Then
+    If Not resultado Is Nothing AndAlso resultado.Rows.Count > 0 Then
       elPrimero = resultado.Rows(0)
       miID = chequeaValorNulo(resultado, elPrimero, "ID")
     End If
