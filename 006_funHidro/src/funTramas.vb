@@ -244,48 +244,47 @@ Public Module funTramas
         Dim nLin As Integer = 0, nDesp As Single = 0
         Dim nAnc As Integer = nnWidth
         Dim nAlt As Integer = nnHeight
-        Dim mapTrama As New Bitmap(nAnc, nAlt)
-        Dim draw As Graphics = Graphics.FromImage(mapTrama)
-        draw.Clear(laTrama.ColorFondoTrama)
+        Using mapTrama As New Bitmap(nAnc, nAlt), draw As Graphics = Graphics.FromImage(mapTrama)
+            draw.Clear(laTrama.ColorFondoTrama)
 
-        Select Case laTrama.TipoTrama
-            Case tipo_trama.Normal
-                ' Normal shows only the first layer and needs at least one.
-                pintaTrama(draw, nnWidth, nnHeight, laTrama.PartesDeLaTrama(0), laTrama.TipoTrama, 1)
+            Select Case laTrama.TipoTrama
+                Case tipo_trama.Normal
+                    ' Normal shows only the first layer and needs at least one.
+                    pintaTrama(draw, nnWidth, nnHeight, laTrama.PartesDeLaTrama(0), laTrama.TipoTrama, 1)
 
-            Case tipo_trama.Superpuesta
-                For Each laParteTrama In laTrama.PartesDeLaTrama
-                    pintaTrama(draw, nnWidth, nnHeight, laParteTrama, laTrama.TipoTrama, 1)
-                Next
+                Case tipo_trama.Superpuesta
+                    For Each laParteTrama In laTrama.PartesDeLaTrama
+                        pintaTrama(draw, nnWidth, nnHeight, laParteTrama, laTrama.TipoTrama, 1)
+                    Next
 
-            ' Alternante stacks one row of each layer in turn down the area, cycling through the
-            ' layers. The running top is passed in place of the height, and each pattern, seeing
-            ' Alternante, starts its rows there, so each call draws one band. Each layer's offset
-            ' is its band height; a layer with no offset takes one row of its own cell size.
-            Case tipo_trama.Alternante
-                Dim nk As Integer = 0
-                Dim nfAlto As Single = 0
-                Dim nj As Integer = 0
-                Do While nfAlto <= nnHeight
-                    laParteTrama = laTrama.PartesDeLaTrama(nj)
-                    ' nk is passed as the row counter, so the odd/even stagger of bricks and
-                    ' symbols changes from band to band.
-                    nk += 1
-                    pintaTrama(draw, nnWidth, nfAlto, laParteTrama, laTrama.TipoTrama, nk)
-                    nfAlto += If(laParteTrama.desplazamiento > 0, laParteTrama.desplazamiento, laParteTrama.tamTrama)
-                    nj += 1
-                    If nj >= laTrama.PartesDeLaTrama.Count Then nj = 0
-                Loop
+                ' Alternante stacks one row of each layer in turn down the area, cycling through the
+                ' layers. The running top is passed in place of the height, and each pattern, seeing
+                ' Alternante, starts its rows there, so each call draws one band. Each layer's offset
+                ' is its band height; a layer with no offset takes one row of its own cell size.
+                Case tipo_trama.Alternante
+                    Dim nk As Integer = 0
+                    Dim nfAlto As Single = 0
+                    Dim nj As Integer = 0
+                    Do While nfAlto <= nnHeight
+                        laParteTrama = laTrama.PartesDeLaTrama(nj)
+                        ' nk is passed as the row counter, so the odd/even stagger of bricks and
+                        ' symbols changes from band to band.
+                        nk += 1
+                        pintaTrama(draw, nnWidth, nfAlto, laParteTrama, laTrama.TipoTrama, nk)
+                        nfAlto += If(laParteTrama.desplazamiento > 0, laParteTrama.desplazamiento, laParteTrama.tamTrama)
+                        nj += 1
+                        If nj >= laTrama.PartesDeLaTrama.Count Then nj = 0
+                    Loop
 
-        End Select
-        ' Runs after all layers are drawn, because it clears every pixel matching the background
-        ' colour, including pattern pixels of that same colour.
-        If laTrama.FondoTransparente Then
-            mapTrama.MakeTransparent(laTrama.ColorFondoTrama)
-        End If
+            End Select
+            ' Runs after all layers are drawn, because it clears every pixel matching the background
+            ' colour, including pattern pixels of that same colour.
+            If laTrama.FondoTransparente Then
+                mapTrama.MakeTransparent(laTrama.ColorFondoTrama)
+            End If
 
-        funGDI.pintaImagen(G, mapTrama, nnLeft, nnTop, nnWidth, nnHeight)
-        draw.Dispose()
+            funGDI.pintaImagen(G, mapTrama, nnLeft, nnTop, nnWidth, nnHeight)
+        End Using
     End Sub
 
 
@@ -481,7 +480,11 @@ Public Module funTramas
         Dim nTopeY As Integer
         Dim nTamSimbol As Single
         Dim nSeno, sPhi, cPhi As Single
-        Dim mSimbolo As New clsTexto(0, 0, "", New Font("Arial", 11, FontStyle.Bold), laParteTrama.colorTrama, funGDI.AlineacionesTexto.CC, 0.0F)
+        Dim mSimbolo As clsTexto
+        ' clsTexto keeps only the font's name, size and style, so the font goes at once.
+        Using laFuente As New Font("Arial", 11, FontStyle.Bold)
+            mSimbolo = New clsTexto(0, 0, "", laFuente, laParteTrama.colorTrama, funGDI.AlineacionesTexto.CC, 0.0F)
+        End Using
 
         nAnc = nnWidth
         nAlto = nnHeight
@@ -994,13 +997,16 @@ Public Module funTramas
         If Not oControl Is Nothing Then
             Dim thisBitmap As New Bitmap(oControl.Width, oControl.Height)
             Dim thisGraphic As Graphics
+            Dim oldImage As Image = oControl.BackgroundImage
             oControl.BackgroundImage = thisBitmap
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             thisGraphic = Graphics.FromImage(oControl.BackgroundImage)
 
             Dim laTrama As New clsTrama(1, sCadena) With {.FondoTransparente = True}
             ' Only the stored DPI changes; the pixel size stays that of the control.
             thisBitmap.SetResolution(300, 300)
             dibuTrama(thisGraphic, 0, 0, oControl.Width, oControl.Height, laTrama)
+            thisGraphic.Dispose()
         End If
     End Sub
 
@@ -1008,10 +1014,13 @@ Public Module funTramas
         If Not oControl Is Nothing Then
             Dim thisBitmap As New Bitmap(oControl.Width, oControl.Height)
             Dim thisGraphic As Graphics
+            Dim oldImage As Image = oControl.BackgroundImage
             oControl.BackgroundImage = thisBitmap
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             thisGraphic = Graphics.FromImage(oControl.BackgroundImage)
             thisBitmap.SetResolution(300, 300)
             dibuTrama(thisGraphic, 0, 0, oControl.Width, oControl.Height, laTrama)
+            thisGraphic.Dispose()
         End If
     End Sub
 End Module
