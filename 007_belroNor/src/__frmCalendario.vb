@@ -122,9 +122,9 @@ Public Class __frmCalendario
             Next
             'Fiestas del calendario
             Dim df2 As Date
-            ' BoldedDates holds what the last refresh (action 1) set: the dates checked at that
-            ' moment plus every Sunday.
-            For Each df2 In Me.ctlCalendario_1.BoldedDates
+            ' aFestivos holds the dates checked at this moment; every Sunday is already marked
+            ' from aFinSemana.
+            For Each df2 In Me.misTarifas.aFestivos
                 iCont = df2.DayOfYear
                 Me.misTarifas.DiasFestivos(iCont) = True
             Next
@@ -218,6 +218,8 @@ Public Class __frmCalendario
                         ' hide a duplicate.
                         If feNuev.Year = feAct.Year And feNuev.Month = feAct.Month And feNuev.Day = feAct.Day Then
                             MessageBox.Show(APLI_IXSAVEL_AVISO7, APLI_GENE_AVISO90, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            frmSF.Close()
+                            frmSF.Dispose()
                             Exit Select
                         Else
                             aFestivos.Add(feAct)
@@ -265,7 +267,7 @@ Public Class __frmCalendario
                     For Each fecha In Me.aFinSemana
                         ' Weekends are outlined in red and checked holidays in maroon, on every
                         ' paint of the calendar.
-                        .DrawRectangle(New Pen(Brushes.Red, 1), ctlCalendario_1.posicionFecha(fecha))
+                        .DrawRectangle(Pens.Red, ctlCalendario_1.posicionFecha(fecha))
                     Next
                 End If
             End If
@@ -274,7 +276,7 @@ Public Class __frmCalendario
             For cont = 0 To Me.chkList_1.Items.Count - 1
                 If Me.chkList_1.GetItemChecked(cont) = True Then
                     eTDO = CType(Me.chkList_1.Items(cont), vTipoDuploObjeto)
-                    .DrawRectangle(New Pen(Brushes.Maroon, 1), ctlCalendario_1.posicionFecha(CDate(eTDO.oDato)))
+                    .DrawRectangle(Pens.Maroon, ctlCalendario_1.posicionFecha(CDate(eTDO.oDato)))
                 End If
             Next
         End With
