@@ -1425,6 +1425,7 @@ Public Module belroNor
                 stringReader = stringReader.Substring(11)
             Else
                 esAccesoOk = False
+                Err.Raise(666)
             End If
 
             ' Versión 5.4
