@@ -339,7 +339,7 @@ Public Class clsCurvaBomba
             End If
             nodo = doc.SelectSingleNode(cabecera & "nombre")
             If nodo IsNot Nothing Then
-                Nombre = nodo.InnerXml
+                Nombre = nodo.InnerText
             End If
             nodo = doc.SelectSingleNode(cabecera & "tipo")
             If nodo IsNot Nothing Then
@@ -596,7 +596,7 @@ Public Class clsListadoCurvas
             End If
             nodo = doc.SelectSingleNode(cabecera & "nombre")
             If nodo IsNot Nothing Then
-                Nombre = nodo.InnerXml
+                Nombre = nodo.InnerText
             End If
             Dim nLus As Integer
             Dim nI As Integer
