@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 Imports System.Xml
 Imports System.Windows.Forms
 Imports funGene
@@ -531,6 +532,9 @@ Public Class clsTarifas
     Public Function DeSerializaXML(ByVal nVersion As Integer, cabecera As String, doc As XmlDocument) As Boolean _
         Implements IConArchivoSerializable.DeSerializaXML
         Dim fechaModificacion As DateTime
+        ' Dates are read day first as dd/MM/yyyy, the way they are written, with either a
+        ' literal slash or the current culture's separator.
+        Dim aFormatos() As String = {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}
         Dim elNodo As XmlNode
         Dim laTarifa As clsTarifa
 
@@ -553,11 +557,11 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "fechaCreacion")
             If elNodo IsNot Nothing Then
-                FechaCreacion = CDate(elNodo.InnerXml)
+                FechaCreacion = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
             End If
             elNodo = doc.SelectSingleNode(cabecera & "fechaModificacion")
             If elNodo IsNot Nothing Then
-                Me.Fecha = CDate(elNodo.InnerXml)
+                Me.Fecha = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
             End If
             elNodo = doc.SelectSingleNode(cabecera & "descripcion")
             If elNodo IsNot Nothing Then
@@ -613,9 +617,7 @@ Public Class clsTarifas
                 For I As Integer = 1 To elNumero
                     elNodo = doc.SelectSingleNode(cabecera & "festividades/festivo_" & I.ToString)
                     If (elNodo IsNot Nothing) Then
-                        ' Dates are read with CDate, which parses by the current culture,
-                        ' while they are written as dd/MM/yyyy.
-                        fechaModificacion = CDate(elNodo.InnerXml)
+                        fechaModificacion = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
                         aFestivos.Add(fechaModificacion)
                     End If
                 Next I
