@@ -107,6 +107,12 @@ Public Class frmConduc
             oCol.CellTemplate.Style.SelectionBackColor = oCol.CellTemplate.Style.BackColor
             oCol.CellTemplate.Style.SelectionForeColor = .DefaultCellStyle.ForeColor
 
+            ' Las celdas ya creadas no toman la plantilla, se les aplica el estilo
+            For Each oFila As DataGridViewRow In .Rows
+                oFila.Cells(1).Style.ApplyStyle(.Columns(1).CellTemplate.Style)
+                oFila.Cells(2).Style.ApplyStyle(.Columns(2).CellTemplate.Style)
+            Next
+
             ' Y el resto
             For i As Integer = 3 To .Columns.Count - 1
                 oCol = .Columns(i)
@@ -361,15 +367,15 @@ Public Class frmConduc
             ' bracketed identifier.
             sSQL = "SELECT * FROM [" & oReg("NOMBRE").ToString.Replace("]", "]]") & "];"
             miTabla = funGene.funADO.SacaTabla(miConexionBD.Conexion, sSQL)
+            ' The fields are cleared first so a selection from the previous table cannot be
+            ' accepted against this one.
+            Me.txtDatos_0.Text = ""
+            Me.txtDatos_1.Text = ""
+            Me.txtDatos_2.Text = ""
+            Me.txtDatos_3.Text = ""
             If Not miTabla Is Nothing AndAlso miTabla.Rows.Count > 0 Then
 
                 miTabla.TableName = oReg.Item("CODIGO").ToString
-                ' The fields are cleared first so a selection from the previous table cannot be
-                ' accepted against this one.
-                Me.txtDatos_0.Text = ""
-                Me.txtDatos_1.Text = ""
-                Me.txtDatos_2.Text = ""
-                Me.txtDatos_3.Text = ""
 
                 marcaTendencia(Me.rejiCondu)
 
@@ -386,6 +392,8 @@ Public Class frmConduc
                 ' columns.
                 Me.rejiCondu.CurrentCell = rejiCondu.Rows(0).Cells(3)
 
+            Else
+                Me.rejiCondu.DataSource = Nothing
             End If
         End With
 
