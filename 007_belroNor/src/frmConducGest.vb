@@ -24,8 +24,8 @@ Public Class frmConducGest
         End Try
     End Sub
 
-    Dim codigos() As String
-    Dim nombretablas() As String
+    Dim codigos() As String = New String() {}
+    Dim nombretablas() As String = New String() {}
     Dim ultimoID As Integer
     Dim miConexionBD As funGene.clsConexBD
     Public ReadOnly Property ConexionBD() As funGene.clsConexBD
@@ -203,6 +203,7 @@ Public Class frmConducGest
                         MiComm = Nothing
                     Catch ex As Exception
                         bGrabar = False
+                        MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Finally
                         ' The connection is closed after every save attempt, whether it succeeded
                         ' or failed.
@@ -241,6 +242,7 @@ Public Class frmConducGest
                         MiComm2 = Nothing
                     Catch ex As Exception
                         bGrabar = False
+                        MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Finally
                         If Not miConexionBD.Conexion Is Nothing AndAlso miConexionBD.Conexion.State = ConnectionState.Open Then
                             miConexionBD.Conexion.Close()
