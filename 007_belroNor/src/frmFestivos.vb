@@ -240,6 +240,8 @@ Public Class frmFestivos
                                                 APLI_GENE_AVISO90, _
                                                 MessageBoxButtons.OK, _
                                                 MessageBoxIcon.Information)
+                            frmSel.Close()
+                            frmSel.Dispose()
                             Exit Select
                         End If
 
