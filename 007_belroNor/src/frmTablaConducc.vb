@@ -295,10 +295,6 @@ Public Class frmTablaConducc
 
         If Not conectaBD(miConexionBD) Then Exit Sub
 
-        ' The row index is taken before any dialog opens, because iniFormu rebinds the grid and
-        ' loses the current cell.
-        nIdx = DataGridView_1.CurrentCell.RowIndex
-
         Select Case nBoton
 
             Case 1 'Agregar material
@@ -342,7 +338,10 @@ Public Class frmTablaConducc
 
                 End If
 
-                Dim miFila As DataGridViewRow = DataGridView_1.CurrentRow
+                ' A row picked by its header leaves no current cell, so the selected row is used.
+                ' Its index is taken before any dialog opens, because iniFormu rebinds the grid.
+                Dim miFila As DataGridViewRow = DataGridView_1.SelectedRows(0)
+                nIdx = miFila.Index
 
                 Select Case nBoton
 
