@@ -439,7 +439,7 @@ Partial Public Class frmTablaTuberias
             If texto <> sTexto Then
                 If texto = "" Then
                     'si sólo hay una fila no se la carga
-                    If miTabla.Rows.Count > 1 Then
+                    If miTabla.Rows.Count > 1 AndAlso nfil < miTabla.Rows.Count - 1 Then
                         bValida = False
                         For i As Integer = 1 To miTabla.Columns.Count - 1
                             If miTabla.Rows(nfil).Item(i).ToString <> "" Then
@@ -488,6 +488,7 @@ Partial Public Class frmTablaTuberias
 
         e.CellStyle.BackColor = oColorSelSi
 
+        RemoveHandler LsControl.KeyPress, AddressOf validar_KeyPress
         AddHandler LsControl.KeyPress, New System.Windows.Forms.KeyPressEventHandler(AddressOf validar_KeyPress)
     End Sub
 
