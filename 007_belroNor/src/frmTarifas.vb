@@ -214,6 +214,8 @@ Partial Public Class frmTarifas
             ' The page setup chosen in a confirmed preview is reused by the next preview.
             PageSettingsImagen = miVista.miPageSettings
         End If
+        miVista.Dispose()
+        documento.Dispose()
     End Sub
     Private Sub ToolStripButton3_Click(sender As Object, e As System.EventArgs) Handles ToolStripButton3.Click
         'cerrar
@@ -334,13 +336,23 @@ Partial Public Class frmTarifas
             ' Enter moves to the next box instead of reaching the TextBox.
             System.Windows.Forms.SendKeys.Send("{TAB}")
         End If
-        ' Only digit keys mark the form modified. Deleting or pasting alone does not.
+        ' Digit keys mark the form modified here. Other edits by the user are caught in
+        ' txtTarifas_TextChanged.
         If IsNumeric(e.KeyChar) = True Then modificado = True
+    End Sub
+    Private Sub txtTarifas_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtReactiva_311.TextChanged, txtReactiva_312.TextChanged, txtReactiva_313.TextChanged, txtReactiva_314.TextChanged, txtTarifaAlta_311.TextChanged, txtTarifaAlta_312.TextChanged, txtTarifaAlta_313.TextChanged, txtTarifaAlta_314.TextChanged, txtTarifaAlta_315.TextChanged, txtTarifaAlta_316.TextChanged, txtTarifaAlta_317.TextChanged, txtTarifaAlta_318.TextChanged, txtTarifaAlta_319.TextChanged, txtTarifaAlta_320.TextChanged, txtTarifaAlta_321.TextChanged, txtTarifaAlta_322.TextChanged, txtTarifaAlta_323.TextChanged, txtTarifaAlta_324.TextChanged, txtTarifaAlta_325.TextChanged, txtTarifaAlta_326.TextChanged, txtTarifaAlta_327.TextChanged, txtTarifaAlta_328.TextChanged, txtTarifaBaja_311.TextChanged, txtTarifaBaja_312.TextChanged, txtTarifaBaja_313.TextChanged, txtTarifaBaja_314.TextChanged, txtTarifaBaja_315.TextChanged, txtTarifaBaja_316.TextChanged, txtTarifaBaja_317.TextChanged, txtTarifaBaja_318.TextChanged, txtTarifaBaja_319.TextChanged, txtTarifaBaja_320.TextChanged, txtTarifaBaja_321.TextChanged, txtTarifaBaja_322.TextChanged, txtTarifaBaja_323.TextChanged, txtTarifaBaja_324.TextChanged, txtTarifaBaja_325.TextChanged, txtTarifaBaja_326.TextChanged, txtTarifaBaja_327.TextChanged, txtTarifaBaja_328.TextChanged
+        ' Modified is set only by user edits, so text filled in by code is not counted. It is
+        ' cleared here, as Mono keeps it set when the code fills the box afterwards.
+        If CType(sender, System.Windows.Forms.TextBox).Modified Then
+            modificado = True
+            CType(sender, System.Windows.Forms.TextBox).Modified = False
+        End If
     End Sub
     Private Sub txtReactiva_LostFocus(sender As System.Object, e As System.EventArgs) Handles txtReactiva_311.LostFocus, txtReactiva_312.LostFocus, txtReactiva_313.LostFocus, txtReactiva_314.LostFocus
         Dim Valor As Double
-        ' Implicit conversion uses the current culture. Empty or non-numeric text makes it throw.
+        ' Implicit conversion uses the current culture. Empty or non-numeric text is left as it is.
         ' In a comma-decimal culture, "1234,5" becomes "1.234,500000".
+        If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
         Valor = CType(sender, System.Windows.Forms.TextBox).Text
         CType(sender, System.Windows.Forms.TextBox).Text = Format(Valor, sFormato)
     End Sub
@@ -355,6 +367,7 @@ Partial Public Class frmTarifas
     End Sub
     Private Sub txtTarifaAlta_LostFocus(sender As System.Object, e As System.EventArgs) Handles txtTarifaAlta_311.LostFocus, txtTarifaAlta_312.LostFocus, txtTarifaAlta_313.LostFocus, txtTarifaAlta_314.LostFocus, txtTarifaAlta_315.LostFocus, txtTarifaAlta_316.LostFocus, txtTarifaAlta_317.LostFocus, txtTarifaAlta_318.LostFocus, txtTarifaAlta_319.LostFocus, txtTarifaAlta_320.LostFocus, txtTarifaAlta_321.LostFocus, txtTarifaAlta_322.LostFocus, txtTarifaAlta_323.LostFocus, txtTarifaAlta_324.LostFocus, txtTarifaAlta_325.LostFocus, txtTarifaAlta_326.LostFocus, txtTarifaAlta_327.LostFocus, txtTarifaAlta_328.LostFocus
         Dim Valor As Double
+        If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
         Valor = CType(sender, System.Windows.Forms.TextBox).Text
         CType(sender, System.Windows.Forms.TextBox).Text = Format(Valor, sFormato)
     End Sub
@@ -369,6 +382,7 @@ Partial Public Class frmTarifas
     End Sub
     Private Sub txtTarifaBaja_LostFocus(sender As System.Object, e As System.EventArgs) Handles txtTarifaBaja_311.LostFocus, txtTarifaBaja_312.LostFocus, txtTarifaBaja_313.LostFocus, txtTarifaBaja_314.LostFocus, txtTarifaBaja_315.LostFocus, txtTarifaBaja_316.LostFocus, txtTarifaBaja_317.LostFocus, txtTarifaBaja_318.LostFocus, txtTarifaBaja_319.LostFocus, txtTarifaBaja_320.LostFocus, txtTarifaBaja_321.LostFocus, txtTarifaBaja_322.LostFocus, txtTarifaBaja_323.LostFocus, txtTarifaBaja_324.LostFocus, txtTarifaBaja_325.LostFocus, txtTarifaBaja_326.LostFocus, txtTarifaBaja_327.LostFocus, txtTarifaBaja_328.LostFocus
         Dim Valor As Double
+        If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
         Valor = CType(sender, System.Windows.Forms.TextBox).Text
         CType(sender, System.Windows.Forms.TextBox).Text = Format(Valor, sFormato)
     End Sub
