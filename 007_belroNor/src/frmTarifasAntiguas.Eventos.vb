@@ -150,6 +150,9 @@ Partial Public Class frmTarifasAntiguas
 			PageSettingsImagen = vistaPr.miPageSettings
 		End If
 		
+		vistaPr.Dispose()
+		printDoc.Dispose()
+		
 	End Sub
 	
 	Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
