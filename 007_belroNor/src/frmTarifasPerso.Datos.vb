@@ -637,9 +637,9 @@ Partial Public Class frmTarifasPerso
 
     End Sub
     Private Sub btnTextoSi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTextoSi.Click
-        ' Non-numeric text becomes 0. The value passes through Single before rounding to 6
+        ' Non-numeric text becomes 0. The value is read as Double before rounding to 6
         ' decimals.
-        Dim nValor As Double = Math.Round(If(IsNumeric(txtTexto.Text), CSng(txtTexto.Text), 0), 6)
+        Dim nValor As Double = Math.Round(If(IsNumeric(txtTexto.Text), CDbl(txtTexto.Text), 0), 6)
         Dim i As Integer
         ' Column 0 is the month name, so 0 means no column is selected and nothing is written.
         ' Otherwise all 12 months of that column get the value.
