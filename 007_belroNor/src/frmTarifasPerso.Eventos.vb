@@ -131,6 +131,8 @@ Partial Public Class frmTarifasPerso
                     ' The page settings are kept only when the preview is confirmed with OK.
                     Me.PageSettingsImagen = form2.miPageSettings
                 End If
+                form2.Dispose()
+                oPrintDocument1.Dispose()
 
             Case 5
                 RaiseEvent MuestraAyuda(1)
@@ -237,6 +239,7 @@ Partial Public Class frmTarifasPerso
         'Aquí establecemos cuál será el manipulador de eventos para el evento KeyPress
         tb.Tag = sender
         e.CellStyle.BackColor = funDeclara.oColorSelSi
+        RemoveHandler tb.KeyPress, AddressOf validar_KeyPress
         AddHandler tb.KeyPress, AddressOf validar_KeyPress
 
 
@@ -484,6 +487,7 @@ Partial Public Class frmTarifasPerso
                             format.LineAlignment = StringAlignment.Center
                             e.Graphics.DrawString(mycadena, cFont, cBrush, e.CellBounds, format)
                         End If
+                        If cFont IsNot e.CellStyle.Font Then cFont.Dispose()
 
                     ElseIf (nPeriodos = 2 And (nRow = 0 Or nRow = 2)) Or _
                            (nPeriodos = 3 And (nRow = 1 Or nRow = 4 Or nRow = 7 Or nRow = 10)) Or _
@@ -507,6 +511,7 @@ Partial Public Class frmTarifasPerso
                 End Using
             End Using
         End If
+        format.Dispose()
 
     End Sub
 
@@ -516,6 +521,7 @@ Partial Public Class frmTarifasPerso
         ' changes are offered for saving.
         If Not bCerrarForm Then
             Call cmdTl_Click(cmdTl_0, e)
+            e.Cancel = Not bCerrarForm
         End If
 
     End Sub
@@ -750,7 +756,7 @@ Partial Public Class frmTarifasPerso
                     Case Else
                         ' Text that is not numeric becomes 0. CInt rounds half to even, so "12.5"
                         ' gives 12. The result is clamped to 0..100, so "250" becomes 100.
-                        nValor = If(IsNumeric(elControl.Text), CInt(elControl.Text), 0)
+                        nValor = If(IsNumeric(elControl.Text), CInt(Math.Max(0, Math.Min(CDbl(elControl.Text), 100))), 0)
                         nValor = funGene.funMates.fMax(0, funGene.funMates.fMin(nValor, 100))
                         elControl.Text = nValor.ToString
                         Select Case nIndex
