@@ -81,7 +81,7 @@ Public Module funCalculos
         If X < 2000 Then
             Return 64 / X
         ElseIf X >= 2000 And X < 4000 Then
-            Return 0.001375 * (1.0# + ((200.0# * Y + 10000000.0# / X) ^ 0.3333))
+            Return 0.0055 * (1.0# + ((20000.0# * Y / (0.001 * Z) + 1000000.0# / X) ^ 0.3333))
         Else
             Return 0.25 / (Log(Y / (0.0037 * Z) + 5.74 / (X ^ 0.9)) * 0.4342945) ^ 2
         End If
@@ -1204,7 +1204,7 @@ Fi:
                 esaTArifa = tarifasIxsavel.LasTarifas(qTari)
 
                 With esaTArifa
-                    If .AltaTension And datosIxsavel.nR_1 = "" Then
+                    If Not .AltaTension And datosIxsavel.nR_1 = "" Then
                         PACT = KW * RENTRA
                     Else
                         PACT = KW
@@ -2210,7 +2210,7 @@ Fi:
                 End While
                 AKK2 = PP_1
 
-                ESEPPO = ESEPPO + 1
+                ESEPPO = CInt(SING(3, KK))
 
                 LT = YCON(AKK2) - YCON(AKK1)
                 VARCEN(5, ESEPPO) = LT - PCE_1(AKK2 + 1) - VARCEN(3, ESEPPO)
@@ -2356,12 +2356,12 @@ Fi:
 
 
             'CONDICION DE SALIDA DE FUNCION OPTQ
-            PERDI = (JCM / 1000) ^ 2 * 0.0826269 / DENU1 ^ 4
+            PERDI = (JCM / 1000) ^ 2 * 0.0826269 / (DENU1 / 1000) ^ 4
 
             ' The velocity head uses DENU1 from the last section in the loop.
             P1 = P1 + PERDI
 
-            PERDI = (KCM / 1000) ^ 2 * 0.0826269 / DENU1 ^ 4
+            PERDI = (KCM / 1000) ^ 2 * 0.0826269 / (DENU1 / 1000) ^ 4
 
             P2 = P2 + PERDI
 
@@ -2753,8 +2753,13 @@ Fi:
             ANOS = oInv.agnus.ToNumber
 
             ' This is the annuity of the capital over ANOS years at rate ValInver. Example: 10,000
-            ' at 5 % over 10 years gives 1,295.05. An interest of 0 makes this 0/0, which is NaN.
-            DISNAN(nInver) = Math.Round(CSng(oInv.capital.ToNumber) * ValInver * ((1 + ValInver) ^ ANOS) / (((ValInver + 1) ^ ANOS) - 1), 2)
+            ' at 5 % over 10 years gives 1,295.05. An interest of 0 spreads the capital evenly over
+            ' the years.
+            If ValInver = 0 Then
+                DISNAN(nInver) = Math.Round(CSng(oInv.capital.ToNumber) / ANOS, 2)
+            Else
+                DISNAN(nInver) = Math.Round(CSng(oInv.capital.ToNumber) * ValInver * ((1 + ValInver) ^ ANOS) / (((ValInver + 1) ^ ANOS) - 1), 2)
+            End If
 
             IVA = IVA + DISNAN(nInver)
 
@@ -2966,7 +2971,7 @@ Fi:
         End If
 
         If PETEN <> -1 Then
-            TARIENER(2, 15) = Math.Round(CSng(datosIxsavel.nTen.ToNumber), 2).ToString
+            TARIENER(2, 15) = Math.Round(PETEN, 2).ToString
         End If
 
 
