@@ -53,7 +53,7 @@ Public Module funDeclara
     End Sub
     '------------------------------------------------------------------------------------------
     Private Sub meLoPongaEnIngles()
-        APLI_IXSAVEL_FILTRO = "Optimization Files (*.opt)|*.opt|All Files (*.*)|*.*"
+        APLI_IXSAVEL_FILTRO = "Optimization Files (*.opt_xml,*.opt)|*.opt_xml;*.opt|All Files (*.*)|*.*"
         APLI_IXSAVEL_DESCRI = "Optimization Files"
 
         APLI_IXSAVEL_FILTROTARIFA = "Ixsavel rates (*.act,*.act_xml)|*.act;*.act_xml"
@@ -78,7 +78,7 @@ Public Module funDeclara
     End Sub
     '------------------------------------------------------------------------------------------
     Private Sub meLoPongaEnEspañol()
-        APLI_IXSAVEL_FILTRO = "Ficheros de optimización (*.opt)|*.opt|Todos (*.*)|*.*"
+        APLI_IXSAVEL_FILTRO = "Ficheros de optimización (*.opt_xml,*.opt)|*.opt_xml;*.opt|Todos (*.*)|*.*"
         APLI_IXSAVEL_DESCRI = "Ficheros de optimización"
 
         APLI_IXSAVEL_FILTROTARIFA = "Tarifas Ixsavel (*.act,*.act_xml)|*.act;*.act_xml"
