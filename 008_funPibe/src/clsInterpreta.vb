@@ -192,7 +192,7 @@ Public Class clsInterpreta
 
         numID = oClaseOri.numID
         nOrden = oClaseOri.nOrden
-        sNombre = oClaseOri.sNombre
+        Nombre = oClaseOri.sNombre
 
         nTT = oClaseOri.nTT
         nSS = oClaseOri.nSS
