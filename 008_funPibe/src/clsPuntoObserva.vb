@@ -169,9 +169,9 @@ Public Class clsPuntoObserva
 
         If bClonaDatos Then
             Dim unaMedi As oMedida
-            ' Clear empties the list this instance holds. If it is shared with another point
-            ' through an earlier uncloned copy, that point loses its measurements too.
-            Me.misMedidas.Clear()
+            ' A new list is made, so a list shared with another point through an earlier
+            ' uncloned copy keeps its measurements.
+            Me.misMedidas = New ArrayList
             For Each unaMedi In oClaseOri.misMedidas
                 Me.misMedidas.Add(unaMedi)
             Next
