@@ -440,6 +440,7 @@ Public Class frmCurvaCarac
         ' The grid is kept in the Tag so validar_KeyPress can find the current cell.
         validar.Tag = sender
         e.CellStyle.BackColor = oColorSelSi
+        RemoveHandler validar.KeyPress, AddressOf validar_KeyPress
         AddHandler validar.KeyPress, AddressOf validar_KeyPress
     End Sub
     Private Sub DataGridView_1_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) _
