@@ -134,8 +134,9 @@ Partial Public Class frmGraficoPibe
         panPar.Height = 2 + (30 * nCuantos)
         ' Each counted row is 30 px plus a 2 px margin. For example, pan_0, pan_1 and pan_5
         ' visible give nCuantos = 4 and a height of 122. With a 600 px form and a 150 px legend
-        ' that leaves 328, so the panel shows. It stays hidden unless more than 100 px remain.
-        panPar.Visible = (Me.Height - panPar.Height - picLeyenda.Height) > 100
+        ' that leaves 328, so the panel shows. It stays hidden with no simulated curve, or unless more
+        ' than 100 px remain.
+        panPar.Visible = esaInterpreta.hayCurva AndAlso (Me.Height - panPar.Height - picLeyenda.Height) > 100
         '
         txtDatos_0.Text = fFormatoLimitado(esaInterpreta.nTT, 5)
         txtDatos_1.Text = fFormatoLimitado(esaInterpreta.nSS, 5)
