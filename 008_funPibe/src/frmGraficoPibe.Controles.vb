@@ -256,7 +256,7 @@ Partial Public Class frmGraficoPibe
 
         If nIndex = 2 And esaInterpreta.bAFECC Then
             nCasillaVal = 92
-        Else
+        ElseIf nIndex <> 3 Then
             nCasillaVal = nIndex
         End If
         fTiempo = controlValorCampo(10, nCasillaVal, sTexto).toNumber
@@ -494,7 +494,7 @@ Partial Public Class frmGraficoPibe
                 ymin = fMin(Y1, Y2)
                 ymax = fMax(Y1, Y2)
                 '----La que quiero ver
-                pActivo = New PointF(X1, Y1)
+                pActivo = New PointF(miGrafico.EjeX.Valor(pPunto.X), miGrafico.EjeY.Valor(pPunto.Y))
                 Dim nDist As Double, nMin As Double = Single.MaxValue
 
                 '------Tengo que mirar si está entre puntos
@@ -667,7 +667,7 @@ Partial Public Class frmGraficoPibe
             ReDim Preserve aMapex(numExt)
 
             ' A newly stored view is always the last one, so there is nothing ahead of it.
-            Me.cmdBoton_12.Enabled = True
+            Me.cmdBoton_12.Enabled = numExt > 1
             Me.cmdBoton_13.Enabled = False
 
             With aMapex(numExt)
