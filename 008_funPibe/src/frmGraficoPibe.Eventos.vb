@@ -584,6 +584,7 @@ Partial Public Class frmGraficoPibe
 		' rectangle.
 		Dim Brocha As Brush = devuelveBrocha(imgSplitter.ClientRectangle, 0, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
 		g.FillRectangle(Brocha, imgSplitter.ClientRectangle)
+		Brocha.Dispose()
 		g.Dispose()
 	
 	End Sub
@@ -676,6 +677,9 @@ Partial Public Class frmGraficoPibe
 			' The page setup from the preview is kept only when the preview closes with OK.
 			PageSettingsImagen = MiPreview.miPageSettings
 		End If
+		
+		MiPreview.Dispose()
+		PD.Dispose()
 		
 	End Sub
 	
