@@ -516,6 +516,7 @@ Partial Public Class frmGraficoPibe
                         picMapa.Refresh()
                         refresEleGraf(6, True)
                         miGra.DrawRectangle(miPen, nX0, nY0, nDifX, nDifY)
+                        miGra.Dispose()
                     Case 4
                         ' The image is shifted by the offset from the press point, so panning
                         ' shows the whole drag without changing the graph until release.
