@@ -125,7 +125,7 @@ Partial Public Class frmGraficoPibe
         Dim nValor As Integer
 
         'Controlo que lo escrito es correcto
-        nValor = If(IsNumeric(oTexto.Text), CInt(oTexto.Text), 0)
+        nValor = If(IsNumeric(oTexto.Text), CInt(Math.Max(0, Math.Min(CDbl(oTexto.Text), 100))), 0)
         ' Percent steps are held to 1..100. "250" becomes 100, and empty or non-numeric text
         ' becomes 1.
         nValor = fMax(1, fMin(nValor, 100))
