@@ -693,7 +693,7 @@ elFinal:
             If bEsAlta Then
             Else
 
-                If miTabla.Rows.Count <= 0 Then Exit Sub
+                If miTabla.Rows.Count <= 0 OrElse DataGridView_1.CurrentCell Is Nothing Then Exit Sub
 
                 nFila = DataGridView_1.CurrentCell.RowIndex
 
@@ -818,8 +818,8 @@ elFinal:
 
                         ' The row is looked up by the old keys, and the code takes for granted
                         ' that it is still in the table.
-                        miRow = miTabla.Select("C_HOJA = '" & sHoja_OLD & "'AND  C_OCT  = '" & sOct_OLD _
-                                            & "'AND  C_TOMA = '" & sPunto_OLD & "'")(0)
+                        miRow = miTabla.Select("C_HOJA = '" & Replace(sHoja_OLD, "'", "''") & "'AND  C_OCT  = '" & Replace(sOct_OLD, "'", "''") _
+                                            & "'AND  C_TOMA = '" & Replace(sPunto_OLD, "'", "''") & "'")(0)
 
                         miRow.BeginEdit()
 
@@ -864,7 +864,7 @@ elFinal:
                             ByVal e As EventArgs)
 
         If (miTabla Is Nothing) Then Exit Sub
-        If miTabla.Rows.Count <= 0 Then Exit Sub
+        If miTabla.Rows.Count <= 0 OrElse DataGridView_1.CurrentCell Is Nothing Then Exit Sub
 
         Dim nResp As MsgBoxResult
 
@@ -898,20 +898,22 @@ elFinal:
                 sOct_OLD = DataGridView_1.Rows(nFila).Cells("C_OCT").Value
                 sPunto_OLD = DataGridView_1.Rows(nFila).Cells("C_TOMA").Value
 
-                borraToma(miConexion, sHoja_OLD, sOct_OLD, sPunto_OLD)
+                If borraToma(miConexion, sHoja_OLD, sOct_OLD, sPunto_OLD) Then
 
-                miRow = miTabla.Select("C_HOJA = '" & sHoja_OLD & "'AND  C_OCT  = '" & sOct_OLD _
-                                    & "'AND  C_TOMA = '" & sPunto_OLD & "'")(0)
-                miTabla.Rows.Remove(miRow)
+                    miRow = miTabla.Select("C_HOJA = '" & Replace(sHoja_OLD, "'", "''") & "'AND  C_OCT  = '" & Replace(sOct_OLD, "'", "''") _
+                                        & "'AND  C_TOMA = '" & Replace(sPunto_OLD, "'", "''") & "'")(0)
+                    miTabla.Rows.Remove(miRow)
+                End If
 
             ElseIf nOpcion = registroDesdeBD.R_ENSAYO_ABRIR Then
 
                 iCodEnsayo = CInt(DataGridView_1.Rows(nFila).Cells("ID").Value)
-                borraEnsayo(miConexion, iCodEnsayo)
+                If borraEnsayo(miConexion, iCodEnsayo) Then
 
-                ' Test runs are found by ID alone, while sampling points need all three keys.
-                miRow = miTabla.Select("ID = " & iCodEnsayo.ToString)(0)
-                miTabla.Rows.Remove(miRow)
+                    ' Test runs are found by ID alone, while sampling points need all three keys.
+                    miRow = miTabla.Select("ID = " & iCodEnsayo.ToString)(0)
+                    miTabla.Rows.Remove(miRow)
+                End If
 
             End If
 
@@ -949,6 +951,8 @@ elFinal:
         Dim bConFiltro As Boolean
 
         Static _Valor As String = ""
+
+        If dv_1 Is Nothing Then Exit Sub
 
         ' Se aplica el filtro cuando se muestran todos los registros
         bConFiltro = (dv_1.Table.Rows.Count) = (DataGridView_1.Rows.Count)
