@@ -48,9 +48,9 @@ Public Module funDeclara
                 ' gives the same order as comparing the original times.
                 Dim fX As Double = CType(x, oMedida).Minu
                 Dim fY As Double = CType(y, oMedida).Minu
-                If fX >= fY Then
+                If fX > fY Then
                     fResul = 1
-                Else
+                ElseIf fX < fY Then
                     fResul = -1
                 End If
             End If
@@ -386,6 +386,9 @@ Public Module funDeclara
         APLI_PIBE_AVISO118_1 = "The pumping regime must be filled in first place"
         APLI_PIBE_AVISO118_2 = "including the recovery time"
 
+        APLI_PIBE_AVISO135_1 = "The data entered for the simulation"
+        APLI_PIBE_AVISO135_2 = "are not correct"
+
         APLI_PIBE_AVISO147 = "Interpreting data..."
         APLI_PIBE_AVISO148 = "Starting interpretation"
         APLI_PIBE_AVISO149 = "The pumping times are not correct"
@@ -511,6 +514,9 @@ Public Module funDeclara
 
         APLI_PIBE_AVISO118_1 = "Rellenar primero el régimen de bombeo"
         APLI_PIBE_AVISO118_2 = "incluido el tiempo de recuperación"
+
+        APLI_PIBE_AVISO135_1 = "Los datos introducidos para la simulación"
+        APLI_PIBE_AVISO135_2 = "no son correctos"
 
         APLI_PIBE_AVISO147 = "Interpretando datos..."
         APLI_PIBE_AVISO148 = "Iniciando la interpretación"
