@@ -120,7 +120,7 @@ Partial Public Module funPibe
         If nVer = 300 Then
 
             Dim lasTablas() As String = New String() {"IPA_AF", "IPA_AFC", "IPA_AFQ", "IPA_AFE", _
-                                                      "IPA_AFB1", "IPA_AFP", "IPA_AFO", "ID_IPA_AF", _
+                                                      "IPA_AFB1", "IPA_AFO", "ID_IPA_AF", _
                                                       "TOMA", "PROYECTOS", "PROV", "TM"}
             Dim laTablaNom As String
 
@@ -135,11 +135,11 @@ Partial Public Module funPibe
             If Not laTabla Is Nothing AndAlso laTabla.Rows.Count > 0 Then
                 For Each elReg In laTabla.Rows
                     laConsulta = "INSERT INTO [IPA_AFB2] (ID_AF,ESCALON,DESDE,HASTA,Q_LS,OBSERVACION) VALUES (" & _
-                        elReg("ID_AF").ToString & "," & _
-                        elReg("ESCALON").ToString & "," & _
-                        elReg("DESDE").ToString & "," & _
-                        elReg("HASTA").ToString & "," & _
-                        elReg("Q_LS").ToString & ",'" & _
+                        numSql(elReg("ID_AF")) & "," & _
+                        numSql(elReg("ESCALON")) & "," & _
+                        numSql(elReg("DESDE")) & "," & _
+                        numSql(elReg("HASTA")) & "," & _
+                        numSql(elReg("Q_LS")) & ",'" & _
                         elReg("OBSERVACION").ToString.Replace("'", "''") & "');"
                     If Not ejecutaComando(miConexDes.Conexion, laConsulta) Then Return False
                 Next
@@ -150,12 +150,12 @@ Partial Public Module funPibe
             If Not laTabla Is Nothing AndAlso laTabla.Rows.Count > 0 Then
                 For Each elReg In laTabla.Rows
                     laConsulta = "INSERT INTO [IPA_AFM] (ID_AF,ID_AFP,TR_MIN,PNP_M,OBSERVACIO,GRF) VALUES (" & _
-                        elReg("ID_AF").ToString & "," & _
-                        elReg("ID_AFP").ToString & "," & _
-                        elReg("TR_MIN").ToString & "," & _
-                        elReg("PNP_M").ToString & ",'" & _
+                        numSql(elReg("ID_AF")) & "," & _
+                        numSql(elReg("ID_AFP")) & "," & _
+                        numSql(elReg("TR_MIN")) & "," & _
+                        numSql(elReg("PNP_M")) & ",'" & _
                         elReg("OBSERVACIO").ToString.Replace("'", "''") & "'," & _
-                        elReg("GRF").ToString & ");"
+                        numSql(elReg("GRF")) & ");"
                     If Not ejecutaComando(miConexDes.Conexion, laConsulta) Then Return False
                 Next
             End If
@@ -166,22 +166,28 @@ Partial Public Module funPibe
                 For Each elReg In laTabla.Rows
                     ' IPA_AFP in a 300 database has no DDD field, so 0 is written for it.
                     laConsulta = "INSERT INTO [IPA_AFP] (ID,ID_AF,C_HOJA_M,C_OCT_M,C_TOMA_M,CODIGO,XXX,YYY,QQQ,INI,DDD) VALUES (" & _
-                        elReg("ID").ToString & "," & _
-                        elReg("ID_AF").ToString & ",'" & _
+                        numSql(elReg("ID")) & "," & _
+                        numSql(elReg("ID_AF")) & ",'" & _
                         elReg("C_HOJA_M").ToString.Replace("'", "''") & "','" & _
                         elReg("C_OCT_M").ToString.Replace("'", "''") & "','" & _
                         elReg("C_TOMA_M").ToString.Replace("'", "''") & "','" & _
                         elReg("CODIGO").ToString.Replace("'", "''") & "'," & _
-                        elReg("XXX").ToString & "," & _
-                        elReg("YYY").ToString & "," & _
-                        elReg("QQQ").ToString & "," & _
-                        elReg("INI").ToString & ",0);"
+                        numSql(elReg("XXX")) & "," & _
+                        numSql(elReg("YYY")) & "," & _
+                        numSql(elReg("QQQ")) & "," & _
+                        numSql(elReg("INI")) & ",0);"
                     If Not ejecutaComando(miConexDes.Conexion, laConsulta) Then Return False
                 Next
             End If
 
+            Return True
         End If
 
+    End Function
+
+    Private Function numSql(ByVal elValor As Object) As String
+        If elValor Is Nothing OrElse IsDBNull(elValor) Then Return "NULL"
+        Return Convert.ToString(elValor, System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
 
