@@ -165,9 +165,9 @@ Partial Public Module funPibe
                             vDatos.nDatoS = CSng(oFila("CAUDAL"))
                             vDatos.bUtil = True
                             r_oEnsaBomb.aBombeo.Add(vDatos)
+                            nMin = vDatos.nHasta
                         Catch ex As Exception
                         End Try
-                        nMin = vDatos.nHasta
                         vDatos = Nothing
                     Next 'oFila In oTabla.Rows
                 End If
@@ -186,8 +186,8 @@ Partial Public Module funPibe
             If oTabla IsNot Nothing Then
                 ' This test is the reverse of the POZO test above, so the levels land on the
                 ' interpreted point when POZO is 0 or 1. If TS_OPT had no rows, nPozo is still 0
-                ' here.
-                If nPozo = 1 Then
+                ' here and there is no misPuntos(1), so the levels go to misPuntos(0).
+                If nPozo = 1 OrElse r_oEnsaBomb.misPuntos.Count < 2 Then
                     r_oPuntoObs = r_oEnsaBomb.misPuntos(0)
                 Else
                     r_oPuntoObs = r_oEnsaBomb.misPuntos(1)
