@@ -203,9 +203,9 @@ Partial Public Module funPibe
                             vDato.nDatoS = reggen.Item("Q_LS")
                             vDato.bUtil = True
                             lEnsayo.aBombeo.Add(vDato)
+                            nPrundidad = vDato.nHasta
                         Catch ex As Exception
                         End Try
-                        nPrundidad = vDato.nHasta
                         vDato = Nothing
                     Next
                 End If
