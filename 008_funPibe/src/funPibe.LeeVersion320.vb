@@ -179,12 +179,12 @@ Partial Public Module funPibe
                                         vv.nDatoS = -vv.nDatoS
                                     End If
                                     .aBombeo.Add(vv)
+                                    nDesdeCol1 = vv.nHasta
                                 Catch ex As Exception
                                 End Try
                                 ' Each step starts where the previous one ended. For example,
                                 ' HASTA values 60 and 180 give steps 0–60 and 60–180, and a
                                 ' duration of 180.
-                                nDesdeCol1 = vv.nHasta
                                 vv = New funGene.funDeclara.vDatos()
                             Next
                         End If
@@ -211,7 +211,8 @@ Partial Public Module funPibe
                             For Each mDataRow In mDataTable.Rows
                                 ' Rows are in ID_AFP order. The first non-spring row is the
                                 ' pumping well itself, and nPieza counts only non-spring rows.
-                                If nPieza = 0 Then '% ES pozo de bombeo
+                                bManantial = funADO.chequeaValorNulo(mDataTable, mDataRow, "MANAN")
+                                If nPieza = 0 And Not bManantial Then '% ES pozo de bombeo
                                     oPunto = .PozoBombeo
                                     ' The pumping well always starts at time 0, while observation
                                     ' points read their start from INI.
