@@ -296,13 +296,13 @@ Partial Public Module funPibe
             End If
             ' The date is written when the day changes, after nLapso rows without it, on the last
             ' row, or on every row when bTodos is set. This keeps the grid readable.
-            If bTodos OrElse nLapsoDias >= nLapso OrElse fechaMedSiguiente.Day <> fechaSiguiente.Day OrElse nIndiceMed = lasMedidas.Count - 1 Then
+            If bTodos OrElse nLapsoDias >= nLapso OrElse fechaMedSiguiente.Date <> fechaSiguiente.Date OrElse nIndiceMed = lasMedidas.Count - 1 Then
                 elDataRow("Fecha") = Format(fechaSiguiente, "dd/MM/yyyy")
                 nLapsoDias = 0
             End If
 
             ' Same rule as the date, applied to the hour.
-            If bTodos OrElse nLapsoHoras >= nLapso OrElse fechaMedSiguiente.Hour <> fechaSiguiente.Hour OrElse nIndiceMed = lasMedidas.Count - 1 Then
+            If bTodos OrElse nLapsoHoras >= nLapso OrElse fechaMedSiguiente.Date.AddHours(fechaMedSiguiente.Hour) <> fechaSiguiente.Date.AddHours(fechaSiguiente.Hour) OrElse nIndiceMed = lasMedidas.Count - 1 Then
                 elDataRow("Hora") = Format(fechaSiguiente, "HH:mm")
                 nLapsoHoras = 0
             End If
@@ -345,11 +345,11 @@ Partial Public Module funPibe
             fechaSiguiente = elEnsayo.FechaInicio.AddMinutes(oMedida.Minu)
             bMedidaUtil = oMedida.Nivel.HasValue
             elDataRow = laTabla.NewRow
-            If bTodos OrElse nLapsoDias >= nLapso OrElse fechaMedSiguiente.Day <> fechaSiguiente.Day OrElse nIndiceMed = lasMedidas.Count - 1 Then
+            If bTodos OrElse nLapsoDias >= nLapso OrElse fechaMedSiguiente.Date <> fechaSiguiente.Date OrElse nIndiceMed = lasMedidas.Count - 1 Then
                 elDataRow("Fecha") = Format(fechaSiguiente, "dd/MM/yyyy")
                 nLapsoDias = 0
             End If
-            If bTodos OrElse nLapsoHoras >= nLapso OrElse fechaMedSiguiente.Hour <> fechaSiguiente.Hour OrElse nIndiceMed = lasMedidas.Count - 1 Then
+            If bTodos OrElse nLapsoHoras >= nLapso OrElse fechaMedSiguiente.Date.AddHours(fechaMedSiguiente.Hour) <> fechaSiguiente.Date.AddHours(fechaSiguiente.Hour) OrElse nIndiceMed = lasMedidas.Count - 1 Then
                 elDataRow("Hora") = Format(fechaSiguiente, "HH:mm")
                 nLapsoHoras = 0
             End If
@@ -433,7 +433,7 @@ Partial Public Module funPibe
         Dim nIdePaso As Integer = (nFormu * 100) + nVari
         Dim nAuxDbl As Double = sValor.ToNumber
         Dim nAuxSng As Single = sValor.ToNumber
-        Dim nAuxInt As Integer = sValor.ToNumber
+        Dim nAuxInt As Integer = CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, nAuxDbl)))
         controlValorCampo = sValor
         ' Empty text is returned unchanged, and so is any key not listed below.
         If sValor = "" Then Exit Function
