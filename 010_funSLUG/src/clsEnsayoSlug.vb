@@ -277,15 +277,16 @@ Imports System.Xml
 
         ' With bClonaDatos the reading list is new, but it holds the same oMedida objects as the
         ' source. Interpretations are cloned one by one. Without it, both lists are the very same
-        ' objects as the source's, so edits through either ensayo show in both.
+        ' objects as the source's, so edits through either ensayo show in both. New lists are made,
+        ' so lists shared with another ensayo through an earlier uncloned copy keep their entries.
         If bClonaDatos Then
             'las medidas
-            misMedidas.Clear()
+            misMedidas = New ArrayList
             For Each otraEnsayada In oClaseOri.misMedidas
                 misMedidas.Add(otraEnsayada)
             Next
             'las interpretaciones
-            misInterpreta.Clear()
+            misInterpreta = New List(Of clsInterpretaSlug)
             For Each otraInterpreta In oClaseOri.misInterpreta
                 misInterpreta.Add(otraInterpreta.clonaClase())
             Next

@@ -112,10 +112,10 @@ Public Class clsPozoEnsayo
 		nDiamTubMax = oClaseOri.nDiamTubMax
 		bTerminado = oClaseOri.bTerminado
 
-		' True makes a new list that holds the same test objects, and Clear drops the default test
+		' True makes a new list that holds the same test objects, which also drops the default test
 		' from iniciaClase. False shares the list itself.
 		If bClonaDatos Then
-			_misEnsayos.Clear()
+			_misEnsayos = New ArrayList
 			For Each elEnsayo As clsEnsayoSlug In oClaseOri._misEnsayos
 				_misEnsayos.Add(elEnsayo)
 			Next elEnsayo

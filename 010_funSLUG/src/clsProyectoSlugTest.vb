@@ -252,7 +252,7 @@ Imports System.IO
 
         ' Cloning gives each pozo and the view its own copy through their clonaClase.
         If bClonaDatos Then
-            _misPuntos.Clear()
+            _misPuntos = New List(Of clsPozoEnsayo)
             Dim elPozo As clsPozoEnsayo
             For Each elPozo In oClaseOri._misPuntos
                 _misPuntos.Add(elPozo.clonaClase)

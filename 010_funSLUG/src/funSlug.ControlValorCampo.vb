@@ -22,7 +22,7 @@ Partial Module funSlug
         ' The text is read twice: as a Single for decimal fields and as an Integer for
         ' whole-number fields.
         nValor = ToNumber(sValor)
-        nEntero = ToNumber(sValor)
+        nEntero = CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, ToNumber(sValor))))
         nAnoActual = Now.Year
         If sValor <> "" Then
             Select Case nIndi
