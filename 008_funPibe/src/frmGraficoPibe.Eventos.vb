@@ -479,9 +479,9 @@ Partial Public Class frmGraficoPibe
 		picFondo_0.Height = Me.ClientSize.Height
 		SizeControls(imgSplitter.Left)
 		
-		' The parameter panel is shown only while more than 100 px of form height remain beside it
-		' and the legend.
-		panPar.Visible = Me.Height - panPar.Height - picLeyenda.Height > 100
+		' The parameter panel is shown only with a simulated curve and while more than 100 px of form
+		' height remain beside it and the legend.
+		panPar.Visible = esaInterpreta.hayCurva AndAlso Me.Height - panPar.Height - picLeyenda.Height > 100
 		
 		
 	End Sub
