@@ -1301,6 +1301,7 @@ Public Class frmEstadillo
 	Private Sub DataGridView_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_1.EditingControlShowing
 		Dim miCtrlTexto As TextBox
 		miCtrlTexto = e.Control
+		RemoveHandler miCtrlTexto.KeyPress, AddressOf validar_Keypress
 		AddHandler miCtrlTexto.KeyPress, AddressOf validar_Keypress
 		If DataGridView_1.CurrentCell.ColumnIndex = 3 Then Application.AddMessageFilter(Me)
 	End Sub
