@@ -46,6 +46,33 @@ Public Class EnsayoTests
         Assert.False(CBool(laTabla.Rows(2)("SN")))
     End Sub
 
+    ' A test begun at midnight on the 1st: its first reading, and the one a month later at the same
+    ' hour, show their date and hour.
+    <Fact>
+    Public Sub EstadilloFechaEnLaPrimeraFilaYAlCambiarDeMes()
+        Dim laTabla As New Data.DataTable
+        For Each c In {"Nivel", "Descenso", "Fecha", "Hora", "Caudal", "Observa"}
+            laTabla.Columns.Add(c, GetType(String))
+        Next
+        laTabla.Columns.Add("SN", GetType(Boolean)) : laTabla.Columns.Add("Minuto", GetType(Single))
+        cargaMedidasEnTabla(0, ensayoConEscalones(60, 5), New ArrayList From {medida(0, 10), medida(44640, 11), medida(44650, 11)}, laTabla)
+        Assert.Equal({"01/01/2024", "00:00"}, {laTabla.Rows(0)("Fecha"), laTabla.Rows(0)("Hora")})
+        Assert.Equal({"01/02/2024", "00:00"}, {laTabla.Rows(1)("Fecha"), laTabla.Rows(1)("Hora")})
+    End Sub
+
+    ' A point that shares its readings with another (an uncloned copy) and is then copied with its
+    ' own list: both keep the readings.
+    <Fact>
+    Public Sub CopiaConDatosDeUnaListaCompartidaLaConserva()
+        Dim oEnsayo = ensayoConEscalones(60, 5)
+        Dim oPunto As New clsPuntoObserva(oEnsayo) With {.LasMedidas = New ArrayList From {medida(0, 10), medida(30, 11)}}
+        Dim oCopia As New clsPuntoObserva(oEnsayo)
+        oCopia.copiaClase(oPunto, False)
+        oCopia.copiaClase(oPunto, True)
+        Assert.Equal(2, oPunto.LasMedidas.Count)
+        Assert.Equal(2, oCopia.LasMedidas.Count)
+    End Sub
+
     <Fact>
     Public Sub GraficoSeRefrescaConElNuevoBombeo()
         Dim oEnsayo = ensayoConEscalones(60, 5)

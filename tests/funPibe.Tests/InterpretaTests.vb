@@ -47,4 +47,11 @@ Public Class InterpretaTests
         Assert.StartsWith("I1 (", oInter.SerieMedida.Nombre)
         Assert.NotEqual(oInter.SerieMedida.Nombre, oInter.SerieCurvaSimulada.Nombre)
     End Sub
+
+    <Fact>
+    Public Sub CopiaDaSuNombreALasSeries()
+        Dim oInter = interpretaCon(medida(0, 10))
+        oInter.Nombre = "I1"
+        Assert.StartsWith("I1 (", oInter.clonaClase().SerieMedida.Nombre)
+    End Sub
 End Class
