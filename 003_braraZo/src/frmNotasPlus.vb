@@ -191,9 +191,12 @@ Public Class frmNotasPlus
 
         Establecer_Idioma()
         ' Reapplies the stored rectangle so that a Ventana set before the form is shown also takes
-        ' effect at load time.
-        Me.Location = New Point(_rectangulo.X, _rectangulo.Y)
-        Me.Size = New Size(_rectangulo.Width, _rectangulo.Height)
+        ' effect at load time. If Ventana was never set or every value was rejected, the designer
+        ' location and size are kept.
+        If Not _rectangulo.IsEmpty Then
+            Me.Location = New Point(_rectangulo.X, _rectangulo.Y)
+            Me.Size = New Size(_rectangulo.Width, _rectangulo.Height)
+        End If
         ' Load time on a 24-hour clock, with day before month. It is set only here.
         Label1.Text = Format(Now, "HH:mm dd/MM/yyyy")
         bMeMeto = True
