@@ -31,4 +31,12 @@ Public Class ControlesTests
             Assert.Equal(10, b.Position)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CadaBotonDeEstadoGuardaElSuyo()
+        Using b1 As New stateButton, b2 As New stateButton
+            b1.Status = stateButton.stat.Disabled
+            Assert.Equal(stateButton.stat.Normal, b2.Status)
+        End Using
+    End Sub
 End Class

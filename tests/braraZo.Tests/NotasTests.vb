@@ -13,4 +13,17 @@ Public Class NotasTests
         End Using
         Assert.Equal(1, ventanas)
     End Sub
+
+    ' Without a Ventana the notes windows keep their designed size.
+    <Fact>
+    Public Sub SinVentanaLasNotasGuardanSuTamano()
+        For Each f As Form In {New frmNotas, New frmNotasPlus}
+            Using f
+                f.ShowInTaskbar = False
+                f.Show() : Application.DoEvents()
+                Assert.True(f.Width > 300 AndAlso f.Height > 200, f.Size.ToString)
+                f.Close()
+            End Using
+        Next
+    End Sub
 End Class
