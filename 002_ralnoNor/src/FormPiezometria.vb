@@ -436,9 +436,9 @@ Public Class FormPiezometria
 
             iSize = Size.Ceiling(sz)
             'Verkleinen van rechthoek voor bounds en Padding
-            e.CellBounds.Inflate(-4, -4)
             Dim rectBounds As Rectangle
             rectBounds = e.CellBounds
+            rectBounds.Inflate(-4, -4)
 
             rectBounds = HAlignWithin(iSize, rectBounds, ContentAlignment.MiddleCenter)
             rectBounds = VAlignWithin(iSize, rectBounds, ContentAlignment.MiddleCenter)
@@ -449,6 +449,8 @@ Public Class FormPiezometria
             e.Graphics.DrawString(e.Value.ToString, _
                 Me.Font, brush, rectBounds, titleStrFormat1)
             brush.Dispose()
+            sf.Dispose()
+            titleStrFormat1.Dispose()
 
             Dim rectanguloTexto As Rectangle
 
@@ -691,6 +693,7 @@ Public Class FormPiezometria
     Private Sub ToolStripTextBox3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox3.TextChanged
         'Se usa el caja de filtro (le pasamos almenosuin % para mejorar el resultado)
         Dim filtro As String = ""
+        If dv.Table.Columns(Me.ToolStripComboBox1.Text) Is Nothing Then Exit Sub
         If dv.Table.Columns(Me.ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             filtro = "[" & Me.ToolStripComboBox1.Text & "] like '" & Me.ToolStripTextBox3.Text & "%'"
         Else
