@@ -436,6 +436,7 @@ siguiente:
             ' draw your image here
             Dim img As Image = My.Resources.Header
             TekenAchtergrond(e.Graphics, img, e.CellBounds, 1)
+            img.Dispose()
 
             Dim drawFormat As New StringFormat
             drawFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
@@ -619,7 +620,7 @@ siguiente:
             If Not (row.Index <= Me.DataGridView1.CurrentRow.Index And Me.DataGridView1.CurrentRow.Index <> Me.DataGridView1.RowCount - 1) Then
                 Dim s As String = Me.ToolStripComboBox1.Text
                 If s = "" Or s Is Nothing Then Exit Sub
-                If CType(row.Cells(s).Value, String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
+                If CType(If(IsDBNull(row.Cells(s).Value), "", row.Cells(s).Value), String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                     Me.DataGridView1.ClearSelection()
                     row.Selected = True
                     Me.DataGridView1.FirstDisplayedScrollingRowIndex = row.Index
@@ -740,7 +741,7 @@ siguiente:
         For Each row As DataGridViewRow In Me.DataGridView1.Rows
             Dim s As String = Me.ToolStripComboBox1.Text
             If s = "" Or s Is Nothing Then Exit Sub
-            If CType(row.Cells(s).Value, String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
+            If CType(If(IsDBNull(row.Cells(s).Value), "", row.Cells(s).Value), String).ToUpper Like (Me.ToolStripTextBox2.Text & "*").ToUpper Then
                 Me.DataGridView1.ClearSelection()
                 row.Selected = True
                 Me.DataGridView1.FirstDisplayedScrollingRowIndex = row.Index
