@@ -274,6 +274,7 @@ Public Class TablaCurvaLlenadoManualForm
         If e.RowIndex = -1 Then
             Dim obj As Image = My.Resources.Header
             Me.TekenAchtergrond(e.Graphics, obj, e.CellBounds, 1)
+            obj.Dispose()
 
             Dim SF As New StringFormat
 
@@ -301,6 +302,7 @@ Public Class TablaCurvaLlenadoManualForm
             textBounds = Me.VAlignWithin(textSize, textBounds, ContentAlignment.MiddleCenter)
 
 
+            SF.Dispose()
             SF = New StringFormat
             SF.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
 
@@ -310,6 +312,7 @@ Public Class TablaCurvaLlenadoManualForm
             e.Graphics.DrawString(e.Value.ToString, Me.Font, Br2, textBounds, SF)
 
             Br2.Dispose()
+            SF.Dispose()
 
 
             ' DrawRectangle covers Width+1 by Height+1 pixels. Shifting X left by one and taking
@@ -341,7 +344,7 @@ Public Class TablaCurvaLlenadoManualForm
 
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)
+            ContextMenuStrip1.Show(DataGridView1, e.Location)
 
         End If
     End Sub
@@ -644,9 +647,9 @@ Public Class TablaCurvaLlenadoManualForm
             For Each fila In DataGridView1.Rows()
                 campo = ToolStripComboBox1.Text
                 If campo = "" Or campo Is Nothing Then Exit Sub
-                ' Any exception, such as a cell value that cannot become a String, ends the search
-                ' for this keystroke without a message.
-                If CType(fila.Cells(campo).Value, String).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
+                ' Any exception, such as a field name that is not a column, ends the search for
+                ' this keystroke without a message.
+                If Convert.ToString(fila.Cells(campo).Value).ToUpper Like (ToolStripTextBox2.Text & "*").ToUpper Then
 
                     DataGridView1.ClearSelection()
                     fila.Selected = True
@@ -667,6 +670,7 @@ Public Class TablaCurvaLlenadoManualForm
         ' String columns filter by prefix with LIKE. Other types need non-empty text and compare
         ' with =. If the text does not parse as an expression, the setter throws, the error is
         ' ignored and no new filter is applied.
+        If dv.Table.Columns(ToolStripComboBox1.Text) Is Nothing Then Exit Sub
         If dv.Table.Columns(ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             filtro = "[" + ToolStripComboBox1.Text + "] like '" + ToolStripTextBox3.Text + "%'"
         ElseIf ToolStripTextBox3.Text.Trim().Length > 0 Then
