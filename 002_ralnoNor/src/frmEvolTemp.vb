@@ -398,6 +398,7 @@ Public Class frmEvolTemp
                 Dim textSize As Size = Size.Empty
                 ' ceiling: rounds float up to a big int for drawing destination
                 textSize = Size.Ceiling(textSizeF)
+                textFormat.Dispose()
 
                 ' shrinks bounds of the rectangle by specified amounts
                 Dim rect As Rectangle = e.CellBounds
@@ -413,6 +414,7 @@ Public Class frmEvolTemp
                 e.Graphics.DrawString(e.Value.ToString(), Me.Font, _
                                       pincel, rect, textFormat1)
                 pincel.Dispose()
+                textFormat1.Dispose()
 
             End With
             '**********************************************
@@ -455,7 +457,7 @@ Public Class frmEvolTemp
                                          ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)
+            ContextMenuStrip1.Show(DataGridView1, e.Location)
         End If
 
     End Sub
@@ -1201,6 +1203,7 @@ Public Class frmEvolTemp
 
         ' String columns filter by prefix with LIKE. Other columns compare for equality with the
         ' raw text, and empty text clears the filter.
+        If dv.Table.Columns(ToolStripComboBox1.Text) Is Nothing Then Exit Sub
         If dv.Table.Columns(ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             expresion = "[" & ToolStripComboBox1.Text & "] like '" & ToolStripTextBox3.Text & "%'"
         Else
