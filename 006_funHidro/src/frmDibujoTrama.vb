@@ -234,6 +234,7 @@ Public Class frmDibujoTrama
                 resp = MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                 If resp = DialogResult.Yes Then
                     Call cerrarFormu(True)
+                    Exit Sub
                 ElseIf resp = DialogResult.Cancel Then
                     bOtraVezNo = True
                     Exit Sub
