@@ -586,13 +586,15 @@ Imports funGene.funMisce
         bOk = bOk And Not laConexion Is Nothing
         If bOk Then
 
-            If compruebaEscrituraBD_Inventario(New clsConexBD(retornoArchiBDInventario, "admin", ""), nVersionTemp) = False Then
+            Dim laConexionEscritura As New clsConexBD(retornoArchiBDInventario, "admin", "")
+            If compruebaEscrituraBD_Inventario(laConexionEscritura, nVersionTemp) = False Then
                 MessageBox.Show(APLI_GENE_AVISO95.ToUpperFirst & ".", APLI_GENE_AVISO_SOLO_LECTURA.ToUpperFirst, MessageBoxButtons.OK, MessageBoxIcon.Information) 'unica
                 'esta varible nos dice si se puede escribir 
                 bSePuedeEscribir = False
             Else
                 bSePuedeEscribir = True
             End If
+            laConexionEscritura.closeConex()
 
             'ponemos
             Me.ArchiBDInventario = retornoArchiBDInventario
