@@ -37,4 +37,32 @@ Public Class DatosPuntoTests
             Assert.True(f.Width <= 1024 AndAlso f.Height <= 768, f.Size.ToString)
         End Using
     End Sub
+
+    ' Writes with the class's own writer and reads the text back, as a saved file is read.
+    Private Function guardaYLee(ByVal escribe As Action(Of Xml.XmlTextWriter)) As Xml.XmlDocument
+        Dim sw As New IO.StringWriter
+        Using w As New Xml.XmlTextWriter(sw)
+            w.WriteStartElement("Proyecto")
+            escribe(w)
+            w.WriteEndElement()
+        End Using
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(sw.ToString)
+        Return doc
+    End Function
+
+    ' A project's data and a point's data with "&" and "<" load as they were saved.
+    <Fact>
+    Public Sub DatosConAmpersandSeLeenComoSeGuardaron()
+        Dim proyecto As New ProyectoInventario With {.sEmpresa = "Pérez & Hijos", .sResumen = "nivel < 5 m"}
+        Dim leido As New ProyectoInventario
+        Assert.True(leido.DeSerializaXML_Datos("/Proyecto", guardaYLee(Sub(w) proyecto.SerializaXML_Datos(w))))
+        Assert.Equal("Pérez & Hijos", leido.sEmpresa)
+        Assert.Equal("nivel < 5 m", leido.sResumen)
+        Dim punto As New clsPuntoDalronia("2317", "4", "0001") With {.Propietario = "Riegos López & Cía", .MarcaBomba = "<sin marca>"}
+        Dim otro As New clsPuntoDalronia
+        Assert.True(otro.DeSerializaXML(0, "/Proyecto/", guardaYLee(Sub(w) punto.SerializaXML(w))))
+        Assert.Equal("Riegos López & Cía", otro.Propietario)
+        Assert.Equal("<sin marca>", otro.MarcaBomba)
+    End Sub
 End Class

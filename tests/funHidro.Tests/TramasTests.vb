@@ -61,4 +61,53 @@ Public Class TramasTests
         Assert.True(hilo.Join(10000))
         Assert.Contains(Enumerable.Range(0, 120), Function(x) bmp.GetPixel(x, 80).A > 0)
     End Sub
+
+    ' A part cut from the editor's first slot can be pasted back into the slot it left empty.
+    <Fact>
+    Public Sub EditorPegaEnLaParteVacia()
+        Using editor As New frmDibujoTrama(New clsTrama(1, "a101010150200"))
+            editor.Show()
+            Application.DoEvents()
+            Dim pic = editor.Controls.Find("picTrama_1", True)(0)
+            Dim menu = pic.ContextMenuStrip
+            ' The menu opens as a right-click opens it: the picture gets WM_CONTEXTMENU.
+            Dim abre = Sub() GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, {Message.Create(pic.Handle, &H7B, pic.Handle, IntPtr.Zero)})
+            abre()
+            menu.Items("mnuPop_1").PerformClick()
+            menu.Close()
+            Assert.False(pintada(pic))
+            abre()
+            Assert.True(menu.Items("mnuPop_3").Enabled)
+            menu.Items("mnuPop_3").PerformClick()
+            menu.Close()
+            Assert.True(pintada(pic))
+        End Using
+    End Sub
+
+    ' A colour changed and then Cancelar asks whether to keep the change; "Yes" keeps it: the
+    ' editor ends with OK, the pattern holds the new colour and the close is told once.
+    <Fact>
+    Public Sub EditorCanceladoConCambiosLosGuardaSiSeAcepta()
+        Dim trama As New clsTrama(1, "a101010150200")
+        Dim preguntas As New List(Of String)
+        Dim cierres As Integer = 0
+        Using editor As New frmDibujoTrama(trama),
+              responde As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler responde.Tick, Sub()
+                                          For Each d In Application.OpenForms.Cast(Of Form).Where(Function(m) m.GetType.Name = "MessageBoxForm").ToList()
+                                              preguntas.Add(d.Text)
+                                              d.Controls.OfType(Of Button).First.PerformClick() ' Yes
+                                          Next
+                                      End Sub
+            AddHandler editor.QueMeCierro, Sub() cierres += 1
+            editor.Show()
+            Application.DoEvents()
+            CType(editor.Controls.Find("cmbDatos_2", True)(0), ComboBox).SelectedIndex = 4
+            CType(editor.Controls.Find("btnAceptar_0", True)(0), Button).PerformClick()
+            Assert.Single(preguntas)
+            Assert.Equal(DialogResult.OK, editor.DialogResult)
+            Assert.Equal("a10104", trama.CadenaTrama.Substring(0, 6))
+            Assert.Equal(1, cierres)
+        End Using
+    End Sub
 End Class
