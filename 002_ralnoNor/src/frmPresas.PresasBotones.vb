@@ -78,9 +78,9 @@ Partial Public Class frmPresas
                     If CheckBox1.Checked Then
                         _miFormularioVista.SetRecuadroMapa(miRecta, True, True, True, False)
                         Dim nT As Integer
-                        ' TextBox3 must hold a whole number, or CInt raises an error. Only scales
-                        ' above 1000 are applied.
-                        nT = CInt(TextBox3.Text)
+                        ' Non-numeric text leaves the scale at 0. Only scales above 1000 are
+                        ' applied.
+                        If IsNumeric(TextBox3.Text) Then nT = CInt(TextBox3.Text)
                         If nT > 1000 Then _miFormularioVista.EscalaVista = nT
                     ElseIf bRecuadroEstudio Then
                         _miFormularioVista.SetRecuadroMapa(_miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.ZonaEstudio), True, True, True, False)
