@@ -272,68 +272,71 @@ Partial Public Class frmPresas
     End Sub
 
     Sub refrescaPintaPresa(ByVal g As Graphics)
-        ' bMeMeto works as a guard. It is cleared while painting and set back at the end, so a
-        ' nested paint does nothing. The delete handler also clears it so paints during the table
-        ' refill are skipped.
+        ' bMeMeto works as a guard. It is cleared while painting and set back in the Finally
+        ' block, also after an error, so a nested paint does nothing. The delete handler also
+        ' clears it so paints during the table refill are skipped.
         If Me.bMeMeto = False Then Exit Sub
         bMeMeto = False
-        If wTablaPresas IsNot Nothing Then
-            If wTablaPresas.Rows.Count > 0 And numLin >= 0 Then
-                Dim miBrush As Brush
-                Dim miPen As Pen, miC As Color
-                Dim i As Integer
-                'pintamos el recuadro 
-                Dim nXI1 As Single, nYI1 As Single, nXI2 As Single, nYI2 As Single, nXM As Single, nYM As Single
-                If IsDBNull(wTablaPresas.Rows(numLin).Item("XMIN")) Then
-                    nXI1 = 0
-                Else
-                    nXI1 = wTablaPresas.Rows(numLin).Item("XMIN")
-                End If
-                If IsDBNull(wTablaPresas.Rows(numLin).Item("YMIN")) Then
-                    nYI1 = 0
-                Else
-                    nYI1 = wTablaPresas.Rows(numLin).Item("YMIN")
-                End If
-                ' A missing or zero XMIN or YMIN makes the product zero, and nothing is drawn for
-                ' this row. Coordinates of opposite sign are skipped too.
-                If nXI1 * nYI1 > 0 Then
-                    Dim sIdentif As String, wCadenaPunto As String
-                    sIdentif = wTablaPresas.Rows(numLin).Item("ITEM")
-                    wCadenaPunto = wTablaPresas.Rows(numLin).Item("X_Y")
-                    ' The box is filled with half-transparent blue. The crest line below is opaque
-                    ' and 3 pixels wide.
-                    miC = Color.FromArgb(128, 0, 0, 192) : miPen = New Pen(miC, 1)
-                    miBrush = New SolidBrush(miC)
-                    'Primero pintamos el Recuadro:
-                    brimeTec.funVistas.pintaPoligono(_miFormularioVista, g, sIdentif, nXI1, nYI1, wCadenaPunto, miPen, miBrush)
-                    'Luego pintamos la punta de la presa:
-                    nXI2 = wTablaPresas.Rows(numLin).Item("X_DCHA")
-                    nYI2 = wTablaPresas.Rows(numLin).Item("Y_DCHA")
-                    nXM = wTablaPresas.Rows(numLin).Item("X_IZDA")
-                    nYM = wTablaPresas.Rows(numLin).Item("Y_IZDA")
+        Try
+            If wTablaPresas IsNot Nothing Then
+                If wTablaPresas.Rows.Count > 0 And numLin >= 0 Then
+                    Dim miBrush As Brush
+                    Dim miPen As Pen, miC As Color
+                    Dim i As Integer
+                    'pintamos el recuadro 
+                    Dim nXI1 As Single, nYI1 As Single, nXI2 As Single, nYI2 As Single, nXM As Single, nYM As Single
+                    If IsDBNull(wTablaPresas.Rows(numLin).Item("XMIN")) Then
+                        nXI1 = 0
+                    Else
+                        nXI1 = wTablaPresas.Rows(numLin).Item("XMIN")
+                    End If
+                    If IsDBNull(wTablaPresas.Rows(numLin).Item("YMIN")) Then
+                        nYI1 = 0
+                    Else
+                        nYI1 = wTablaPresas.Rows(numLin).Item("YMIN")
+                    End If
+                    ' A missing or zero XMIN or YMIN makes the product zero, and nothing is drawn for
+                    ' this row. Coordinates of opposite sign are skipped too.
+                    If nXI1 * nYI1 > 0 Then
+                        Dim sIdentif As String, wCadenaPunto As String
+                        sIdentif = wTablaPresas.Rows(numLin).Item("ITEM")
+                        wCadenaPunto = wTablaPresas.Rows(numLin).Item("X_Y")
+                        ' The box is filled with half-transparent blue. The crest line below is opaque
+                        ' and 3 pixels wide.
+                        miC = Color.FromArgb(128, 0, 0, 192) : miPen = New Pen(miC, 1)
+                        miBrush = New SolidBrush(miC)
+                        'Primero pintamos el Recuadro:
+                        brimeTec.funVistas.pintaPoligono(_miFormularioVista, g, sIdentif, nXI1, nYI1, wCadenaPunto, miPen, miBrush)
+                        'Luego pintamos la punta de la presa:
+                        nXI2 = wTablaPresas.Rows(numLin).Item("X_DCHA")
+                        nYI2 = wTablaPresas.Rows(numLin).Item("Y_DCHA")
+                        nXM = wTablaPresas.Rows(numLin).Item("X_IZDA")
+                        nYM = wTablaPresas.Rows(numLin).Item("Y_IZDA")
 
-                    miPen.Dispose() : miC = Color.FromArgb(255, 0, 0, 192) : miPen = New Pen(miC, 3)
-                    brimeTec.funVistas.pintaLinea(_miFormularioVista, g, sIdentif, nXI2, nYI2, nXM, nYM, miPen)
+                        miPen.Dispose() : miC = Color.FromArgb(255, 0, 0, 192) : miPen = New Pen(miC, 3)
+                        brimeTec.funVistas.pintaLinea(_miFormularioVista, g, sIdentif, nXI2, nYI2, nXM, nYM, miPen)
 
-                    nXI1 = wTablaPresas.Rows(numLin).Item("X_PUNTO")
-                    nYI1 = wTablaPresas.Rows(numLin).Item("Y_PUNTO")
-                    miPen.Dispose() : miBrush.Dispose() : miC = Color.FromArgb(255, 192, 192, 0) : miPen = New Pen(miC, 1)
-                    miBrush = New SolidBrush(miC)
-                    ' Draws the point of every record that lies inside the map box, all labelled
-                    ' with the current record's identifier.
-                    For i = 0 To wTablaPresas.Rows.Count - 1
-                        nXI1 = wTablaPresas.Rows(i).Item("X_PUNTO")
-                        nYI1 = wTablaPresas.Rows(i).Item("Y_PUNTO")
-                        If funGene.funTopo.puntoDentro(nXI1, nYI1, _miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Actual)) Then
-                            brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sIdentif, nXI1, nYI1, 0, 10, True, miPen, miBrush)
-                        End If
-                    Next
-                    miPen.Dispose()
-                    miBrush.Dispose()
+                        nXI1 = wTablaPresas.Rows(numLin).Item("X_PUNTO")
+                        nYI1 = wTablaPresas.Rows(numLin).Item("Y_PUNTO")
+                        miPen.Dispose() : miBrush.Dispose() : miC = Color.FromArgb(255, 192, 192, 0) : miPen = New Pen(miC, 1)
+                        miBrush = New SolidBrush(miC)
+                        ' Draws the point of every record that lies inside the map box, all labelled
+                        ' with the current record's identifier.
+                        For i = 0 To wTablaPresas.Rows.Count - 1
+                            nXI1 = wTablaPresas.Rows(i).Item("X_PUNTO")
+                            nYI1 = wTablaPresas.Rows(i).Item("Y_PUNTO")
+                            If funGene.funTopo.puntoDentro(nXI1, nYI1, _miFormularioVista.GetRecuadroMapa(brimeTec.funVistas.TipoRecuadroVista.Actual)) Then
+                                brimeTec.funVistas.pintaPunto(_miFormularioVista, g, sIdentif, nXI1, nYI1, 0, 10, True, miPen, miBrush)
+                            End If
+                        Next
+                        miPen.Dispose()
+                        miBrush.Dispose()
+                    End If
                 End If
             End If
-        End If
-        bMeMeto = True
+        Finally
+            bMeMeto = True
+        End Try
     End Sub
 
     Private Sub BAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BAceptar_0.Click, BAceptar_1.Click, bAceptar_10.Click, bAceptar_11.Click
