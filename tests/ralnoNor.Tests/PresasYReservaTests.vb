@@ -104,6 +104,18 @@ Public Class PresasYReservaTests
         Assert.True(p.nVolumen > 0 And p.nAltuMed > 0 And p.nAltuMed < 4)
     End Sub
 
+    ' A topographic profile that starts 300 m west of the grid: the points dropped outside keep
+    ' their distance, so the grid's east edge (x = 1000) plots at 1300.
+    <Fact>
+    Public Sub PerfilTopograficoDesdeFueraDeLaMalla()
+        Dim mdt As New brimeTec.clsMallaSingle(0, 0, 1000, 1000, 100, 100, -9999, True)
+        mdt.iniMatriz(100)
+        Dim s = funRejillas.perfilTopoComoSerie(mdt, -300, 500, 1000, 500, 0, False)
+        Dim fin = s.valor(s.NumeroDatos)
+        Assert.Equal(1300.0F, fin.X, 1)
+        Assert.Equal(100.0F, fin.Y)
+    End Sub
+
     ' Relation of a grid block to a basin: outside, inside, crossing.
     <Fact>
     Public Sub RelacionBloqueDeMallaConCuenca()
