@@ -342,6 +342,7 @@ Public Class frmUsoCurvaLlenado
             rect = Me.HAlignWithin(alignThis, rect, ContentAlignment.MiddleCenter)
             rect = Me.VAlignWithin(alignThis, rect, ContentAlignment.MiddleCenter)
 
+            strFormat.Dispose()
             strFormat = New StringFormat()
             strFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
 
@@ -349,6 +350,7 @@ Public Class frmUsoCurvaLlenado
 
             e.Graphics.DrawString(e.Value.ToString, Me.Font, mityped_brush, rect, strFormat)
             mityped_brush.Dispose()
+            strFormat.Dispose()
 
             'I draw the rectangle around the cell and showing on the grid.
             Dim myRectangle As Rectangle = New Rectangle(e.CellBounds.X - 1, e.CellBounds.Y, e.CellBounds.Width, e.CellBounds.Height - 1)
@@ -733,6 +735,7 @@ Public Class frmUsoCurvaLlenado
         Dim myfilter As String = ""
 
         ' The column's type name is compared in lower case, so "String" selects the LIKE branch.
+        If dv.Table.Columns(ToolStripComboBox1.Text) Is Nothing Then Exit Sub
         If dv.Table.Columns(ToolStripComboBox1.Text).DataType.Name.ToLower = "string" Then
             ' String columns get a prefix LIKE. Doubling single quotes keeps a typed quote from
             ' ending the literal, so "d'a" becomes 'd''a%'.
