@@ -232,7 +232,9 @@ Partial Public Class clsSimbolo
         Me.Trama = ""
 
         ' The default label text is empty, so it draws nothing until Texto is set.
-        Me.miTexto = New clsTexto(0, 0, "", New System.Drawing.Font("Arial", 11), Color.Black, AlineacionesTexto.CC)
+        Using fuenteIni As New System.Drawing.Font("Arial", 11)
+            Me.miTexto = New clsTexto(0, 0, "", fuenteIni, Color.Black, AlineacionesTexto.CC)
+        End Using
 
 
         '************************************************************

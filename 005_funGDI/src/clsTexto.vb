@@ -244,7 +244,9 @@ Public Class clsTexto
         Me.sTexto = ""
         Me.nXX = 0
         Me.nYY = 0
-        Me.miFuente = New clsFontSerializable(New System.Drawing.Font("Arial", 11, FontStyle.Regular), Color.Black)
+        Using fuenteIni As New System.Drawing.Font("Arial", 11, FontStyle.Regular)
+            Me.miFuente = New clsFontSerializable(fuenteIni, Color.Black)
+        End Using
         Me.sAlineacion = AlineacionesTexto.CC
         Me.nRotacion = 0
         Me.bVisible = True
