@@ -33,4 +33,25 @@ Public Class TramosCroquisTests
         Assert.Equal(0.0F, buscaTuboInt(50, 1, lista))
         Assert.Equal(0.0F, buscaTuboInt(150, 3, lista))
     End Sub
+
+    ' A 6-inch (152.4 mm) casing over a 100 mm one: two strings of one piece each, and the
+    ' wider piece is numbered after the narrower.
+    <Fact>
+    Public Sub EntubadoDeDiametrosDistintosNoSeEncadena()
+        Dim lista As New List(Of vTubo) From {New vTubo With {.nTipo = 1, .nDesde = 0, .nHasta = 30, .nDiam = 152.4F},
+                                              New vTubo With {.nTipo = 1, .nDesde = 30, .nHasta = 60, .nDiam = 100}}
+        Dim entubados = chequeoTubos(lista)
+        Assert.Equal({1, 1}, entubados.Select(Function(t) CInt(t.nNumTubos)).ToArray())
+        Assert.Equal({2, 1}, lista.Select(Function(t) CInt(t.nInterior)).ToArray())
+    End Sub
+
+    ' A cone from the last casing's 300 mm down to 150 mm between 20 and 30 m passes through the
+    ' 200 mm casing beside it.
+    <Fact>
+    Public Sub ConoQueAtraviesaUnTuboSeCruza()
+        Dim p As New clsProyectoCroquis(GetType(TramosCroquisTests).Assembly, New funGene.clsArchivo, New funGene.clsArchivo)
+        Dim lista As New List(Of vTubo) From {New vTubo With {.nTipo = 1, .nDesde = 0, .nHasta = 30, .nDiam = 200},
+                                              New vTubo With {.nTipo = 1, .nDesde = 0, .nHasta = 30, .nDiam = 300}}
+        Assert.True(seCruzanTuberias(New vTubo With {.nTipo = 4, .nDesde = 20, .nHasta = 30, .nDiam = 150}, lista, p))
+    End Sub
 End Class

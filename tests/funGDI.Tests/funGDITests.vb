@@ -116,4 +116,12 @@ Public Class funGDITests
         Assert.Equal("a101012000200", c.Trama)
         Assert.Equal(5, c.nSize)
     End Sub
+
+    <Fact>
+    Sub Texto_CopiaConSuPropiaFuente()
+        Dim t As New clsTexto(0, 0, "a", New Font("Arial", 9), Color.Red)
+        Dim c = t.clonaClase
+        c.ColorFont = Color.Blue
+        Assert.Equal(Color.Red.ToArgb, CType(t.ColorFont, Color).ToArgb)
+    End Sub
 End Class
