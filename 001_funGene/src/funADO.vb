@@ -693,7 +693,7 @@ Public Module funADO
         Dim ok As Boolean = False
 
         Dim miCadena As String
-        miCadena = "DROP TABLE " & nombreTabla & ";"
+        miCadena = "DROP TABLE [" & nombreTabla & "];"
 
         Try
             If cnn.State <> ConnectionState.Open Then
