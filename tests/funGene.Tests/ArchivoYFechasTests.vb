@@ -9,6 +9,15 @@ Public Class ArchivoYFechasTests
         Assert.Equal("pozo.txt", oArchi.NombreArchivoExtension)
     End Sub
 
+    ' A path over 255 characters keeps its whole folder.
+    <Fact>
+    Public Sub ArchivoDeRutaLargaGuardaSuCarpeta()
+        Dim sCarpeta As String = "/tmp/" & String.Join("/", Enumerable.Repeat("campanya_de_medidas", 14))
+        Dim oArchi As New clsArchivo(sCarpeta & "/pozo.txt")
+        Assert.Equal(sCarpeta, oArchi.PathArchivo)
+        Assert.Equal("pozo", oArchi.NombreArchivo)
+    End Sub
+
     <Fact>
     Public Sub FechasIdaYVuelta()
         Assert.Equal("15/03/2024", CadenaFecha("20240315"))

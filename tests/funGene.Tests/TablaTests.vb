@@ -19,6 +19,7 @@ Public Class TablaTests
         Dim n As Integer
         oCampo.TipoTotalizacion = 1
         Assert.Equal(12.0, CDbl(oTabla.totalColu(oCampo, True, n)))
+        Assert.Equal(2, n)
         oCampo.TipoTotalizacion = 2
         Assert.Equal(6.0, CDbl(oTabla.totalColu(oCampo, True, n)))
         oCampo.TipoTotalizacion = 0
