@@ -170,7 +170,7 @@ Public Class clsTarifa
             xnode = doc.SelectSingleNode(cabecera & "id")
             If xnode IsNot Nothing Then IDE = xnode.InnerXml
             xnode = doc.SelectSingleNode(cabecera & "nombre")
-            If xnode IsNot Nothing Then Nombre = xnode.InnerXml
+            If xnode IsNot Nothing Then Nombre = xnode.InnerText
             xnode = doc.SelectSingleNode(cabecera & "tensionMin")
             If xnode IsNot Nothing Then nTensionMin = xnode.InnerXml
             xnode = doc.SelectSingleNode(cabecera & "tensionMax")

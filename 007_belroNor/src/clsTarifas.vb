@@ -549,7 +549,7 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "nombre")
             If elNodo IsNot Nothing Then
-                Me.Nombre = elNodo.InnerXml
+                Me.Nombre = elNodo.InnerText
             End If
             elNodo = doc.SelectSingleNode(cabecera & "version")
             If elNodo IsNot Nothing Then
@@ -565,7 +565,7 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "descripcion")
             If elNodo IsNot Nothing Then
-                Me.Descripcion = elNodo.InnerXml
+                Me.Descripcion = elNodo.InnerText
             End If
 
 
@@ -624,7 +624,7 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "observaciones")
             If elNodo IsNot Nothing Then
-                Me.Observaciones = elNodo.InnerXml
+                Me.Observaciones = elNodo.InnerText
             End If
             misTarifas.Clear()
             elNodo = doc.SelectSingleNode(cabecera & "tarifas/numero")
