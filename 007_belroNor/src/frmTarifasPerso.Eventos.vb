@@ -178,7 +178,7 @@ Partial Public Class frmTarifasPerso
         Dim elGrid As DataGridView = sender
         Dim nRow As Integer = e.RowIndex
         Dim nColu As Integer = e.ColumnIndex
-        Dim nValor As Single
+        Dim nValor As Double
         Dim sValor As String
 
         If bMeMeto Then
@@ -190,7 +190,7 @@ Partial Public Class frmTarifasPerso
                 If sValor <> sTexto Then
                     ' Text that is not numeric becomes 0, and the result is clamped to 0..1000 and
                     ' rounded to 6 decimals. For example, "1234.5" is stored as 1000.
-                    nValor = If(IsNumeric(sValor), CSng(sValor), 0)
+                    nValor = If(IsNumeric(sValor), CDbl(sValor), 0)
                     nValor = funGene.funMates.fMax(0, funGene.funMates.fMin(nValor, 1000))
                     miTabla_2.Rows(nRow)(nColu) = Math.Round(nValor, 6)
                     bTarifaModificada = True
