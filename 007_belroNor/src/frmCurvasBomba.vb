@@ -1257,6 +1257,7 @@ Public Class frmCurvasBomba
         Editor.Tag = sender
         e.CellStyle.BackColor = oColorSelSi
 
+        RemoveHandler Editor.KeyPress, AddressOf validar_KeyPress
         AddHandler Editor.KeyPress, AddressOf validar_KeyPress
 
     End Sub
