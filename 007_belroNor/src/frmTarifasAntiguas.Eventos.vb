@@ -317,19 +317,28 @@ Partial Public Class frmTarifasAntiguas
 			SendKeys.Send("{TAB}")
 		End If
 		
-		' Only digit keys set modificado. Backspace or a Ctrl+V paste changes the text without
-		' marking the table modified.
+		' Digit keys set modificado here. Other edits by the user, such as Backspace or a Ctrl+V
+		' paste, are caught in txtTarifas_TextChanged.
 		If IsNumeric(e.KeyChar) Then
 			modificado = True
 		End If
 		
 	End Sub
 	
+	Private Sub txtTarifas_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReactiva_114.TextChanged, txtReactiva_112.TextChanged, txtReactiva_113.TextChanged, txtReactiva_111.TextChanged, txtReactiva_214.TextChanged, txtReactiva_212.TextChanged, txtReactiva_213.TextChanged, txtReactiva_211.TextChanged, txtReactiva_314.TextChanged, txtReactiva_312.TextChanged, txtReactiva_313.TextChanged, txtReactiva_311.TextChanged, txtTarifaAlta_118.TextChanged, txtTarifaAlta_114.TextChanged, txtTarifaAlta_117.TextChanged, txtTarifaAlta_120.TextChanged, txtTarifaAlta_113.TextChanged, txtTarifaAlta_116.TextChanged, txtTarifaAlta_115.TextChanged, txtTarifaAlta_119.TextChanged, txtTarifaAlta_111.TextChanged, txtTarifaAlta_127.TextChanged, txtTarifaAlta_123.TextChanged, txtTarifaAlta_125.TextChanged, txtTarifaAlta_121.TextChanged, txtTarifaAlta_126.TextChanged, txtTarifaAlta_124.TextChanged, txtTarifaAlta_128.TextChanged, txtTarifaAlta_122.TextChanged, txtTarifaAlta_112.TextChanged, txtTarifaAlta_217.TextChanged, txtTarifaAlta_220.TextChanged, txtTarifaAlta_213.TextChanged, txtTarifaAlta_216.TextChanged, txtTarifaAlta_212.TextChanged, txtTarifaAlta_215.TextChanged, txtTarifaAlta_219.TextChanged, txtTarifaAlta_211.TextChanged, txtTarifaAlta_227.TextChanged, txtTarifaAlta_223.TextChanged, txtTarifaAlta_225.TextChanged, txtTarifaAlta_221.TextChanged, txtTarifaAlta_226.TextChanged, txtTarifaAlta_224.TextChanged, txtTarifaAlta_228.TextChanged, txtTarifaAlta_222.TextChanged, txtTarifaAlta_218.TextChanged, txtTarifaAlta_214.TextChanged, txtTarifaAlta_317.TextChanged, txtTarifaAlta_320.TextChanged, txtTarifaAlta_313.TextChanged, txtTarifaAlta_316.TextChanged, txtTarifaAlta_312.TextChanged, txtTarifaAlta_315.TextChanged, txtTarifaAlta_319.TextChanged, txtTarifaAlta_311.TextChanged, txtTarifaAlta_327.TextChanged, txtTarifaAlta_323.TextChanged, txtTarifaAlta_325.TextChanged, txtTarifaAlta_321.TextChanged, txtTarifaAlta_326.TextChanged, txtTarifaAlta_324.TextChanged, txtTarifaAlta_328.TextChanged, txtTarifaAlta_322.TextChanged, txtTarifaAlta_318.TextChanged, txtTarifaAlta_314.TextChanged, txtTarifaBaja_112.TextChanged, txtTarifaBaja_111.TextChanged, txtTarifaBaja_127.TextChanged, txtTarifaBaja_125.TextChanged, txtTarifaBaja_120.TextChanged, txtTarifaBaja_119.TextChanged, txtTarifaBaja_122.TextChanged, txtTarifaBaja_121.TextChanged, txtTarifaBaja_114.TextChanged, txtTarifaBaja_113.TextChanged, txtTarifaBaja_128.TextChanged, txtTarifaBaja_126.TextChanged, txtTarifaBaja_124.TextChanged, txtTarifaBaja_123.TextChanged, txtTarifaBaja_118.TextChanged, txtTarifaBaja_117.TextChanged, txtTarifaBaja_116.TextChanged, txtTarifaBaja_115.TextChanged, txtTarifaBaja_224.TextChanged, txtTarifaBaja_223.TextChanged, txtTarifaBaja_218.TextChanged, txtTarifaBaja_217.TextChanged, txtTarifaBaja_216.TextChanged, txtTarifaBaja_215.TextChanged, txtTarifaBaja_227.TextChanged, txtTarifaBaja_225.TextChanged, txtTarifaBaja_220.TextChanged, txtTarifaBaja_219.TextChanged, txtTarifaBaja_222.TextChanged, txtTarifaBaja_221.TextChanged, txtTarifaBaja_214.TextChanged, txtTarifaBaja_213.TextChanged, txtTarifaBaja_228.TextChanged, txtTarifaBaja_226.TextChanged, txtTarifaBaja_212.TextChanged, txtTarifaBaja_211.TextChanged, txtTarifaBaja_324.TextChanged, txtTarifaBaja_323.TextChanged, txtTarifaBaja_318.TextChanged, txtTarifaBaja_317.TextChanged, txtTarifaBaja_316.TextChanged, txtTarifaBaja_315.TextChanged, txtTarifaBaja_327.TextChanged, txtTarifaBaja_325.TextChanged, txtTarifaBaja_320.TextChanged, txtTarifaBaja_319.TextChanged, txtTarifaBaja_322.TextChanged, txtTarifaBaja_321.TextChanged, txtTarifaBaja_314.TextChanged, txtTarifaBaja_313.TextChanged, txtTarifaBaja_328.TextChanged, txtTarifaBaja_326.TextChanged, txtTarifaBaja_312.TextChanged, txtTarifaBaja_311.TextChanged
+		' Modified is set only by user edits, so text filled in by code is not counted. It is
+		' cleared here, as Mono keeps it set when the code fills the box afterwards.
+		If CType(sender, System.Windows.Forms.TextBox).Modified Then
+			modificado = True
+			CType(sender, System.Windows.Forms.TextBox).Modified = False
+		End If
+	End Sub
+	
 	Private Sub txtReactiva_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReactiva_114.LostFocus, txtReactiva_112.LostFocus, txtReactiva_113.LostFocus, txtReactiva_111.LostFocus, txtReactiva_214.LostFocus, txtReactiva_212.LostFocus, txtReactiva_213.LostFocus, txtReactiva_211.LostFocus, txtReactiva_314.LostFocus, txtReactiva_312.LostFocus, txtReactiva_313.LostFocus, txtReactiva_311.LostFocus
 		Dim dvalor As Double
 		
-		' The box must hold text CDbl accepts. Leaving it empty raises InvalidCastException when
-		' focus moves away.
+		' Text CDbl does not accept, such as an empty box, is left as it is.
+		If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
 		dvalor = CDbl(CType(sender, System.Windows.Forms.TextBox).Text)
 		CType(sender, System.Windows.Forms.TextBox).Text = Format(dvalor, sFormato)
 	End Sub
@@ -355,7 +364,8 @@ Partial Public Class frmTarifasAntiguas
 		
 		Dim dvalor As Double
 		
-		' Same rule as the reactive boxes: an empty box raises InvalidCastException here.
+		' Same rule as the reactive boxes: an empty box is left as it is.
+		If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
 		dvalor = CDbl(CType(sender, System.Windows.Forms.TextBox).Text)
 		CType(sender, System.Windows.Forms.TextBox).Text = Format(dvalor, sFormato)
 	End Sub
@@ -381,7 +391,8 @@ Partial Public Class frmTarifasAntiguas
 		
 		Dim dvalor As Double
 		
-		' Same rule as the reactive boxes: an empty box raises InvalidCastException here.
+		' Same rule as the reactive boxes: an empty box is left as it is.
+		If Not IsNumeric(CType(sender, System.Windows.Forms.TextBox).Text) Then Exit Sub
 		dvalor = CDbl(CType(sender, System.Windows.Forms.TextBox).Text)
 		CType(sender, System.Windows.Forms.TextBox).Text = Format(dvalor, sFormato)
 	End Sub
