@@ -209,7 +209,8 @@ Partial Public Class frmTarifasPerso
 
         Dim nRow As Integer = e.RowIndex
         Dim nColu As Integer = e.ColumnIndex
-        Dim nRowVisible As Integer = DataGridView_2.FirstDisplayedCell.RowIndex
+        ' Mono keeps no FirstDisplayedCell of its own, so the first displayed row is asked for.
+        Dim nRowVisible As Integer = DataGridView_2.FirstDisplayedScrollingRowIndex
         Dim miRectangle As Rectangle
 
         ' A click on a column header, where the row is -1, opens the text panel lined up with that
