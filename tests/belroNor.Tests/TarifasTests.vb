@@ -58,9 +58,24 @@ Public Class TarifasTests
                            End Sub)
     End Sub
 
-    ' A tariff set is written to its XML file and read back whole. The file keeps dates as
-    ' dd/MM/yyyy and reads them by the current culture, so the test runs in Spanish; the file
-    ' stands in the working folder, as clsArchivo joins folders with "\".
+    ' A cost with six decimals, filled into a whole column from its header's box while the tariff
+    ' is modified, keeps all six.
+    <Fact>
+    Public Sub TarifasPersoRellenaColumnaConSeisDecimales()
+        ConEditorDeTarifas(Sub(f, tars, errores)
+                               Control(Of Button)(f, "btnAccion_2").PerformClick()
+                               Dim grid = Control(Of DataGridView)(f, "DataGridView_2")
+                               Dim cabecera As New DataGridViewCellMouseEventArgs(1, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                               GetType(frmTarifasPerso).GetMethod("DataGridView_2_CellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {grid, cabecera})
+                               Control(Of TextBox)(f, "txtTexto").Text = "21,893189"
+                               Control(Of Button)(f, "btnTextoSi").PerformClick()
+                               Assert.Empty(errores)
+                               Assert.Equal(21.893189, CDbl(grid.Rows(11).Cells(1).Value))
+                           End Sub)
+    End Sub
+
+    ' A tariff set is written to its XML file and read back whole, in Spanish; the file stands in
+    ' the working folder, as clsArchivo joins folders with "\".
     <Fact>
     Public Sub TarifasSeGuardanYSeLeen()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "belroNorTar" & Guid.NewGuid.ToString("N"))
@@ -85,6 +100,41 @@ Public Class TarifasTests
             Assert.Equal("2.0A", leidas.LasTarifas(0).Nombre)
             Assert.Equal(0.125, leidas.LasTarifas(0).aCostEne(3, 1), 6)
             Assert.Equal(0.8F, leidas.LasTarifas(0).aCostRea(1).nHasta)
+        Finally
+            IO.Directory.SetCurrentDirectory(antes)
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+            IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ' A tariffs file written in Spanish (dd/MM/yyyy) is read back, holidays and dates, where the
+    ' month comes first.
+    <Fact>
+    Public Sub TarifasSeLeenEnCulturaMesPrimero()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "belroNorTar" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim antes As String = IO.Directory.GetCurrentDirectory()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        IO.Directory.SetCurrentDirectory(dir)
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+            Dim tars As New clsTarifas With {.Año = 2023}
+            cargaValoresDefecto(tars)
+            tars.FechaCreacion = New Date(2023, 1, 20)
+            tars.aFestivos.Clear()
+            tars.aFestivos.AddRange({New Date(2023, 3, 5), New Date(2023, 12, 25)})
+            Dim nombre As String = "tarifas." & funDeclara.APLI_IXSAVEL_TARI_EXT
+            Assert.True(tars.ficheroEscribe(New funGene.clsArchivo(nombre)))
+
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+            Dim leidas As New clsTarifas
+            ' A failed read shows its message, which is closed here.
+            Using cierraAvisos As New Timer With {.Interval = 300, .Enabled = True}
+                AddHandler cierraAvisos.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(m) m.Modal).ToList().ForEach(Sub(m) m.Hide())
+                Assert.True(leidas.ficheroLee(New funGene.clsArchivo(nombre)))
+            End Using
+            Assert.Equal({New Date(2023, 3, 5), New Date(2023, 12, 25)}, leidas.aFestivos.ToArray)
+            Assert.Equal(New Date(2023, 1, 20), leidas.FechaCreacion)
         Finally
             IO.Directory.SetCurrentDirectory(antes)
             Threading.Thread.CurrentThread.CurrentCulture = cultura
