@@ -350,15 +350,15 @@ Public Class clsGeoPunto
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "hoja")
             If Not xmlNode Is Nothing Then
-                Hoja = xmlNode.InnerXml
+                Hoja = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "octante")
             If Not xmlNode Is Nothing Then
-                Octante = xmlNode.InnerXml
+                Octante = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "punto")
             If Not xmlNode Is Nothing Then
-                Punto = xmlNode.InnerXml
+                Punto = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "codigo")
             If Not xmlNode Is Nothing Then
@@ -370,23 +370,23 @@ Public Class clsGeoPunto
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "provincia")
             If Not xmlNode Is Nothing Then
-                Provincia = xmlNode.InnerXml
+                Provincia = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "municipio")
             If Not xmlNode Is Nothing Then
-                Municipio = xmlNode.InnerXml
+                Municipio = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "cuenca")
             If Not xmlNode Is Nothing Then
-                Cuenca = xmlNode.InnerXml
+                Cuenca = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "subcuenca")
             If Not xmlNode Is Nothing Then
-                Subcuenca = xmlNode.InnerXml
+                Subcuenca = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "acuifero")
             If Not xmlNode Is Nothing Then
-                Acuifero = xmlNode.InnerXml
+                Acuifero = xmlNode.InnerText
             End If
             xmlNode = doc.SelectSingleNode(cabecera + "localidad")
             If Not xmlNode Is Nothing Then
