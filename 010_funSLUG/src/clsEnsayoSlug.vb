@@ -325,7 +325,7 @@ Imports System.Xml
             If Not child Is Nothing Then
                 ' The Nombre setter ignores blank text, so an empty nombre element leaves the name
                 ' as it was.
-                Nombre = child.InnerXml
+                Nombre = child.InnerText
             End If
             '
             child = doc.SelectSingleNode(cabecera & "tipo")
@@ -416,7 +416,7 @@ Imports System.Xml
             '
             child = doc.SelectSingleNode(cabecera & "observaciones")
             If Not child Is Nothing Then
-                sObserva = child.InnerXml
+                sObserva = child.InnerText
             End If
             '
             misMedidas.Clear()
@@ -478,7 +478,7 @@ Imports System.Xml
 
                 child = doc.SelectSingleNode(cPath & "observacion")
                 If Not child Is Nothing Then
-                    otraMedida.Observa = child.InnerXml.ToString
+                    otraMedida.Observa = child.InnerText
                 End If
                 child = doc.SelectSingleNode(cPath & "util")
                 If Not child Is Nothing Then

@@ -302,7 +302,7 @@ Public Class clsInterpretaSlug
 			aux = doc.SelectSingleNode(cabecera & "nombre")
 			If Not (aux Is Nothing) Then
 				' Goes through the property so the series are renamed too.
-				Nombre = aux.InnerXml
+				Nombre = aux.InnerText
 			End If
 			aux = doc.SelectSingleNode(cabecera & "tipo")
 			If Not (aux Is Nothing) Then
@@ -350,7 +350,7 @@ Public Class clsInterpretaSlug
 			aux = doc.SelectSingleNode(cabecera & "longColAgua")
 			If Not (aux Is Nothing) Then LE = ToNumber(aux.InnerXml.ToString)
 			aux = doc.SelectSingleNode(cabecera & "observaciones")
-			If Not (aux Is Nothing) Then sObserva = aux.InnerXml
+			If Not (aux Is Nothing) Then sObserva = aux.InnerText
 
 			aux = doc.SelectSingleNode(cabecera & "paramFijos/Numero")
 			' Numero must not be above six. A larger count throws, and the load returns False with

@@ -388,7 +388,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "titulo")
 
             If xnode IsNot Nothing Then
-                Me.Nombre = xnode.InnerXml
+                Me.Nombre = xnode.InnerText
                 'AADIDO PARA QUITAR LA RUTA EN TODOS LOS CASOS
                 '----------------------------------------------
                 If Me.Nombre.Contains("\") Then Me.Nombre = Path.GetFileName(Me.Nombre)
@@ -418,7 +418,7 @@ Imports System.IO
 
             'Clave del proyecto SLUG
             xnode = doc.SelectSingleNode(sRuta & "clave")
-            If Not xnode Is Nothing Then sClave = xnode.InnerXml
+            If Not xnode Is Nothing Then sClave = xnode.InnerText
 
             'Fecha del reportaje matemático del proyecto
             '-------------------------------------------
@@ -433,19 +433,19 @@ Imports System.IO
             'Descripción de la localización
             '------------------------------
             xnode = doc.SelectSingleNode(sRuta & "localizacion")
-            If Not xnode Is Nothing Then sLocalizacion = xnode.InnerXml
+            If Not xnode Is Nothing Then sLocalizacion = xnode.InnerText
 
             xnode = doc.SelectSingleNode(sRuta & "resumen")
-            If Not xnode Is Nothing Then sResumen = xnode.InnerXml
+            If Not xnode Is Nothing Then sResumen = xnode.InnerText
 
             xnode = doc.SelectSingleNode(sRuta & "organismo")
-            If Not xnode Is Nothing Then sContrata = xnode.InnerXml
+            If Not xnode Is Nothing Then sContrata = xnode.InnerText
 
             xnode = doc.SelectSingleNode(sRuta & "director")
-            If Not xnode Is Nothing Then sDirector = xnode.InnerXml
+            If Not xnode Is Nothing Then sDirector = xnode.InnerText
 
             xnode = doc.SelectSingleNode(sRuta & "empresa")
-            If Not xnode Is Nothing Then sEmpresa = xnode.InnerXml
+            If Not xnode Is Nothing Then sEmpresa = xnode.InnerText
 
             'Listado de los puntos existentes
             '--------------------------------
