@@ -375,7 +375,7 @@ Public Class clsSerieDatosTempo
         nodo1 = doc.SelectSingleNode(cabecera & "tipoSerie")
         If Not nodo1 Is Nothing Then TipoSerieTemporal = CInt(nodo1.InnerXml)
         nodo1 = doc.SelectSingleNode(cabecera & "unidades")
-        If Not nodo1 Is Nothing Then Unidades = nodo1.InnerXml
+        If Not nodo1 Is Nothing Then Unidades = nodo1.InnerText
         nodo1 = doc.SelectSingleNode(cabecera & "tipoValor")
         If Not nodo1 Is Nothing Then TipoValor = CInt(nodo1.InnerXml)
         cabecera &= "Datos/"
