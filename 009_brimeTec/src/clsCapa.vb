@@ -1005,7 +1005,7 @@ Public MustInherit Class clsCapa
             '      <ColorContorno>? </ColorContorno>
             '      <ColorFondo>? </ColorFondo>
             leeApartadoAux = doc.SelectSingleNode(cabecera & "id")  '--  nombre seccion
-            If Not leeApartadoAux Is Nothing Then miSimbolo.sIde = leeApartadoAux.InnerXml
+            If Not leeApartadoAux Is Nothing Then miSimbolo.sIde = leeApartadoAux.InnerText
             leeApartadoAux = doc.SelectSingleNode(cabecera & "texto")  '--  nombre seccion
             If Not leeApartadoAux Is Nothing Then miSimbolo.sTexto = funGene.funCadenas.leeCadenaXML(leeApartadoAux.InnerXml)
 

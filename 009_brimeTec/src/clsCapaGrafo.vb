@@ -1065,10 +1065,10 @@ Partial Public Class clsCapaGrafo
             miNodo = doc.SelectSingleNode(miCabecera & "id")
             If miNodo IsNot Nothing Then IDE = CInt(miNodo.InnerXml)
             miNodo = doc.SelectSingleNode(miCabecera & "nombre")
-            If miNodo IsNot Nothing Then Nombre = miNodo.InnerXml
+            If miNodo IsNot Nothing Then Nombre = miNodo.InnerText
 
             miNodo = doc.SelectSingleNode(miCabecera & "descripcion")
-            If miNodo IsNot Nothing Then Descripcion = miNodo.InnerXml
+            If miNodo IsNot Nothing Then Descripcion = miNodo.InnerText
             miNodo = doc.SelectSingleNode(miCabecera & "tipo")
             If miNodo IsNot Nothing Then
                 ' The graph type is required. Without it the load stops.
@@ -1076,7 +1076,7 @@ Partial Public Class clsCapaGrafo
             Else : Throw New Exception(APLI_GENE_AVISO34)
             End If
             miNodo = doc.SelectSingleNode(miCabecera & "unidad")
-            If miNodo IsNot Nothing Then Unidad = miNodo.InnerXml
+            If miNodo IsNot Nothing Then Unidad = miNodo.InnerText
 
 
             miNodo = doc.SelectSingleNode(miCabecera & "tratamientoTemporal/fechaInicio")
@@ -1232,7 +1232,7 @@ Partial Public Class clsCapaGrafo
                 ' so the next series takes its slot.
                 Try
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/nombre")
-                    sVersion = miNodo.InnerXml
+                    sVersion = miNodo.InnerText
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/orden")
                     ntipoNodoOArco = CInt(miNodo.InnerXml)
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/campo")
@@ -1240,7 +1240,7 @@ Partial Public Class clsCapaGrafo
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/tipo")
                     miTipoSeTeRi = CType(CInt(miNodo.InnerXml), funTrasero.funDeclara.Tipo_Serie_Temporal)
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/unidades")
-                    sUnidades = miNodo.InnerXml
+                    sUnidades = miNodo.InnerText
                     splits(miSeTeIndex) = New funTrasero.clsSerieDatosTempo(sVersion, Me)
                     splits(miSeTeIndex).IDE = ntipoNodoOArco
                     splits(miSeTeIndex).TipoSerieTemporal = miTipoSeTeRi
@@ -1259,7 +1259,7 @@ Partial Public Class clsCapaGrafo
             For i = 1 To faltan
                 Try
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesCalibracion/serieCalibra_" & i.ToString & "/nombre")
-                    sVersion = miNodo.InnerXml
+                    sVersion = miNodo.InnerText
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesCalibracion/serieCalibra_" & i.ToString & "/orden")
                     ntipoNodoOArco = CInt(miNodo.InnerXml)
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesCalibracion/serieCalibra_" & i.ToString & "/campo")
@@ -1267,7 +1267,7 @@ Partial Public Class clsCapaGrafo
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesCalibracion/serieCalibra_" & i.ToString & "/tipo")
                     miTipoSeTeRi = CType(CInt(miNodo.InnerXml), funTrasero.funDeclara.Tipo_Serie_Temporal)
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesCalibracion/serieCalibra_" & i.ToString & "/unidades")
-                    sUnidades = miNodo.InnerXml
+                    sUnidades = miNodo.InnerText
                     splits(miSeTeIndex) = New funTrasero.clsSerieDatosTempo(sVersion, Me)
                     splits(miSeTeIndex).IDE = ntipoNodoOArco
                     splits(miSeTeIndex).TipoSerieTemporal = miTipoSeTeRi
@@ -1321,7 +1321,7 @@ Partial Public Class clsCapaGrafo
             faltan = If(miNodo Is Nothing, 0, CInt(miNodo.InnerXml))
             For i = 1 To faltan
                 miNodo = doc.SelectSingleNode(cabecera & "Contaminantes/soluto_" & i.ToString)
-                If miNodo IsNot Nothing Then aSolutos.Add(miNodo.InnerXml)
+                If miNodo IsNot Nothing Then aSolutos.Add(miNodo.InnerText)
             Next
             ' A file with no solutes falls back to the two defaults, so the list is never
             ' empty after loading.

@@ -177,7 +177,7 @@ Public MustInherit Class clsGrafiInfo
 
             eNodo = doc.SelectSingleNode(p & "nombre")
             If Not eNodo Is Nothing Then
-                Nombre = eNodo.InnerXml
+                Nombre = eNodo.InnerText
             End If
             eNodo = doc.SelectSingleNode(p & "X")
             If Not eNodo Is Nothing Then

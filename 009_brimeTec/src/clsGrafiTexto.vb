@@ -137,7 +137,7 @@ Public Class clsGrafiTexto
 
             eNodo = doc.SelectSingleNode(p & "texto")
             If Not eNodo Is Nothing Then
-                Me.Texto = eNodo.InnerXml
+                Me.Texto = eNodo.InnerText
             End If
 
             eNodo = doc.SelectSingleNode(p & "Font/nombre")

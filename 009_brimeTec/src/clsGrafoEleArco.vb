@@ -203,7 +203,7 @@ Public Class clsGrafoEleArco
                 bAuxiliar = (sElementos = "1" Or sElementos.ToLower = "true")
             End If
             xmlNode = doc.SelectSingleNode(ruta & "texto/texto")
-            If Not xmlNode Is Nothing Then Texto = xmlNode.InnerXml
+            If Not xmlNode Is Nothing Then Texto = xmlNode.InnerText
             xmlNode = doc.SelectSingleNode(ruta & "texto/visible")
             If Not xmlNode Is Nothing Then
                 sElementos = xmlNode.InnerXml
@@ -306,7 +306,7 @@ Public Class clsGrafoEleArco
             End If
             xmlNode = doc.SelectSingleNode(ruta & "variables/material")
             If Not xmlNode Is Nothing Then
-                sMaterial = xmlNode.InnerXml
+                sMaterial = xmlNode.InnerText
             Else
                 sMaterial = ""
             End If

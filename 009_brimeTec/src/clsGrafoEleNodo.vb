@@ -84,7 +84,7 @@ Public Class clsGrafoEleNodo
             xmlNode = doc.SelectSingleNode(ruta & "auxiliar")
             If xmlNode IsNot Nothing Then bAuxiliar = (xmlNode.InnerXml = "1" Or xmlNode.InnerXml.ToLower = "true")
             xmlNode = doc.SelectSingleNode(ruta & "texto/texto")
-            If xmlNode IsNot Nothing Then Texto = xmlNode.InnerXml
+            If xmlNode IsNot Nothing Then Texto = xmlNode.InnerText
             xmlNode = doc.SelectSingleNode(ruta & "texto/visible")
             If xmlNode IsNot Nothing Then VerTexto = (xmlNode.InnerXml = "1" Or xmlNode.InnerXml.ToLower = "true")
             Dim nX As Single = doc.SelectSingleNode(ruta & "x").InnerXml.ToString.ToNumber

@@ -284,13 +284,13 @@ Public Class clsInfoCapa
             If Not aux Is Nothing Then IDE = CInt(aux.InnerXml)
 
             aux = doc.SelectSingleNode(cabecera + "nombre")
-            If Not aux Is Nothing Then Nombre = aux.InnerXml
+            If Not aux Is Nothing Then Nombre = aux.InnerText
 
             aux = doc.SelectSingleNode(cabecera + "path")
-            If Not aux Is Nothing Then Archivo.NombreCompleto = aux.InnerXml
+            If Not aux Is Nothing Then Archivo.NombreCompleto = aux.InnerText
 
             aux = doc.SelectSingleNode(cabecera + "descri")
-            If Not aux Is Nothing Then Descripcion = aux.InnerXml
+            If Not aux Is Nothing Then Descripcion = aux.InnerText
 
             aux = doc.SelectSingleNode(cabecera + "tipoCapa")
             ' The integer is assigned straight to the enum, so values outside TipoCapa are
@@ -323,7 +323,7 @@ Public Class clsInfoCapa
             'al viejo fichero... le ha dado por no escribirlo con el elemento raiz
             'o no leerlo
             aux = doc.SelectSingleNode(cabecera + "version")
-            If Not aux Is Nothing Then Version = aux.InnerXml
+            If Not aux Is Nothing Then Version = aux.InnerText
 
             aux = doc.SelectSingleNode(cabecera + "fecha")
             ' The writer emits the date as dd/MM/yyyy, and CDate interprets it with the current
@@ -331,7 +331,7 @@ Public Class clsInfoCapa
             If Not aux Is Nothing Then Fecha = CDate(aux.InnerXml)
 
             aux = doc.SelectSingleNode(cabecera + "origen")
-            If Not aux Is Nothing Then Origen = aux.InnerXml
+            If Not aux Is Nothing Then Origen = aux.InnerText
 
             '***********************************************************************************************************
 

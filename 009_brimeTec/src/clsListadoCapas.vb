@@ -226,15 +226,15 @@ Public Class clsListadoCapas
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "nombre")
             If (Not xmlnodo Is Nothing) Then
-                Me.Nombre = xmlnodo.InnerXml
+                Me.Nombre = xmlnodo.InnerText
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "path")
             If (Not xmlnodo Is Nothing) Then
-                Me.Archivo.NombreCompleto = xmlnodo.InnerXml
+                Me.Archivo.NombreCompleto = xmlnodo.InnerText
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "descri")
             If (Not xmlnodo Is Nothing) Then
-                Me.Descripcion = xmlnodo.InnerXml
+                Me.Descripcion = xmlnodo.InnerText
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "fecha")
             If (Not xmlnodo Is Nothing) Then
@@ -242,7 +242,7 @@ Public Class clsListadoCapas
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "version")
             If (Not xmlnodo Is Nothing) Then
-                Me.Version = xmlnodo.InnerXml
+                Me.Version = xmlnodo.InnerText
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "Capas/numero")
             If (Not xmlnodo Is Nothing) Then

@@ -430,7 +430,7 @@ Public Class clsMapa
             xnode2 = doc.SelectSingleNode(cabecera & "orden")
             If (xnode2 IsNot Nothing) Then Me.Orden = CInt(xnode2.InnerXml)
             xnode2 = doc.SelectSingleNode(cabecera & "nombre")
-            If (xnode2 IsNot Nothing) Then Me.Nombre = xnode2.InnerXml
+            If (xnode2 IsNot Nothing) Then Me.Nombre = xnode2.InnerText
             xnode2 = doc.SelectSingleNode(cabecera & "ancho")
             If (xnode2 IsNot Nothing) Then Me.Ancho = xnode2.InnerXml
             xnode2 = doc.SelectSingleNode(cabecera & "alto")

@@ -325,11 +325,11 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
             aDato = doc.SelectSingleNode(leyenda & "fechaModificacion")
             If Not aDato Is Nothing Then Me.FechaProyecto = CDate(aDato.InnerXml)
             aDato = doc.SelectSingleNode(leyenda & "nombreProyecto")
-            If Not aDato Is Nothing Then Me.Nombre = aDato.InnerXml
+            If Not aDato Is Nothing Then Me.Nombre = aDato.InnerText
             aDato = doc.SelectSingleNode(leyenda & "descripcion")
-            If Not aDato Is Nothing Then Me.Descripcion = aDato.InnerXml
+            If Not aDato Is Nothing Then Me.Descripcion = aDato.InnerText
             aDato = doc.SelectSingleNode(leyenda & "dirCapas")
-            If Not aDato Is Nothing Then Me.DirCapas = aDato.InnerXml
+            If Not aDato Is Nothing Then Me.DirCapas = aDato.InnerText
             aDato = doc.SelectSingleNode(leyenda & "DocWin/visible")
             ' Accepts "1" or "true" in any letter case. The writer stores Boolean.ToString, which
             ' is "True" or "False".
@@ -360,7 +360,7 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
             Me.ColorSeleccion = System.Drawing.Color.FromArgb(nA, nR, nV, nB).ToArgb()
 
             aDato = doc.SelectSingleNode(leyenda & "observa")
-            If Not aDato Is Nothing Then Me.Observaciones = aDato.InnerXml
+            If Not aDato Is Nothing Then Me.Observaciones = aDato.InnerText
 
             dowin = nuevoItem(Me, Me.Nombre, True, Me.Left, Me.Top, Me.Width, Me.Height)
 

@@ -798,7 +798,7 @@ ep_Leave:
             End If
             miNode = doc.SelectSingleNode(cabecera + "nombre")
             If Not miNode Is Nothing Then
-                Me.Nombre = miNode.InnerXml
+                Me.Nombre = miNode.InnerText
             End If
 
             '-------- Datos Visuales / ventana
@@ -942,7 +942,7 @@ ep_Leave:
             End If
             miNode = doc.SelectSingleNode(cabecera + "observa")
             If Not miNode Is Nothing Then
-                Me.Observaciones = miNode.InnerXml
+                Me.Observaciones = miNode.InnerText
             End If
             DeSerializaXML = True
         Catch ex As Exception

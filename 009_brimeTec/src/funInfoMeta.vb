@@ -301,7 +301,7 @@ Public Module funInfoMeta
                 For n = 1 To num
                     nodo = lasCarac.SelectSingleNode(cad2 & "valor_" & n.ToString)
                     If Not (nodo Is Nothing) Then
-                        sValor = nodo.InnerXml
+                        sValor = nodo.InnerText
                         laLista.Add(sValor)
                     End If
                 Next
