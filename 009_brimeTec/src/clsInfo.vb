@@ -326,9 +326,8 @@ Public Class clsInfoCapa
             If Not aux Is Nothing Then Version = aux.InnerText
 
             aux = doc.SelectSingleNode(cabecera + "fecha")
-            ' The writer emits the date as dd/MM/yyyy, and CDate interprets it with the current
-            ' culture's date order.
-            If Not aux Is Nothing Then Fecha = CDate(aux.InnerXml)
+            ' The writer emits the date as dd/MM/yyyy, and it is read in that order.
+            If Not aux Is Nothing Then Fecha = Date.ParseExact(aux.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
 
             aux = doc.SelectSingleNode(cabecera + "origen")
             If Not aux Is Nothing Then Origen = aux.InnerText

@@ -401,7 +401,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fechaCreacion")
 
             If xnode IsNot Nothing Then
-                Me.FechaCreacion = CDate(xnode.InnerXml)
+                Me.FechaCreacion = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
             Else
                 bAlgunError = True
             End If
@@ -411,7 +411,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fechaModificacion")
 
             If xnode IsNot Nothing Then
-                MyBase.Fecha = CDate(xnode.InnerXml)
+                MyBase.Fecha = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
             Else
                 bAlgunError = True
             End If
@@ -425,7 +425,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fecha")
 
             If xnode IsNot Nothing Then
-                Me.Fecha = CDate(xnode.InnerXml)
+                Me.Fecha = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
             Else
                 bAlgunError = True
             End If
