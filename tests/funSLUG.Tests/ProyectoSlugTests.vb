@@ -17,4 +17,20 @@ Public Class ProyectoSlugTests
         Assert.Equal({"Pérez & Hijos", "Riegos <Sur>", "Ensayo A & B"}, {leido.Nombre, leido.sEmpresa, leido.LosPozos(0).LosEnsayos(0).Nombre})
     End Sub
 
+    ' The dates are written day first and read day first, also where the culture puts the month first.
+    <Fact>
+    Public Sub Guardado_en_espanol_y_abierto_en_ingles_conserva_la_fecha()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+            Dim proyecto As New clsProyectoSlugTest With {.FechaCreacion = New Date(2024, 3, 5), .Fecha = New Date(2024, 3, 5)}
+            Dim archivo As New funGene.clsArchivo(IO.Path.Combine(IO.Path.GetTempPath(), "fechas.pst"))
+            Assert.True(proyecto.ficheroEscribe(archivo))
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+            Assert.Equal(New Date(2024, 3, 5), New clsProyectoSlugTest(archivo, Nothing).FechaCreacion)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
 End Class
