@@ -40,4 +40,12 @@ Public Module funFechas
         ValFecha = DateDiff(DateInterval.Day, CDate(CadenaFecha("01000101")), CDate(fecha))
     End Function
     '-----------------------------------------------------------------------------------------------------------------
+    ''' <summary>
+    ''' Reads a date written with Format(fecha, "dd/MM/yyyy"), day first whatever the culture, with a
+    ''' literal slash or the current culture's date separator. Other text throws FormatException.
+    ''' </summary>
+    Public Function LeeFechaDiaMesAnyo(ByVal sFecha As String) As Date
+        Return Date.ParseExact(sFecha, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+    End Function
+    '-----------------------------------------------------------------------------------------------------------------
 End Module

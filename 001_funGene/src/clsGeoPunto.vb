@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On
 
 Imports System.Drawing
-Imports System.Globalization
 Imports System.Xml
 
 ''' <summary>
@@ -421,7 +420,7 @@ Public Class clsGeoPunto
             xmlNode = doc.SelectSingleNode(cabecera + "fechaDatos")
             If Not xmlNode Is Nothing Then
                 ' The date is read as day/month/year, the order SerializaXML writes.
-                FechaDatos = DateTime.ParseExact(xmlNode.InnerXml, New String() {"dd/MM/yyyy", "dd'/'MM'/'yyyy"}, CultureInfo.CurrentCulture, DateTimeStyles.None)
+                FechaDatos = LeeFechaDiaMesAnyo(xmlNode.InnerXml)
             End If
             Return True
         Catch ex As Exception

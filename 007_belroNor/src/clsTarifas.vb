@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Globalization
 Imports System.Xml
 Imports System.Windows.Forms
 Imports funGene
@@ -532,9 +531,6 @@ Public Class clsTarifas
     Public Function DeSerializaXML(ByVal nVersion As Integer, cabecera As String, doc As XmlDocument) As Boolean _
         Implements IConArchivoSerializable.DeSerializaXML
         Dim fechaModificacion As DateTime
-        ' Dates are read day first as dd/MM/yyyy, the way they are written, with either a
-        ' literal slash or the current culture's separator.
-        Dim aFormatos() As String = {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}
         Dim elNodo As XmlNode
         Dim laTarifa As clsTarifa
 
@@ -557,11 +553,11 @@ Public Class clsTarifas
             End If
             elNodo = doc.SelectSingleNode(cabecera & "fechaCreacion")
             If elNodo IsNot Nothing Then
-                FechaCreacion = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
+                FechaCreacion = funGene.funFechas.LeeFechaDiaMesAnyo(elNodo.InnerXml)
             End If
             elNodo = doc.SelectSingleNode(cabecera & "fechaModificacion")
             If elNodo IsNot Nothing Then
-                Me.Fecha = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
+                Me.Fecha = funGene.funFechas.LeeFechaDiaMesAnyo(elNodo.InnerXml)
             End If
             elNodo = doc.SelectSingleNode(cabecera & "descripcion")
             If elNodo IsNot Nothing Then
@@ -617,7 +613,7 @@ Public Class clsTarifas
                 For I As Integer = 1 To elNumero
                     elNodo = doc.SelectSingleNode(cabecera & "festividades/festivo_" & I.ToString)
                     If (elNodo IsNot Nothing) Then
-                        fechaModificacion = Date.ParseExact(elNodo.InnerXml, aFormatos, CultureInfo.CurrentCulture, DateTimeStyles.None)
+                        fechaModificacion = funGene.funFechas.LeeFechaDiaMesAnyo(elNodo.InnerXml)
                         aFestivos.Add(fechaModificacion)
                     End If
                 Next I

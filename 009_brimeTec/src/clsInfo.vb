@@ -327,7 +327,7 @@ Public Class clsInfoCapa
 
             aux = doc.SelectSingleNode(cabecera + "fecha")
             ' The writer emits the date as dd/MM/yyyy, and it is read in that order.
-            If Not aux Is Nothing Then Fecha = Date.ParseExact(aux.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+            If Not aux Is Nothing Then Fecha = funGene.funFechas.LeeFechaDiaMesAnyo(aux.InnerXml)
 
             aux = doc.SelectSingleNode(cabecera + "origen")
             If Not aux Is Nothing Then Origen = aux.InnerText

@@ -238,7 +238,7 @@ Public Class clsListadoCapas
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "fecha")
             If (Not xmlnodo Is Nothing) Then
-                Me.Fecha = Date.ParseExact(xmlnodo.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+                Me.Fecha = funGene.funFechas.LeeFechaDiaMesAnyo(xmlnodo.InnerXml)
             End If
             xmlnodo = doc.SelectSingleNode(cabecera + "version")
             If (Not xmlnodo Is Nothing) Then

@@ -321,9 +321,9 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
                 nVersion = numVersion("3.2.0")
             End If
             aDato = doc.SelectSingleNode(leyenda & "fechaCreacion")
-            If Not aDato Is Nothing Then Me.FechaCreacion = Date.ParseExact(aDato.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+            If Not aDato Is Nothing Then Me.FechaCreacion = funGene.funFechas.LeeFechaDiaMesAnyo(aDato.InnerXml)
             aDato = doc.SelectSingleNode(leyenda & "fechaModificacion")
-            If Not aDato Is Nothing Then Me.FechaProyecto = Date.ParseExact(aDato.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+            If Not aDato Is Nothing Then Me.FechaProyecto = funGene.funFechas.LeeFechaDiaMesAnyo(aDato.InnerXml)
             aDato = doc.SelectSingleNode(leyenda & "nombreProyecto")
             If Not aDato Is Nothing Then Me.Nombre = aDato.InnerText
             aDato = doc.SelectSingleNode(leyenda & "descripcion")

@@ -401,7 +401,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fechaCreacion")
 
             If xnode IsNot Nothing Then
-                Me.FechaCreacion = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+                Me.FechaCreacion = funGene.funFechas.LeeFechaDiaMesAnyo(xnode.InnerXml)
             Else
                 bAlgunError = True
             End If
@@ -411,7 +411,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fechaModificacion")
 
             If xnode IsNot Nothing Then
-                MyBase.Fecha = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+                MyBase.Fecha = funGene.funFechas.LeeFechaDiaMesAnyo(xnode.InnerXml)
             Else
                 bAlgunError = True
             End If
@@ -425,7 +425,7 @@ Imports System.IO
             xnode = doc.SelectSingleNode(sRuta & "fecha")
 
             If xnode IsNot Nothing Then
-                Me.Fecha = Date.ParseExact(xnode.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+                Me.Fecha = funGene.funFechas.LeeFechaDiaMesAnyo(xnode.InnerXml)
             Else
                 bAlgunError = True
             End If

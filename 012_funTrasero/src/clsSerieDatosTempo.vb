@@ -363,7 +363,7 @@ Public Class clsSerieDatosTempo
         Dim valVector() As String, nI As Integer
         Dim sValores As String, nJ As Integer, numDatosVector As Integer
         nodo1 = doc.SelectSingleNode(cabecera & "Temporal/fechaInicio")
-        If Not nodo1 Is Nothing Then FechaInicio = Date.ParseExact(nodo1.InnerXml, {"dd'/'MM'/'yyyy", "dd/MM/yyyy"}, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+        If Not nodo1 Is Nothing Then FechaInicio = funGene.funFechas.LeeFechaDiaMesAnyo(nodo1.InnerXml)
         nodo1 = doc.SelectSingleNode(cabecera & "Temporal/formatoFecha")
         If Not nodo1 Is Nothing Then FormatoFecha = nodo1.InnerXml
         nodo1 = doc.SelectSingleNode(cabecera & "Temporal/tipoTratamiento")
