@@ -180,7 +180,7 @@ salida:
                     'Leo la Tabla de Precipitaciones 
                     sEstaMin = nEsta
                     wTablaEstacion = funGene.funADO.SacaTabla(miConex, _
-                         "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEstaMin.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fIni_Presas.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fIni_Presas.AddDays(nDias).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " ORDER BY FH_MEDIDA ")
+                         "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEstaMin.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fechaSQL(fIni_Presas) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fechaSQL(fIni_Presas.AddDays(nDias)) & sComilla & " ORDER BY FH_MEDIDA ")
                 End If
                 If wTablaEstacion Is Nothing Then GoTo salida
 
@@ -306,7 +306,7 @@ salida:
                         'Leo la Tabla de Precipitaciones 
                         nEsta = sEstaMin
                         wTablaEstacion = funGene.funADO.SacaTabla(miConex, _
-                             "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEstaMin.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fIni_Presas.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fIni_Presas.AddDays(nDias).ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " ORDER BY FH_MEDIDA ")
+                             "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEstaMin.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fechaSQL(fIni_Presas) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fechaSQL(fIni_Presas.AddDays(nDias)) & sComilla & " ORDER BY FH_MEDIDA ")
                     End If
                     ' Leaving here returns False, even though runoff from earlier blocks is
                     ' already in aApor.
@@ -411,7 +411,7 @@ salida:
     Private Sub calcuPresaAporta(ByRef esaPresa As vPresa, ByVal sEsta As String)
         If sEsta = "" Then Exit Sub
         'Leo la Tabla de Precipitaciones 
-        wTablaEstacion = funGene.funADO.SacaTabla(miConex, "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEsta.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fIni_Presas.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fFin_Presas.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " ORDER BY FH_MEDIDA ")
+        wTablaEstacion = funGene.funADO.SacaTabla(miConex, "SELECT C_CLIMA,FH_MEDIDA,PRECIP FROM CL_PRECIP_DIARIA WHERE C_CLIMA = '" & sEsta.Replace("'", "''") & "'   AND FH_MEDIDA >= " & sComilla & fechaSQL(fIni_Presas) & sComilla & "   AND FH_MEDIDA <= " & sComilla & fechaSQL(fFin_Presas) & sComilla & " ORDER BY FH_MEDIDA ")
         If wTablaEstacion Is Nothing Then Exit Sub
 
         Dim NucRedu As clsMallaSingle, aNUCCuenca() As Integer, i As Integer, j As Integer, nNC As Integer

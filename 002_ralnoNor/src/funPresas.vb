@@ -154,6 +154,14 @@ Partial Public Module funPresas
 
     End Function
 
+    ''' <summary>
+    ''' A date as the precipitation queries write it between their quotes, in a fixed format that
+    ''' the database reads the same whatever the culture.
+    ''' </summary>
+    Private Function fechaSQL(ByVal dFecha As Date) As String
+        Return dFecha.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+    End Function
+
     Function activaBDA_Clima(sFechaIni As Date,
                              sFechaFin As Date) As Boolean
 
@@ -177,8 +185,8 @@ Partial Public Module funPresas
         ' drop out instead of appearing with NUMDATOS 0.
         miSQL &= "FROM CL_EST_CLIMAT LEFT JOIN CL_PRECIP_DIARIA "
         miSQL &= "  ON CL_EST_CLIMAT.C_CLIMA = CL_PRECIP_DIARIA.C_CLIMA "
-        miSQL &= "WHERE FH_MEDIDA >= " & sComilla & sFechaIni.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " "
-        miSQL &= "  AND FH_MEDIDA <= " & sComilla & sFechaFin.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & sComilla & " "
+        miSQL &= "WHERE FH_MEDIDA >= " & sComilla & fechaSQL(sFechaIni) & sComilla & " "
+        miSQL &= "  AND FH_MEDIDA <= " & sComilla & fechaSQL(sFechaFin) & sComilla & " "
         miSQL &= "GROUP BY "
         miSQL &= "CL_EST_CLIMAT.C_CLIMA,"
         miSQL &= "CL_EST_CLIMAT.NOMBRE_EST,"
