@@ -57,10 +57,10 @@ Public Class frmAcaroMain
             Dim laSerieAux As clsSerieDatosTempo
             Dim nombSerSum As String = miFilaAcui.Item("C_ACU").ToString
 
-            ' A single series is returned as the caller's own object, not a copy, so the Nombre
-            ' and Tag set below change it wherever else it is held.
+            ' A single series is returned as a copy, so the Nombre and Tag set below leave the
+            ' sector's own series as it was.
             If esasSeriesAux.Count = 1 Then
-                esaSerieSum = esasSeriesAux.Item(0)
+                esaSerieSum = copiaSerie(CType(esasSeriesAux.Item(0), clsSerieDatosTempo))
             Else
                 '
                 ' Crear la serie suma
@@ -380,7 +380,6 @@ Public Class frmAcaroMain
                                 ' Confección de la serie suma
                                 '
                                 If aSeriesAux.Count > 0 Then
-                                    If aSeriesAux.Count = 1 Then aSeriesAux(0) = copiaSerie(CType(aSeriesAux(0), clsSerieDatosTempo))
                                     esaSerieReser = sumaSeries(aSeriesAux, fecha1, fecha2, laFila)
                                     If Not esaSerieReser Is Nothing Then
                                         esaSerieReser.Nombre = "TE_" & codAcuifero
@@ -416,7 +415,6 @@ Public Class frmAcaroMain
                                 ' Confección de la serie suma
                                 '
                                 If aSeriesAux.Count > 0 Then
-                                    If aSeriesAux.Count = 1 Then aSeriesAux(0) = copiaSerie(CType(aSeriesAux(0), clsSerieDatosTempo))
                                     esaSerieReser = sumaSeries(aSeriesAux, fecha1, fecha2, laFila)
                                     If Not esaSerieReser Is Nothing Then
                                         esaSerieReser.Nombre = "TE_" & codAcuifero

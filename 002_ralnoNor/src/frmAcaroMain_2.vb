@@ -375,12 +375,6 @@ Public Class frmAcaroMain_2
                                     'las sumamos
                                     serieResT = funTrasero.funSeries.sumaSeries(listaSeriReserT, dFecIniUni, dFecFinUni)
                                     serieResU = funTrasero.funSeries.sumaSeries(listaSeriReserU, dFecIniUni, dFecFinUni)
-                                    ' sumaSeries hands a single series back as itself: the aquifer's
-                                    ' series is then a copy, so the sector's keeps its own name.
-                                    If listaSeriReserT.Count = 1 Then
-                                        serieResT = New funTrasero.clsSerieDatosTempo : serieResT.copiaClase(listaSeriReserT(0), True)
-                                        serieResU = New funTrasero.clsSerieDatosTempo : serieResU.copiaClase(listaSeriReserU(0), True)
-                                    End If
                                     If Not serieResT Is Nothing AndAlso Not serieResU Is Nothing Then
                                         serieResT.Nombre = "TE_" & sIDAcu
                                         listaSeriReserT.Add(serieResT)

@@ -1821,8 +1821,9 @@ TheEnd:
     End Function
 
     ''' <summary>
-    ''' Adds series month by month between fecha1 and fecha2. With one series, that same instance is
-    ''' returned, not a copy. An empty or Nothing list returns Nothing.
+    ''' Adds series month by month between fecha1 and fecha2. With one series, a copy of it is
+    ''' returned, so renaming the result leaves that series alone. An empty or Nothing list returns
+    ''' Nothing.
     ''' </summary>
     Public Function sumaSeries(esasSeriesAux As List(Of clsSerieDatosTempo),
                                fecha1 As Date, fecha2 As Date) As clsSerieDatosTempo
@@ -1840,7 +1841,8 @@ TheEnd:
 
                 If esasSeriesAux.Count = 1 Then
 
-                    laSerieSuma = esasSeriesAux(0)
+                    laSerieSuma = New clsSerieDatosTempo
+                    laSerieSuma.copiaClase(esasSeriesAux(0), True)
 
                 Else
 
