@@ -693,6 +693,29 @@ Public Class frmSelecCroquis
 
     End Sub
 
+    ''' <summary>
+    ''' Reloads the table after a delete or an edit and puts the current row back at nFila.
+    ''' </summary>
+    Private Sub recargaTabla(ByVal nFila As Integer)
+        ' Suppresses grid events while the table is reloaded. The counter is written once
+        ' afterwards.
+        bMeMeto = False
+        Me.cargaTabla()
+
+        If DataGridView_1.Rows.Count > 0 Then
+            ' Keeps the previous row index within the new range. Example: deleting row 4 of 5
+            ' moves to row 3.
+            nFila = fMax(Of Integer)(0, fMin(Of Integer)(nFila, DataGridView_1.Rows.Count - 1))
+            ' Column 1 is used because the ID column is hidden and can't be the current cell.
+            DataGridView_1.CurrentCell = DataGridView_1.Item(1, nFila)
+            DataGridView_1.CurrentRow.Selected = True
+        End If
+        bMeMeto = True
+
+        Dim cm As CurrencyManager = CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager)
+        Me.escribeEnTSTB(cm)
+    End Sub
+
     Private Sub mnuBorra_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim numFil As Integer
         Dim ind As Integer
@@ -713,26 +736,9 @@ Public Class frmSelecCroquis
                     llera = MessageBox.Show(APLI_GENE_AVISO86 & ": " & elCroquis.NombreCroquis, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 
                     If llera = Windows.Forms.DialogResult.Yes Then
-                        ' Suppresses grid events while the table is reloaded. The counter is
-                        ' written once afterwards.
-                        bMeMeto = False
                         miProyecto.removeCroquis(elCroquis)
 
-                        Me.cargaTabla()
-
-                        If DataGridView_1.Rows.Count > 0 Then
-                            ' Keeps the previous row index within the new range. Example: deleting
-                            ' row 4 of 5 moves to row 3.
-                            numFil = fMax(Of Integer)(0, fMin(Of Integer)(numFil, DataGridView_1.Rows.Count - 1))
-                            ' Column 1 is used because the ID column is hidden and can't be the
-                            ' current cell.
-                            DataGridView_1.CurrentCell = DataGridView_1.Item(1, numFil)
-                            DataGridView_1.CurrentRow.Selected = True
-                        End If
-                        bMeMeto = True
-
-                        Dim cm As CurrencyManager = CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager)
-                        Me.escribeEnTSTB(cm)
+                        Me.recargaTabla(numFil)
 
                         miProyecto.HayCambios = True
 
@@ -778,15 +784,7 @@ Public Class frmSelecCroquis
 
                                         miProyecto.sustituyeCroquis(indi - 1, elCroquis, False)
 
-                                        bMeMeto = False
-                                        Me.cargaTabla()
-                                        If DataGridView_1.Rows.Count > 0 Then
-                                            ind = fMax(Of Integer)(0, fMin(Of Integer)(ind, DataGridView_1.Rows.Count - 1))
-                                            DataGridView_1.CurrentCell = DataGridView_1.Item(1, ind)
-                                            DataGridView_1.CurrentRow.Selected = True
-                                        End If
-                                        bMeMeto = True
-                                        Me.escribeEnTSTB(CType(Me.DataGridView_1.BindingContext(dv_1), CurrencyManager))
+                                        Me.recargaTabla(ind)
 
                                         miProyecto.HayCambios = True
 
