@@ -758,7 +758,6 @@ Partial Public Class frmTarifasPerso
                         ' Text that is not numeric becomes 0. CInt rounds half to even, so "12.5"
                         ' gives 12. The result is clamped to 0..100, so "250" becomes 100.
                         nValor = If(IsNumeric(elControl.Text), CInt(Math.Max(0, Math.Min(CDbl(elControl.Text), 100))), 0)
-                        nValor = funGene.funMates.fMax(0, funGene.funMates.fMin(nValor, 100))
                         elControl.Text = nValor.ToString
                         Select Case nIndex
                             Case 3
