@@ -101,7 +101,7 @@ Public Module funSalidas
                           Microsoft.Office.Interop.Word.Application)
         End Try
 
-        objDoc = New Microsoft.Office.Interop.Word.Document
+        objDoc = Nothing
 
         ' Any culture other than "en-US" gets the Spanish template.
         Select Case funGene.funDeclara.IdiomaDeLaLibreria
@@ -167,7 +167,7 @@ Public Module funSalidas
                         If Not eseEnsayo.bCICLO And i <= eseEnsayo.aBombeo.Count Then
                             esVDatos = eseEnsayo.aBombeo.Item(i - 1)
                             EscribeTexto("dcha", 0, funGene.funCadenas.fFormatoLimitado(esVDatos.nDesde, 5, True))
-                            If esVDatos.nHasta.HasValue Then EscribeTexto("dcha", 1, funGene.funCadenas.fFormatoLimitado(esVDatos.nHasta, 5, True))
+                            If esVDatos.nHasta.HasValue Then EscribeTexto("dcha", 1, funGene.funCadenas.fFormatoLimitado(esVDatos.nHasta, 5, True)) Else oWord.Selection.MoveRight(Microsoft.Office.Interop.Word.WdUnits.wdCell, 1, Microsoft.Office.Interop.Word.WdMovementType.wdMove)
                             If esVDatos.nDatoS.HasValue Then EscribeTexto("dcha", 1, funGene.funCadenas.fFormatoLimitado(esVDatos.nDatoS, 5, True))
                         End If
 
@@ -311,7 +311,7 @@ Public Module funSalidas
                 For i = 1 To 12
                     If BuscaPalabra("%" & Trim(i) & "%%%") Then
                         oWord.Selection.Cut()
-                        If esaInterpreta.bCAMPO And i < eseEnsayo.misPuntos.Count Then
+                        If esaInterpreta.bCAMPO And i <= eseEnsayo.misPuntos.Count Then
                             esePunto = eseEnsayo.misPuntos.Item(i - 1)
                             EscribeTexto("dcha", 0, funGene.funCadenas.fFormatoLimitado(esePunto.X_UTM, 5, True))
                             EscribeTexto("dcha", 1, funGene.funCadenas.fFormatoLimitado(esePunto.Y_UTM, 5, True))
@@ -324,7 +324,7 @@ Public Module funSalidas
                 For i = 1 To 5
                     If BuscaPalabra("%%%" & Trim(i) & "%") Then
                         oWord.Selection.Cut()
-                        If esaInterpreta.bESTRA And i < eseEnsayo.misEstratos.Count Then
+                        If esaInterpreta.bESTRA And i <= eseEnsayo.misEstratos.Count Then
                             eseEstrato = eseEnsayo.misEstratos.Item(i - 1)
                             EscribeTexto("dcha", 0, funGene.funCadenas.fFormatoLimitado(eseEstrato.Transmisividad, 5, True))
                             EscribeTexto("dcha", 1, funGene.funCadenas.fFormatoLimitado(eseEstrato.CoefAlmacena, 5, True))
@@ -345,7 +345,7 @@ Public Module funSalidas
 
 
         Catch e As Exception
-
+            MsgBox(e.Message, MsgBoxStyle.Exclamation)
         End Try
         Try
             objDoc.Activate()
@@ -382,7 +382,7 @@ Public Module funSalidas
                           Microsoft.Office.Interop.Word.Application)
         End Try
 
-        objDoc = New Microsoft.Office.Interop.Word.Document
+        objDoc = Nothing
 
         Select Case funGene.funDeclara.IdiomaDeLaLibreria
             Case "en-US"
@@ -432,7 +432,7 @@ Public Module funSalidas
             End If
 
         Catch e As Exception
-
+            MsgBox(e.Message, MsgBoxStyle.Exclamation)
         End Try
 
         Try
@@ -483,7 +483,7 @@ Public Module funSalidas
                           Microsoft.Office.Interop.Word.Application)
         End Try
 
-        objDoc = New Microsoft.Office.Interop.Word.Document
+        objDoc = Nothing
 
         Select Case funGene.funDeclara.IdiomaDeLaLibreria
             Case "en-US"
@@ -533,11 +533,12 @@ Public Module funSalidas
 
                 Dim oMedidaIni As funDeclara.oMedida = CType(ArrayM.Item(0), funDeclara.oMedida)
                 ' The first reading's level is the baseline for drawdown. A level of 12.345
-                ' against a first level of 10.000 is listed with a drawdown of 2.345.
-                nNX = oMedidaIni.Nivel
+                ' against a first level of 10.000 is listed with a drawdown of 2.345. A first
+                ' reading with no level counts as 0, as in the measurement sheet.
+                nNX = oMedidaIni.Nivel.GetValueOrDefault()
                 nQ = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDesde
-                nCau = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nHasta
-                nS = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDatoS
+                nCau = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nHasta.GetValueOrDefault(Single.MaxValue)
+                nS = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDatoS.GetValueOrDefault()
 
                 ' Each reading fills seven cells, and each write first moves one cell right. The
                 ' listing table therefore needs exactly seven columns for the rows to stay
@@ -553,8 +554,8 @@ Public Module funSalidas
                         p += 1
                         If p <= eseEnsayo.aBombeo.Count - 1 Then
                             nQ = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDesde
-                            nCau = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nHasta
-                            nS = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDatoS
+                            nCau = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nHasta.GetValueOrDefault(Single.MaxValue)
+                            nS = CType(eseEnsayo.aBombeo.Item(p), funGene.funDeclara.vDatos).nDatoS.GetValueOrDefault()
                         Else
                             nS = 0
                             Exit Do
@@ -607,7 +608,7 @@ Public Module funSalidas
             End If
 
         Catch e As Exception
-
+            MsgBox(e.Message, MsgBoxStyle.Exclamation)
         End Try
 
         Try
@@ -692,7 +693,7 @@ Public Module funSalidas
                 End If
             Loop
             InsertaPalabra(vbCr)
-            If nPos > Len(sArg1) - 3 Then
+            If nPos > Len(sArg1) - 2 Then
                 sArg1 = ""
             End If
             ' Skips the line break just written. Each further CR adds an empty paragraph, so "a"
