@@ -291,10 +291,11 @@ Imports System.xml
         Dim resultado As Boolean = False, valores() As Object, fila As DataRow
         Dim elCursor As Cursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
+        Dim objStreamReader As System.IO.FileStream = Nothing
         '
         Try
             Dim capa As New clsCapaDir, nombreClase As InfoElementoConNombre, x As System.Xml.Serialization.XmlSerializer
-            Dim objStreamReader As New System.IO.FileStream(eseArchi.NombreCompleto, IO.FileMode.Open, System.IO.FileAccess.Read)
+            objStreamReader = New System.IO.FileStream(eseArchi.NombreCompleto, IO.FileMode.Open, System.IO.FileAccess.Read)
 
             x = New System.Xml.Serialization.XmlSerializer(capa.GetType)
             ' The XML is read into a separate object built with the parameterless constructor, so
@@ -334,6 +335,7 @@ Imports System.xml
             objStreamReader.Close()
             resultado = True
         Catch EX As Exception
+            If objStreamReader IsNot Nothing Then objStreamReader.Close()
             ' On failure the user sees a message and False is returned. The cursor is restored on
             ' both paths, since the exception is not rethrown.
             MsgBox(EX.Message, MsgBoxStyle.Exclamation, "La capa " & eseArchi.NombreArchivo & " no se ha podido cargar")
@@ -680,7 +682,7 @@ Public Class clsCapaDxf
         ' -------------------
         ' anulamos cualquier transform previo
         Dim aux As System.Drawing.Drawing2D.Matrix = draw.Transform
-        draw.Transform.Reset()
+        draw.ResetTransform()
 
         ' para dibujar proporcionalmente, sin cambios debido al tamaño del lienzo
         Dim escala As Single
