@@ -159,7 +159,14 @@ Partial Public Module brimeTec
                             If miCapa.MisSobrecargas.Count > 0 Then
                                 lTD += 1
                                 miLineas(lCntCapas) = miLineas(lCntCapas) & sTab & AlinIzquierda("Sobrecarga:", nJusI) & AlinDerecha(lTD.ToString, nJusD) & "|"
-                                lTD += 3 * miCapa.MisSobrecargas.Count
+                                For i = 0 To miCapa.MisSobrecargas.Count - 1
+                                    miSobreCarga = miCapa.MisSobrecargas.Item(i)
+                                    If miSobreCarga.Tipo = clsMapa.TipoGrafico.Texto Then
+                                        lTD += 3
+                                    Else
+                                        lTD += 1
+                                    End If
+                                Next
                             End If
                             ' Same condition as the table block below, so the "Tabla:" reference
                             ' is written only when that record is.
@@ -223,8 +230,15 @@ Partial Public Module brimeTec
                                 versioncortas = cBool2Byte(miCapa.DibujoSobrecargas)
                                 miLineas(lCntCapas) = "Sobrecarga." & nContador + lCntCapas + 2 & "|   " & AlinIzquierda("Capa:", nJusI) & AlinDerecha(lTD.ToString, nJusD) & "|   " _
                                                      & AlinIzquierda("Visible:", nJusI) & AlinDerecha(versioncortas, nJusD) & "|"
+                                Dim nRegGrafico As Integer = nContador + lCntCapas + 3
                                 For i = 0 To miCapa.MisSobrecargas.Count - 1
-                                    miLineas(lCntCapas) = miLineas(lCntCapas) & sTab & AlinIzquierda("Grafico:", nJusI) & AlinDerecha(nContador + lCntCapas + 3 + i * 3, nJusD) & "|"
+                                    miLineas(lCntCapas) = miLineas(lCntCapas) & sTab & AlinIzquierda("Grafico:", nJusI) & AlinDerecha(nRegGrafico, nJusD) & "|"
+                                    miSobreCarga = miCapa.MisSobrecargas.Item(i)
+                                    If miSobreCarga.Tipo = clsMapa.TipoGrafico.Texto Then
+                                        nRegGrafico += 3
+                                    Else
+                                        nRegGrafico += 1
+                                    End If
                                 Next
                                 For i = 0 To miCapa.MisSobrecargas.Count - 1
                                     miSobreCarga = miCapa.MisSobrecargas.Item(i)
