@@ -194,7 +194,7 @@ Partial Public Module brimeTec
                     numLins = numLins + 1
                     ' The extent is read into a clone, so BND is only overwritten after a
                     ' successful read.
-                    oMe = miCapa.clonaClase(True)
+                    oMe = miCapa.BND.clonaClase()
                     If Not leeMapExtent(aLineas(numLins), nTam, oMe) Then
                         Exit Function
                     Else
