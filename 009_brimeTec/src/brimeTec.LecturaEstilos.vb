@@ -317,6 +317,7 @@ LimpiaMemoria:
         miGrafico.Clear(Color.Transparent)
         miGrafico.DrawLine(myPen, p1, p2)
         myPen.Dispose()
+        miGrafico.Dispose()
 
         Return linea
     End Function
