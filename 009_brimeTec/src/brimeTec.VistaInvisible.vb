@@ -279,6 +279,7 @@ Salida:
         ' SaveFileDialog can change the process current directory, so it is set back on every exit
         ' path.
         ChDir(sDirActual)
+        miSfd.Dispose()
     End Function
 
     Public Function grabaMap2BMP(ByRef miConexionExterna As clsConexionExterna, ByVal miFormMapa As IDibujable, ByVal oArchivo As funGene.clsArchivo, ByVal formatoImagen As ImageFormat) As Boolean
