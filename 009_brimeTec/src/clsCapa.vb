@@ -393,6 +393,8 @@ Public MustInherit Class clsCapa
         Me.New()
         Nombre = nombreCapa
         nTipoCapa = miTipo
+        nTipoForma = _tipoFormas
+        aLeyen(0) = funCapas.nuevoSimboloDefecto(0, "", Tipo_Elemento)
     End Sub
 
     ''' <summary>
@@ -548,8 +550,8 @@ Public MustInherit Class clsCapa
         nEscSim = 0
         miTabla = Nothing
         aLeyen = New ArrayList
-        ' nTipoForma was just reset to Ninguna, so this default symbol is always built for
-        ' Ninguna, whatever shape type is set later.
+        ' nTipoForma was just reset to Ninguna, so this default symbol is built for Ninguna.
+        ' The constructor that takes a shape type rebuilds it for that type.
         aLeyen.Add(funCapas.nuevoSimboloDefecto(0, "", Tipo_Elemento))
         ' One slot, matching the single default symbol until cargaLeyenda resizes it to the
         ' element count.
