@@ -217,10 +217,10 @@ Public Class clsCapaImagen
         c = System.Windows.Forms.Cursor.Current
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Try
-            ' Image.FromFile keeps the file locked while the image is alive. The image is assigned
+            ' The file is read into memory first, so the image does not keep the file locked. The image is assigned
             ' before the size test, so a zero-size picture stays in the field even though the read
             ' reports False.
-            miImagen = System.Drawing.Image.FromFile(eseArchi.NombreCompleto)
+            miImagen = System.Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(eseArchi.NombreCompleto)))
             If Not miImagen Is Nothing Then
                 If miImagen.Width * miImagen.Height > 0 Then
                     ' A blank display name falls back to the file name.
