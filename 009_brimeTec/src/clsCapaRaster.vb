@@ -380,10 +380,12 @@ Public Class clsCapaRaster
                     aPar.SetColorMatrix(cmPT)
                     'dibujo la imagen
                     draw.DrawImage(miRaster, areaRealPix, 0, 0, miRaster.Width, miRaster.Height, GraphicsUnit.Pixel, aPar)
+                    aPar.Dispose()
                     'sin transparencia
                 Else
                     draw.DrawImage(miRaster, areaRealPix, 0, 0, miRaster.Width, miRaster.Height, GraphicsUnit.Pixel)
                 End If
+                miRaster.Dispose()
                 Me.dibujarResto(draw, areaLienzo, areaReal)
             Else
                 If bSeAvisa Then
