@@ -127,17 +127,18 @@ L0:
         Dim Code As Integer
 
         ' A DXF file is read as pairs of lines, a group code then its value; code 0 with SECTION
-        ' opens a section, and an EOF value ends reading.
+        ' opens a section, and an EOF value or the end of the file ends reading.
         Do Until Code = 0 And linea = "SECTION"
             Code = sr.ReadLine
             linea = sr.ReadLine
-            If linea = "EOF" Then Exit Sub
+            If linea = "EOF" Or linea Is Nothing Then Exit Sub
         Loop
 
         ' The pair with group code 2 carries the section name.
         Do Until Code = 2 'Leo el tipo de seccion
             Code = sr.ReadLine
             linea = sr.ReadLine
+            If linea Is Nothing Then Exit Sub
         Loop
 
         Select Case linea
@@ -171,8 +172,9 @@ L0:
         Do Until Code = 0 And linea = "ENDSEC"
             Code = sr.ReadLine
             linea = sr.ReadLine
+            If linea Is Nothing Then Exit Sub
             If Code = 0 And linea = "TABLE" Then
-                Do Until Code = 0 And linea = "ENDTAB"
+                Do Until (Code = 0 And linea = "ENDTAB") Or linea Is Nothing
                     If Code = 0 And linea = "LAYER" Then
                         capa = New dxfCapa
                         Call capa.crear()
@@ -200,7 +202,7 @@ L0:
         entidad = sr.ReadLine
 
         ' Unknown entity types are skipped pair by pair until the next code 0 record.
-        Do Until Code = 0 And entidad = "ENDSEC"
+        Do Until (Code = 0 And entidad = "ENDSEC") Or entidad Is Nothing
             If Code = 0 Then
                 Select Case entidad
                     Case "POINT"
@@ -245,9 +247,9 @@ L0:
         entidad = sr.ReadLine
         ' Entities inside blocks go into the same collections as model entities, so they are drawn
         ' and written exactly like them.
-        Do Until Code = 0 And entidad = "ENDSEC"
+        Do Until (Code = 0 And entidad = "ENDSEC") Or entidad Is Nothing
             If Code = 0 And entidad = "BLOCK" Then
-                Do Until Code = 0 And entidad = "ENDBLK"
+                Do Until (Code = 0 And entidad = "ENDBLK") Or entidad Is Nothing
                     If Code = 0 Then
                         Select Case entidad
                             Case "POINT"
@@ -289,7 +291,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Skips every pair up to code 0 with ENDSEC.
+    ''' Skips every pair up to code 0 with ENDSEC, or to the end of the file.
     ''' </summary>
     Private Sub leerSeccionNULL(ByVal sr As IO.StreamReader)
         Dim linea As String = Nothing
@@ -299,7 +301,7 @@ L0:
         Do Until continuar = False
             Code = sr.ReadLine
             linea = sr.ReadLine
-            If Code = 0 And linea = "ENDSEC" Then continuar = False
+            If (Code = 0 And linea = "ENDSEC") Or linea Is Nothing Then continuar = False
         Loop
     End Sub
 
@@ -359,7 +361,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' This method does not extend the bounds with the vertices read.
+    ''' This method extends the bounds with the vertices read.
     ''' </summary>
     Private Sub leerLWPolyLine(ByVal sr As IO.StreamReader)
         Dim Polilinea As dxfPolilinea
@@ -367,6 +369,11 @@ L0:
         Call Polilinea.crear()
         Call Polilinea.leerLWPolilinea(sr)
         Me.polilineas.Add(Polilinea)
+
+        Dim vertice As dxfVertice
+        For Each vertice In Polilinea.vertices
+            Call Me.cabecera.updateBounds(vertice.X, vertice.Y)
+        Next
     End Sub
 
     Private Sub leerVertex(ByVal sr As IO.StreamReader)
@@ -401,6 +408,7 @@ L0:
             FileClose(fd)
             Return True
         Catch ex As Exception
+            If fd <> 0 Then FileClose(fd)
             Return False
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = miCultura
