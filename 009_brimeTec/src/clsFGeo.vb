@@ -128,7 +128,7 @@ Public Class clsShapePart
         On Error GoTo salir
 
         'Allow No Duplicate points
-        If Not (prevPoint.X = aPoint.X And prevPoint.Y = aPoint.Y) Then
+        If misPuntos.Count = 0 OrElse Not (prevPoint.X = aPoint.X And prevPoint.Y = aPoint.Y) Then
             If misPuntos.Count = 0 Then
                 ' The first point seeds a zero-size box at that point.
                 BND().Make(aPoint.X, aPoint.Y, aPoint.X, aPoint.Y)
@@ -445,7 +445,7 @@ Public Class clsShapePoligono
         On Error GoTo salir
 
         'Primera pasada para ver si el polígono está orientado
-        If aPart.Area() < 0 Then aPart.calculos() 'No se ha calculado
+        If aPart.Area() <= 0 Then aPart.calculos() 'No se ha calculado
         If aPart.Area() < 0 Then Exit Sub  'Parte inconsistente
         ' The box only grows here; it shrinks only through ReBound.
         If POLYG.Count = 0 Then
@@ -518,6 +518,7 @@ salir:
     Public Overloads Function Remove(ByVal esaParte As clsShapePart) As Boolean
         Try
             If POLYG.Count > 0 Then
+                If POLYG.Contains(esaParte) Then numVertex -= esaParte.Count
                 POLYG.Remove(esaParte)
                 If POLYG.Count > 0 Then ReBound()
                 Return True
@@ -532,6 +533,7 @@ salir:
     '****************************************************
     Public Overloads Function Remove(ByVal Index As Integer) As Boolean
         On Error GoTo salir
+        numVertex -= CType(POLYG.Item(Index), clsShapePart).Count
         POLYG.RemoveAt(Index)
         If POLYG.Count > 0 Then ReBound()
         Return True
@@ -711,6 +713,7 @@ salir:
                     End If
                 End If
             End If
+            oGrafPath.Dispose()
         End If
     End Sub
 
