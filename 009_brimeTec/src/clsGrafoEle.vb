@@ -626,7 +626,7 @@ Public MustInherit Class clsGrafoEle
     ''' Se utiliza para Demandas, curvas característica...
     ''' </summary>
     Public Function PuntoValor(ByVal nIndex As Integer) As PointF
-        Dim nIndexReal As Integer = fMin(0, fMax(nIndex, misValores.Count - 1))
+        Dim nIndexReal As Integer = fMax(0, fMin(nIndex, misValores.Count - 1))
         Dim newVal As PointF
         If misValores.Count > 0 Then
             newVal = Me.misValores(nIndexReal)
