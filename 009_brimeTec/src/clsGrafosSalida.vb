@@ -26,11 +26,12 @@ Public Class clsGrafoEleNodoNodriza
 
         copiaPropiedades(eseEleOri)
 
-        Dim miPlan As clsGrafoEleNodoNodriza = CType(eseEleOri, clsGrafoEleNodoNodriza)
+        Dim miPlan As clsGrafoEleNodoNodriza = TryCast(eseEleOri, clsGrafoEleNodoNodriza)
 
-        ' The list must already exist, since every constructor creates it first. The source must
-        ' be a clsGrafoEleNodoNodriza, or CType throws.
-        miListaNodos.Clear()
+        ' A new list, since the base constructor calls this before the list is created. When the
+        ' source is not a clsGrafoEleNodoNodriza, the list is left empty.
+        miListaNodos = New List(Of clsGrafoEleNodo)
+        If miPlan Is Nothing Then Exit Sub
 
         For Each prs1 As clsGrafoEleNodo In miPlan.miListaNodos
             miListaNodos.Add(CType(prs1.clonaClase(), clsGrafoEleNodo))
