@@ -369,6 +369,7 @@ Public Class clsMallaPoly
                     ' to Count.
                     If comprobarRepes = False OrElse yaEsta(elPunto) = False Then
                         Call misPuntos.Add(elPunto)
+                        Return True
                     End If
                 End If
             End If
@@ -380,8 +381,10 @@ Public Class clsMallaPoly
                 ' Marking the cell 4 stops a second point in the same cell from being added, while
                 ' puntoDentro still treats the cell as inside.
                 Me(elPunto.miPunto.y, elPunto.miPunto.x) = 4
+                Return True
             End If
         End If
+        Return False
     End Function
 
     ''' <summary>
