@@ -187,8 +187,8 @@ Public Class clsMalla3D
     '
     ' Escribe el fichero 3d binario 
     '
-    Dim ficheroNDX As System.IO.FileStream
-    Dim ficheroG3D As System.IO.FileStream
+    Dim ficheroNDX As System.IO.FileStream = Nothing
+    Dim ficheroG3D As System.IO.FileStream = Nothing
     Dim oArchi As funGene.clsArchivo
     Dim jj, jjj, nOffset, ii As Integer
     Dim nCantScard As Integer
@@ -273,6 +273,8 @@ Public Class clsMalla3D
       Catch Err As Exception
         MsgBox(Err.Message, MsgBoxStyle.Critical, "La escritura binaria de " & oArchi.NombreArchivo & " no se ha podido realizar.")
       Finally
+        If ficheroNDX IsNot Nothing Then ficheroNDX.Close()
+        If ficheroG3D IsNot Nothing Then ficheroG3D.Close()
       End Try
 
     End If
@@ -366,7 +368,7 @@ Public Class clsMalla3D
   ''' when the grid is not open or on any error.
   ''' </summary>
   Public Function leeSondeoG3D(ByVal nFila As Integer, ByVal nColu As Integer) As ArrayList
-    Dim ficheroG3D As System.IO.FileStream
+    Dim ficheroG3D As System.IO.FileStream = Nothing
     Dim byteArray(100) As Byte
     Dim nCrom, nOffset As Integer
     Dim zCrom, nCantidad, jjj As Integer
@@ -398,6 +400,8 @@ Public Class clsMalla3D
         ficheroG3D.Close()
 
       Catch ex As Exception
+      Finally
+        If ficheroG3D IsNot Nothing Then ficheroG3D.Close()
       End Try
     End If
 
