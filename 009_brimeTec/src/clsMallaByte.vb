@@ -34,7 +34,7 @@ Public Class clsMallaByte
     Try
       MyBase.iniMatriz()
 
-      If nValor <> 0 Then
+      If nValor <> 0 OrElse nValor = ValorNulo Then
         ValorMin = 255
         ValorMax = 0
         For i = 0 To Filas + 1
