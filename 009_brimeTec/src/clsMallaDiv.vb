@@ -80,6 +80,7 @@ Public Class clsMallaDiv
         ' transparent and entry 1 light grey; the rest are left as the bitmap gives them.
         elBitMapa = New Bitmap(1, 1, PixelFormat.Format8bppIndexed)
         paleta = elBitMapa.Palette
+        elBitMapa.Dispose()
 
         paleta.Entries(0) = Color.FromArgb(Color.Transparent.ToArgb)
         paleta.Entries(1) = Color.FromArgb(codColor)
