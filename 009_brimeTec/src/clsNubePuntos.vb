@@ -90,15 +90,8 @@ Public Class clsNubePuntos
             BND.xMax = elPunto.x
             BND.yMax = elPunto.y
         Else
-            BND.xMin = funGene.funMates.fMin(elPunto.x, BND.xMin)
-            BND.yMin = funGene.funMates.fMin(elPunto.y, BND.yMin)
-
-            BND.xMax = funGene.funMates.fMax(elPunto.x, BND.xMax)
-            BND.yMax = funGene.funMates.fMax(elPunto.y, BND.yMax)
-
-
-            ' The step is the distance from the minimum after it is widened, rounded to Integer.
-            ' For x = 100, 105, 103 it becomes 5 and then 3. A point that becomes the new minimum
+            ' The step is the distance from the minimum before it is widened, rounded to Integer.
+            ' For x = 100, 105, 103 it becomes 5 and then 3. A point equal to the current minimum
             ' gives 0 and is ignored, as are gaps under 0.5.
             Dim nPasoX1 As Integer = Math.Abs(BND.xMin - elPunto.x)
             If nPasoX1 > 0 And nPasoX1 < nPasoX Then
@@ -108,6 +101,12 @@ Public Class clsNubePuntos
             If nPasoY1 > 0 And nPasoY1 < nPasoY Then
                 nPasoY = nPasoY1
             End If
+
+            BND.xMin = funGene.funMates.fMin(elPunto.x, BND.xMin)
+            BND.yMin = funGene.funMates.fMin(elPunto.y, BND.yMin)
+
+            BND.xMax = funGene.funMates.fMax(elPunto.x, BND.xMax)
+            BND.yMax = funGene.funMates.fMax(elPunto.y, BND.yMax)
         End If
         ' Null heights still widen the bounds and are stored, but never enter ValorMin/ValorMax.
         If elPunto.z <> nValNul Then
@@ -115,7 +114,7 @@ Public Class clsNubePuntos
             nValMax = funGene.funMates.fMax(elPunto.z, nValMax)
         End If
         misPuntosXYZ.Add(elPunto)
-
+        Return True
     End Function
     ''' <summary>
     ''' Recomputes the bounds only; the steps keep their old values. An empty cloud leaves the
