@@ -72,6 +72,7 @@ Public Class clsShapePolilinea
         Next
         _Longitud = oClaseOri._Longitud
         numVertex = oClaseOri.numVertex
+        pMedio = oClaseOri.pMedio
     End Sub
 
     Protected Overloads Sub iniciaClase()
@@ -126,6 +127,7 @@ Err_:       MsgBox("procedure: Item(clsShapePolilinea) " & Err.Source & "   " & 
             If POLYL.Count > 0 Then
                 POLYL.Remove(esaParte)
                 If POLYL.Count > 0 Then ReBound()
+                calculos()
                 Return True
             End If
         Catch ex As Exception
@@ -139,6 +141,7 @@ Err_:       MsgBox("procedure: Item(clsShapePolilinea) " & Err.Source & "   " & 
         ' An out-of-range index removes nothing, but the method still returns True.
         If Index >= 0 And Index < POLYL.Count Then POLYL.RemoveAt(Index)
         If POLYL.Count > 0 Then ReBound()
+        calculos()
         Return True
 Err_:       Err.Source = "clsShapePoligono::Remove"
         MsgBox("procedure: Remove(clsShapePolilinea) " & Err.Source & "   " & Err.Number & "   " & Err.Description)
@@ -179,6 +182,8 @@ Err_:       Err.Source = "clsShapePoligono::Remove"
             End If
         Else
             _Longitud = 0
+            numVertex = 0
+            pMedio = New PointF
         End If
     End Sub
 
