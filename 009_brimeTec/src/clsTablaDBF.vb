@@ -77,6 +77,9 @@ Public Class clsTablaDBF
     'en el principio de los registros.
     Public Function abreDBF() As Boolean
         Try
+            If fichero Is Nothing = False Then
+                fichero.Close()
+            End If
             fichero = System.IO.File.Open(Archivo.NombreCompleto _
                                           , IO.FileMode.Open _
                                           , IO.FileAccess.Read)
@@ -263,7 +266,7 @@ Public Class clsTablaDBF
     Public Function DBFrecarga() As Boolean
         Try
             If bEstoyOpen = False Then
-                abreDBF()
+                If abreDBF() = False Then Return False
             End If
             If bEstoyOpen Then
                 MyBase.Abierta = True
@@ -303,7 +306,9 @@ Public Class clsTablaDBF
     Public Function recargaCabecera() As Boolean
         If Archivo.NombreCompleto <> "" Then
             Cabecera = funGene.funDataBase.leeCabeceraDBF(Archivo.NombreCompleto)
+            Return True
         End If
+        Return False
     End Function
     '=================================================================
 
