@@ -402,9 +402,7 @@ Imports System.Xml.Serialization
         nCapaAct = 0
 
         sObserva = ""
-        ' nMargenVista is Shared, so creating any view resets the margin to 500 for every
-        ' view.
-        nMargenVista = 500
+        ' nMargenVista is Shared, so it keeps its value across every view.
         _Proyecto = Nothing
         ' This is a 100 x 100 placeholder canvas painted WhiteSmoke. A window gives its own
         ' canvas through Lienzo; a view in no window draws on this one (RefrescaEstaVista).
@@ -414,6 +412,7 @@ Imports System.Xml.Serialization
         GR.Clear(picVista.BackColor)
         Br = devuelveBrocha(-1, Color.WhiteSmoke, Color.WhiteSmoke, 0)
         GR.FillRectangle(Br, picVista.ClientRectangle)
+        Br.Dispose()
         GR.Dispose()
     End Sub
 
@@ -648,19 +647,21 @@ Leave_Function:
         Dim nn As Integer
         ' The layer at nOri moves to nDes, and the layers in between shift one place toward
         ' nOri. For A B C D, moving 0 to 2 gives B C A D. Both indexes are 0-based.
-        auxCapa = nuevaCapa(misCapas(nOri), False)
+        auxCapa = CType(misCapas(nOri), clsCapa)
         If nDes > nOri Then
             For nn = nOri To nDes - 1
-                auxCapa2 = nuevaCapa(misCapas(nn + 1), False)
+                auxCapa2 = CType(misCapas(nn + 1), clsCapa)
                 misCapas(nn) = auxCapa2
             Next
         Else
             For nn = nOri To nDes + 1 Step -1
-                auxCapa2 = nuevaCapa(misCapas(nn - 1), False)
+                auxCapa2 = CType(misCapas(nn - 1), clsCapa)
                 misCapas(nn) = auxCapa2
             Next
         End If
         misCapas(nDes) = auxCapa
+        ' The active number stays, and the active layer becomes the one now at that number.
+        Me.NumeroCapaActiva = nCapaAct
         ' IDE values are renumbered so that they again match the new positions.
         Call reNumeraIDE()
     End Function
@@ -1059,6 +1060,7 @@ ep_Salir:
         If nPintaEscala > 0 Then
             Call pintaEscala(Me, G, nPintaEscala)
         End If
+        G.Dispose()
         Return PICIN.Image
     End Function
     Public Function GetRecuadroMapa(ByVal miAreaL As RectangleF, ByVal nOpc As TipoRecuadroVista) As clsGeoRectangulo
