@@ -68,8 +68,8 @@ Friend Class dxfCabecera
         Dim var As String = Nothing
         Dim param As Integer
         Dim tipo As Integer = 1
-        ' Values pass through a Single, so only about seven significant digits survive.
-        Dim valor_num As Single
+        ' Values pass through a Double, so full coordinate precision is kept.
+        Dim valor_num As Double
         tipo = CInt(sr.ReadLine())
         Do Until (tipo = 0) Or (var = "ENDSEC")
             If tipo = 9 Or tipo = -9 Then   'DECIMAL
