@@ -51,24 +51,24 @@ Friend Class dxfElipse
     ''' written as FF.
     ''' </summary>
     Public Sub escribir(ByVal fd As Integer, ByRef id As Integer)
-        Print(fd, "  0")
-        Print(fd, "LINE")
-        Print(fd, "  5")                   ' manija de tres dígitos en base 16
+        PrintLine(fd, "  0")
+        PrintLine(fd, "CIRCLE")
+        PrintLine(fd, "  5")                   ' manija de tres dígitos en base 16
         PrintLine(fd, Hex(id))            ' correspondiente a un número consecutivo
-        Print(fd, "100")                  ' subclase Create Marker
-        Print(fd, "AcDbEntity")
-        Print(fd, "  8")                   ' manija del Layer en la cual se dibuja el objeto
-        Print(fd, capa)
-        Print(fd, "100")                  ' identificación de la siguente subclase
-        Print(fd, "AcDbEllipse")
-        Print(fd, " 10")                  ' X centro
-        Print(fd, X)
-        Print(fd, " 20")                  ' Y centro
-        Print(fd, Y)
-        Print(fd, " 30")                  ' Z centro
-        Print(fd, Z)
-        Print(fd, " 40")                  ' radio
-        Print(fd, rad1)
+        PrintLine(fd, "100")                  ' subclase Create Marker
+        PrintLine(fd, "AcDbEntity")
+        PrintLine(fd, "  8")                   ' manija del Layer en la cual se dibuja el objeto
+        PrintLine(fd, capa)
+        PrintLine(fd, "100")                  ' identificación de la siguente subclase
+        PrintLine(fd, "AcDbCircle")
+        PrintLine(fd, " 10")                  ' X centro
+        PrintLine(fd, X)
+        PrintLine(fd, " 20")                  ' Y centro
+        PrintLine(fd, Y)
+        PrintLine(fd, " 30")                  ' Z centro
+        PrintLine(fd, Z)
+        PrintLine(fd, " 40")                  ' radio
+        PrintLine(fd, rad1)
         id += 1
     End Sub
 #End Region
