@@ -220,9 +220,9 @@ Public Class frmCambiaCoordena
         oGrid = CType(oText.Tag, DataGridView)
         nFila = oGrid.CurrentCell.RowIndex
         nColu = oGrid.CurrentCell.ColumnIndex
-        ' Column 0 keystrokes are returned before any filtering; only later columns go through
-        ' limitaTeclas.
-        If nColu <= 0 Then Exit Sub
+        ' Keystrokes in every column go through limitaTeclas; only an invalid column index
+        ' returns early.
+        If nColu < 0 Then Exit Sub
 
         If oGrid Is DataGridView_1 Then
             e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal_menos, "")
@@ -352,6 +352,7 @@ Public Class frmCambiaCoordena
         oText.Tag = sender
         e.CellStyle.BackColor = oColorSelSi
 
+        RemoveHandler oText.KeyPress, AddressOf validar_KeyPress
         AddHandler oText.KeyPress, AddressOf validar_KeyPress
     End Sub
 
