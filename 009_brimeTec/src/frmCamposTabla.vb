@@ -357,6 +357,7 @@ Public Class frmCamposTabla
                         ' Runs the accept path through BAceptar_1, which writes the changed rows
                         ' into _tabla.
                         Call BAceptar_Click(BAceptar_1, e)
+                        Exit Sub
                     ElseIf respuesta = DialogResult.Cancel Then
                         bOtraVezNo = True
                         Exit Sub
@@ -384,7 +385,7 @@ Public Class frmCamposTabla
 
         iFila = e.RowIndex
         iColumna = e.ColumnIndex
-        If bMeMeto And iColumna = 0 Then
+        If bMeMeto And iColumna = 0 And Not bSoloLectura Then
             'quiero asegurarme de que he clickado en la columna del checkBox
             Dim algo As Boolean = CType(miTabla_1.Rows(iFila)(iColumna), Boolean)
             miTabla_1.Rows(iFila)(iColumna) = Not algo
@@ -428,9 +429,11 @@ Public Class frmCamposTabla
         ' cancel-button logic, which hides the form instead of closing it, so the owner can still
         ' read MiTabla afterwards.
         If bOtraVezNo Then
+            bOtraVezNo = False
             e.Cancel = True
         ElseIf Not bCerrarForm Then
             Call BAceptar_Click(BAceptar_0, New System.EventArgs)
+            bOtraVezNo = False
             e.Cancel = True
         End If
     End Sub
