@@ -243,7 +243,7 @@ Public Class frmCondiciones
         ' already be True.
         optTipoDat_1.Checked = _miCondi.nTipo < 10
 
-        optTipoDat_2.Checked = _miCondi.nTipo > 10
+        optTipoDat_2.Checked = _miCondi.nTipo >= 10
 
     End Sub
 
