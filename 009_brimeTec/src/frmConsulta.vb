@@ -142,7 +142,7 @@ Partial Public Class frmConsulta
         oBoton = CType(sender, System.Windows.Forms.Button)
         nIndex = funGene.funMisce.getIndex(oBoton.Name)
 
-        MeteTexto(oBoton.Text)
+        MeteTexto((oBoton.Text))
     End Sub
 
     Private Sub cmdOpera_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOpera_0.Click, cmdOpera_2.Click, cmdOpera_1.Click
