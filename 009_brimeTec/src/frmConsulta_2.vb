@@ -102,8 +102,8 @@ Public Class frmConsulta_2
     Function DaButi() As Boolean
         Dim siValido As Boolean = bHayCambios
 
-        ' Accept stays disabled until a button or Clear changes the text. iniFormu resets
-        ' bHayCambios to False.
+        ' Accept stays disabled until a button, Clear or a double-click changes the text.
+        ' iniFormu resets bHayCambios to False.
         btnAceptar_1.Enabled = siValido
         Return siValido
     End Function
@@ -308,6 +308,9 @@ Public Class frmConsulta_2
     Private Sub ListBox1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox1.MouseDoubleClick
         '----------------------------------------------------------------------------------------------------------------
         meteTexto(Trim(ListBox1.Text))
+        bHayCambios = True
+
+        DaButi()
     End Sub
 
     Dim ce As String
@@ -351,7 +354,7 @@ Public Class frmConsulta_2
 
         If tvColumn.Count > 0 Then
             For Each sValor In tvColumn
-                ListBox2.Items.Add(cDel & sValor & cDel)
+                ListBox2.Items.Add(cDel & Replace(sValor, "'", "''") & cDel)
             Next
         End If
     End Sub
@@ -359,6 +362,9 @@ Public Class frmConsulta_2
     Private Sub ListBox2_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox2.MouseDoubleClick
         '----------------------------------------------------------------------------------------------------------------
         meteTexto(Trim(ListBox2.Text))
+        bHayCambios = True
+
+        DaButi()
     End Sub
 
 End Class
