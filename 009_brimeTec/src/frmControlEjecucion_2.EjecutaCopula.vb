@@ -244,6 +244,8 @@ Partial Public Class frmControlEjecucion_2
             While iFin = False And FLAG = False
                 If bUsadoNodo(jk) = True Then
                     bUsadoNodo(jk) = False
+                    OrdenNodos(indice1) = jk
+                    indice1 = indice1 + 1
                     iFin = True
                 End If
                 jk = jk + 1
@@ -545,7 +547,7 @@ Partial Public Class frmControlEjecucion_2
                                             For jk = 1 To funGrafoMuni.CONTCAL(nod1, 0, 0)
                                                 codarc = funGrafoMuni.CONTCAL(nod1, jk, 1)
                                                 nod2 = funGrafoMuni.CONTCAL(nod1, jk, 2)
-                                                myArco = funGrafoMuni._miGrafo.OrdenArco(codarc)
+                                                myArco = funGrafoMuni.aCONDUC(codarc)
                                                 ' And binds tighter than Or, so this reads
                                                 ' (direction +1 and flow ≥ 0) or (direction −1 and
                                                 ' flow ≤ 0). Only arcs whose flow runs the way
@@ -573,7 +575,7 @@ Partial Public Class frmControlEjecucion_2
                                             For jk = 1 To funGrafoMuni.CONTCAL(nod1, 0, 0)
                                                 codarc = funGrafoMuni.CONTCAL(nod1, jk, 1)
                                                 nod2 = funGrafoMuni.CONTCAL(nod1, jk, 2)
-                                                myArco = funGrafoMuni._miGrafo.OrdenArco(codarc)
+                                                myArco = funGrafoMuni.aCONDUC(codarc)
                                                 If funGrafoMuni.CONTCAL(nod1, jk, 0) = 1 And myArco.Variable(2) >= 0 Or funGrafoMuni.CONTCAL(nod1, jk, 0) = -1 And myArco.Variable(2) <= 0 Then
                                                     If CotaNudo(nod1) >= Nodo.Variable(18) - funGrafoMuni.CTOL Then
                                                         If CotaNudo(nod2) > Nodo.Variable(18) - funGrafoMuni.CTOL Then
@@ -718,7 +720,7 @@ Partial Public Class frmControlEjecucion_2
                                                 ' The outlet whose IDE equals
                                                 ' MisElementosAsociados(1) stays open while all
                                                 ' other conduction and toma outlets are shut.
-                                                If myArco.IDE <> oNodo.MisElementosAsociados(1) Then
+                                                If oNodo.MisElementosAsociados.Count < 2 OrElse myArco.IDE <> oNodo.MisElementosAsociados(1) Then
                                                     If myArco.TipoArco = funGrafos.TipoArcos.Conduccion Then
                                                         EstadoConduc(myArco.Index) = False
                                                     ElseIf myArco.TipoArco = funGrafos.TipoArcos.Toma Then
@@ -982,7 +984,7 @@ Partial Public Class frmControlEjecucion_2
                                             ValorAux4(nCond) = 0
                                         End If
                                         If NodoOrigen.TipoNodo = funGrafos.TipoNodos.Acuifero Then
-                                            CosteNodo(nCond) = CSng(NodoOrigen.Variable(7) * QBruto)
+                                            CosteNodo(nodIni) = CSng(NodoOrigen.Variable(7) * QBruto)
                                         End If
                                         AUX3_Tempo(nCond) += ValorAux3(nCond)
                                         AUX3_H(nCond, IndiceH) = ValorAux3(nCond)
@@ -1153,7 +1155,7 @@ Partial Public Class frmControlEjecucion_2
                                     End If
                                     nCond = myArco.Index
                                     If myArco.Variable(5) > 0 Then
-                                        ValorAux3(nCond) = CostosTotales(nCond) * funGrafoMuni.INTER / 3600
+                                        ValorAux3(nCond) = CostosTotales(nCond)
                                         If (QBruto <> 0 AndAlso myArco.Variable(5) = 3) Or myArco.Variable(5) = 4 Then
                                             SalidasAcuifero(nCond, PeriodoConduc(nCond), Indice_Mes) = True
                                         End If
@@ -1167,7 +1169,7 @@ Partial Public Class frmControlEjecucion_2
                                         ValorAux4(nCond) = 0
                                     End If
                                     If NodoOrigen.TipoNodo = funGrafos.TipoNodos.Acuifero Then
-                                        CosteNodo(nCond) = CSng(NodoOrigen.Variable(7) * QBruto)
+                                        CosteNodo(nodIni) = CSng(NodoOrigen.Variable(7) * QBruto)
                                     End If
                                     AUX3_Tempo(nCond) += ValorAux3(nCond)
                                     AUX3_D(nCond, ContadorDias) += ValorAux3(nCond)
@@ -1250,7 +1252,7 @@ Partial Public Class frmControlEjecucion_2
                         AUX2_Tempo(Indice) = AUX2_M(Indice, Indice_Mes)
                         ' Monthly cost is the mean of the daily averages over the simulated days
                         ' of the month.
-                        AUX6_M(Indice, Indice_Mes) = AUX6_M(Indice, Indice_Mes) / UltimoDiaAnt
+                        AUX6_M(Indice, Indice_Mes) = AUX6_M(Indice, Indice_Mes) / UltimoDiaAnt / IntervalosDia
                         AUX6_Tempo(Indice) = AUX6_M(Indice, Indice_Mes)
                         If ContadorMesPres(Indice) > 0 Then
                             AUX7_M(Indice, Indice_Mes) = AUX7_M(Indice, Indice_Mes) / ContadorMesPres(Indice)
