@@ -728,7 +728,8 @@ Partial Public Class frmControlEjecucion_2
         w = getIndex(theBoton.Name)
 
         If w = 1 Then
-            Dim elAno As Date = funGrafoMuni._miGrafo.FechaInicio
+            ' The month counts simulated months from the start, as the run compares it.
+            Dim elAno As Date = funGrafoMuni._miGrafo.FechaInicio.AddMonths(CInt(NumericUpDown_4.Value) - 1)
 
             ' nTipoCorte above 1 fixes the minute at 60, and above 2 also fixes the hour at 24.
             _hitoActual.nMinuto = If(nTipoCorte > 1, CByte(60), CByte(NumericUpDown_1.Value))
