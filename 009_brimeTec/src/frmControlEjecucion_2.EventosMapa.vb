@@ -170,7 +170,7 @@ Partial Public Class frmControlEjecucion_2
         Dim penLine As New Pen(Color.DarkGray)
         ' Pasa las coordenadas de pixel a reales
         If miVista IsNot Nothing Then
-            If miVista.Count = 0 Then Exit Sub
+            If miVista.Count = 0 Then penLine.Dispose() : Exit Sub
             Dim vPuntoUTM As PointF = miVista.fPunto2UTM(e)
 
             If miVista.Count > 0 Then
@@ -211,6 +211,7 @@ Partial Public Class frmControlEjecucion_2
                             ' Hay que borrar el rectangulo anterior
                             '---- Dibuja el rectángulo de selección
                             myGraph.DrawRectangle(penLine, cCo, ny, df, ff)
+                            myGraph.Dispose()
 
                         Case 4 '--- Mover mapa
 
@@ -225,8 +226,8 @@ Partial Public Class frmControlEjecucion_2
 
                 End If
             End If
-            penLine.Dispose()
         End If
+        penLine.Dispose()
     End Sub
 
     Private Sub picMapa_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picMapa.MouseUp
@@ -242,7 +243,7 @@ Partial Public Class frmControlEjecucion_2
 
         ' Pick tolerance is at least 5 and grows with the view scale. Example: EscalaVista 20000
         ' gives 20, and 3000 gives 5.
-        nPix = fMax(Of Single)(5, CSng(miVista.EscalaVista / 1000))
+        If miVista IsNot Nothing Then nPix = fMax(Of Single)(5, CSng(miVista.EscalaVista / 1000))
         nTipoHueco = 0
 
         pPunto2.X = e.X
