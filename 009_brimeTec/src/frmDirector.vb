@@ -137,7 +137,13 @@ Public Class frmDirector
                 i = Array.IndexOf(aTipoCombo, sCombo)
             End If
             If bAunqueNoSeVea Or i = TabControl1.SelectedIndex Then
-                cmb = Me.comboSelect_cmb()
+                Select Case i
+                    Case TabControl1.SelectedIndex : cmb = Me.comboSelect_cmb()
+                    Case 0 : cmb = ComboBox_1
+                    Case 1 : cmb = ComboBox_2
+                    Case 2 : cmb = ComboBox_3
+                    Case Else : cmb = Me.comboSelect_cmb()
+                End Select
                 ' Returns Nothing when no item is selected or the item is not a vTipoDuploObjeto.
                 Try
                     Dim itmSeleccionado As vTipoDuploObjeto = cmb.SelectedItem
@@ -403,7 +409,6 @@ Public Class frmDirector
         ' i must be 1 to 3, matching ComboBox_1 to ComboBox_3 and the order of aTipoCombo.
         i = funMisce.getIndex(cmb.Name)
         itmSeleccionado = cmb.SelectedItem
-        dtrSel = itmSeleccionado.oDato
 
         sTipo = ""
         Select Case i
@@ -414,6 +419,7 @@ Public Class frmDirector
         sTipo = aTipoCombo(i - 1)
 
         Try
+            dtrSel = itmSeleccionado.oDato
             codigoAcu = dtrSel("IDE")
             ' C_ACU and nomAcu are read by position, so columns 1 and 2 of every query in
             ' cargaCombos must be the code and the name.
