@@ -60,8 +60,6 @@ Public Class frmGrafoNuevo
       If Not bTodoOK Then Exit Sub
       ' rellenamos los campos:
       _miGrafo.Nombre = txtDatos_0.Text
-      _miGrafo.FechaInicio = funTrasero.funTrasero.redondeaFecha(DateTimePicker1.Value, _miGrafo.TratamientoTemporal, True)
-      _miGrafo.FechaFinal = funTrasero.funTrasero.redondeaFecha(DateTimePicker2.Value, _miGrafo.TratamientoTemporal, False)
       _miGrafo.Tipo_Grafo = CType(IIf(optTipo_1.Checked, funCapas.TipoGrafo.Ecologico, funCapas.TipoGrafo.Municipal), funCapas.TipoGrafo)
       If _miGrafo.Tipo_Grafo = funCapas.TipoGrafo.Ecologico Then
         _miGrafo.Unidad = "hm3"
@@ -70,6 +68,8 @@ Public Class frmGrafoNuevo
         _miGrafo.Unidad = "m3/h"
         _miGrafo.TratamientoTemporal = funTrasero.funDeclara.Tratamiento_Temporal.Anual    'anual
       End If
+      _miGrafo.FechaInicio = funTrasero.funTrasero.redondeaFecha(DateTimePicker1.Value, _miGrafo.TratamientoTemporal, True)
+      _miGrafo.FechaFinal = funTrasero.funTrasero.redondeaFecha(DateTimePicker2.Value, _miGrafo.TratamientoTemporal, False)
       _miGrafo.FormatoFecha = funTrasero.funTrasero.formatoFecha(_miGrafo.TratamientoTemporal)
 
       bCerrarForm = True
