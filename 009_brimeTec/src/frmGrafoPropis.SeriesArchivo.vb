@@ -724,17 +724,18 @@ nueva:
     End Function
     Private Function ArchivoNuevo() As Boolean
         Dim frmNu As frmGrafoNuevo
+        Dim miGrafoNuevo As clsCapaGrafo
 
         'Salvar si procede
         If Not _miGrafo Is Nothing Then
             If Not confirCerrar(_miGrafo.HayCambios, sAviso1) Then Exit Function
         End If
 
-        _miGrafo = creaCapaGrafo("Gestion hídrica")
+        miGrafoNuevo = creaCapaGrafo("Gestion hídrica")
         ' The new graph is kept hidden, and the form is refreshed only if the dialog returns OK.
-        _miGrafo.Visible = False
+        miGrafoNuevo.Visible = False
 
-        frmNu = New frmGrafoNuevo(_miGrafo)
+        frmNu = New frmGrafoNuevo(miGrafoNuevo)
         If frmNu.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             _miGrafo = frmNu.Grafo
 
@@ -756,7 +757,7 @@ nueva:
             ' write leaves the changes marked as unsaved.
             _miGrafo.HayCambios = _miGrafo.HayCambios And Not ArchivoGuarda
         Else
-            Call ArchivoGuardaComo()
+            ArchivoGuarda = ArchivoGuardaComo()
         End If
     End Function
 
@@ -775,6 +776,7 @@ nueva:
 
             ' This is set only when grafoGuardaComo reports success.
             bHaCambiadoNombre = True
+            ArchivoGuardaComo = True
         End If
     End Function
 
