@@ -133,7 +133,7 @@ Partial Public Class frmGrafoPropis
 
 
     Private Sub validar_Keypress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
-        Dim ncol As Integer = DataGridView_1.CurrentCell.ColumnIndex
+        Dim ncol As Integer = CType(sender, IDataGridViewEditingControl).EditingControlDataGridView.CurrentCell.ColumnIndex
         ' Only columns after the first three take numeric input.
         If ncol > 2 Then
             e = limitaTeclas(sender, e, RestriccionTeclas.Solo_numeros_decimal, "")
@@ -259,6 +259,7 @@ Partial Public Class frmGrafoPropis
     Private Sub DataGridView_1_ColumnHeaderMouseClick(sender As Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView_1.ColumnHeaderMouseClick, DataGridView_2.ColumnHeaderMouseClick, DataGridView_3.ColumnHeaderMouseClick, DataGridView_4.ColumnHeaderMouseClick
         Dim nFila As Integer
         Dim oGrid As DataGridView = CType(sender, DataGridView)
+        If oGrid.FirstDisplayedCell Is Nothing Then Exit Sub
         nFila = oGrid.FirstDisplayedCell.RowIndex
         ' Moves the current cell to the clicked column in the first visible row, so
         ' columnaSeleccionada works on that column.
@@ -268,6 +269,7 @@ Partial Public Class frmGrafoPropis
 
     Private Sub DataGridView_1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView_1.EditingControlShowing, DataGridView_2.EditingControlShowing, DataGridView_3.EditingControlShowing, DataGridView_4.EditingControlShowing
         ' Hooks the key filter to the editing text box so keys are checked while typing.
+        RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf validar_Keypress
         AddHandler CType(e.Control, TextBox).KeyPress, AddressOf validar_Keypress
     End Sub
 
@@ -335,6 +337,7 @@ Partial Public Class frmGrafoPropis
         Dim oGraR As clsGeoRectangulo
         Dim bModoCambiaValroresEle As Boolean = _miGrafo.ModoEdicion
 
+        If CType(sender, ListBox).SelectedItem Is Nothing Then Exit Sub
         miItem = CType(CType(sender, ListBox).SelectedItem, vTipoDuploObjeto)
         oGraE = CType(miItem.oDato, clsGrafoEle)
         ' eseGrafoOri is indexed by IDE - 1, so element IDEs start at 1 and must line up with
@@ -560,6 +563,8 @@ Partial Public Class frmGrafoPropis
                 End If
                 nuevaSerie(midtSerie)
             End If
+            form.Close()
+            form.Dispose()
         End If
     End Sub
 
@@ -589,6 +594,7 @@ Partial Public Class frmGrafoPropis
                 If Not nueSerie Is Nothing AndAlso nueSerie.TipoSerie = Tipo_Serie.Temporal _
                     AndAlso nueSerie.NumeroDatos > 0 Then
                     midtSerie = CType(nueSerie, clsSerieDatosTempo)
+                    tiposSerie.Clear()
                     Select Case nPagina
                         Case 1  'Aportaciones
                             Tipo = Tipo_Serie_Temporal.Aportaciones
@@ -670,6 +676,8 @@ Partial Public Class frmGrafoPropis
             If cambiaSerie(newSerie) Then _
                 HayCambios = True
         End If
+        frm.Close()
+        frm.Dispose()
     End Sub
 
     Private Sub mnuSerieGuardar_Click(sender As System.Object, e As System.EventArgs) Handles mnuSerieGuardar.Click
