@@ -68,7 +68,11 @@ Public Class frmGrafoSalida
 
         Dim Elcursor As Cursor = Cursor.Current
 
-        ReDim aPaginas(_salida.misPestas.GetUpperBound(0) - 1)
+        If _salida Is Nothing Then
+            ReDim aPaginas(0)
+        Else
+            ReDim aPaginas(_salida.misPestas.GetUpperBound(0) - 1)
+        End If
 
         If _salida Is Nothing OrElse _salida.misPestas(1) = "" Then
             Me.Text = "No hay ningún resultado de cálculo que mostrar"
@@ -87,7 +91,13 @@ Public Class frmGrafoSalida
 
             Me.Text = _salida.Titulo
 
-            ' Puts back main pages that an earlier call removed. Add appends at the end.
+            ' Puts back main pages in their fixed order. Add appends at the end, so all are removed first.
+            TabControl1.TabPages.Remove(tbPagina_2)
+            TabControl1.TabPages.Remove(tbPagina_3)
+            TabControl1.TabPages.Remove(tbPagina_4)
+            TabControl1.TabPages.Remove(tbPagina_5)
+            TabControl1.TabPages.Remove(tbPagina_6)
+            TabControl1.TabPages.Remove(tbPagina_7)
             If TabControl1.TabPages.IndexOf(tbPagina_2) < 0 Then TabControl1.TabPages.Add(tbPagina_2)
             If TabControl1.TabPages.IndexOf(tbPagina_3) < 0 Then TabControl1.TabPages.Add(tbPagina_3)
             If TabControl1.TabPages.IndexOf(tbPagina_4) < 0 Then TabControl1.TabPages.Add(tbPagina_4)
@@ -111,6 +121,14 @@ Public Class frmGrafoSalida
             For i = TabControl6.TabPages.Count - 1 To 0 Step -1
                 TabControl6.TabPages.RemoveAt(i)
             Next
+            TabControl_61.TabPages.Clear()
+            TabControl_62.TabPages.Clear()
+            TabControl_63.TabPages.Clear()
+            TabControl_64.TabPages.Clear()
+            TabControl_71.TabPages.Clear()
+            TabControl_72.TabPages.Clear()
+            TabControl_73.TabPages.Clear()
+            TabControl_74.TabPages.Clear()
 
             tbPagina_1.Text = _salida.misPestas(1)
             tbPagina_2.Text = _salida.misPestas(2)
@@ -498,16 +516,16 @@ Public Class frmGrafoSalida
         Select Case nSubPagina
             Case 0
                 nSubSubPagina = TabControl_61.SelectedIndex
-                oGrid = CType(TabControl_61.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_61.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 1
                 nSubSubPagina = TabControl_62.SelectedIndex
-                oGrid = CType(TabControl_62.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_62.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 2
                 nSubSubPagina = TabControl_63.SelectedIndex
-                oGrid = CType(TabControl_63.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_63.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 3
                 nSubSubPagina = TabControl_64.SelectedIndex
-                oGrid = CType(TabControl_64.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_64.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case Else
                 oGrid = Nothing
         End Select
@@ -522,16 +540,16 @@ Public Class frmGrafoSalida
         Select Case nSubPagina
             Case 0
                 nSubSubPagina = TabControl_71.SelectedIndex
-                oGrid = CType(TabControl_71.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_71.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 1
                 nSubSubPagina = TabControl_72.SelectedIndex
-                oGrid = CType(TabControl_72.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_72.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 2
                 nSubSubPagina = TabControl_73.SelectedIndex
-                oGrid = CType(TabControl_73.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_73.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case 3
                 nSubSubPagina = TabControl_74.SelectedIndex
-                oGrid = CType(TabControl_74.TabPages(nSubSubPagina).Controls(0), ctlDataGrid)
+                If nSubSubPagina >= 0 Then oGrid = CType(TabControl_74.TabPages(nSubSubPagina).Controls(0), ctlDataGrid) Else oGrid = Nothing
             Case Else
                 oGrid = Nothing
         End Select
@@ -556,6 +574,7 @@ Public Class frmGrafoSalida
         Me.TabControl7.TabIndex = 0
         Me.TabControl8.TabIndex = 0
 
+        miDataSet = Nothing
         actualizaForm()
 
         ' Reset after actualizaForm, so that visibilidadBotones looks at the first table of the
@@ -672,7 +691,7 @@ Public Class frmGrafoSalida
         Dim elTab As TabControl = CType(sender, TabControl)
         nSubPagina = elTab.SelectedIndex
 
-        If nSubPagina = 5 Or nSubPagina = 6 Then
+        If nPagina = 5 Or nPagina = 6 Then
             Dim existe As Boolean = False
             Dim oGrid As ctlDataGrid = gridActiva()
 
