@@ -83,6 +83,7 @@ Public Class frmGridDesdeTabla
         DataGridView_1.Columns(0).DefaultCellStyle.BackColor = Color.FromArgb(255, 192, 192, 192)
 
         Dim row As DataGridViewRow
+        Dim fuenteBold As Font = Nothing
 
         ' Each entry is a grid row index and must be below the row count. An empty array gives an
         ' upper bound of -1, so no row is marked; Nothing throws.
@@ -90,7 +91,8 @@ Public Class frmGridDesdeTabla
             With Grid
                 row = .Rows(aLineasBold(numFila))
                 row.DefaultCellStyle.BackColor = Color.Beige
-                row.DefaultCellStyle.Font = New Font(DataGridView_1.Font, FontStyle.Bold)
+                If fuenteBold Is Nothing Then fuenteBold = New Font(DataGridView_1.Font, FontStyle.Bold)
+                row.DefaultCellStyle.Font = fuenteBold
             End With
         Next
 
@@ -151,11 +153,12 @@ Public Class frmGridDesdeTabla
 
                 ' The RichTextBox round trip turns the stored RTF into both RTF and plain text, so
                 ' the clipboard gets both formats. Empty results are left out.
-                Dim rtb As New RichTextBox
+                Using rtb As New RichTextBox
 
-                rtb.Rtf = sTexto_RTF
-                elRTF = rtb.Rtf
-                elTexto = rtb.Text
+                    rtb.Rtf = sTexto_RTF
+                    elRTF = rtb.Rtf
+                    elTexto = rtb.Text
+                End Using
 
                 If elRTF.Length > 0 Then dataObject.SetData(DataFormats.Rtf, elRTF)
                 If elTexto.Length > 0 Then dataObject.SetData(DataFormats.Text, True, elTexto)
@@ -164,10 +167,12 @@ Public Class frmGridDesdeTabla
             Case 3 'Copiar a Excel
                 braraZo.funVarios.grid2Excel(DataGridView_1, True)
             Case 4 'Imprimir
-                With New braraZo.ctlRichTextBoxPrint
-                    .Rtf = sTexto_RTF
-                    .Print()
-                End With
+                Using prn As New braraZo.ctlRichTextBoxPrint
+                    With prn
+                        .Rtf = sTexto_RTF
+                        .Print()
+                    End With
+                End Using
             Case 5 'mostrar las notas
                 If _esasNotas_RTF <> "" Then
                     Dim aPos As New System.Drawing.Rectangle(10, 10, 300, 330)
