@@ -274,7 +274,7 @@ Public Class frmHerraCapaEdi
         ' Grid height plus the window's non-client height, so the grid fits the client area
         ' exactly.
         nAlt = oMalla.ClientSize.Height + (Me.Height - Me.ClientSize.Height)
-        Me.Width = oMalla.Width 'Esto son los margenes 
+        Me.Width = oMalla.Width + (Me.Width - Me.ClientSize.Width) 'Esto son los margenes 
         Me.Height = nAlt
         oMalla.Left = (Me.ClientSize.Width - oMalla.Width) \ 2
         ' Must follow the oMalla assignment, because the click loops over oMalla.Controls. This
