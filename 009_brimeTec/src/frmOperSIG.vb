@@ -281,11 +281,14 @@ Public Class frmOperSIG
     Private Sub cmdBuscar_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBuscar_0.Click
         Dim fTipo As String
         fTipo = "ESRI Shapefiles (*.shp)|*.shp|" & strSapCH
-        oArchivo = New funGene.clsArchivo
-        ' oArchivo is replaced on each browse and is the target written later by
+        Dim oNuevo As funGene.clsArchivo = New funGene.clsArchivo
+        ' oArchivo is replaced on each accepted browse and is the target written later by
         ' ficheroCapaEscribe.
-        oArchivo = CType(funGene.funGene.buscaArchivo(False, oArchivo, "Fichero Vectorial para salida de resultados...", fTipo, 1, False)(0), funGene.clsArchivo)
-        If oArchivo.NombreArchivo <> "" Then txtBuscar_0.Text = oArchivo.NombreCompleto
+        oNuevo = CType(funGene.funGene.buscaArchivo(False, oNuevo, "Fichero Vectorial para salida de resultados...", fTipo, 1, False)(0), funGene.clsArchivo)
+        If oNuevo.NombreArchivo <> "" Then
+            oArchivo = oNuevo
+            txtBuscar_0.Text = oArchivo.NombreCompleto
+        End If
     End Sub
 
     Private Sub ComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_1.SelectedIndexChanged, ComboBox_2.SelectedIndexChanged
