@@ -414,9 +414,9 @@ Public Class frmProCapa
     End Sub
 
     Private Sub DataGridView_1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_1.CellDoubleClick
-        If DataGridView_1.CurrentCell.ColumnIndex = 0 Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = 0 Then
             ' Si pinchamos la primera columna
-            Dim mRow As Integer = DataGridView_1.CurrentCell.RowIndex
+            Dim mRow As Integer = e.RowIndex
             Dim oSimbolo As clsSimbolo = CType(Me._miCapa.MiLeyenda.Item(mRow), clsSimbolo)
             ' The symbol type is forced to match the layer's element type before frmSimbolo edits
             ' it.
@@ -427,7 +427,7 @@ Public Class frmProCapa
                 Me._miCapa.MiLeyenda.Item(mRow) = oSimbolo
                 Dim imagen As Image = creaImagen(mRow)
                 ' Column 0 holds the picture, so only that cell of the bound row is replaced.
-                laTablaLey.Rows(e.RowIndex).Item(e.ColumnIndex) = imagen
+                laTablaLey.Rows(mRow).Item(0) = imagen
             End If
             nuevoOb.Close()
             nuevoOb.Dispose()
@@ -447,7 +447,7 @@ Public Class frmProCapa
         End If
     End Sub
     Private Sub frmProCapa_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If _miCapa.Tipo_Capa = TipoCapa.tipoShape Then CType(Me._miTabla, clsTablaDBF).DBFdescarga()
+        If bCerrarForm AndAlso _miCapa.Tipo_Capa = TipoCapa.tipoShape Then CType(Me._miTabla, clsTablaDBF).DBFdescarga()
         ' Closing is refused until an Accept or Cancel click has set bCerrarForm, so the title-bar
         ' close button does nothing.
         e.Cancel = Not (bCerrarForm)
