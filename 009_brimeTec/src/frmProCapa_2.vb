@@ -747,9 +747,9 @@ Public Class frmProCapa_2
     ''' adds rows in legend order.
     ''' </summary>
     Private Sub DataGridView_1_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_1.CellDoubleClick
-        If DataGridView_1.CurrentCell.ColumnIndex = 0 Then                          'cuando clica sobre la 1º columna
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = 0 Then                           'cuando clica sobre la 1º columna
             'la leyenda
-            Dim indiceLey As Integer = DataGridView_1.CurrentCell.RowIndex          'recoje el indice de la fila en la que has clicado
+            Dim indiceLey As Integer = e.RowIndex                                   'recoje el indice de la fila en la que has clicado
             Dim ley As funGDI.clsSimbolo = _miCapa.MiLeyenda.Item(indiceLey)
             ' The symbol type is forced to match the layer's geometry before the symbol editor
             ' opens.
