@@ -70,10 +70,9 @@ Partial Public Class frmProEleArco_1
         tblNueva = Nothing
 
         For Each oSerie In _miGrafo.SeriesCalibracion
-            ' Is compares references, so a series is taken by its Tag only when Tag holds the same
-            ' string instance as the link's name; otherwise only a series whose IDE equals
-            ' nColumna is kept.
-            If oSerie.IDE = nColumna OrElse oSerie.Tag Is _miArco.Nombre Then
+            ' A series is taken when its IDE equals nColumna or its Tag holds a string equal to
+            ' the link's name.
+            If oSerie.IDE = nColumna OrElse Object.Equals(oSerie.Tag, _miArco.Nombre) Then
                 Lista.Add(oSerie)
             End If
         Next
