@@ -38,6 +38,7 @@ Partial Public Class frmProEleArco_1
         ' button. Both close paths set bCerrarForm before calling Close, so this handler does not
         ' run the prompt a second time.
         If Not bCerrarForm Then Call ToolStripButton4_Click(ToolStripButton4, New System.EventArgs)
+        If Not bCerrarForm Then e.Cancel = True
     End Sub
 
     Private Sub frmProEleArco_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -287,6 +288,7 @@ Partial Public Class frmProEleArco_1
             dr = MessageBox.Show(funGene.funDeclara.APLI_GENE_AVISO93 & "." & vbCrLf & funGene.funDeclara.APLI_GENE_AVISO80_1, funGene.funDeclara.APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             If dr = DialogResult.Yes Then
                 Call ToolStripButton1_Click(ToolStripButton1, e)
+                Exit Sub
             ElseIf dr = DialogResult.Cancel Then
                 ' Cancel keeps the dialog open and leaves the changes as they are. No still closes
                 ' and discards them.
