@@ -354,7 +354,7 @@ Partial Public Class frmProEleArco_2
 					' entry.
 					cmbDatos_4.SelectedIndex = oFT.LineaSel + 1
 				End If
-				bHayCambiosEnEle = bMeMeto And bHayCambiosEnEle
+				bHayCambiosEnEle = True
 			End If
 		End If
 		oFT.Close()
