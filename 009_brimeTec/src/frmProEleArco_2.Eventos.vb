@@ -88,6 +88,7 @@ Partial Public Class frmProEleArco_2
         oTBox.Tag = sender
         ' The cell being edited is painted with oColorSelSi.
         e.CellStyle.BackColor = oColorSelSi
+        RemoveHandler oTBox.KeyPress, AddressOf validar_KeyPress
         AddHandler oTBox.KeyPress, AddressOf validar_KeyPress
     End Sub
 
@@ -96,11 +97,18 @@ Partial Public Class frmProEleArco_2
         Handles Me.FormClosing
         ' A close not started by the save or cancel buttons goes through the same unsaved-changes
         ' prompt.
-        If Not bCerrarForm Then ToolStripButton4_Click(ToolStripButton4, New EventArgs)
+        If Not bCerrarForm Then
+            ToolStripButton4_Click(ToolStripButton4, New EventArgs)
+            If Not bCerrarForm Then e.Cancel = True
+        End If
     End Sub
 
     Private Sub frmProEleArco_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles MyBase.Load
+        If _miArco Is Nothing Then
+            ToolStripButton4_Click(sender, New System.EventArgs)
+            Exit Sub
+        End If
         'cuestiones de forma
         If _miArco.TipoArco = TipoArcos.Conduccion Then
             Me.Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(610 * CurrentAutoScaleDimensions.Height / 13))
@@ -330,6 +338,7 @@ Partial Public Class frmProEleArco_2
             oDr = MessageBox.Show(APLI_GENE_AVISO93 + "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
             If oDr = System.Windows.Forms.DialogResult.Yes Then
                 ToolStripButton1_Click(ToolStripButton1, e)
+                Exit Sub
             ElseIf oDr = System.Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
