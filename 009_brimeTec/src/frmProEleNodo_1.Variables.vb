@@ -73,7 +73,7 @@ Partial Public Class frmProEleNodo_1
                 For Each eSerieTempoTemp As clsSerieDatosTempo In _miGrafo.SeriesCalibracion
                     If eSerieTempoTemp.IDE = nColumna Then
                         Coleccion.Add(eSerieTempoTemp)
-                    ElseIf CType(eSerieTempoTemp, clsSerieDatos).Tag Is _miNodo.Nombre Then
+                    ElseIf Object.Equals(CType(eSerieTempoTemp, clsSerieDatos).Tag, _miNodo.Nombre) Then
                         Coleccion.Add(eSerieTempoTemp)
                     End If
                 Next
