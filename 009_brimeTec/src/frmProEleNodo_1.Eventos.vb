@@ -496,6 +496,7 @@ Partial Public Class frmProEleNodo_1
         ' before Close, which stops this path from running a second time.
         If bCerrarForm = False Then
             ToolStripButton4_Click(ToolStripButton4, New System.EventArgs)
+            If bCerrarForm = False Then e.Cancel = True
         End If
 
     End Sub
@@ -506,7 +507,7 @@ Partial Public Class frmProEleNodo_1
         Me.Size = New Size(CInt(550 * CurrentAutoScaleDimensions.Width / 6), CInt(430 * CurrentAutoScaleDimensions.Height / 13))
         Me.MinimumSize = New Size(550, 430)
 
-        Me.Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto
+        If Not _miNodo Is Nothing Then Me.Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto
 
         '#### quitar el combo con árboles
         ToolStripSeparator1.Visible = False
@@ -713,6 +714,7 @@ Partial Public Class frmProEleNodo_1
                                    MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             If resp = Windows.Forms.DialogResult.Yes Then
                 ToolStripButton1_Click(ToolStripButton1, e)
+                Exit Sub
             ElseIf resp = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
