@@ -123,10 +123,10 @@ Partial Public Class frmProEleNodo_2
             Case funGrafos.sTxt_3
 
                 For Each oSerie As clsSerieDatosTempo In _miGrafo.SeriesCalibracion
-                    ' OrElse skips the Tag test once IDE matches. Is compares references, so Tag
-                    ' matches only when it is the very object held in the node's name.
+                    ' OrElse skips the Tag test once IDE matches. Tag matches when its value
+                    ' equals the node's name.
                     If CType(oSerie, clsGeoPunto).IDE = nColumna _
-                    OrElse CType(oSerie, clsSerieDatos).Tag Is _miNodo.Nombre Then
+                    OrElse Object.Equals(CType(oSerie, clsSerieDatos).Tag, _miNodo.Nombre) Then
                         lasSerieTempos.Add(oSerie)
                         sUnidades = oSerie.Unidades
                     End If
