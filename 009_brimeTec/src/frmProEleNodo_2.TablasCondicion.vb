@@ -439,10 +439,10 @@ Partial Public Class frmProEleNodo_2
             laDGV_Row.Cells(1).Style.SelectionForeColor = DataGridView_21.DefaultCellStyle.ForeColor
         Else
             aa = If(DataGridView_21.Rows(1).Cells(1).Value.ToString = "", aa, miTablaTarifas.Rows(1).Item(1))
-            ' This second assignment replaces the one above it. An empty power cell in row 2 takes
-            ' the value from row 1, otherwise row 2 keeps its own. Example: row 1 holding
+            ' This second assignment repeats the one above it. An empty power cell in row 2 takes
+            ' the remembered value, otherwise row 2 keeps its own. Example: a remembered
             ' 40.123456789 puts 40.123457 in row 2 after rounding.
-            aa = If(DataGridView_21.Rows(1).Cells(1).Value.ToString = "", miTablaTarifas.Rows(0).Item(1), miTablaTarifas.Rows(1).Item(1))
+            aa = If(DataGridView_21.Rows(1).Cells(1).Value.ToString = "", aa, miTablaTarifas.Rows(1).Item(1))
             laDGV_Row.Cells(1).Value = Math.Round(aa, 6)
             laDGV_Row.Cells(1).ReadOnly = False
             laDGV_Row.Cells(1).Style.BackColor = laDGV_Row.Cells(2).Style.BackColor
