@@ -568,7 +568,7 @@ Partial Public Class frmProEleNodo_2
 		Next
 		' CurvaCaracteristica is 1-based, so the combo index is one less. When the check fails,
 		' the combo is left with no selection.
-		If InterCerrado(1, _miNodo.CurvaCaracteristica, cmbDatos_3.Items.Count + 1) Then
+		If InterCerrado(1, _miNodo.CurvaCaracteristica, cmbDatos_3.Items.Count) Then
 			cmbDatos_3.SelectedIndex = _miNodo.CurvaCaracteristica - 1
 		End If
 		cmbDatos_4.Items.Clear()
@@ -578,7 +578,7 @@ Partial Public Class frmProEleNodo_2
 		For Each curva In _miGrafo.CurvasRendimiento.LasCurvas
 			cmbDatos_4.Items.Add(curva.Nombre)
 		Next
-		If InterCerrado(0, _miNodo.CurvaRendimiento, cmbDatos_4.Items.Count) Then
+		If InterCerrado(0, _miNodo.CurvaRendimiento, cmbDatos_4.Items.Count - 1) Then
 			cmbDatos_4.SelectedIndex = _miNodo.CurvaRendimiento
 		Else
 			cmbDatos_4.SelectedIndex = 0
