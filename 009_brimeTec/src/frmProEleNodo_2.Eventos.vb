@@ -443,6 +443,7 @@ Partial Public Class frmProEleNodo_2
         Dim tb As TextBox = CType(e.Control, TextBox)
         tb.Tag = sender
         e.CellStyle.BackColor = oColorSelSi
+        RemoveHandler tb.KeyPress, AddressOf validar_KeyPress
         AddHandler tb.KeyPress, AddressOf validar_KeyPress
     End Sub
 
@@ -451,12 +452,13 @@ Partial Public Class frmProEleNodo_2
         ' straight through. Any other close goes through the cancel logic.
         If bCerrarForm Then Exit Sub
         ToolStripButton4_Click(ToolStripButton4, New EventArgs)
+        If Not bCerrarForm Then e.Cancel = True
     End Sub
 
     Private Sub frmProEleNodo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim i As Integer
         '................ 
-        If _miNodo.TipoNodo = funGrafos.TipoNodos.Sondeo Then
+        If _miNodo IsNot Nothing AndAlso _miNodo.TipoNodo = funGrafos.TipoNodos.Sondeo Then
             ' Sondeo nodes get a taller window, 610 pixels high instead of 475.
             Size = New Size(CInt(560 * CurrentAutoScaleDimensions.Width / 6), CInt(610 * CurrentAutoScaleDimensions.Height / 13))
             MinimumSize = New Size(560, 610)
@@ -465,7 +467,7 @@ Partial Public Class frmProEleNodo_2
             MinimumSize = New Size(560, 475)
         End If
         '................ 
-        Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto
+        If _miNodo IsNot Nothing Then Text = "Propiedades del nodo (" & _miNodo.Nombre & "): " & _miNodo.Texto
         '................ 
         lblBool_1.Text = ""
         lblBool_2.Text = ""
@@ -787,7 +789,7 @@ Partial Public Class frmProEleNodo_2
         End If
         '................    
         Select Case MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-            Case Windows.Forms.DialogResult.Yes : ToolStripButton1_Click(ToolStripButton1, e)
+            Case Windows.Forms.DialogResult.Yes : ToolStripButton1_Click(ToolStripButton1, e) : Exit Sub
             Case Windows.Forms.DialogResult.No
             ' Cancel returns without reaching the Close below.
             Case Windows.Forms.DialogResult.Cancel : Exit Sub
