@@ -165,6 +165,7 @@ Partial Public Class frmProEleNodo_2
                 nMinimo = 0
                 nMaximo = 1500
             Case Else
+                bTest = False
         End Select
         If bTest Then
             ' Clamp to the range, e.g. 1200 typed in field 1 becomes 1000, and 0 typed in field 7
