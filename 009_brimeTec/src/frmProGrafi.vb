@@ -204,6 +204,10 @@ Public Class frmProGrafi
         ' Mirror of the width handler: 200x100 raised to 150 high becomes 300 wide.
         nuevoY = fMax(10, fMin(nuevoY, _miMapa.Alto))
         nuevoX = nuevoY * _miGrafi.Ancho / _miGrafi.Alto
+        If nuevoX > _miMapa.Ancho Then
+            nuevoX = CInt(_miMapa.Ancho)
+            nuevoY = nuevoX * _miGrafi.Alto / _miGrafi.Ancho
+        End If
         txtDatos_4.Text = nuevoX
         _miGrafi.AnchoGrafico = nuevoX
         txtDatos_5.Text = nuevoY
