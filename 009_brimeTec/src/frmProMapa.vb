@@ -86,6 +86,7 @@ Public Class frmProMapa
         If _Alto > _Ancho Then optOrientacion_0.Checked = True
         optOrientacion_0.Checked = _Alto > _Ancho
         optOrientacion_1.Checked = Not optOrientacion_0.Checked
+        If optOrientacion_0.Checked Then Panel1.BackgroundImage = My.Resources.Papel_vertical Else Panel1.BackgroundImage = My.Resources.Papel_horizontal
 
         ' Stored sizes are replaced by the standard sheet size, so a non-standard size changes if
         ' the user accepts.
