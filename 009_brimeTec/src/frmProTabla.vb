@@ -11,10 +11,13 @@ Public Class frmProTabla
     ''' Objeto usado como terminal publica. Sólo puedo abrir una instancia de debug
     ''' </summary>
     Public Overloads Shared Function Instance(ByRef value As clsCapa) As frmProTabla
-        ' Only one dialog exists at a time. A live hidden instance is reused as is, and the capa
-        ' passed in this call is then ignored.
+        ' Only one dialog exists at a time. A live hidden instance is reused with its grid rebuilt
+        ' from its fields, and the capa passed in this call is then ignored.
         If (ChildInstance Is Nothing) OrElse ChildInstance.IsDisposed Then
             ChildInstance = New frmProTabla(value)
+        ElseIf ChildInstance.bMeMeto Then
+            ChildInstance.crearDataSet()
+            ChildInstance.actualizaTabla()
         End If
         ChildInstance.BringToFront()
         Return ChildInstance
@@ -44,8 +47,9 @@ Public Class frmProTabla
 		' Le pongo el estilo a la tabla
 		agregarEstiloTabla()
 		' Fits the form to its rows. For example, 5 fields at the row height of 20 set in
-		' agregarEstiloTabla add 100 px, plus the title rows, the border height difH and 12 px.
-		Me.Height = difH + 12 + _
+		' agregarEstiloTabla add 100 px, plus the title rows, the border height difH, the 43 px
+		' button strip left in Resize and 12 px.
+		Me.Height = difH + 43 + 12 + _
 		  DataGrid1.AlturaFilaTitulos + _
 		  miDataSet.Tables("Leyenda").Rows.Count * DataGrid1.PreferredRowHeight
 	End Sub
