@@ -324,6 +324,7 @@ Public Class frmSelMarcoUTM
                 If frm = Windows.Forms.DialogResult.Yes Then
                     ' Yes reruns the handler as if Accept were pressed.
                     btnAceptar_Click(btnAceptar_1, e)
+                    Return
                 Else
                     If frm = Windows.Forms.DialogResult.Cancel Then
                         ' Clicking Cancel on the message box keeps the dialog open. FormClosing
@@ -394,6 +395,7 @@ Public Class frmSelMarcoUTM
         If bMeMeto Then
             milbl = CType(sender, NumericUpDown)
             identif = funGene.funMisce.getIndex(milbl.Name)
+            bHayCambios = True
             Me.dibujaPic()
         End If
     End Sub
