@@ -135,8 +135,8 @@ Public Class frmSelPunto
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
             bMuevePanta = True
-            nRatonX = e.X - Location.X
-            nRatonY = e.Y - Location.Y
+            nRatonX = e.X
+            nRatonY = e.Y
         End If
 
     End Sub
@@ -151,15 +151,15 @@ Public Class frmSelPunto
 
             ' Clamps the new location to the limits set in Load, so a drag never leaves the
             ' canvas.
-            x = fMax(nTopeXmin, fMin(e.X - nRatonX, nTopeXmax))
-            y = fMax(nTopeYmin, fMin(e.Y - nRatonY, nTopeYmax))
+            x = fMax(nTopeXmin, fMin(Location.X + e.X - nRatonX, nTopeXmax))
+            y = fMax(nTopeYmin, fMin(Location.Y + e.Y - nRatonY, nTopeYmax))
 
             Me.Location = New Point(x, y)
 
             pPos = miFormu.posicion()
 
-            xr = pPos.X + x + e.X
-            yr = pPos.Y + y + e.Y
+            xr = x - pPos.X + e.X
+            yr = y - pPos.Y + e.Y
 
             sInfo = miFormu.informacion(xr, yr)
             lblInfo.Text = sInfo
