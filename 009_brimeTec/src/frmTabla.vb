@@ -184,8 +184,8 @@ Partial Public Class frmTabla
         If TypeOf _miCapa Is clsCapaShape Then
             CType(_miCapa, clsCapaShape).capaDBFRecarga()
         End If
+        TablaCapa = miTabla.Tabla.Copy
         If TypeOf (_miCapa) Is funCapas.IConElementos Then
-            TablaCapa = miTabla.Tabla.Copy
             ' This walks backwards so that RemoveAt does not shift rows that are still to be
             ' checked. Row i of the copy is matched with element i, so the copy must keep the
             ' layer's order.
@@ -286,6 +286,7 @@ Partial Public Class frmTabla
     Private Sub mnuTabLink_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTabLink.Click
 
         Dim dbfDescargar As New Boolean
+        Dim tablaOriginal As funGene.clsTabla = miTabla
         ' Chequear si la tabla que estoy visiualizando es TablaDBF
         If TypeOf miTabla Is clsTablaDBF Then
             ' When only the header is loaded, the records are reloaded for the link. dbfDescargar
@@ -331,7 +332,7 @@ Partial Public Class frmTabla
         miFormTabla2Capa.Dispose()
 
         If dbfDescargar Then
-            CType(miTabla, clsTablaDBF).DBFdescarga()
+            CType(tablaOriginal, clsTablaDBF).DBFdescarga()
         End If
 
     End Sub
