@@ -512,12 +512,15 @@ Final:
         Dim ex As Exception
         If Not ComboBox7.Text = "" Then
             'Rellenar dataset1 con datos del dataset del que procede el control combo
-            sSelect = "SELECT * FROM " & ComboBox7.Text & ";"
+            sSelect = "SELECT * FROM [" & ComboBox7.Text & "];"
             oCommand = New OleDbDataAdapter(sSelect, miConexion)
             _miTablaLnk = New DataTable
             Try
                 oCommand.FillSchema(_miTablaLnk, SchemaType.Source)
             Catch ex
+                ComboBox5.Items.Clear()
+                misCampos = New ArrayList
+                btn_Enlaza.Enabled = False
             End Try
             If Not _miTablaLnk Is Nothing AndAlso _miTablaLnk.Columns.Count > 0 Then
                 Me.Cursor = Cursors.WaitCursor
@@ -544,6 +547,14 @@ Final:
         ' Closing is refused until BAceptar_Click has run. Without this, the close box would
         ' dispose the form before the caller reads the results.
         e.Cancel = Not bCerrarForm
+    End Sub
+
+    Private Sub frmTabla2Capa_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If Not miConexion Is Nothing Then
+            miConexion.Close()
+            miConexion.Dispose()
+            miConexion = Nothing
+        End If
     End Sub
 
     Private Sub frmTabla2Capa_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -628,6 +639,7 @@ Final:
         Try
             ' Reset first so that any failure leaves Nothing, which drives the message below. If
             ' nTipoConex matches no Case, Open on Nothing throws and is caught.
+            If Not miConexion Is Nothing Then miConexion.Close()
             miConexion = Nothing
             Select Case nTipoConex
                 Case 1
