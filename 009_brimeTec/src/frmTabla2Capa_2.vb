@@ -366,7 +366,11 @@ Public Class frmTabla2Capa_2
                 bSalir = eraFila.Item("SN")
                 eraCampo.Visible = bSalir
                 If bSalir Then
-                    If _miTabla.addCampo(eraCampo) Then nCuenCamps += 1
+                    If _miTabla.addCampo(eraCampo) Then
+                        nCuenCamps += 1
+                    Else
+                        eraCampo.Visible = False
+                    End If
                 End If
             Next
             ' If no field was added, the join is rejected and the caller shows a warning.
@@ -459,6 +463,7 @@ Public Class frmTabla2Capa_2
         Try
             ' For Excel (4) no connection is created, so Open throws and the catch leaves
             ' miConexion as Nothing. The check below expects that.
+            If miConexion IsNot Nothing Then miConexion.Dispose()
             miConexion = Nothing
 
             Select Case nTipoConex
@@ -751,6 +756,8 @@ Public Class frmTabla2Capa_2
             End If
 
             ComboBox5.Items.Clear()     'del groupbox 12 (8)
+            _miTableAux = Nothing
+            miTabla_2.Clear()
 
             ' misCampos now describes the link table. Picking another sheet or table discards
             ' earlier field choices.
@@ -781,11 +788,13 @@ Public Class frmTabla2Capa_2
         ' Failed validation keeps the dialog open.
         If bOtraVezNo Then
             e.Cancel = True
+            bOtraVezNo = False
         Else
             ' A close that did not come from the buttons, such as the window close box, goes
             ' through the cancel path, which confirms and hides the form itself.
             If Not bCerrarForm Then
                 BAceptar_Click(BAceptar_0, New System.EventArgs)
+                bOtraVezNo = False
                 e.Cancel = True
             End If
         End If
@@ -811,6 +820,11 @@ Public Class frmTabla2Capa_2
 
         bMeMeto = True
         DaButi()
+    End Sub
+
+    Private Sub frmHerramientas_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If miConexion IsNot Nothing Then miConexion.Dispose()
+        miConexion = Nothing
     End Sub
 
     Private Sub opt_Origen_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles opt_Origen_4.CheckedChanged, opt_Origen_3.CheckedChanged, opt_Origen_2.CheckedChanged, opt_Origen_1.CheckedChanged
