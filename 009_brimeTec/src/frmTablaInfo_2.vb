@@ -226,8 +226,9 @@ Public Class frmTablaInfo_2
     End Sub
 
     Private Sub frmTablaInfo_2_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
-        ' Each activation resets the size to the one saved at the last close, or to the Load
-        ' default.
+        ' Each activation keeps the current size, including any resize made by the user.
+        miAncho = Me.Width
+        miAlto = Me.Height
         Me.Size = New Size(miAncho, miAlto)
     End Sub
     Private Sub frmHerramientas_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
