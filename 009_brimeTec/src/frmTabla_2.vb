@@ -274,7 +274,7 @@ Public Class frmTabla_2
             For nColumn = 1 To misCampos.Count - 1
                 If DirectCast(misCampos.Item(nColumn), funGene.clsCampo).Visible Then Exit For
             Next
-            Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows.Item(0).Cells.Item(nColumn + 1)
+            If Me.DataGridView_1.Rows.Count > 0 Then Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows.Item(0).Cells.Item(nColumn + 1)
         End If
     End Sub
 
@@ -318,7 +318,7 @@ Public Class frmTabla_2
             Dim nColumn As Integer
             For n As Integer = 0 To _miTabla_1.Rows.Count - 1
                 dRow = _miTabla_1.Rows.Item(n)
-                nId = dRow.Item(0)
+                nId = dRow.Item(1)
                 ' Returns the Orden of the first row whose element is selected and moves the grid
                 ' to it. With no selected element, the current row index is returned.
                 If DirectCast(_miCapa, funCapas.IConElementos).Item(nId - 1).Seleccionado Then
@@ -405,6 +405,7 @@ Public Class frmTabla_2
                 ' Yes commits through the Accept path, and No drops the changes.
                 If cAviso = Windows.Forms.DialogResult.Yes Then
                     BAceptar_Click(Me.BAceptar_1, e)
+                    Exit Sub
                 ElseIf cAviso = Windows.Forms.DialogResult.No Then
                 Else
                     bOtraVezNo = True
@@ -550,7 +551,7 @@ Public Class frmTabla_2
                 Dim oCampo As funGene.clsCampo
 
                 _miTabla_1.Rows.Item(nRow).Item(nColu) = sValor
-                Dim nId As Integer = _miTabla_1.Rows.Item(nRow)(0)
+                Dim nId As Integer = _miTabla_1.Rows.Item(nRow)(1)
                 oCampo = DirectCast(misCampos.Item(nColu - 1), funGene.clsCampo)
                 ' The element index is the ID minus 1, and the field is misCampos(nColu - 1) per
                 ' the column layout. The value is passed as the text shown in the cell.
@@ -597,7 +598,7 @@ Public Class frmTabla_2
                 cargaTabla()
             ElseIf nColu = -1 Then ' pinchan en el TàG
                 difRow = _miTabla_1.Rows(nFila)
-                nElement = CInt(difRow.Item(0))
+                nElement = CInt(difRow.Item(1))
                 RaiseEvent CambioEnTabla(nElement)
             End If
         End If
@@ -645,6 +646,7 @@ Public Class frmTabla_2
 
     Private Sub DataGridView_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_1.EditingControlShowing
         Dim caja As TextBox = DirectCast(e.Control, TextBox)
+        RemoveHandler caja.KeyPress, AddressOf validar_Keypress
         AddHandler caja.KeyPress, AddressOf validar_Keypress
     End Sub
 
