@@ -144,7 +144,7 @@ Public Class frmVistaSimple
     Private Sub actualizaBarHer()
         Me.ToolStrip1.Enabled = bHayProyecto
         optBoton_1.Enabled = bHayProyecto
-        optBoton_1.Enabled = bHayProyecto
+        optBoton_2.Enabled = bHayProyecto
         optBoton_3.Enabled = bHayProyecto
         optBoton_4.Enabled = bHayProyecto
         cmdBoton_12.Enabled = bHayProyecto
@@ -251,7 +251,9 @@ Public Class frmVistaSimple
                 Case 4
                     elCursor = Cursors.SizeAll
             End Select
+            Dim elViejo As Cursor = Me.picMapa.Cursor
             Me.picMapa.Cursor = elCursor
+            If nOpcion >= 1 AndAlso nOpcion <= 3 AndAlso elViejo IsNot Nothing Then elViejo.Dispose()
             nOpcion = nnn
         End If
     End Sub
@@ -673,6 +675,7 @@ Public Class frmVistaSimple
         Dim ancho As Single
         Dim alto As Single
         Dim texto As String
+        elG.Dispose()
 
         ' The area from the last rebuild is kept across calls. A resize that leaves width times
         ' height unchanged does not rebuild unless bEntroDeTodas is set.
@@ -684,7 +687,10 @@ Public Class frmVistaSimple
         ' designer's chkCapas_0 and imgCapas_0 on the first run.
         For I = picLeyenda.Controls.Count - 1 To 0 Step -1
             If TypeOf picLeyenda.Controls(I) Is CheckBox Or TypeOf picLeyenda.Controls(I) Is PictureBox Then
-                picLeyenda.Controls.Remove(picLeyenda.Controls(I))
+                Dim elCtl As Control = picLeyenda.Controls(I)
+                picLeyenda.Controls.Remove(elCtl)
+                If TypeOf elCtl Is CheckBox Then RemoveHandler CType(elCtl, CheckBox).CheckedChanged, AddressOf chkCapasClick
+                elCtl.Dispose()
             End If
         Next
         If miVista Is Nothing Then Exit Sub
@@ -1455,6 +1461,7 @@ Public Class frmVistaSimple
                     picMapa.Refresh()
                     refresEleGraf(6)
                     G.DrawRectangle(miLapiz, nX, nY, anchito, alto)
+                    G.Dispose()
 
             End Select
 
