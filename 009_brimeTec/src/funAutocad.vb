@@ -643,7 +643,7 @@ Public Module funDXF
                 unPunto.X = unVertice.X : unPunto.Y = unVertice.Y
                 unPunto.Z = cota
                 nuevoDXF.cabecera.updateBounds(unPunto.X, unPunto.Y)
-                nuevoDXF.puntos.Add(unVertice)
+                nuevoDXF.puntos.Add(unPunto)
                 unPunto = Nothing
             Else
                 ' One shape of any other kind aborts the whole conversion. Shapes already
