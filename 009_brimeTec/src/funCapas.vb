@@ -617,7 +617,7 @@ Public Module funCapas
             If oTabla.Cabecera.tipo > 0 Then
                 ' Because AndAlso short-circuits, DBFrecarga runs only when bTambienLasFilas is
                 ' True.
-                oTabla.SoloEstaLaCabecera = (bTambienLasFilas AndAlso oTabla.DBFrecarga)
+                oTabla.SoloEstaLaCabecera = Not (bTambienLasFilas AndAlso oTabla.DBFrecarga)
                 Return oTabla
             Else
                 Return Nothing
