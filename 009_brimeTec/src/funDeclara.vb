@@ -83,7 +83,7 @@ Public Module funDeclara
     Public APLI_SAPOS_ERROR_02 As String = "La capa y la tabla auxiliar no tienen el mismo número de registros"
     Public APLI_SAPOS_ERROR_03 As String = "Un tipo de elemento no coincide con el tipo de encabezado principal"
     Public APLI_SAPOS_ERROR_04 As String = "El número de elementos no coincide con el de registros de la tabla"
-    Public APLI_SAPOS_ERROR_05 As String = "El desplazamiento leido del fichero de indexación es mayor que el fichero principal"
+    Public APLI_SAPOS_ERROR_05 As String = "El desplazamiento leido del fichero de indexación es mayor que el encabezado principal"
     Public APLI_SAPOS_ERROR_06 As String = "El archivo shx tiene un código de elemento no válido en el encabezado principal"
     Public APLI_SAPOS_ERROR_07 As String = "El archivo shp tiene un código de elemento no válido en el encabezado principal"
     Public APLI_SAPOS_ERROR_08 As String = "La capa no existe o no es del tipo requerido"
