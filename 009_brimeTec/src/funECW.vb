@@ -34,8 +34,8 @@ Public Module funECW
         Dim x As Single
         Dim y As Single
         Dim bb As Single
-        Dim anchoCelda As Integer
-        Dim altoCeldas As Integer
+        Dim anchoCelda As Single
+        Dim altoCeldas As Single
         Dim anch As Single
         Dim est As Single
         Dim i As Integer
@@ -53,6 +53,7 @@ Public Module funECW
             nResult = NCScbmGetViewFileInfo(pNCSFileView, pNCSViewInfo)
             If (nResult > 0) Then
                 If bActivaAvisos Then MsgBox("Error al obtener información del archivo " & fileName)
+                NCScbmCloseFileViewEx(pNCSFileView, True)
                 Return Nothing
             End If
 
@@ -62,8 +63,7 @@ Public Module funECW
             'Get size of image view
             If esaIme.fCellIncrementX < 0.0 Then
                 ' A negative increment means the origin is on the far edge, so aX is moved to the
-                ' opposite edge. anchoCelda is the ground width converted to Integer, so 401 cells
-                ' of 2.5 give 1002.5, which becomes 1002.
+                ' opposite edge. anchoCelda is the ground width, so 401 cells of 2.5 give 1002.5.
                 aX = esaIme.fOriginX + esaIme.fCellIncrementX * esaIme.nSizeX - 1
                 anchoCelda = -esaIme.fCellIncrementX * esaIme.nSizeX
             Else
@@ -85,10 +85,10 @@ Public Module funECW
             y = (Bottom - aY) / altoCeldas * (esaIme.nSizeY - 1)
             est = (Top - aY) / altoCeldas * (esaIme.nSizeY - 1)
 
-            ' For a negative increment, y and est are mirrored against altoCeldas.
+            ' For a negative increment, y and est are mirrored against the pixel count.
             If esaIme.fCellIncrementY < 0.0 Then
-                est = altoCeldas - 1 - est
-                y = altoCeldas - 1 - y
+                est = esaIme.nSizeY - 1 - est
+                y = esaIme.nSizeY - 1 - y
             End If
             ' Puts y before est whatever order Bottom and Top arrive in.
             If y > est Then
@@ -97,8 +97,8 @@ Public Module funECW
                 est = bb
             End If
             If esaIme.fCellIncrementX < 0.0 Then
-                x = anchoCelda - 1 - x
-                anch = anchoCelda - 1 - anch
+                x = esaIme.nSizeX - 1 - x
+                anch = esaIme.nSizeX - 1 - anch
             End If
             ' Same ordering for columns, so x is not greater than anch.
             If x > anch Then
@@ -114,20 +114,21 @@ Public Module funECW
             End If
 
             'Specify which image information we are interested in
-            Dim bandas(2) As Object
-            ' Band indices 0, 1 and 2 for the RGB read.
-            For i = 0 To 2
+            Dim bandas(Math.Min(esaIme.nBands, 3) - 1) As Object
+            ' Band indices 0, 1 and 2 for the RGB read, limited to the bands the file has.
+            For i = 0 To bandas.Length - 1
                 bandas(i) = New Object
                 bandas(i) = i
             Next
 
             ' The Single coordinates and sizes are converted to the Integer parameters, so they
             ' are rounded to whole pixels here.
-            nResult = NCScbmSetFileView(pNCSFileView, esaIme.nBands, bandas, x, y, anch, est, Width, Height)
+            nResult = NCScbmSetFileView(pNCSFileView, bandas.Length, bandas, x, y, anch, est, Width, Height)
 
             ' Any positive result from setting the view ends the load with Nothing.
             If nResult > 0 Then
                 If bActivaAvisos Then MsgBox("Error al abrir el archivo " & fileName)
+                NCScbmCloseFileViewEx(pNCSFileView, True)
                 Return Nothing
             End If
 
@@ -151,6 +152,7 @@ Public Module funECW
             Next y
         Catch ex As Exception
             ' Exceptions are not reported. The caller only sees Nothing.
+            If pNCSFileView <> IntPtr.Zero Then NCScbmCloseFileViewEx(pNCSFileView, True)
             Return Nothing
         End Try
 
@@ -211,6 +213,7 @@ Public Module funECW
         nResult = NCScbmGetViewFileInfo(pNCSFileView, pNCSViewInfo)
         If (nResult > 0) Then
             MsgBox("Error al obtener información del archivo " & path)
+            NCScbmCloseFileViewEx(pNCSFileView, True)
             Return False
         End If
 
@@ -272,12 +275,18 @@ Public Module funECW
 
         'Create compression thread
         Result = NCSEcwCompressOpen(NCSEcwCompressInstance, False)
+        SavePictureECW = (Result = 0)
 
         'Compress the image
-        Result = NCSEcwCompress(NCSEcwCompressInstance)
+        If SavePictureECW Then
+            Result = NCSEcwCompress(NCSEcwCompressInstance)
+            SavePictureECW = (Result = 0)
+        End If
 
         'Close the Compressor
         Result = NCSEcwCompressClose(NCSEcwCompressInstance)
+        If Result <> 0 Then SavePictureECW = False
+        GC.KeepAlive(ReadCallbackInstance)
     End Function
 
     Public Class externa
