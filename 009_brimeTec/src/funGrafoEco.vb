@@ -642,7 +642,7 @@ Public Module funGrafoEco
       End If
       If CANTI < 0 Then
        CANTID1 = VOLUMEN(nodoEnt, COTAENT, HMUSAL)
-       If CANTID1 + CANTI < 0 Then CANTI = CANTID1
+       If CANTID1 + CANTI < 0 Then CANTI = -CANTID1
        If ALMA(NUDOENT1, INTER) + CANTI < 0 Then CANTI = -ALMA(NUDOENT1, INTER)
       End If
       CANTID1 = CANTI
@@ -1261,7 +1261,7 @@ Public Module funGrafoEco
     If VOLUM < .PuntoValor(0).Y Then
      'Extrapolación de la cota por debajo del primer punto de la curva.
      _COTA = HF + VOLUM * (.PuntoValor(0).X - HF) / .PuntoValor(0).Y
-    ElseIf VOLUM > .PuntoValor(qq - 1).Y Then
+    ElseIf VOLUM >= .PuntoValor(qq - 1).Y Then
      _COTA = .PuntoValor(qq - 1).X + (VOLUM - .PuntoValor(qq - 1).Y) * (.PuntoValor(qq - 1).X - .PuntoValor(qq - 2).X) / (.PuntoValor(qq - 1).Y - .PuntoValor(qq - 2).Y)
     Else
      'Interpolación de la cota.
@@ -3221,7 +3221,7 @@ Public Module funGrafoEco
     nKK = .EstosSonMisValores.Count
     If HI < .PuntoValor(0).X Then
      VOLUM = (HI - HF) * .PuntoValor(0).Y / (.PuntoValor(0).X - HF)
-    ElseIf HI > .PuntoValor(nKK - 1).X Then
+    ElseIf HI >= .PuntoValor(nKK - 1).X Then
      VOLUM = .PuntoValor(nKK - 1).Y + (HI - .PuntoValor(nKK - 1).X) * (.PuntoValor(nKK - 1).Y - .PuntoValor(nKK - 2).Y) / (.PuntoValor(nKK - 1).X - .PuntoValor(nKK - 2).X)
     Else
      PTO = 0
