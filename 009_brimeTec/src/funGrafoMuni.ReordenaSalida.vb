@@ -287,10 +287,11 @@ Partial Public Module funGrafoMuni
                     CFric = If(mimaterial.Count > 0, CSng(mimaterial(0)(1)), 0.0001F)
 
                     JKL = FUNHP(VEL, DIAM, Longitud, CFric)
+                    If QQ(L) < 0 Then JKL = -JKL
 
-                    ' The head falls from end 1 to end 2 by the friction loss: with end 2 at 50
-                    ' and a loss of 2, end 1 gets 52. A real head of exactly -9999 would be read
-                    ' as unknown.
+                    ' The head falls along the flow by the friction loss: with flow from end 1 to
+                    ' end 2, end 2 at 50 and a loss of 2, end 1 gets 52. A real head of exactly
+                    ' -9999 would be read as unknown.
                     If FLAG(CONGO(L, 1)) = -9999 Then FLAG(CONGO(L, 1)) = FLAG(CONGO(L, 2)) + JKL
                     If FLAG(CONGO(L, 2)) = -9999 Then FLAG(CONGO(L, 2)) = FLAG(CONGO(L, 1)) - JKL
                 End If
@@ -423,10 +424,10 @@ Partial Public Module funGrafoMuni
                 Next I
                 For K = 0 To NNUD
                     ALMADIARMES(K, MES) = ALMA(K, TIEMPO - 1)
-                    ' Monthly cost and quality sum every step, so dividing by days gives a per-day
-                    ' total: 30 days of 96 steps at cost 1 give 96, while each daily figure is 1.
-                    ACCOSTEMES(K, MES) = ACCOSTEMES(K, MES) / NDIAS(MES)
-                    ACCALIDADMES(K, MES) = ACCALIDADMES(K, MES) / NDIAS(MES)
+                    ' Monthly cost and quality sum every step, so dividing by the month's steps gives
+                    ' a per-step average: 30 days of 96 steps at cost 1 give 1, like each daily figure.
+                    ACCOSTEMES(K, MES) = ACCOSTEMES(K, MES) / (NDIAS(MES) * (1440 \ INTER))
+                    ACCALIDADMES(K, MES) = ACCALIDADMES(K, MES) / (NDIAS(MES) * (1440 \ INTER))
                 Next K
             Next MES
 
