@@ -590,9 +590,9 @@ Partial Public Module funGrafoMuni
             miFila = Nothing
             eseTabla.HayFilaTotal = True
 
-            ' Both statements after Then belong to the single-line If, so the ID is set and
+            ' All statements after Then belong to the single-line If, so the ID is taken and
             ' the table added only when it has columns.
-            If eseTabla.camposTabla(False).Count > 0 Then eseTabla.ID = 1 : misTablas.Add(eseTabla)
+            If eseTabla.camposTabla(False).Count > 0 Then RECORDARNODOS += 1 : eseTabla.ID = RECORDARNODOS : misTablas.Add(eseTabla)
             eseTabla = Nothing
         End If
         '--------------------------------------------------MENSUAL
@@ -601,8 +601,8 @@ Partial Public Module funGrafoMuni
         N1 = "#0.0"
         numiTabla = NMESES
         ' Reserves the next ID for the monthly combined table before the monthly node tables
-        ' take theirs. With four daily node tables (IDs 1 to 4), the combined monthly table
-        ' gets 5 and the monthly node tables start at 6.
+        ' take theirs. With four daily node tables (IDs 1 to 4) and no daily combined table,
+        ' the combined monthly table gets 5 and the monthly node tables start at 6.
         RECORDARNODOS += 1
         i_coef = RECORDARNODOS
 
