@@ -109,7 +109,7 @@ Partial Public Module funGrafoMuni
             ' A zero remainder falls on the last step of an hour. For example, Inde 60 is shown as
             ' "60/1" instead of "0/2", so each hour reads 1..N and never 0.
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -188,7 +188,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -288,7 +288,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -383,7 +383,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -485,7 +485,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -666,7 +666,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
@@ -804,7 +804,7 @@ Partial Public Module funGrafoMuni
             elMinuto = Inde Mod IntervaloGuardoDatos
             laHora = 1 + Inde \ IntervaloGuardoDatos
             If elMinuto = 0 Then
-                elMinuto = 60
+                elMinuto = IntervaloGuardoDatos
                 laHora = laHora - 1
             End If
             miFila.Item("Minuto") = elMinuto.ToString & "/" & laHora.ToString
