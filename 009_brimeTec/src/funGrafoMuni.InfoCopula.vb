@@ -317,7 +317,8 @@ Partial Public Module funGrafoMuni
         Dim eseHid As funTrasero.clsSerieDatosTempo
         If clisi.Count > 0 Then
             If numIntervalos <> clisi(0).NumeroDatos Then
-                Stop
+                MessageBox.Show("El número de datos de las series de demanda no coincide con el número de intervalos.", APLI_GENE_AVISO36, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                GoTo Salida
             End If
             nn = _miGrafo.ultimoIDESegunTipo(CType(41, funTrasero.funDeclara.Tipo_Serie_Temporal))
             ' APORT and TIPAPO are indexed by series IDE up to the highest one. The unit codes are
@@ -742,16 +743,18 @@ Salida:
                 End If
             Else
                 CAUDALFIJO = aCond.VariableAux(7)
-                QN(NNUD) = QN(NNUD) - CAUDALFIJO
-                QN(NNUDE) = QN(NNUDE) + CAUDALFIJO
+                If NNUD <= NNUDG(NS) Then QN(NNUD) = QN(NNUD) - CAUDALFIJO
+                If NNUDE <= NNUDG(NS) Then QN(NNUDE) = QN(NNUDE) + CAUDALFIJO
                 ' An arc with a given flow gets the weak conductance 1/CBIG so that the matrix
                 ' stays non-singular, while its flow enters the nodal balance QN as a fixed term.
                 ' CBIG must not be zero.
                 P(N) = 1 / CBIG
-                A(NNUD, NNUDE) = -P(N)
-                A(NNUDE, NNUD) = -P(N)
-                A(NNUD, NNUD) = A(NNUD, NNUD) + P(N)
-                A(NNUDE, NNUDE) = A(NNUDE, NNUDE) + P(N)
+                If Not (NNUD > NNUDG(NS) Or NNUDE > NNUDG(NS)) Then
+                    A(NNUD, NNUDE) = -P(N)
+                    A(NNUDE, NNUD) = -P(N)
+                End If
+                If NNUD <= NNUDG(NS) Then A(NNUD, NNUD) = A(NNUD, NNUD) + P(N)
+                If NNUDE <= NNUDG(NS) Then A(NNUDE, NNUDE) = A(NNUDE, NNUDE) + P(N)
                 YY(N) = Q1(N) - CAUDALFIJO
             End If
         Next
