@@ -60,7 +60,7 @@ Partial Public Module funGrafoMuni
             '变变Conducto cerrado (CLOSED)
         ElseIf (unArco.VariableAux(0) = 1) Then
 
-            EY = Math.Abs(Q1(II))  'Valor del gradiente hidráulico para tramo cerrado
+            EY = Math.Max(Math.Abs(Q1(II)), QTOL)  'Valor del gradiente hidráulico para tramo cerrado
 
             EYmetro = 0.02 'Valor del metro de columna de agua
 
@@ -68,7 +68,7 @@ Partial Public Module funGrafoMuni
 
             ' This linearises a loss of espesor*Q^2 around the last flow, and P is the inverse of
             ' its slope 2*espesor*|Q|. With espesor 1000 and Q1 0.01, P is 0.05 and YY is 0.005,
-            ' which is always half of Q1. It needs a nonzero Q1.
+            ' which is half of Q1 when |Q1| is at least QTOL. Smaller flows are taken as QTOL.
             P(II) = 1 / (2 * espesor * EY)
 
             YY(II) = Math.Sign(Q1(II)) * P(II) * espesor * EY ^ (2)
@@ -170,7 +170,7 @@ Partial Public Module funGrafoMuni
         ElseIf (unArco.VariableAux(0) = 1) Then
 
             '变Valor del gradiente hidráulico para tramo cerrado
-            EY = Math.Abs(Q1(II))
+            EY = Math.Max(Math.Abs(Q1(II)), QTOL)
 
             EYmetro = 0.02 'Valor del metro de columna de agua
 
@@ -769,9 +769,9 @@ Partial Public Module funGrafoMuni
                 VALVN2 = COTA(NUDRED(NS, N2)) + unArco.Variable(11)
 
                 ' The states are 0 blocked, -1 holding the set head and 1 passing flow as a
-                ' linearised branch. A flow under QTOL blocks the valve before its current state
-                ' is looked at.
-                If Q1(III) < QTOL Then
+                ' linearised branch. A reverse flow beyond QTOL blocks the valve before its current
+                ' state is looked at.
+                If Q1(III) < -QTOL Then
                     unArco.VariableAux(0) = 0
                 ElseIf (unArco.VariableAux(0) = -1) Then
                     If Q1(III) < -QTOL Then
