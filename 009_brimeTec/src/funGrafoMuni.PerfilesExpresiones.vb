@@ -65,6 +65,17 @@ Partial Public Module funGrafoMuni
                 sTexto = sTexto.Replace("(T)", "T")
                 sTexto = sTexto.Replace("(F)", "F")
                 sTexto = sTexto.Replace("()", "")
+                ' An innermost bracketed group joined only by "o" is true when any value is true.
+                Dim nCierra As Integer = sTexto.IndexOf(")")
+                If nCierra > 0 Then
+                    Dim nAbre As Integer = sTexto.LastIndexOf("(", nCierra)
+                    If nAbre >= 0 Then
+                        Dim sGrupo As String = sTexto.Substring(nAbre + 1, nCierra - nAbre - 1)
+                        If Not sGrupo.Contains("y") Then
+                            sTexto = sTexto.Substring(0, nAbre) & If(sGrupo.Contains("T"), "T", "F") & sTexto.Substring(nCierra + 1)
+                        End If
+                    End If
+                End If
             End If
         End While
         Return (sTexto = "T")
@@ -162,6 +173,9 @@ Partial Public Module funGrafoMuni
             ' instead of its MatrizSingle value.
             bSePinta = bConCaudal AndAlso unNodo.TipoNodo = TipoNodos.Nodo AndAlso unArco.Variable(2) = 0
             nSalto = If(bSePinta, 0, MatrizSingle(unNodo.Orden))
+            If nSalto = -9999 Or isNaN(nSalto) Then
+                nSalto = 0
+            End If
             resultado.Add(New PointF(nVar, nSalto))
             If TypeOf (unNodo.Tag) Is clsGrafoEleNodo Then
                 ' Only nodes whose Tag is a clsGrafoEleNodo are added, so laListaNodos matches the
