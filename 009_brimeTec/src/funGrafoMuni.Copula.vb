@@ -187,7 +187,9 @@ Partial Public Module funGrafoMuni
                         listaSeries = _miGrafo.SeriesTemporalesSegunTipo(1)
                         If listaSeries.Count > 0 Then
                             If nIntervalos <> listaSeries(0).NumeroDatos Then
-                                Debugger.Break()
+                                If Debugger.IsAttached Then
+                                    Debugger.Break()
+                                End If
                             End If
                             nAux = _miGrafo.ultimoIDESegunTipo(41)
                             ' Series values go into the column of the series' IDE. Rows are read
@@ -196,7 +198,7 @@ Partial Public Module funGrafoMuni
                             ReDim nUnidad(nAux)
                             For Each serie In listaSeries
                                 I = serie.IDE
-                                For J = 1 To nIntervalos
+                                For J = 1 To Math.Min(nIntervalos, serie.NumeroDatos)
                                     aSeries(J, I) = serie.valor(J)
                                 Next
                                 ' Unit codes used by the inflow conversion: 1 is mm, 2 l/s, 3 m3/h
@@ -1047,7 +1049,7 @@ Partial Public Module funGrafoMuni
                                                                                 ReDim Preserve bCondY(J)
                                                                                 nPos = funGene.funMates.fMax(I, nPos)
                                                                                 ReDim Preserve bCondO(nPos)
-                                                                                If BoolAnal(miArco.sExpreBool(1), bCondY) Then
+                                                                                If BoolAnal(miArco.sExpreBool(1), bCondY) AndAlso Math.Abs(fCaudalMax) >= 0.0001 Then
                                                                                     bActiva(nCond) = True
                                                                                 End If
                                                                                 If nModo = 0 Then
@@ -1355,7 +1357,6 @@ Partial Public Module funGrafoMuni
                                                                             End If
                                                                         End If
                                                                         aCargaDia(I, nDiaCurso) += aCargaNodo(I, nIntervalo)
-                                                                        aCargaMes(I, nMes) += aCargaNodo(I, nIntervalo)
                                                                         ' Steps without a value are left out of the daily
                                                                         ' mean.
                                                                         If aCalidad(I) <> -9999 Then
@@ -1374,6 +1375,7 @@ Partial Public Module funGrafoMuni
                                                             For nAux = 0 To nUltimoNodo
                                                                 aNodoDia(nAux, nDiaCurso) = aVolNodo(nAux)
                                                                 aCargaDia(nAux, nDiaCurso) = aCargaDia(nAux, nDiaCurso) / nPasosDia
+                                                                aCargaMes(nAux, nMes) += aCargaDia(nAux, nDiaCurso)
                                                                 If nPasosCalidad(nAux) > 0 Then
                                                                     aCalidadDia(nAux, nDiaCurso) = aCalidadDia(nAux, nDiaCurso) / nPasosCalidad(nAux)
                                                                     aCalidadMes(nAux, nMes) += aCalidadDia(nAux, nDiaCurso)
