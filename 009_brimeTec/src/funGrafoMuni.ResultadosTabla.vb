@@ -377,7 +377,7 @@ Partial Public Module funGrafoMuni
 
         For i As Integer = 1 To NCON
             With aCONDUC(i)
-                DEC = IIf(.sExpreBool(1).Trim = "", "NINGUNA", .sExpreBool(1).Trim)
+                DEC = IIf(.sExpreBool(2).Trim = "", "NINGUNA", .sExpreBool(2).Trim)
             End With
             fila(i) = DEC
         Next
@@ -401,7 +401,7 @@ Partial Public Module funGrafoMuni
 
         For i As Integer = 1 To NCON
             With aCONDUC(i)
-                DEC = IIf(.sExpreBool(1).Trim = "", "NINGUNA", .sExpreBool(1).Trim)
+                DEC = IIf(.sExpreBool(3).Trim = "", "NINGUNA", .sExpreBool(3).Trim)
             End With
             fila(i) = DEC
         Next
