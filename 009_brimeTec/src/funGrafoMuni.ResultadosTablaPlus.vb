@@ -80,7 +80,7 @@ Partial Public Module funGrafoMuni
     uFila = miTabla.NewRow()
     uFila(0) = "INICIALES"
     miTabla.Rows.Add(uFila)
-    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - INICIALES - \par"
+    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - INICIALES - \b0\par"
     uCols.Add("INICIALES")
     '
     'nombres
@@ -235,7 +235,7 @@ Partial Public Module funGrafoMuni
     uFila = miTabla.NewRow()
     uFila(0) = "ELÉCTRICAS"
     miTabla.Rows.Add(uFila)
-    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - ELÉCTRICAS - \par"
+    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - ELÉCTRICAS - \b0\par"
     uCols.Add("ELÉCTRICAS")
     '
     uFila = miTabla.NewRow()
@@ -405,7 +405,7 @@ Partial Public Module funGrafoMuni
     uFila = miTabla.NewRow()
     uFila(0) = "TUBERÍA"
     miTabla.Rows.Add(uFila)
-    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - TUBERÍA - \par"
+    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - TUBERÍA - \b0\par"
     uCols.Add("TUBERÍA")
     uFila = miTabla.NewRow()
     uFila(0) = "Longitud (m)"
@@ -516,7 +516,7 @@ Partial Public Module funGrafoMuni
     uFila = miTabla.NewRow()
     uFila(0) = "CÁLCULOS"
     miTabla.Rows.Add(uFila)
-    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - CÁLCULOS - \par"
+    notasRTF &= "\uc1\pard\f0\fs20\cf5\b - CÁLCULOS - \b0\par"
     uCols.Add("CÁLCULOS")
     uFila = miTabla.NewRow()
     valCad = "Cota inicial (m s.n.m.)"
