@@ -67,8 +67,6 @@ Partial Public Module funGrafos
                 .Nombre = miFilaElementos("NOMBRE")
                 .FechaInicio = CDate(funFechas.CadenaFecha(CStr(miFilaElementos("FECHA_INI"))))
                 .FechaFinal = CDate(funFechas.CadenaFecha(CStr(miFilaElementos("FECHA_FIN"))))
-                .FechaInicio = funTrasero.redondeaFecha(.FechaInicio, .TratamientoTemporal, True)
-                .FechaFinal = funTrasero.redondeaFecha(.FechaFinal, .TratamientoTemporal, False)
                 .PintoDescargas = miFilaElementos("DIBU_DESCAR")
                 .PintoFiltraciones = miFilaElementos("DIBU_FILTRA")
                 If funADO.existeCampo(tElementos.Columns, "TAM_ESCALA") Then
@@ -91,6 +89,8 @@ Partial Public Module funGrafos
                     .TratamientoTemporal = funTrasero.Tratamiento_Temporal.Mensual
                     .Unidad = "hm3"
                 End If
+                .FechaInicio = funTrasero.redondeaFecha(.FechaInicio, .TratamientoTemporal, True)
+                .FechaFinal = funTrasero.redondeaFecha(.FechaFinal, .TratamientoTemporal, False)
                 .FormatoFecha = funTrasero.formatoFecha(.TratamientoTemporal)
             End With
 
