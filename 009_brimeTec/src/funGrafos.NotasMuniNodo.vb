@@ -155,7 +155,7 @@ Partial Public Module funGrafos
                 ' A zero tariff code takes the fixed-cost branch. Any other code lists tariff,
                 ' power, tax and per-period prices.
                 If eseNodo.Variable(5) = 0 Then
-                    muestraNotasAuxMuniNodo = muestraNotasAuxMuniNodo & "{\pard\ql\b " & "Coste fijo (€/m³) ".PadRight(iFilas, "."c) & Space(5) & eseNodo.Variable(5).ToString.PadFillRight(iCols) & "}\par "
+                    muestraNotasAuxMuniNodo = muestraNotasAuxMuniNodo & "{\pard\ql\b " & "Coste fijo (€/m³) ".PadRight(iFilas, "."c) & Space(5) & eseNodo.Variable(10).ToString.PadFillRight(iCols) & "}\par "
                 Else
                     Dim sCual As String
                     If eseNodo.Variable(5) = 0 Then
