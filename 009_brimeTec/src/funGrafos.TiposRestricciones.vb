@@ -28,7 +28,7 @@ Partial Public Module funGrafos
             End Select
         Else
             ' A self-loop is never accepted, and two Nothing ends also return False here.
-            If miNodoIni Is miNodoFin Then Return False
+            If miNodoIni Is miNodoFin OrElse miNodoIni Is Nothing OrElse miNodoFin Is Nothing Then Return False
 
             Select Case eseEleAux.TipoArco
                 Case TipoArcos.Conduccion
@@ -84,9 +84,11 @@ Partial Public Module funGrafos
         ' by the bitmap border.
         g.FillEllipse(miBrocha, 1, 1, tamano - 2, tamano - 2)
         g.Dispose()
+        miBrocha.Dispose()
 
         miSimbolo = New funGDI.clsSimbolo(0, "", 250, Color.Gray.ToArgb, tamano, False, -16777216, -1)
         miSimbolo.MiImagen = miPicture.Image
+        miPicture.Dispose()
 
         Return miSimbolo
     End Function
@@ -225,7 +227,7 @@ Partial Public Module funGrafos
                     Else
                         eseGrafo.AddSerieTempo(miSerie)
                     End If
-                    miSerie = Nothing
+                    series(i) = Nothing
                     Exit For
                 End If
             Next
