@@ -143,6 +143,7 @@ Public Module funShapes
         If Not esaCapa.ModoEdicion Then
           If esaCapa.FileOpen() Then
             '-
+            Try
             For Each eleEsta In esaCapa.Enumera()
               ' Index entries are numbered from 1, while ItemShape takes a 0-based position.
               eleShape = esaCapa.ItemShape(eleEsta.IDE - 1)
@@ -166,7 +167,9 @@ Public Module funShapes
                 shapeClon = Nothing
               End If
             Next
+            Finally
             esaCapa.FileClose()
+            End Try
           End If
         End If
       End If
@@ -1309,6 +1312,8 @@ ERR_handel:
       If _miCapa.TablaCapa.TablaEscribe(New clsArchivo(sShape, eseArchi.NombreArchivo(), "", "")) Then
         _miCapa.HayTabla = True
         _miCapa.TablaCapa.Archivo = New clsArchivo(sShape, eseArchi.NombreArchivo(), "", "")
+      Else
+        Err.Raise(ERRORCODES.ErrorEscritura, "funShapes.FicheroEscribe", APLI_GENE_AVISO32 & " (" & sShape & ")")
       End If
 
       '11. Completamos proc:
@@ -1425,7 +1430,8 @@ ERR_handel:
         Else
           nI = 1
         End If
-        miTabla = New clsTablaDBF(elArchi, nI)
+        miTabla = Nothing
+        If buscaDir(elArchi.NombreCompleto, FileAttribute.Normal) <> "" Then miTabla = New clsTablaDBF(elArchi, nI)
         If miTabla Is Nothing And miShape.Count > 0 Then
           'Creamos una Tabla en un archivo temporal, aunque sin datos:
           lCampos = New ArrayList : lCampos.Add(New clsCampo("ID", "System.Int32", 11, 0, "", False, False, ""))
@@ -1578,7 +1584,7 @@ ERR_handel:
     typePolyLineZ = 13
     typePolygonZ = 15
     typeMultiPointZ = 18
-    typePointM = 23
+    typePointM = 21
     typePolyLineM = 23
     typePolygonM = 25
     typeMultiPointM = 28
