@@ -201,6 +201,7 @@ salir:
 			'  los datos binarios SON EN INTEL "DANDO LA VUELTA"   lowendian/bigendian
 			Dim binWriter As System.IO.FileStream
 			binWriter = File.OpenWrite(elArchivo.NombreCompleto)
+			Try
 
 			' The header is fixed at 50 bytes: 12 UTF-16 characters (24), version (2), four Single
 			' bounds (16), UTM zone (2), geometry type (2) and record count (4). The readers start
@@ -258,7 +259,9 @@ salir:
 					laCapa.TablaCapa.addFila(cBuf)
 				End If
 			Next
-			binWriter.Close()
+			Finally
+				binWriter.Close()
+			End Try
 			Archivo_de_CapaShape = elArchivo.NombreSinExtension & ".dbf"
 			If laCapa.TablaCapa.TablaEscribe(New clsArchivo(Archivo_de_CapaShape, elArchivo.NombreArchivo())) Then
 				laCapa.HayTabla = True
@@ -394,7 +397,7 @@ salir:
 		Dim miCursor As System.Windows.Forms.Cursor
 		miCursor = System.Windows.Forms.Cursor.Current
 		System.Windows.Forms.Cursor.Current = Cursors.WaitCursor 'esto no funciona (la primera vez), pero bueno, para la próxima vez. ( en leer sí que funciona !!)
-		Dim dataSH As FileStream
+		Dim dataSH As FileStream = Nothing
 		Try
 			laCapaShape = New clsCapaShape() With {.Archivo = elArchivo, ._tipoFormatoArchivo = 1}  ' creo la capa
 			If laCapaShape.FileOpen Then
@@ -469,7 +472,7 @@ salir:
 					laCapaShape.AddEle(leEle, i, elway) 'implica una inserción
 				Else
 					' ERROR con el read
-					Stop
+					If System.Diagnostics.Debugger.IsAttached Then Stop
 					Err.Raise(-2147220971, "funShapes.FicheroLee", APLI_GENE_AVISO111 & " (" & elArchivo.NombreCompleto & ")")
 				End If
 				leEle = Nothing
@@ -488,7 +491,7 @@ salir:
 				tempidx = 1
 			End If
 			laTablaCapa = New clsTablaDBF(elsapo, tempidx)
-			If laTablaCapa Is Nothing And laCapaShape.Count > 0 Then
+			If (laTablaCapa Is Nothing OrElse laTablaCapa.Filas <= 0) AndAlso laCapaShape.Count > 0 Then
 				Dim laCampitos As New ArrayList
 				Dim miFila As DataRow
 				' This table has a single Int32 ID column numbered 1 to Count, matching the record
@@ -528,6 +531,7 @@ salir:
 			laCapaShape.ModoEdicion = False
 			BUEN_FIN = True
 		Catch ex As Exception
+			If dataSH IsNot Nothing Then dataSH.Close()
 			MsgBox(ex.Message, 48, APLI_SAPOS_AVISO1_1 & " " & elArchivo.NombreArchivo & " " & APLI_SAPOS_AVISO1_3 & ".")
 		End Try
 		System.Windows.Forms.Cursor.Current = miCursor
