@@ -316,7 +316,7 @@ Public Partial Module funTopoOverlay
             If bSeguir Then
                 '   Sustituir el punto
                 Pb = New PointF(miProjP.X, miProjP.Y)
-                i = j
+                i = j - 1
             End If
             misLinPto.Add(Pb)
             Pa = Pb
@@ -572,7 +572,7 @@ Public Partial Module funTopoOverlay
                                     miPtoF = miParteAux.Item(miLinea.IdePuntoFin)
                                     nArea = miPtoF.X - miIntsct.X
                                     nAlto = miPtoF.Y - miIntsct.Y
-                                    nDist = distPuntoPunto(miPtoI, miPtoF)
+                                    nDist = distPuntoPunto(miIntsct.X, miIntsct.Y, miPtoF.X, miPtoF.Y)
                                     nCursorX = miIntsct.X + 0.1F * nArea / nDist
                                     nCursorY = miIntsct.Y + 0.1F * nAlto / nDist
                                     bAvanza = (miPoliAux.identifica(nCursorX, nCursorY) = 0)
@@ -658,7 +658,7 @@ Public Partial Module funTopoOverlay
                                     bPB = True
                                 Else
                                     'DEBUG
-                                    Stop
+                                    Exit Do
                                 End If
                             End If
                         End If
@@ -958,7 +958,7 @@ Public Partial Module funTopoOverlay
                                 bPB = True
                             Else
                                 'DEBUG
-                                Stop
+                                Exit Do
                             End If
                         End If
                     Loop
