@@ -240,6 +240,7 @@ Module funTopoTri
         Dim bElementosOreja As Boolean
 
         On Error GoTo errGo
+        bClockwise = True
         cargaVertices(miPoli)
         ' Vertex C is an ear when its two neighbours see each other through the interior.
         For Each elem In misVertices
@@ -509,7 +510,7 @@ errGo:
         If mispuntos.Count >= 4 Then
             miPoliBis = creaPoligono(1, mispuntos)
             If miPoliBis.Area < 10 Then
-                Stop
+                ' Too small to buffer or clip, so the points are returned as they are.
             Else
                 If bClipHull Then
                     If Not mispuntos(0).Equals(mispuntos(mispuntos.Count - 1)) Then
