@@ -20,6 +20,7 @@ Public Module funTransform
             Return Nothing
         End If
         If capa1.ModoEdicion OrElse capa2.ModoEdicion Then Return Nothing
+        If capa2.Tipo_Elemento <> TipoFormas.Poligonos Then Return Nothing
         If Not capa1.FileOpen OrElse Not capa2.FileOpen Then Return Nothing
         ' Attribute rows of capa1 are copied into the result, so its table must be loaded.
         If Not CType(capa1.TablaCapa, clsTablaDBF).DBFrecarga() Then Return Nothing
@@ -38,6 +39,7 @@ Public Module funTransform
         Dim nIndice As Integer
         Dim nVeces As Single = 100 / capa1.Count
         nIndice = 0
+        Try
         For Each miElemento In capa1.Enumera
             If Not miElemento.Visible Then GoTo siguiente1
             If bUsarSelC1 And Not miElemento.Seleccionado Then
@@ -68,11 +70,13 @@ siguiente2:
 siguiente1:
             nIndice += 1
         Next
+        Finally
         ' The table is unloaded and both files are closed even when nothing was produced. In that
         ' case the function returns Nothing.
         CType(capa1.TablaCapa, clsTablaDBF).DBFdescarga()
         capa1.FileClose()
         capa2.FileClose()
+        End Try
 
         If listaShapes.Count > 0 Then
             nResultado = creaCapaShape(capa1.Tipo_Elemento, "Clipeado de " & capa1.Nombre, campos, listaShapes, listaTablas)
