@@ -35,7 +35,9 @@ Public Module funVarios
         ' Nothing.
         If Not miLapiz Is Nothing Then miLapiz.Dispose()
         If Not miBrocha Is Nothing Then miBrocha.Dispose()
-        Return miPictureBox.Image
+        Dim miImagen As Image = miPictureBox.Image
+        miPictureBox.Dispose()
+        Return miImagen
     End Function
     Public Function defineBrocha(ByVal miSimbolo As funGDI.clsSimbolo, ByVal nTipoCapa As funCapas.TipoFormas, Optional ByVal bSel As Boolean = False, Optional ByVal nCol As Integer = 0) As Brush
         Dim miBrocha As Brush
