@@ -370,6 +370,8 @@ Public Module funVistas
                     lArchivos = cListadoCap.losArchivos
                     bArchi = True
                 ElseIf f = Windows.Forms.DialogResult.Cancel Then
+                    cListadoCap.Close()
+                    cListadoCap.Dispose()
                     Exit Function
                 End If
 
@@ -481,6 +483,7 @@ Public Module funVistas
                     ' Segment ends use integer division nSignaX \ 10, so the bar can fall up to 9
                     ' px short of nSignaX. The outline and end label use finalTope, the real end.
                     finalTope.X = X1 + (i * (nSignaX \ 10)) : finalTope.Y = Y1
+                    If myBrocha IsNot Nothing Then myBrocha.Dispose()
                     If i Mod 2 = 0 Then
                         myBrocha = New SolidBrush(Color.White)
                     Else
@@ -543,6 +546,7 @@ Public Module funVistas
 
         For i = 1 To 10
             final = esaVista.fUTM2Punto(ixOri + (i * (nHastaCuantos \ 10)), iyOri)
+            If myBrocha IsNot Nothing Then myBrocha.Dispose()
             If i Mod 2 = 0 Then
                 myBrocha = New SolidBrush(Color.White)
             Else
