@@ -252,6 +252,7 @@ Imports System.Xml
         ' mi punto
 
         sNombre = oClaseOri.sNombre
+        _tipo = oClaseOri._tipo
         _fechaInicio = oClaseOri._fechaInicio
         nDuracion = oClaseOri.nDuracion
         sObserva = oClaseOri.sObserva
