@@ -170,7 +170,10 @@ Partial Public Class frmGraficoSlug
 
         ' The legend is rebuilt only when its area (height × width) has changed since the last
         ' build, or when bEntroDeTodas forces it. nHectarea caches that area.
-        If nHectarea = (picLeyenda.Height * picLeyenda.Width) And Not bEntroDeTodas Then Exit Sub
+        If nHectarea = (picLeyenda.Height * picLeyenda.Width) And Not bEntroDeTodas Then
+            g.Dispose()
+            Exit Sub
+        End If
 
         nHectarea = picLeyenda.Height * picLeyenda.Width
 
@@ -179,7 +182,12 @@ Partial Public Class frmGraficoSlug
         For i = picLeyenda.Controls.Count - 1 To 0 Step -1
             ' The loop walks backwards because removing a control shifts the indices of those
             ' after it. Only checkboxes are removed; other children of picLeyenda stay.
-            If TypeOf picLeyenda.Controls(i) Is CheckBox Then picLeyenda.Controls.Remove(picLeyenda.Controls(i))
+            If TypeOf picLeyenda.Controls(i) Is CheckBox Then
+                Dim chkViejo As CheckBox = DirectCast(picLeyenda.Controls(i), CheckBox)
+                picLeyenda.Controls.Remove(chkViejo)
+                RemoveHandler chkViejo.CheckedChanged, AddressOf chkCapasClick
+                chkViejo.Dispose()
+            End If
         Next
         colCheks.Clear()
 
@@ -233,6 +241,7 @@ Partial Public Class frmGraficoSlug
         Next i
 
         G2.Dispose()
+        g.Dispose()
 
         picLeyenda.Refresh()
 
@@ -399,7 +408,7 @@ Partial Public Class frmGraficoSlug
                         respuesta = MsgBoxResult.Yes
                     Else
                         Dim sMensaje As String = APLI_TRASERO_AVISO105_1 & miGrafico.serieActiva.SerieDatos.Nombre & APLI_TRASERO_AVISO105_2
-                        respuesta = MsgBox(sMensaje, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
+                        respuesta = MsgBox(sMensaje, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
                     End If
                     If respuesta = MsgBoxResult.Yes Then
                         If nIndex = 1 Then
