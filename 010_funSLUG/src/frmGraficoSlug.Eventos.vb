@@ -144,7 +144,7 @@ Partial Public Class frmGraficoSlug
             DatXmax = fMax(min, DatXmax)
             DatYmin = fMin(max, DatYmax)
             DatYmax = fMax(max, DatYmax)
-            pBusco = New PointF(min, max)
+            pBusco = New PointF(miGrafico.EjeX.Valor(pPunto.X), miGrafico.EjeY.Valor(pPunto.Y))
             menorDistancia = Single.MaxValue
 
             '************************
