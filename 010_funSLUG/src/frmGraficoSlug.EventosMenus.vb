@@ -111,6 +111,7 @@ Partial Public Class frmGraficoSlug
             .Clear(imgSplitter.BackColor)
             Dim br As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
             .FillRectangle(br, imgSplitter.ClientRectangle)
+            br.Dispose()
             .Dispose()
         End With
     End Sub
@@ -183,6 +184,8 @@ Partial Public Class frmGraficoSlug
             ' previous ones.
             PageSettingsImagen = vp.miPageSettings
         End If
+        vp.Dispose()
+        docToPrint.Dispose()
     End Sub
 
     Private Sub mnuArcExp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuArcExp.Click
@@ -613,7 +616,7 @@ Salida:
             Exit Sub
         End If
         ' The dragged highlight stays between the top and the bottom of the legend box.
-        Dim nFormuY As Integer = fMax(0, fMin(e.Y - nRatonY, picLeyenda.Height))
+        Dim nFormuY As Integer = fMax(0, fMin(e.Y - nRatonY, picLeyenda.Height - picResalte.Height))
 
         picResalte.Location = New Point(picResalte.Left, nFormuY)
     End Sub
