@@ -271,12 +271,12 @@ Public Class comparaEnsayos
             Dim nTrx2 As Double = CType(x, clsEnsayoSlug).nFinTramo
             Dim nTry1 As Double = CType(y, clsEnsayoSlug).nIniTramo
             Dim nTry2 As Double = CType(y, clsEnsayoSlug).nFinTramo
-            ' x sorts after y when its start depth or its end depth is not smaller than y's. For
-            ' example, x at 10–20 and y at 5–30 gives 1, because 10 >= 5.
-            If nTrx1 >= nTry1 Or nTrx2 >= nTry2 Then
-                nRta = 1
+            ' x sorts after y when its start depth is greater than y's, and with equal starts when
+            ' its end depth is greater. For example, x at 10–20 and y at 5–30 gives 1, because 10 > 5.
+            If nTrx1 <> nTry1 Then
+                nRta = nTrx1.CompareTo(nTry1)
             Else
-                nRta = -1
+                nRta = nTrx2.CompareTo(nTry2)
             End If
         End If
         Return nRta
