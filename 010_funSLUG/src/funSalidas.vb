@@ -292,6 +292,10 @@ Public Module funSalidas
             Clipboard.SetData(DataFormats.Bitmap, miImagenPiel)
 
             oWord.Selection.PasteSpecial(oOmision, oOmision, Word.WdOLEPlacement.wdInLine, oOmision, Word.WdPasteDataType.wdPasteBitmap, oOmision, oOmision)
+            ' The clipboard lets go of the pasted image before it is disposed.
+            Clipboard.Clear()
+            miImagenPiel.Dispose()
+            miStream.Dispose()
         End If
 
 
@@ -310,6 +314,10 @@ Public Module funSalidas
             Clipboard.SetData(DataFormats.Bitmap, miImagenCabe)
 
             oWord.Selection.PasteSpecial(oOmision, oOmision, Word.WdOLEPlacement.wdInLine, oOmision, Word.WdPasteDataType.wdPasteBitmap, oOmision, oOmision)
+            ' The clipboard lets go of the pasted image before it is disposed.
+            Clipboard.Clear()
+            miImagenCabe.Dispose()
+            miStream.Dispose()
         End If
     End Sub
 
@@ -650,9 +658,9 @@ Public Module funSalidas
             Loop
             InsertaPalabra(vbCr)
 
-            ' A line break within the last three characters ends the text. For example, "ab" &
-            ' vbCrLf & "c" has length 5 and nCortes 3 > 2, so "c" is not written.
-            If nCortes > Len(sArg1) - 3 Then sArg1 = ""
+            ' No line break, or a line break in the last two characters, ends the text. For
+            ' example, "ab" & vbCrLf & "c" has length 5 and nCortes 3, so "c" is still written.
+            If nCortes > Len(sArg1) - 2 Then sArg1 = ""
 
             ' This steps past the CRLF and stops at the first printable character. Each extra CR
             ' becomes an empty paragraph. Setting nCortes to 0 makes the next Mid drop one
