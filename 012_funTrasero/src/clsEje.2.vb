@@ -258,7 +258,7 @@ Public Class clsEje
                   ' Adds decimals until v(1)/v(2) and v(3)/v(4) format differently, e.g. 1.2 and
                   ' 1.4 both show "1" with "##0" but differ with "##0.0". Stops once the pattern
                   ' passes eight characters.
-                  Do Until v(1) = v(2) Or v(3) = v(4)
+                  Do Until UBound(v) < 4 OrElse v(1) = v(2) OrElse v(3) = v(4)
                      If Format(v(1), sFormato1) <> Format(v(2), sFormato1) And Format(v(3), sFormato1) <> Format(v(4), sFormato1) Then
                         Exit Do
                      End If
