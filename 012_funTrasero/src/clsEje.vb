@@ -410,6 +410,10 @@ Public Class clsEje
                     Else
                         nStepMayor = 1
                     End If
+                    ' At least two marks are kept, as on the linear scale.
+                    If nnn < 1 Then
+                        nnn = 1
+                    End If
                     ' Gives nnn + 1 marks, indexed 0 to nnn.
                     ReDim aMarcas(0 To nnn)
                     For j = 0 To nnn
