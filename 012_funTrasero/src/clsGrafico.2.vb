@@ -486,7 +486,9 @@ Imports funGDI
     Public Function Remove(ByVal esaSerie As clsRepresentaSerie) As Boolean
         Try
             If misSeries.Count > 0 And Not (esaSerie Is Nothing) Then
+                Dim lugar As Integer = misSeries.IndexOf(esaSerie)
                 misSeries.Remove(esaSerie)
+                If lugar >= 0 Then ajustaSerieActiva(lugar)
                 ' Removing may shrink the ranges, so they are all recomputed from the remaining
                 ' series.
                 reValMaxMinTotal()
@@ -502,6 +504,7 @@ Imports funGDI
         Try
             If misSeries.Count > 0 AndAlso Index >= 0 And Index < misSeries.Count Then
                 misSeries.RemoveAt(Index)
+                ajustaSerieActiva(Index)
                 reValMaxMinTotal()
                 Remove = True
                 Exit Function
@@ -514,6 +517,7 @@ Imports funGDI
     Public Function RemoveAll() As Boolean
         Try
             misSeries.Clear()
+            nSerieAct = 0
             reValMaxMinTotal()
             RemoveAll = True
         Catch e As Exception
@@ -521,6 +525,12 @@ Imports funGDI
             Return False
         End Try
     End Function
+    Private Sub ajustaSerieActiva(ByVal nQuitada As Integer)
+        ' nQuitada is the 0-based position of the series taken out of the list.
+        Dim nAct As Integer = nSerieAct
+        If nQuitada < nAct - 1 Then nAct = nAct - 1
+        NumeroSerieActiva = If(nAct > misSeries.Count, misSeries.Count, nAct)
+    End Sub
     ''' <summary>
     ''' Moves the series at 0-based nOri to nDes, shifting those between one place towards nOri.
     ''' Example: nOri 1 and nDes 3 move items 2 and 3 to 1 and 2, and put the old item 1 at 3.
@@ -542,8 +552,18 @@ Imports funGDI
             Next
         End If
         misSeries.Item(nDes) = miSerieCopia
+        Dim nAct As Integer = nSerieAct - 1
+        If nAct = nOri Then
+            nAct = nDes
+        ElseIf nDes > nOri And nAct > nOri And nAct <= nDes Then
+            nAct = nAct - 1
+        ElseIf nDes < nOri And nAct >= nDes And nAct < nOri Then
+            nAct = nAct + 1
+        End If
+        NumeroSerieActiva = nAct + 1
         ' Positions have changed, so the IDE values are rebuilt.
         reNumeraIDE()
+        Return True
     End Function
     Public Sub borraLienzo()
         ' Fills a fresh bitmap with the canvas back colour and hands it to the canvas.
@@ -594,10 +614,16 @@ Imports funGDI
         ' Bars are not placed on a logarithmic X axis, so the series is drawn as lines instead.
         If oEjeX.EscalaLogaritmica Then
             dibujaSerieLineas(G, miAreaDibu, miSerie, nMax, nMin, bEscaLog)
+            miAlfil.Dispose()
+            miBrocha.Dispose()
             Exit Sub
         End If
         ' A series with fewer than two data points draws nothing.
-        If miSerie.SerieDatos.NumeroDatos < 2 Then Exit Sub
+        If miSerie.SerieDatos.NumeroDatos < 2 Then
+            miAlfil.Dispose()
+            miBrocha.Dispose()
+            Exit Sub
+        End If
         Dim miDim As Integer
         Dim valoresX() As Single, valoresY() As Single, nEnRecu As Integer
         ReDim valoresX(0)
@@ -684,6 +710,7 @@ Imports funGDI
 sigIti:
         Next
         miAlfil.Dispose()
+        miBrocha.Dispose()
     End Sub
     'SERIE LINEAS -----------------------------------------------------------------------------------------------
     Private Sub dibujaSerieLineas(ByVal G As Graphics, ByVal miAreaDibu As RectangleF _
@@ -854,7 +881,7 @@ sigI:
     End Function
     Public Function graficoExportar() As Boolean
         dibuja()
-        funGene.funMisce.grabaMap2BMP(Me, 0)
+        Return funGene.funMisce.grabaMap2BMP(Me, 0)
     End Function
     Public Function HayDatos() As Boolean
         Dim miSerie As clsRepresentaSerie, bHayD As Boolean = False
