@@ -360,16 +360,14 @@ Public Class clsProyectoTrasero
             If eseArchivo.NombreCompleto.Length > 259 Then
                 MessageBox.Show(funGene.funExtensiones.ToUpperFirst(APLI_GENE_ITEM_ERROR) & ". " & eseArchivo.NombreCompleto _
                                 & " " & APLI_GENE_AVISO15.ToLower(), APLI_GENE_AVISO33, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Else
-                ' Series files are written first. If any of them fails, the method returns before
-                ' the existing project file is deleted, so the old project file stays on disk.
-                If Not grabaSeries(eseArchivo) Then Return False
-                If funGene.buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then Kill(eseArchivo.NombreCompleto)
+                ' Series files are written first. If any of them fails, nothing below runs and the
+                ' failure message is shown, so the old project file stays on disk.
+            ElseIf grabaSeries(eseArchivo) Then
                 ' Upper bound for the line array, fixed before any line is filled: 15 + (13 +
-                ' charts × 100) × series + 200. With 3 series and 2 charts that is 15 + 213 × 3 +
-                ' 200 = 854, so lineas holds indexes 0 to 854. A k past the end throws, and the
-                ' Catch reports the save as failed.
-                numG = (15 + (13 + misGraficos.Count * 100) * misSeries.Count + 200)
+                ' charts × 100) × series + charts × 100 + 200. With 3 series and 2 charts that is
+                ' 15 + 213 × 3 + 200 + 200 = 1054, so lineas holds indexes 0 to 1054. A k past the
+                ' end throws, and the Catch reports the save as failed.
+                numG = (15 + (13 + misGraficos.Count * 100) * misSeries.Count + misGraficos.Count * 100 + 200)
                 ReDim lineas(numG)
                 infoVersión = Diagnostics.FileVersionInfo.GetVersionInfo(ensamblado).FileMajorPart & "." & Diagnostics.FileVersionInfo.GetVersionInfo(ensamblado).FileMinorPart
                 fechaEscribir = Now
@@ -584,7 +582,7 @@ Public Class clsProyectoTrasero
                                     i += 1
                                 End If
                             Next
-                            If i <= numS Then
+                            If i < numS Then
                                 k += 1
                                 lineas(k) = " SERIE:       " & i.ToString()
                                 k += 1
@@ -615,15 +613,20 @@ Public Class clsProyectoTrasero
                 ' counts.
                 lineas(ultimaS) = " SERIES:      " & CStr(numS)
                 lineas(ultimaG) = " GRAFICOS:    " & CStr(numG)
-                ' False overwrites any existing file. Encoding.Default is the system ANSI code
+                ' The lines go to a temporary file first, and only a complete one replaces the
+                ' project file. Encoding.Default is the system ANSI code
                 ' page, so the file must be read back with the same encoding to keep accented
                 ' text.
-                escritor = New System.IO.StreamWriter(eseArchivo.NombreCompleto, False, System.Text.Encoding.Default)
+                Dim archivoTemporal As String = System.IO.Path.GetTempFileName()
+                escritor = New System.IO.StreamWriter(archivoTemporal, False, System.Text.Encoding.Default)
                 For i = 0 To k
                     escritor.WriteLine(lineas(i))
                 Next
                 escritor.Close()
                 escritor.Dispose()
+                If funGene.buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then Kill(eseArchivo.NombreCompleto)
+                System.IO.File.Copy(archivoTemporal, eseArchivo.NombreCompleto, True)
+                System.IO.File.Delete(archivoTemporal)
                 ' The file record takes the project's name, description, filter and write time. A
                 ' clone of it becomes the project's own file only after every line was written, so
                 ' later saves target this path.
@@ -653,6 +656,7 @@ Public Class clsProyectoTrasero
         ' file's name and extension.
         Dim nombreSubDir As String = "_Series_" & eseArchivo.NombreArchivo() & "_" & eseArchivo.ExtensionArchivo()
         Dim nombreSubDirCompleto = eseArchivo.PathBarra() & nombreSubDir & "\"
+        Dim nombreSubDirPrevio As String = nombreSubDir & "_previo"
         Dim dirPrincipal As String = dirActual()
         Dim deboEscribir As Boolean = False
         Dim nombre As String
@@ -660,9 +664,11 @@ Public Class clsProyectoTrasero
         ' The series folder is named by a relative path, so the working directory is switched to
         ' the project folder. It is set back on both return paths.
         ChDir(eseArchivo.PathArchivo)
-        ' The series folder is deleted with all its contents and then recreated, so files of
-        ' series no longer in the project do not remain.
-        If funGene.buscaDir(nombreSubDir, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.DeleteDirectory(nombreSubDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+        ' The series folder is set aside and then recreated, so files of series no longer in the
+        ' project do not remain. The old folder comes back if a series fails, and is deleted with
+        ' all its contents once every series is written.
+        If funGene.buscaDir(nombreSubDirPrevio, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.DeleteDirectory(nombreSubDirPrevio, FileIO.DeleteDirectoryOption.DeleteAllContents)
+        If funGene.buscaDir(nombreSubDir, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.RenameDirectory(nombreSubDir, nombreSubDirPrevio)
         My.Computer.FileSystem.CreateDirectory(nombreSubDir)
         For Each unaSerie As clsSerieDatos In misSeries
             If unaSerie.TipoSerie = Tipo_Serie.Temporal Then
@@ -672,6 +678,8 @@ Public Class clsProyectoTrasero
                 nombre = funGene.funCadenas.QuitaCaracter(serieTempo.Nombre, "-"c)
                 oFichero = New funGene.clsArchivo(nombreSubDirCompleto & nombre & ".txt", "", "", "")
                 If Not serieTempo.ficheroEscribe(oFichero) Then
+                    My.Computer.FileSystem.DeleteDirectory(nombreSubDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                    If funGene.buscaDir(nombreSubDirPrevio, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.RenameDirectory(nombreSubDirPrevio, nombreSubDir)
                     ChDir(dirPrincipal)
                     Return deboEscribir
                 End If
@@ -679,6 +687,7 @@ Public Class clsProyectoTrasero
             End If
         Next
         deboEscribir = True
+        If funGene.buscaDir(nombreSubDirPrevio, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.DeleteDirectory(nombreSubDirPrevio, FileIO.DeleteDirectoryOption.DeleteAllContents)
         ChDir(dirPrincipal)
         Return deboEscribir
     End Function
