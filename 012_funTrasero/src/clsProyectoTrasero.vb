@@ -501,7 +501,7 @@ L0:
             ' The series folder is rebuilt before the project file is touched. If any series
             ' fails, the project file stays as it was.
             If Not Me.grabaSeries(eseArchivo) Then
-                Exit Function
+                GoTo L0
             End If
 
             If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then
@@ -510,9 +510,9 @@ L0:
             End If
 
             ' This is an upper estimate of the array size, not a line count: 15 header lines plus
-            ' (13 + 100 per chart) per series, plus 200 spare. With 2 series and 3 charts that is
-            ' 15 + (13 + 300) * 2 + 200 = 841 slots.
-            nRegis = 15 + (13 + Me.misGraficos.Count * 100) * Me.misSeries.Count + 200
+            ' (13 + 100 per chart) per series, plus 100 per chart and 200 spare. With 2 series and
+            ' 3 charts that is 15 + (13 + 300) * 2 + 300 + 200 = 1141 slots.
+            nRegis = 15 + (13 + Me.misGraficos.Count * 100) * Me.misSeries.Count + Me.misGraficos.Count * 100 + 200
             ReDim losDatos(nRegis)
 
             ' The version stamp is major.minor of the assembly file version. The loader reads it
@@ -669,7 +669,7 @@ L0:
                                 nTvec += 1
                             End If
                         Next
-                        If nTvec <= iElGraf Then
+                        If nTvec < iElGraf Then
                             ' Order matters: the loader reads a reference's fields until it meets
                             ' GROSOR, so GROSOR must stay the last line of each reference.
                             nIndex += 1 : losDatos(nIndex) = " SERIE:       " & nTvec.ToString
@@ -872,11 +872,11 @@ L0:
                                 laDescripcion = APLI_TRASERO_PROYECTO
                             End If
                         Case "DESDE"
-                            ' CDate follows the current culture, while the writer always uses
-                            ' dd/MM/yyyy. A date it cannot parse throws and fails the load.
-                            laFechaInicio = CDate(cValueTemp)
+                            ' The date is read with the same dd/MM/yyyy pattern the writer uses. A
+                            ' date that does not match throws and fails the load.
+                            laFechaInicio = funGene.funFechas.LeeFechaDiaMesAnyo(cValueTemp)
                         Case "HASTA"
-                            laFechaFinal = CDate(cValueTemp)
+                            laFechaFinal = funGene.funFechas.LeeFechaDiaMesAnyo(cValueTemp)
                         Case "TRATAMIENTO"
                             iPos = CInt(Val(cValueTemp))
                             ' Files below version 2.00 (iValor < 200) stored this value one lower,
@@ -1285,10 +1285,11 @@ L0:
 
                                             If todoBien Then
                                                 If Not elGrafi Is Nothing Then
-                                                    ' nItemSerie indexes listaVec, which holds only the
+                                                    ' nItemSerie is the file's series number; posicionCargada turns
+                                                    ' it into the position in listaVec, which holds only the
                                                     ' series that loaded, in file order.
-                                                    If funGene.funMates.InterCerrado(0, nItemSerie, listaVec.Count - 1) Then
-                                                        Dim elRepr As New clsRepresentaSerie(CType(listaVec.Item(nItemSerie), clsSerieDatos))
+                                                    If nItemSerie >= 0 Then
+                                                        Dim elRepr As New clsRepresentaSerie(CType(listaVec.Item(posicionCargada(optionsLoadProy, nItemSerie)), clsSerieDatos))
                                                         elRepr.TipoRepresentacion = oTipoRepre
                                                         elRepr.miColor = elColor
                                                         elRepr.Grosor = elGrosor
@@ -1407,9 +1408,10 @@ L8:
         Dim nRetor As Boolean = False
         Dim elNombre As String
 
-        ' The process-wide current directory is changed because laDir is a relative path; both
-        ' returns below restore it.
+        ' The process-wide current directory is changed because laDir is a relative path; the
+        ' Finally restores it.
         ChDir((eseArchivo.PathArchivo))
+        Try
 
         ' Borrado del directorio si ya existía.
         If buscaDir(laDir, FileAttribute.Directory) <> "" Then
@@ -1426,14 +1428,15 @@ L8:
                 elNombre = funGene.funCadenas.QuitaCaracter(oVecTemp.Nombre, "-"c)
                 Arch = New funGene.clsArchivo(dirDatos & elNombre & ".s_xml", "", "", "")
                 If Not oVecTemp.ficheroEscribe(Arch) Then
-                    ChDir(dirActual)
                     Return nRetor
                 End If
                 Arch = Nothing
             End If
         Next
         nRetor = True
-        ChDir(dirActual)
+        Finally
+            ChDir(dirActual)
+        End Try
 
         Return nRetor
     End Function
@@ -1463,7 +1466,7 @@ L8:
     End Function
     Public Function renumeraGraficos() As Boolean
         Dim i As Integer = 0
-        Dim retorno As Boolean
+        Dim retorno As Boolean = True
         For Each objGraf As clsGrafico In Me.misGraficos
             i += 1 : objGraf.Index = i
         Next
@@ -1475,5 +1478,12 @@ L8:
         Dim sHayCambio As Boolean = Me.compruebaCambios
 
         Return funTrasero.confirCerrar(Me, sHayCambio, APLI_GENE_AVISO80 & "." & vbCrLf & APLI_GENE_AVISO80_1)
+    End Function
+    Private Shared Function posicionCargada(flags As Boolean(), nItem As Integer) As Integer
+        Dim n As Integer = 0
+        For i As Integer = 0 To nItem - 1
+            If flags(i) Then n += 1
+        Next
+        Return n
     End Function
 End Class  ' Fin de la clase.
