@@ -237,6 +237,7 @@ Public Class clsRepresentaSerie
             tipoRepre = .tipoRepre
             colorLin = .colorLin
             anchoLin = .anchoLin
+            tipoReprePunto = .tipoReprePunto
             numEje = .numEje
             _Tag = ._Tag
             bVisible = .bVisible
