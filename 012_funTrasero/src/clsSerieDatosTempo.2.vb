@@ -354,7 +354,7 @@ Implements ITratamientoTempo
         If fec_Ini <= otraSerie.FechaFinal And fec_Fin >= otraSerie.FechaInicio Then
             nHi = otraSerie.Index(fec_Ini)
             nVi = otraSerie.Index(fec_Fin)
-            If nHi > 0 Then FechaInicio = fec_Ini
+            FechaInicio = If(nHi > 0, fec_Ini, otraSerie.FechaInicio)
 
             ' The range is cut to the other series' stored data. The result is True only if no
             ' cutting was needed.
@@ -404,6 +404,7 @@ Implements ITratamientoTempo
 
         Dim s As String
         Dim bStatus As Boolean
+        Dim bin As IO.StreamWriter = Nothing
         Dim nCursor As Cursor = Cursor.Current
         bStatus = False
 
@@ -420,7 +421,7 @@ Implements ITratamientoTempo
         Else
 
             If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then Kill(eseArchivo.NombreCompleto)
-            Dim bin As New IO.StreamWriter(eseArchivo.NombreCompleto, False, System.Text.Encoding.Default)
+            bin = New IO.StreamWriter(eseArchivo.NombreCompleto, False, System.Text.Encoding.Default)
             bin.WriteLine(Nombre)
 
             ' Each header value is padded or cut to 20 characters, then followed by a quote and a
@@ -499,11 +500,20 @@ final:
 
         If Not bStatus Then MessageBox.Show(APLI_GENE_AVISO32 & " " & eseArchivo.NombreArchivo() & ".", APLI_GENE_AVISO33, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        If bin IsNot Nothing Then cierraEscritor(bin)
+
         Cursor.Current = nCursor
 
         ficheroEscribe = bStatus
 
     End Function
+
+    Private Shared Sub cierraEscritor(ByVal bin As IO.StreamWriter)
+        Try
+            bin.Dispose()
+        Catch ex As Exception
+        End Try
+    End Sub
 
     Public Overrides Function guardar() As Boolean
 
@@ -650,6 +660,10 @@ final:
                 aV(j) = valores(j)
             Next
             ReDim valores(numDatos)
+            For j = 1 To numDatos
+                valores(j) = ValorNulo
+            Next
+            numDatosOK = 0
             fecInicio = FechaInicio
             ' Moving the start earlier shifts every index. The saved values are inserted again at
             ' their old start date, which now lies after the new start, and only then is V added.
