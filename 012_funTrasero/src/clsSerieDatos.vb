@@ -255,6 +255,15 @@ teEscribo:
 #Region "ficheroEscribe/Lee"
     Public MustOverride Function ficheroEscribe(ByVal eseArchivo As funGene.clsArchivo) As Boolean
     Public MustOverride Function ficheroLee(ByVal eseArchivo As funGene.clsArchivo) As Byte
+    ' Closes a writer or reader left open by a failed write or read. A second failure while
+    ' closing is ignored, so the caller still returns its own result.
+    Protected Shared Sub cierraSinError(ByVal oRecurso As IDisposable)
+        If oRecurso Is Nothing Then Exit Sub
+        Try
+            oRecurso.Dispose()
+        Catch
+        End Try
+    End Sub
 #End Region
 
     Public Overrides Function SerializaXML(ByRef writer As System.Xml.XmlTextWriter) As Boolean

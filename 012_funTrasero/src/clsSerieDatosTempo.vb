@@ -315,7 +315,7 @@ Public Class clsSerieDatosTempo
         Dim nI As Integer, iInd As Integer
         Dim n1ini As Integer = otraSerie.Index(fec_Ini)
         Dim n1fin As Integer = otraSerie.Index(fec_Fin)
-        If n1ini > 0 Then FechaInicio = fec_Ini
+        If n1ini > 0 Then FechaInicio = fec_Ini Else FechaInicio = otraSerie.FechaInicio
         ' Source slots are clamped to 1 to its count. The result is True only when no clamping was
         ' needed.
         Dim n2Ini As Integer = fMax(1, fMin(n1ini, otraSerie.numDatos))
@@ -468,7 +468,7 @@ Public Class clsSerieDatosTempo
         Return bEscrito
     End Function
     Private Function ficheroEscribeTXT(ByVal eseArchivo As clsArchivo) As Boolean
-        Dim cursorAnter As Cursor = Cursor.Current, sLinea As String, fsSal As System.IO.StreamWriter
+        Dim cursorAnter As Cursor = Cursor.Current, sLinea As String, fsSal As System.IO.StreamWriter = Nothing
         Dim nI As Integer
         ficheroEscribeTXT = False
         Cursor.Current = Cursors.WaitCursor
@@ -528,10 +528,11 @@ Public Class clsSerieDatosTempo
             ficheroEscribeTXT = True
         End If
 ErrorTXT:
+        If Not ficheroEscribeTXT Then cierraSinError(fsSal)
         Cursor.Current = cursorAnter
     End Function
     Private Function ficheroEscribeXML(ByVal eseArchivo As clsArchivo) As Boolean
-        Dim xml_escr As XmlTextWriter
+        Dim xml_escr As XmlTextWriter = Nothing
         Dim cursorAnter As Cursor = Cursor.Current, sNom As String
         ficheroEscribeXML = False
         Cursor.Current = Cursors.WaitCursor
@@ -553,14 +554,16 @@ ErrorTXT:
             .Indentation = 4
             .WriteStartDocument()
             ' A failed serialization leaves the function returning False.
-            If Not SerializaXML(xml_escr) Then Exit Function
+            If Not SerializaXML(xml_escr) Then GoTo error_XMLescribe
             .WriteEndDocument()
             .Flush()
             .Close()
         End With
         ficheroEscribeXML = True
 error_XMLescribe:
+        If Not ficheroEscribeXML Then cierraSinError(xml_escr)
         xml_escr = Nothing
+        Cursor.Current = cursorAnter
     End Function
     Public Overrides Function ficheroLee(ByVal eseArchivo As clsArchivo) As Byte
         Dim sExt As String
@@ -593,7 +596,7 @@ error_XMLescribe:
         Return nResul1
     End Function
     Private Function ficheroLeeTXT(ByVal eseArchivo As clsArchivo) As Byte
-        Dim fsEnt As System.IO.StreamReader
+        Dim fsEnt As System.IO.StreamReader = Nothing
         Dim sNomSerie As String, sLinea As String, numero As Integer
         Dim tipoSerieTempo As Tipo_Serie_Temporal, nTipoValorLeido As Integer, unidHora As String = ""
         Dim nTratatemp As Tratamiento_Temporal, nIntervaloLeido As Integer, dFechaIni As Date
@@ -620,8 +623,7 @@ error_XMLescribe:
                 sLinea = fsEnt.ReadLine
             End If
             If InStr(sLinea, "Cota") > 0 Then
-                numero = CInt(sLinea.Substring(0, 20).ToNumber)
-                Cota = CSng(numero)
+                Cota = CSng(sLinea.Substring(0, 20).ToNumber)
                 sLinea = fsEnt.ReadLine
             End If
             If InStr(sLinea, "Latitud") > 0 Then
@@ -719,6 +721,7 @@ salir2:
             End If
         End If
 ErrorLeeTXT:
+        cierraSinError(fsEnt)
         Cursor.Current = cursorAnter
     End Function
     Private Function ficheroLeeXML(ByVal eseArchivo As clsArchivo) As Byte
@@ -859,6 +862,8 @@ error_XMLleer:
             ReDim nV(numDatos)
             For nI2 = 1 To numDatos : nV(nI2) = valores(nI2) : Next nI2
             ReDim valores(numDatos) 'Borro todos los datos
+            For nI2 = 1 To numDatos : valores(nI2) = ValorNulo : Next nI2
+            numDatosOK = 0
             dFecha = FechaInicio : FechaInicio = F
             insertarDatosVector = insertarDatosVector(dFecha, nV)
             If insertarDatosVector Then insertarDatosVector = insertarDatosVector(F, V)
