@@ -201,6 +201,7 @@ Imports funGene.funExtensiones
         Return nResultado
 
 ErrTrataFiche:
+        Call cierraSinError(Escribe)
         If Not nResultado Then MsgBox(APLI_GENE_AVISO32 & " " & _
                 eseArchivo.NombreArchivo() & ".", MsgBoxStyle.Exclamation, APLI_GENE_AVISO33)
         Cursor.Current = oCursor
@@ -259,6 +260,8 @@ ErrTrataFiche:
         Return nResultado
 
 ErrTrataFich:
+        Call cierraSinError(Lee)
+        If nResultado = 2 Then nResultado = 1
         If nResultado <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
                     eseArchivo.NombreArchivo() & ".", MsgBoxStyle.Exclamation, APLI_GENE_AVISO34)
 
@@ -266,6 +269,14 @@ ErrTrataFich:
         Return nResultado
 
     End Function
+
+    Private Shared Sub cierraSinError(ByVal oRecurso As IDisposable)
+        If oRecurso Is Nothing Then Exit Sub
+        Try
+            oRecurso.Dispose()
+        Catch
+        End Try
+    End Sub
 
     Public Overrides Function guardar() As Boolean
 
@@ -433,7 +444,7 @@ ErrTrataFich:
 
 
     ''' <summary>
-    ''' No return value is assigned, so this always returns False.
+    ''' Returns True once the series has been reset.
     ''' </summary>
     Public Overrides Function limpiarDatos() As Boolean
         'Redefinida
@@ -447,6 +458,8 @@ ErrTrataFich:
         nXmax = Single.MinValue
         nYmin = Single.MaxValue
         nYmax = Single.MinValue
+
+        limpiarDatos = True
 
     End Function
 
