@@ -177,15 +177,15 @@ VBExit: If Not ficheroEscribe Then MsgBox(APLI_GENE_AVISO32 & " " & _
             sLeer.Close()
             ' An empty first line leaves the series unchanged, yet the result is still 2.
             If sAuxi.Trim.Length > 0 Then
-                ' The file object takes the current name, description, filter and date before
-                ' Nombre is replaced by the line read.
+                ' Nombre is replaced by the line read, then the file object takes the name,
+                ' description, filter and date of the series.
+                Me.Nombre = sAuxi
+                Me.Fecha = dameLaFecha(eseArchivo.NombreCompleto)
                 eseArchivo.Nombre = Me.Nombre
                 eseArchivo.Descripcion = Me.Descripcion
                 eseArchivo.Filtro = Me.Filtro
                 eseArchivo.Fecha = Me.Fecha
                 Me.Archivo = eseArchivo
-                Me.Nombre = sAuxi
-                Me.Fecha = dameLaFecha(eseArchivo.NombreCompleto)
                 HayCambios = False
             End If
         End If
@@ -301,6 +301,7 @@ VBExit: If ficheroLee <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
         numDatos = 0 : numDatosOK = 0
         nXmin = Single.MaxValue : nXmax = Single.MinValue
         nYmin = Single.MaxValue : nYmax = Single.MinValue
+        Return True
     End Function
 
     Public Overloads Function obtenerDatosVector() As Single(,)
