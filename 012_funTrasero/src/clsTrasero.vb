@@ -603,18 +603,17 @@ Public Class comparadorMatrices
 		Dim valorX As Double
 		Dim valorY As Double
 
-		' Equal numeric X values return 1, never 0. A non-numeric X in either entry makes the
-		' pair compare as equal.
+		' Equal numeric X values return 0. A non-numeric X sorts before any numeric X, and
+		' non-numeric X values are ordered among themselves as text.
 		If IsNumeric(x(0)) And IsNumeric(y(0)) Then
 			valorX = CDbl(x(0))
 			valorY = CDbl(y(0))
-			If valorX >= valorY Then
-				Return 1
-			End If
-			Return -1
+			Return valorX.CompareTo(valorY)
 		End If
+		If IsNumeric(x(0)) Then Return 1
+		If IsNumeric(y(0)) Then Return -1
 
-		Return 0
+		Return String.Compare(x(0), y(0), StringComparison.Ordinal)
 
 	End Function
 
