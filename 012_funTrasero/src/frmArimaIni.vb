@@ -214,7 +214,7 @@ Public Class frmArimaIni
                     ComboBox_1.Items.Add(New funGene.funDeclara.vTipoDuploObjeto(ocSerie, ocSerie.Nombre))
 
                     ' If no series matches, nElemen stays 0 and the first series is selected.
-                    If ocSerie.IDE = _laSerie.IDE Then
+                    If Not _laSerie Is Nothing AndAlso ocSerie.IDE = _laSerie.IDE Then
                         nElemen = i
                     End If
 
