@@ -121,6 +121,7 @@ Public Class frmArma
         Dim bBien As Boolean = True
         If idxBoton = 1 Then
             ' If the range check fails, the dialog stays open and nothing is stored.
+            txtDatos_1_LostFocus(txtDatos_1, System.EventArgs.Empty)
             bBien = Me.DaButi()
             If Not bBien Then
                 Exit Sub
