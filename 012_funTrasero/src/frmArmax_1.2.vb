@@ -166,6 +166,7 @@ Public Class frmArmax_1
     ' to the project period. A series starting before the project gets the project start.
     Me.DateTimePicker_1.Value = fMax(Me.DateTimePicker_1.MinDate, fMin(Me._miSerieInd.FechaInicio, Me.DateTimePicker_1.MaxDate))
     Me.DateTimePicker_2.Value = fMax(Me.DateTimePicker_2.MinDate, fMin(Me._miSerieInd.FechaFinal, Me.DateTimePicker_2.MaxDate))
+    Me.DaButi()
   End Sub
   Private Sub ComboBox_2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_2.SelectedIndexChanged
   Dim valDup As vTipoDuploObjeto = Me.ComboBox_2.SelectedItem
@@ -205,11 +206,11 @@ Public Class frmArmax_1
           MsgBox(APLI_TRASERO_AVISO5_3 & "." & VB.vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", MsgBoxStyle.Exclamation)
           bSeguir = False
         End If
-        If bSeguir AndAlso fFechaIni < Me._miSerieInd.FechaInicio Or Me._miSerieInd.FechaFinal < fFechaFin Then
+        If bSeguir AndAlso (fFechaIni < Me._miSerieInd.FechaInicio Or Me._miSerieInd.FechaFinal < fFechaFin) Then
           MsgBox(APLI_TRASERO_AVISO13 & "." & VB.vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", MsgBoxStyle.Exclamation)
           bSeguir = False
         End If
-        If bSeguir AndAlso fFechaIni < Me._miSerieDep.FechaInicio Or Me._miSerieDep.FechaFinal < fFechaFin Then
+        If bSeguir AndAlso (fFechaIni < Me._miSerieDep.FechaInicio Or Me._miSerieDep.FechaFinal < fFechaFin) Then
           MsgBox(APLI_TRASERO_AVISO15 & "." & VB.vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", MsgBoxStyle.Exclamation)
           bSeguir = False
         End If
