@@ -164,7 +164,7 @@ Public Class frmArmax_Sim
                 MsgBox(APLI_TRASERO_AVISO5_3 & "." & vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", MsgBoxStyle.Exclamation)
                 bIsButi = False
             End If
-            If bIsButi AndAlso dFIni < _miSerieInd.FechaInicio Or _miSerieInd.FechaFinal < dFFin Then
+            If bIsButi AndAlso (dFIni < _miSerieInd.FechaInicio OrElse _miSerieInd.FechaFinal < dFFin) Then
                 MsgBox(APLI_TRASERO_AVISO13 & "." & vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", MsgBoxStyle.Exclamation)
                 bIsButi = False
             End If
