@@ -134,7 +134,7 @@ Public Class frmArmax_Sim
                 bAcepta = False
             End If
             ' The rounded range must lie inside the selected series' own start and end dates.
-            If (bAcepta AndAlso d0 < _miSerieInd.FechaInicio) Or _miSerieInd.FechaFinal < d1 Then
+            If bAcepta AndAlso (d0 < _miSerieInd.FechaInicio OrElse _miSerieInd.FechaFinal < d1) Then
                 MsgBox(APLI_TRASERO_AVISO13 & "." & vbCrLf & APLI_TRASERO_AVISO6_1 & " " & APLI_TRASERO_HERRA_60 & ".", vbExclamation)
                 bAcepta = False
             End If
