@@ -154,7 +154,7 @@ Partial Public Class frmCalcuETP
             sCadAux1 &= "."
 
             If nMetodo > 2 Then
-                sCadAux1 &= vbCrLf & CheckBox1.Text & ": " & If(CheckBox1.Checked, APLI_GENE_ITEM_SI, APLI_GENE_ITEM_NO) & "."
+                sCadAux1 &= vbCrLf & If(nMetodo = 4, CheckBox2.Text, CheckBox1.Text) & ": " & If(Phelan, APLI_GENE_ITEM_SI, APLI_GENE_ITEM_NO) & "."
             End If
 
             Observaciones = sCadAux1.Trim
@@ -765,6 +765,8 @@ Partial Public Class frmCalcuETP
             ' The button panel is kept 62 pixels above the bottom edge of the resized form.
             picAceptar.Top = m - 62
         End If
+
+        activaChkTmedia()
 
         '-----------
         DaButi()
