@@ -177,7 +177,7 @@ Public Class frmCalcuLLU
             If bSal AndAlso _miSerieP.obtenerNumeroDatosMalos(dF1, dF2) > 0 Then
                 MsgBox(APLI_TRASERO_AVISO5_1 & "." & vbCrLf & APLI_TRASERO_AVISO6 & ".", MsgBoxStyle.Exclamation)
                 bSal = False
-            ElseIf (_miSerieP.FechaInicio <> dF1) Or (_miSerieP.FechaFinal <> dF2) Then
+            ElseIf bSal AndAlso ((_miSerieP.FechaInicio <> dF1) Or (_miSerieP.FechaFinal <> dF2)) Then
                 Dim miNuevaSerie As clsSerieDatosTempo = _miSerieP.clonaClase
                 _miSerieP.copiaRestringida(miNuevaSerie, dF1, dF2, 1.0F)
                 If Not (_miSerieP.FechaFinal = dF2) Then
