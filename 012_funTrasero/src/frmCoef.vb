@@ -32,6 +32,9 @@ Public Class frmCoef
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Stored before closing so the caller can read coeficiente after ShowDialog returns OK.
+        If TextBox1.Text = "" Then
+            Exit Sub
+        End If
         coeficiente = CSng(TextBox1.Text)
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -49,7 +52,7 @@ Public Class frmCoef
         Me.BackColor = Color.GreenYellow
         ' Areas painted in BackColor are shown as transparent.
         Me.TransparencyKey = Me.BackColor
-        Me.Opacity = 50
+        Me.Opacity = 0.5
 
         nTopeW = Screen.PrimaryScreen.Bounds.Width - (Me.Width \ 2)
         nTopeH = Screen.PrimaryScreen.Bounds.Height - (Me.Height \ 2)
