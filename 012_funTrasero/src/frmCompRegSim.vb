@@ -721,7 +721,7 @@ SAL_0:
         ' Index 1 is the start picker, so it is rounded with True and the end picker with False.
         ' Assigning Value raises ValueChanged, which already calls llenaTabla when bMeMeto is set,
         ' so the table can be filled twice.
-        Campo.Value = redondeaFecha(esaFecha, _miProyecto.TratamientoTemporal, ((nIndex = 1)))
+        Campo.Value = redondeaFecha(esaFecha, _laSerieIn.TratamientoTemporal, ((nIndex = 1)))
 
         lblDato_2.Text = _
             _laSerieIn.obtenerNumeroDatosMalos(DateTimePicker_1.Value, DateTimePicker_2.Value).ToString
