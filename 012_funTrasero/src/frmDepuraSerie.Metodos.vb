@@ -487,14 +487,20 @@ Partial Public Class frmDepuraSerie
 
         ' The legend is rebuilt only when the area of picLeyenda differs from the last call, or
         ' when bEntroDeTodas forces it.
-        If u = (picLeyenda.Height * picLeyenda.Width) And Not bEntroDeTodas Then Exit Sub
+        If u = (picLeyenda.Height * picLeyenda.Width) And Not bEntroDeTodas Then
+            g.Dispose()
+            Exit Sub
+        End If
         u = (picLeyenda.Height * picLeyenda.Width)
 
         '#### Quito todos los posts que pudiera haber
         For r = picLeyenda.Controls.Count - 1 To 0 Step -1
             ' Only the CheckBox children are removed. Any other control inside picLeyenda stays.
             If TypeOf (picLeyenda.Controls(r)) Is CheckBox Then
-                picLeyenda.Controls.Remove(picLeyenda.Controls(r))
+                ctlAdd = CType(picLeyenda.Controls(r), CheckBox)
+                picLeyenda.Controls.Remove(ctlAdd)
+                RemoveHandler ctlAdd.CheckedChanged, AddressOf Me.chkCapasClick
+                ctlAdd.Dispose()
             End If
         Next
 
@@ -549,6 +555,7 @@ Partial Public Class frmDepuraSerie
 
         Next
         g1.Dispose()
+        g.Dispose()
         picLeyenda.Refresh()
 
         nNat = picLeyenda.Height
@@ -673,7 +680,7 @@ Partial Public Class frmDepuraSerie
         edicionCapas = True
         ' Cut, copy, delete and paste are all refused while the active series is being edited.
         ' True is still returned.
-        If miGrafico.serieActiva.EnEdicion Then Exit Function
+        If nx > 0 AndAlso miGrafico.serieActiva IsNot Nothing AndAlso miGrafico.serieActiva.EnEdicion Then Exit Function
 
         ' 1 cuts without asking, 2 copies, 3 deletes after confirmation, 4 pastes.
         Select Case nIndex
