@@ -137,7 +137,7 @@ Partial Public Class frmDepuraSerie
                 valY = fMin(y1, y2)
                 alt = fMax(y1, y2)
 
-                Dim pp As New PointF(x1, y1)
+                Dim pp As New PointF(miGrafico.EjeX.Valor(pPunto.X), miGrafico.EjeY.Valor(pPunto.Y))
 
 
                 dist = Single.MaxValue
@@ -497,9 +497,9 @@ Partial Public Class frmDepuraSerie
                     For n0 = 1 To aCampoR.Length - 1
                         ccPto = aCampoR(n0)
                         bColor = chkPuntos.Checked
-                        ' Checked writes 1 and unchecked writes 0 for every selected point,
+                        ' Checked writes 0 and unchecked writes 1 for every selected point,
                         ' whatever color each one had.
-                        miSerie.aColorPunto(ccPto) = If(bColor, 1, 0)
+                        miSerie.aColorPunto(ccPto) = If(bColor, 0, 1)
                     Next
 
                     bHayCambios = True
