@@ -124,6 +124,7 @@ Handles miGrafico.refrescaLienzo
         If res = Windows.Forms.DialogResult.OK Then
             PageSettingsImagen = PPD.miPageSettings
         End If
+        PPD.Dispose() : pd.Dispose()
     End Sub
     Private Sub mnuArcExp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuArcExp.Click
         miGrafico.graficoExportar()
@@ -660,6 +661,7 @@ fin:
                     g = Me.picMapa.CreateGraphics()
                     Me.picMapa.Refresh() : refresEleGraf(6, True)
                     g.DrawRectangle(recIzDing, xi, yi, dx, dy)
+                    g.Dispose()
                 Case 4
                     ' For tool 4 the image is redrawn shifted by the total drag distance since the
                     ' press.
