@@ -363,6 +363,7 @@ Public Class frmEstadillo
     End Sub
     Private Sub DataGridView_1_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView_1.EditingControlShowing
         Dim currentTextBox As TextBox = CType(e.Control, TextBox)
+        RemoveHandler currentTextBox.KeyPress, AddressOf validar_Keypress
         AddHandler currentTextBox.KeyPress, AddressOf validar_Keypress
     End Sub
 #End Region
@@ -373,6 +374,10 @@ Public Class frmEstadillo
         If Not bCerrarForm Then
             bEstadilloModificado = (bEstadilloModificado Or miSerie.HayCambios)
             mnuArcFin_Click(mnuArcFin, New System.EventArgs)
+            If Not bCerrarForm Then
+                e.Cancel = True
+                Exit Sub
+            End If
         End If
         '
         cerrarExcel()
@@ -538,10 +543,14 @@ Public Class frmEstadillo
             ' line.
             dv_1.AllowNew = True
             Dim miFila As DataRow = miTabla.NewRow
-            [iF] = CDate(miTabla.Rows(miTabla.Rows.Count - 1).Item("Fecha"))
-            ' The new date is the last row's date plus one step of the series' time unit, such as
-            ' a day, month or year.
-            [iF] = DateAdd(intervaloFecha(miSerie.TratamientoTemporal), 1, [iF])
+            If miTabla.Rows.Count > 0 Then
+                [iF] = CDate(miTabla.Rows(miTabla.Rows.Count - 1).Item("Fecha"))
+                ' The new date is the last row's date plus one step of the series' time unit, such as
+                ' a day, month or year.
+                [iF] = DateAdd(intervaloFecha(miSerie.TratamientoTemporal), 1, [iF])
+            Else
+                [iF] = miFechaIni
+            End If
             ' The new ID follows the grid row count, keeping IDs 1..n in row order.
             miFila("ID") = iUlti + 1
             miFila("Fecha") = fechaConFormato(miSerie, [iF])
@@ -602,9 +611,9 @@ Public Class frmEstadillo
                     miFila.EndEdit()
                 End If
             Next
-            frmC.Dispose()
             bEstadilloModificado = True
         End If
+        frmC.Dispose()
     End Sub
     Private Sub mnuHerExc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHerExc_0.Click, mnuHerExc_1.Click, mnuHerExc_2.Click
         Dim mnu As ToolStripMenuItem
@@ -634,7 +643,7 @@ Public Class frmEstadillo
                     Case Tratamiento_Temporal.mensual : oRn.EntireColumn.NumberFormat = "MM/yyyy"
                     Case Tratamiento_Temporal.anual : oRn.EntireColumn.NumberFormat = "yyyy"
                 End Select
-                oRn.EntireColumn.Interior.PatternColor = Microsoft.Office.Interop.Excel.XlPattern.xlPatternSolid
+                oRn.EntireColumn.Interior.Pattern = Microsoft.Office.Interop.Excel.XlPattern.xlPatternSolid
                 oRn.EntireColumn.Interior.Color = ColorTranslator.ToOle(Color.LightSkyBlue)
                 oRn = CType(oExcelHoja.Cells(1, 3), Microsoft.Office.Interop.Excel.Range)
                 oRn.Value2 = funGene.funExtensiones.ToUpperFirst(APLI_TRASERO_ITEM_DATO)
