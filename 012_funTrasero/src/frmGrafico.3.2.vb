@@ -392,12 +392,17 @@ Partial Public Class frmGrafico
 
         ' The legend is rebuilt only when its area has changed or bEntroDeTodas is set. t keeps
         ' the area from the last rebuild.
-        If t = picLeyenda.Height * picLeyenda.Width And Not bEntroDeTodas Then Exit Sub
+        If t = picLeyenda.Height * picLeyenda.Width And Not bEntroDeTodas Then
+            G.Dispose()
+            Exit Sub
+        End If
         t = picLeyenda.Height * picLeyenda.Width
         ' Goes backwards because removing a control shifts the indices of the ones after it.
         For j = (picLeyenda.Controls.Count - 1) To 0 Step -1
             If TypeOf picLeyenda.Controls(j) Is CheckBox Then
-                picLeyenda.Controls.Remove(picLeyenda.Controls(j))
+                Dim ctlAux As Control = picLeyenda.Controls(j)
+                picLeyenda.Controls.Remove(ctlAux)
+                ctlAux.Dispose()
             End If
         Next
         colCheks.Clear()
@@ -486,7 +491,7 @@ Partial Public Class frmGrafico
         e.Graphics.SmoothingMode = nSuavizado
         e.Graphics.InterpolationMode = nInterpola
         ' The page image is drawn offset 20 across and 60 down from the page corner.
-        e.Graphics.DrawImage(laImg, 20, 60, e.PageBounds.Width - 20, e.PageBounds.Height - 20)
+        e.Graphics.DrawImage(laImg, 20, 60, e.PageBounds.Width - 20, e.PageBounds.Height - 60)
         If picLeyendaMapa.Visible Then
             e.Graphics.DrawImage(picLeyendaMapa.BackgroundImage, picLeyendaMapa.Left, picLeyendaMapa.Top)
 
@@ -558,7 +563,7 @@ Partial Public Class frmGrafico
                         sAux = APLI_TRASERO_AVISO105_1 + _
                             miGrafico.serieActiva.SerieDatos.Nombre + _
                             APLI_TRASERO_AVISO105_2
-                        ress = MsgBox(sAux, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
+                        ress = MsgBox(sAux, MsgBoxStyle.YesNo + MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
                     End If
                     If ress = MsgBoxResult.Yes Then
                         If nIndex = 1 Then
