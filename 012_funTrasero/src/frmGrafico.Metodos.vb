@@ -483,6 +483,7 @@ Partial Public Class frmGrafico
     Private Sub preparaControles(Optional bEntroDeTodas As Boolean = False)
 
         Dim gLeyenda As Graphics = picLeyenda.CreateGraphics()
+        gLeyenda.Dispose()
         Dim G As Graphics
         Dim otra As clsRepresentaSerie
         Dim nYY, nHeight As Int32
@@ -501,7 +502,9 @@ Partial Public Class frmGrafico
         'voy a borrar los combos que haya en la picLeyenda
         For n = picLeyenda.Controls.Count - 1 To 0 Step -1
             If TypeOf (picLeyenda.Controls.Item(n)) Is CheckBox Then
-                picLeyenda.Controls.Remove(picLeyenda.Controls.Item(n))
+                Dim chkViejo As Control = picLeyenda.Controls.Item(n)
+                picLeyenda.Controls.Remove(chkViejo)
+                chkViejo.Dispose()
             End If
         Next
         colCheks.Clear()
@@ -604,7 +607,7 @@ Partial Public Class frmGrafico
         e.Graphics.SmoothingMode = SmoothingMode
         e.Graphics.InterpolationMode = InterpolationMode
 
-        e.Graphics.DrawImage(windowsImage, 20, 60, e.PageBounds.Width - 20, e.PageBounds.Height - 20)
+        e.Graphics.DrawImage(windowsImage, 20, 60, e.PageBounds.Width - 20, e.PageBounds.Height - 60)
 
         If picLeyendaMapa.Visible Then
             ' Drawn at its on-screen position, unscaled; a visible legend needs BackgroundImage
@@ -671,7 +674,7 @@ Partial Public Class frmGrafico
                         nRespuesta = MsgBoxResult.Yes
                     Else
                         Dim sAviso As String = APLI_TRASERO_AVISO105_1 + miGrafico.serieActiva.SerieDatos.Nombre + APLI_TRASERO_AVISO105_2
-                        nRespuesta = MsgBox(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
+                        nRespuesta = MsgBox(sAviso, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
                     End If
                     If nRespuesta = MsgBoxResult.Yes Then
                         If nIndex = 1 Then
