@@ -714,6 +714,7 @@ Partial Public Class clsGrafico
 
         Try
             misSeries.Clear()
+            nSerieAct = 0
             ' With no series left, the axes stay at the reset values: minimum Single.MaxValue and
             ' maximum Single.MinValue.
             reValMaxMinTotal() ' mira los valores maximos y minimos de las series
@@ -752,6 +753,7 @@ Partial Public Class clsGrafico
         misSeries(nDes) = miClon
         ' IDE must follow the new order of the list.
         reNumeraIDE()
+        Return True
 
     End Function
 
@@ -844,7 +846,11 @@ ByVal nMax As Single, ByVal nMin As Single, ByVal bEscaLog As Boolean)
         Dim miRectangulo As RectangleF
 
         ' A series with fewer than two data points draws no bars.
-        If miSerie.SerieDatos.NumeroDatos < 2 Then Exit Sub
+        If miSerie.SerieDatos.NumeroDatos < 2 Then
+            miPe.Dispose()
+            miBro.Dispose()
+            Exit Sub
+        End If
 
         Dim miLista As Integer
         Dim objetoSerieDatos() As Single = New Single(0) {}
@@ -971,6 +977,7 @@ ByVal nMax As Single, ByVal nMin As Single, ByVal bEscaLog As Boolean)
         Next i
 
         miPe.Dispose()
+        miBro.Dispose()
 
     End Sub
 
@@ -1317,7 +1324,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
     ''' </summary>
     Public Function graficoExportar() As Boolean
         Call dibuja()
-        grabaMap2BMP(Me, 0)
+        Return grabaMap2BMP(Me, 0)
     End Function
 
 #End Region
