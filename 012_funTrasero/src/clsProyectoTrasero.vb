@@ -504,11 +504,6 @@ L0:
                 GoTo L0
             End If
 
-            If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then
-                ' Borrado del archivo si ya existía.
-                Kill(eseArchivo.NombreCompleto)
-            End If
-
             ' This is an upper estimate of the array size, not a line count: 15 header lines plus
             ' (13 + 100 per chart) per series, plus 100 per chart and 200 spare. With 2 series and
             ' 3 charts that is 15 + (13 + 300) * 2 + 300 + 200 = 1141 slots.
@@ -694,6 +689,10 @@ L0:
             losDatos(lAtser2) = " SERIES:      " & iElGraf.ToString
             losDatos(lAtgraf) = " GRAFICOS:    " & elIndex.ToString
 
+            If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then
+                ' Borrado del archivo si ya existía.
+                Kill(eseArchivo.NombreCompleto)
+            End If
             ' The file is written in Encoding.Default, the system ANSI code page. The loader reads
             ' with code page 1252, so accented keys such as DESCRIPCIÓN match only where both
             ' pages are the same.
@@ -1393,13 +1392,14 @@ L8:
 
     End Function
     ''' <summary>
-    ''' Deletes and rebuilds the folder _Series_&lt;name&gt;_&lt;ext&gt; beside the project file,
-    ''' then writes one .s_xml file per temporal series. It stops at the first failed write and
-    ''' returns False.
+    ''' Sets aside and rebuilds the folder _Series_&lt;name&gt;_&lt;ext&gt; beside the project file,
+    ''' then writes one .s_xml file per temporal series. It stops at the first failed write,
+    ''' puts the old folder back and returns False.
     ''' </summary>
     Public Function grabaSeries(eseArchivo As funGene.clsArchivo) As Boolean
         ' Graba archivo para cada serie temporal registrada en este proyecto.
         Dim laDir As String = "_Series_" & eseArchivo.NombreArchivo & "_" & eseArchivo.ExtensionArchivo
+        Dim laDirPrevia As String = laDir & "_previo"
         Dim dirDatos As String = eseArchivo.PathBarra & laDir & "\"
         Dim dirActual As String = funGene.funGene.dirActual
         Dim oVec As clsSerieDatos
@@ -1414,10 +1414,11 @@ L8:
         Try
 
         ' Borrado del directorio si ya existía.
+        If buscaDir(laDirPrevia, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.DeleteDirectory(laDirPrevia, FileIO.DeleteDirectoryOption.DeleteAllContents)
         If buscaDir(laDir, FileAttribute.Directory) <> "" Then
-            ' The old series files are removed together with their folder, so a failure below
-            ' leaves the folder only partly rewritten.
-            My.Computer.FileSystem.DeleteDirectory(laDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            ' The old folder is set aside. It comes back if a series fails, and is deleted with
+            ' all its contents once every series is written.
+            My.Computer.FileSystem.RenameDirectory(laDir, laDirPrevia)
         End If
 
         My.Computer.FileSystem.CreateDirectory(laDir)
@@ -1428,12 +1429,15 @@ L8:
                 elNombre = funGene.funCadenas.QuitaCaracter(oVecTemp.Nombre, "-"c)
                 Arch = New funGene.clsArchivo(dirDatos & elNombre & ".s_xml", "", "", "")
                 If Not oVecTemp.ficheroEscribe(Arch) Then
+                    My.Computer.FileSystem.DeleteDirectory(laDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                    If buscaDir(laDirPrevia, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.RenameDirectory(laDirPrevia, laDir)
                     Return nRetor
                 End If
                 Arch = Nothing
             End If
         Next
         nRetor = True
+        If buscaDir(laDirPrevia, FileAttribute.Directory) <> "" Then My.Computer.FileSystem.DeleteDirectory(laDirPrevia, FileIO.DeleteDirectoryOption.DeleteAllContents)
         Finally
             ChDir(dirActual)
         End Try
