@@ -113,7 +113,7 @@ Public Class clsSerieDatosXY
     End Operator
 
     Public Overrides Function ficheroEscribe(ByVal eseArchivo As clsArchivo) As Boolean
-        Dim oEscribir As IO.StreamWriter
+        Dim oEscribir As IO.StreamWriter = Nothing
         Dim cCursor As Cursor = Cursor.Current
         ficheroEscribe = False
         Cursor.Current = Cursors.WaitCursor
@@ -152,7 +152,8 @@ Public Class clsSerieDatosXY
             ficheroEscribe = True
         End If
 
-VBExit: If Not ficheroEscribe Then MsgBox(APLI_GENE_AVISO32 & " " & _
+VBExit: If Not ficheroEscribe Then cierraSinError(oEscribir)
+        If Not ficheroEscribe Then MsgBox(APLI_GENE_AVISO32 & " " & _
             eseArchivo.NombreArchivo() & ".", MsgBoxStyle.Exclamation, _
             APLI_GENE_AVISO33)
         Cursor.Current = cCursor
@@ -160,7 +161,7 @@ VBExit: If Not ficheroEscribe Then MsgBox(APLI_GENE_AVISO32 & " " & _
     End Function
 
     Public Overrides Function ficheroLee(ByVal eseArchivo As clsArchivo) As Byte
-        Dim sLeer As IO.StreamReader
+        Dim sLeer As IO.StreamReader = Nothing
         Dim sAuxi As String, cCursor As Cursor = Cursor.Current
         ficheroLee = 1
         Cursor.Current = Cursors.WaitCursor
@@ -190,7 +191,8 @@ VBExit: If Not ficheroEscribe Then MsgBox(APLI_GENE_AVISO32 & " " & _
             End If
         End If
 
-VBExit: If ficheroLee <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
+VBExit: If Err.Number <> 0 Then ficheroLee = 1 : cierraSinError(sLeer)
+        If ficheroLee <> 2 Then MsgBox(APLI_GENE_AVISO31 & " " & _
             eseArchivo.NombreArchivo() & ".", MsgBoxStyle.Exclamation, _
             APLI_GENE_AVISO34)
         Cursor.Current = cCursor
