@@ -884,6 +884,7 @@ error_XMLleer:
         ReDim valores(0)
         numDatos = 0 : numDatosOK = 0
         nValMin = Single.MaxValue : nValMax = Single.MinValue
+        Return True
     End Function
     Public Function mediaAritmetica() As Single
         Return MEDIA(valores)
