@@ -1153,6 +1153,7 @@ Partial Public Class frmCalcuETP
             End If
         End If
 
+        activaChkTmedia()
         DaButi()
 
     End Sub
