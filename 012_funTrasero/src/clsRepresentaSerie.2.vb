@@ -240,6 +240,7 @@ Public Class clsRepresentaSerie
         Me.tipoRepre = oClaseOri.tipoRepre
         Me.colorLin = oClaseOri.colorLin
         Me.anchoLin = oClaseOri.anchoLin
+        Me.tipoReprePunto = oClaseOri.tipoReprePunto
         Me.numEje = oClaseOri.numEje
         Me._Tag = oClaseOri._Tag
         Me.bVisible = oClaseOri.bVisible
