@@ -186,6 +186,8 @@ Public Class clsEje
                Else
                   i = 1 'días
                End If
+               ' At least two ticks are kept, so a zoom of one single day still has both ends.
+               If nTotalDias < 1 Then nTotalDias = 1
                ' v gets nTotalDias + 1 entries, one per tick, including both ends.
                ReDim v(nTotalDias)
                For i_intervalos = 0 To nTotalDias ' nº intervalos
