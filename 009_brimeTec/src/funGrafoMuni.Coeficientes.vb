@@ -127,7 +127,7 @@ Partial Public Module funGrafoMuni
             '变变Conducto cerrado (CLOSED)
         ElseIf (unArco.VariableAux(0) = 1) Then
 
-            EY = Math.Abs(Q1(II))  'Valor del gradiente hidráulico para tramo cerrado
+            EY = Math.Max(Math.Abs(Q1(II)), QTOL)  'Valor del gradiente hidráulico para tramo cerrado
 
             EYmetro = 0.02 'Valor del metro de columna de agua
 
