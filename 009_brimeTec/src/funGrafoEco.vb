@@ -3145,7 +3145,7 @@ Public Module funGrafoEco
     Dim nKK As Integer = .EstosSonMisValores.Count
     If HI < .PuntoValor(0).X Then
      SUP = .PuntoValor(0).Y / (.PuntoValor(0).X - HF)
-    ElseIf HI > .PuntoValor(nKK - 1).X Then
+    ElseIf HI >= .PuntoValor(nKK - 1).X Then
      SUP = (.PuntoValor(nKK - 1).Y - .PuntoValor(nKK - 2).Y) / (.PuntoValor(nKK - 1).X - .PuntoValor(nKK - 2).X)
     Else
      I = 0
