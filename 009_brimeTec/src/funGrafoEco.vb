@@ -159,7 +159,7 @@ Public Module funGrafoEco
   'Series de demanda
   lista = _miGrafo.SeriesTemporalesSegunTipo(3)
   If lista.Count > 0 Then
-   If FI <> lista(0).NumeroDatos Then Debugger.Break()
+   If FI <> lista(0).NumeroDatos AndAlso Debugger.IsAttached Then Debugger.Break()
    nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Demandas)
    ReDim vDEMAN(FI, nAux)
    For Each serie In lista
@@ -181,7 +181,7 @@ Public Module funGrafoEco
   'Series de aportaciones y evaporaciones
   lista = _miGrafo.SeriesTemporalesSegunTipo(12)
   If lista.Count > 0 Then
-   If FI <> lista(0).NumeroDatos Then Debugger.Break()
+   If FI <> lista(0).NumeroDatos AndAlso Debugger.IsAttached Then Debugger.Break()
    nUltAport = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Aportaciones)
    nAux = _miGrafo.ultimoIDESegunTipo(Tipo_Serie_Temporal.Evapotranspiración)
    nAux += nUltAport
@@ -212,7 +212,7 @@ Public Module funGrafoEco
   'Series de calibración
   lista = _miGrafo.SeriesCalibracion
   If lista.Count > 0 Then
-   If FI <> lista(0).NumeroDatos Then Debugger.Break()
+   If FI <> lista(0).NumeroDatos AndAlso Debugger.IsAttached Then Debugger.Break()
    nAux = _miGrafo.ultimoIDESegunTipo()
    ReDim vCALIB(FI, nAux)
    For Each serie In lista
