@@ -146,7 +146,7 @@ Partial Public Module funGrafos
 
             If eseArco.Variable(5) = 0 Then
                 cadena = cadena & "{" & "\pard\ql\b " & "Coste fijo (€/m³) ".PadRight(longVariable, "."c) & _
-                                Space(5) & PadFillRight(eseArco.Variable(5).ToString, columnVariable) & "}" & "\par "
+                                Space(5) & PadFillRight(eseArco.Variable(10).ToString, columnVariable) & "}" & "\par "
             Else
                 If eseArco.Variable(5) = 0 Then
                     cad = "---"
