@@ -275,7 +275,7 @@ Partial Public Module funGrafoMuni
 
         For i As Integer = 1 To NCON
             With aCONDUC(i)
-                If .Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr Then
+                If .Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.SinElectr Then
                     DEC = .Variable(CONDPOS.CosteFijo).ToString
                 Else
                     DEC = "---"
