@@ -383,7 +383,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = If(e.Variable(5) > 0, e.Variable(10).ToString, NEDATO)
+        valCad = If(e.Variable(5) = 0, e.Variable(10).ToString, NEDATO)
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
