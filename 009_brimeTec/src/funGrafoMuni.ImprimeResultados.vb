@@ -40,7 +40,7 @@ Partial Public Module funGrafoMuni
 
         ' listaCampos gets one entry for every RTF paragraph, with " " for blank lines. This keeps
         ' the export lines in the same order as the displayed rows.
-        sTexto += "\uc1\pard\f0\fs20\cf1\b - INICIALES - \par"
+        sTexto += "\uc1\pard\f0\fs20\cf1\b - INICIALES - \b0\par"
         listaCampos.Add("INICIALES")
 
         Dim texto As String = "Nombre ".PadRight(anchoTitulo, "."c)
@@ -183,7 +183,7 @@ Partial Public Module funGrafoMuni
         'Seccion electrica
         sTexto += " \par"
         listaCampos.Add(" ")
-        sTexto += "\uc1\pard\f0\fs20\cf1\b - ELÉCTRICAS - \par"
+        sTexto += "\uc1\pard\f0\fs20\cf1\b - ELÉCTRICAS - \b0\par"
         listaCampos.Add("ELÉCTRICAS")
 
         texto = "Tarifa ".PadRight(anchoTitulo, "."c)
@@ -351,7 +351,7 @@ Partial Public Module funGrafoMuni
         'Arranque parada
         sTexto += " \par"
         listaCampos.Add(" ")
-        sTexto += "\uc1\pard\f0\fs20\cf1\b - ARRANQUE-PARADA - \par"
+        sTexto += "\uc1\pard\f0\fs20\cf1\b - ARRANQUE-PARADA - \b0\par"
         listaCampos.Add("ARRANQUE-PARADA")
         ' One row per slot, 1 to numTramos; slot 0 is never used. Each conduction adds exactly one
         ' cell to every slot, either a condition or "---", so the columns stay aligned across
@@ -524,7 +524,7 @@ Partial Public Module funGrafoMuni
         'Tuberia
         sTexto += " \par"
         listaCampos.Add(" ")
-        sTexto += "\uc1\pard\f0\fs20\cf1\b - TUBERÍA - \par"
+        sTexto += "\uc1\pard\f0\fs20\cf1\b - TUBERÍA - \b0\par"
         listaCampos.Add("TUBERÍA")
 
         texto = "Longitud (m) ".PadRight(anchoTitulo, "."c)
@@ -626,7 +626,7 @@ Partial Public Module funGrafoMuni
         'CALCULOS
         sTexto += " \par"
         listaCampos.Add(" ")
-        sTexto += "\uc1\pard\f0\fs20\cf1\b - CÁLCULOS - \par"
+        sTexto += "\uc1\pard\f0\fs20\cf1\b - CÁLCULOS - \b0\par"
         listaCampos.Add("CÁLCULOS")
 
         texto = "Cota inicial (m s.n.m.) ".PadRight(anchoTitulo, "."c)
