@@ -47,6 +47,8 @@ Partial Public Module funGrafoMuni
             End If
             sTexto &= sB
         Next
+        ' chequeaExpresBool's defaults hold spaces ("1 y 2 y 3") that no pattern matches.
+        sTexto = sTexto.Replace(" ", "")
         'Vamos a evaluar
         While sTexto.Length > 1
             ' Once no "y" is left, only "o" joins the values, so the result is true when any value
