@@ -273,7 +273,7 @@ Partial Public Class frmConsulta
                     End Select
                     If (oListaDatos.Count > 0) Then
                         For Each sDatoTabla In oListaDatos
-                            ListBox2.Items.Add(sComillas & sDatoTabla & sComillas)
+                            ListBox2.Items.Add(sComillas & Replace(sDatoTabla, "'", "''") & sComillas)
                         Next
                     End If
 
