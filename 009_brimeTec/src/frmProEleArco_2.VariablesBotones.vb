@@ -33,7 +33,7 @@ Partial Public Class frmProEleArco_2
 			cmbDatos_3.Items.Add(vFT.Nombre)
 		Next
 		' Pump curve numbers are 1-based, so the combo index is one less.
-		If InterCerrado(1, _miArco.CurvaCaracteristica, cmbDatos_3.Items.Count + 1) Then
+		If InterCerrado(1, _miArco.CurvaCaracteristica, cmbDatos_3.Items.Count) Then
 			cmbDatos_3.SelectedIndex = _miArco.CurvaCaracteristica - 1
 		End If
 
@@ -45,7 +45,7 @@ Partial Public Class frmProEleArco_2
 		For Each vEF In _miGrafo.CurvasRendimiento.LasCurvas
 			cmbDatos_4.Items.Add(vEF.Nombre)
 		Next
-		If InterCerrado(0, _miArco.CurvaRendimiento, cmbDatos_4.Items.Count) Then
+		If InterCerrado(0, _miArco.CurvaRendimiento, cmbDatos_4.Items.Count - 1) Then
 			cmbDatos_4.SelectedIndex = _miArco.CurvaRendimiento
 		Else
 			cmbDatos_4.SelectedIndex = 0
