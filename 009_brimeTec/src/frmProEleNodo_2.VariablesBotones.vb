@@ -422,7 +422,7 @@ Salida:
                     ' leading entry. The characteristic combo is not.
                     cmbDatos_4.SelectedIndex = miFormu.LineaSel + 1
                 End If
-                bHayCambiosEnEle = bMeMeto And bHayCambiosEnEle
+                bHayCambiosEnEle = True
             End If
         End If
         miFormu.Close()
