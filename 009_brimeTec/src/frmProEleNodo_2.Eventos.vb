@@ -232,6 +232,7 @@ Partial Public Class frmProEleNodo_2
         ' type would throw here. Tag holds the grid that owns this editor.
         tb.Tag = sender
         e.CellStyle.BackColor = oColorSelSi
+        RemoveHandler tb.KeyPress, AddressOf validar_KeyPress
         AddHandler tb.KeyPress, AddressOf validar_KeyPress
     End Sub
 
