@@ -1312,6 +1312,7 @@ Public Class frmCurvaLlenadoGrafo
 
         Validar = CType(e.Control, TextBox)
         Validar.Tag = sender
+        RemoveHandler Validar.KeyPress, AddressOf validar_KeyPress
         AddHandler Validar.KeyPress, AddressOf validar_KeyPress
     End Sub
     Private Sub DataGridView_1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView_1.KeyDown
