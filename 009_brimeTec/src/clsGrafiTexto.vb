@@ -241,12 +241,12 @@ Public Class clsGrafiTexto
             Else
                 reti = funGDI.funGDI.pintaTexto(draw, nXXX, nYYY, miTexto.Texto, miTexto.Font, miTexto.ColorFont, miTexto.Alineacion, miTexto.Rotacion, True)
             End If
-            ' Paper units per canvas pixel. This is the inverse of the scale above, used to
-            ' turn the measured rectangle back into the frame.
+            ' Paper units per canvas pixel across. This is the inverse of the scale above, used to
+            ' turn the measured width back into the frame; the height takes the vertical one.
             Dim escala As Single = areaReal.Width / areaLienzo.Width
 
             anchoPaper = reti.Width * escala
-            altoPaper = reti.Height * escala
+            altoPaper = reti.Height * areaReal.Height / areaLienzo.Height
             'recuadro
 
             'pasaje a utm
@@ -317,6 +317,7 @@ Public Class clsGrafiTexto
 
         writer.WriteElementString("curva", Curva.ToString)
 
+        Return True
     End Function
 
 
