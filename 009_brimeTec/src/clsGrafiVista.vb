@@ -167,6 +167,7 @@ Public Class clsGrafiVista
 
         writer.WriteElementString("enlaceActivo", EnlaceActivo.ToString)
 
+        Return True
     End Function
 
     ''' <summary>
