@@ -986,5 +986,6 @@ Public Class clsGrafiEscala
         ' following elements end up nested in the wrong parent.
         writer.WriteEndElement()
         writer.WriteEndElement()
+        Return True
     End Function
 End Class
