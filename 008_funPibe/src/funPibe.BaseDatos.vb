@@ -547,7 +547,7 @@ FinFor:
                         AndAlso bTomaHasta Then
 
             nPos = eseEnsayo.aBombeo.Count - 1
-            nCaudHasta = eseEnsayo.aBombeo(nPos).nHasta
+            nCaudHasta = eseEnsayo.aBombeo(nPos).nHasta.GetValueOrDefault()
 
             If nCaudHasta > 0 Then
                 'ahora vamos con el cálculo de la matriz
