@@ -213,9 +213,9 @@ Partial Public Module funPibe
             nCaudal = elEnsayo.caudalCiclico
         Else
             elDato = elEnsayo.aBombeo(nEtapa)
-            nMinutoHastaNext = elDato.nHasta
+            nMinutoHastaNext = elDato.nHasta.GetValueOrDefault(Single.MaxValue)
             elDato = elEnsayo.aBombeo(nEtapa)
-            nCaudal = elDato.nDatoS
+            nCaudal = elDato.nDatoS.GetValueOrDefault()
         End If
 
         For nIndiceMed = 0 To lasMedidas.Count - 1
@@ -263,9 +263,9 @@ Partial Public Module funPibe
                     nEtapa = nEtapa + 1
                     If nEtapa <= elEnsayo.aBombeo.Count - 1 Then
                         elDato = elEnsayo.aBombeo(nEtapa)
-                        nMinutoHastaNext = elDato.nHasta
+                        nMinutoHastaNext = elDato.nHasta.GetValueOrDefault(Single.MaxValue)
                         elDato = elEnsayo.aBombeo(nEtapa)
-                        nCaudal = elDato.nDatoS
+                        nCaudal = elDato.nDatoS.GetValueOrDefault()
                     Else
                         nMinutoHastaNext = Integer.MaxValue
                         nCaudal = 0
