@@ -48,6 +48,10 @@ Public Module funSalidas
             Clipboard.SetData(DataFormats.Bitmap, miImagen)
 
             oWord.Selection.PasteSpecial(, , Microsoft.Office.Interop.Word.WdOLEPlacement.wdInLine, , Microsoft.Office.Interop.Word.WdPasteDataType.wdPasteBitmap)
+            ' The clipboard lets go of the pasted image before it is disposed.
+            Clipboard.Clear()
+            miImagen.Dispose()
+            miStream.Dispose()
         End If
 
         ' Cabeza
@@ -63,6 +67,10 @@ Public Module funSalidas
             Clipboard.SetData(DataFormats.Bitmap, miImagen2)
 
             oWord.Selection.PasteSpecial(, , Microsoft.Office.Interop.Word.WdOLEPlacement.wdInLine, , Microsoft.Office.Interop.Word.WdPasteDataType.wdPasteBitmap)
+            ' The clipboard lets go of the pasted image before it is disposed.
+            Clipboard.Clear()
+            miImagen2.Dispose()
+            miStream2.Dispose()
         End If
 
     End Sub
