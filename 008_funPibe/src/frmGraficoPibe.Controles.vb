@@ -123,7 +123,10 @@ Partial Public Class frmGraficoPibe
         '------Primero borramos
         For tAltoInc = picLeyenda.Controls.Count - 1 To 0 Step -1
             If TypeOf picLeyenda.Controls(tAltoInc) Is CheckBox Then
-                picLeyenda.Controls.Remove(picLeyenda.Controls(tAltoInc))
+                oControl = DirectCast(picLeyenda.Controls(tAltoInc), CheckBox)
+                picLeyenda.Controls.Remove(oControl)
+                RemoveHandler oControl.CheckedChanged, AddressOf chkCapasClick
+                oControl.Dispose()
             End If
         Next
         colCheks.Clear()
@@ -348,7 +351,7 @@ Partial Public Class frmGraficoPibe
                                 APLI_TRASERO_AVISO105_1 & _
                                 DirectCast(miGrafico.serieActiva.SerieDatos, clsGeoPunto).Nombre & _
                                 APLI_TRASERO_AVISO105_2
-                        eResp = MsgBox(sMsg, MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo, APLI_GENE_ITEM_CONFIRMAR)
+                        eResp = MsgBox(sMsg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, APLI_GENE_ITEM_CONFIRMAR)
                     End If
                     If eResp = MsgBoxResult.Yes Then
                         If nIndex = 1 Then
