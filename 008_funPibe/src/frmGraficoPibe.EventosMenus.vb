@@ -392,8 +392,8 @@ Partial Public Class frmGraficoPibe
                 ' plain click or a double click never shows it.
                 If Math.Abs(eY - e.Y) > 1 Then picResalte.Visible = True
             Else
-                ' Clamps the highlight top between 0 and the legend height.
-                Dim nY As Integer = fMax(0, fMin(e.Y - Me.nRatonY, picLeyenda.Height))
+                ' Clamps the highlight between the top and the bottom of the legend.
+                Dim nY As Integer = fMax(0, fMin(e.Y - Me.nRatonY, picLeyenda.Height - picResalte.Height))
                 picResalte.Location = New Point(picResalte.Left, nY)
             End If
         End If
