@@ -617,6 +617,7 @@ Private Sub imgSplitter_Resize(ByVal sender As Object, ByVal e As System.EventAr
     Dim miPincel As Brush = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
 
     g.FillRectangle(miPincel, imgSplitter.ClientRectangle)
+    miPincel.Dispose()
     g.Dispose()
 
 End Sub
