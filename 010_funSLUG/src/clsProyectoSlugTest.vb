@@ -532,15 +532,10 @@ Imports System.IO
             End If
         Next
 
-        'elimino el fichero físico
-        '-------------------------
-        If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then
-            Kill(eseArchivo.NombreCompleto)
-        End If
-
-        'objeto de escritura 
+        'objeto de escritura sobre un fichero temporal
         '-------------------
-        Dim writer As New XmlTextWriter(eseArchivo.NombreCompleto, Nothing)
+        Dim sTemporal As String = eseArchivo.NombreCompleto & ".tmp"
+        Dim writer As New XmlTextWriter(sTemporal, Nothing)
         Dim sNuevoNombre As String
         sNuevoNombre = QuitaCaracterParaXML(eseArchivo.NombreArchivo, "-"c)
         sNuevoNombre = sNuevoNombre.Replace(" ", "_")
@@ -563,6 +558,13 @@ Imports System.IO
             writer.Flush()
             writer.Close()
 
+            'elimino el fichero físico y coloco el nuevo
+            '-------------------------
+            If buscaDir(eseArchivo.NombreCompleto, FileAttribute.Normal) <> "" Then
+                Kill(eseArchivo.NombreCompleto)
+            End If
+            File.Move(sTemporal, eseArchivo.NombreCompleto)
+
             eseArchivo.Nombre = Me.Nombre
             eseArchivo.Descripcion = Me.Descripcion
             eseArchivo.Filtro = Me.Filtro
@@ -578,6 +580,10 @@ Imports System.IO
         End If
 
 InstruccionError:
+        If Not bGrabado AndAlso writer IsNot Nothing Then
+            writer.Close()
+            If buscaDir(sTemporal, FileAttribute.Normal) <> "" Then Kill(sTemporal)
+        End If
         writer = Nothing
 
         If Not bGrabado Then
@@ -699,9 +705,8 @@ FinLectura:
             writer.WriteElementString("version", VERSION_ACTUAL)
             writer.WriteElementString("titulo", Me.Nombre)
             ' "/" in a format string becomes the current culture's date separator, and only the
-            ' date is written. CDate reads these back with the culture of the reading machine, so
-            ' a file moved between cultures can swap day and month or throw, which makes the load
-            ' fail.
+            ' date is written. LeeFechaDiaMesAnyo reads these back day first, with a slash or the
+            ' reading machine's separator.
             writer.WriteElementString("fechaCreacion", Format(Me.FechaCreacion, "dd/MM/yyyy"))
             writer.WriteElementString("fechaModificacion", Format(MyBase.Fecha, "dd/MM/yyyy"))
             writer.WriteElementString("clave", sClave)
