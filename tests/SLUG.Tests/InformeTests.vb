@@ -44,4 +44,17 @@ Public Class InformeTests
             Assert.Contains(vbLf & sTiempo & vbTab & funGene.CambiaComita2(9.5F.ToString), sTexto)
         Next
     End Sub
+
+    ' The test's remarks are written to the report line by line, the last one too when it holds a
+    ' single character.
+    <Fact>
+    Public Sub Informe_escribe_la_ultima_linea_corta_de_las_observaciones()
+        Dim elProyecto As New clsProyectoSlugTest(GetType(SLUG.frmSlug).Assembly)
+        Dim ensayo As clsEnsayoSlug = CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0)
+        ensayo.sObserva = "Nivel estable" & vbCrLf & "Z"
+        Dim inter As clsInterpretaSlug = ensayo.LasInterpretaciones(0)
+        inter.MODO = metodo_interpreta.Hvorslev
+        Dim sTexto = InformeTests.TextoDelInforme(inter)
+        Assert.Contains("Nivel estable" & Environment.NewLine & "Z" & Environment.NewLine, sTexto)
+    End Sub
 End Class
