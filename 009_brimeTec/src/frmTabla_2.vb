@@ -655,9 +655,11 @@ Public Class frmTabla_2
         ' come through the buttons, such as the window's close box, runs the Cancel logic and is
         ' then vetoed, so the form only hides and Instance can return the same object.
         If bOtraVezNo Then
+            bOtraVezNo = False
             e.Cancel = True
         ElseIf Not bCerrarForm Then
             BAceptar_Click(Me.BAceptar_0, New EventArgs)
+            bOtraVezNo = False
             e.Cancel = True
         End If
     End Sub
