@@ -802,14 +802,16 @@ Public Class frmProCapa_2
     ''' <summary>
     ''' A close not started by the buttons, such as the title-bar X, goes through the cancel path,
     ''' which may ask to save. That path sets DialogResult and hides the form, and this close itself
-    ''' is cancelled. When bOtraVezNo is set, the close is always refused.
+    ''' is cancelled. When bOtraVezNo is set, that one close is refused.
     ''' </summary>
     Private Sub frmHerramientas_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If bOtraVezNo Then
+            bOtraVezNo = False
             e.Cancel = True
         Else
             If bCerrarForm = False Then
                 btnAceptar_Click(btnAceptar_0, New EventArgs)
+                bOtraVezNo = False
                 e.Cancel = True
             End If
         End If
