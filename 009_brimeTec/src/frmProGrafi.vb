@@ -189,6 +189,10 @@ Public Class frmProGrafi
         ' before the new size is stored, so 200x100 widened to 300 becomes 150 high.
         nuevoX = fMax(10, fMin(nuevoX, _miMapa.Ancho))
         nuevoY = nuevoX * _miGrafi.Alto / _miGrafi.Ancho
+        If nuevoY > _miMapa.Alto Then
+            nuevoY = CInt(_miMapa.Alto)
+            nuevoX = nuevoY * _miGrafi.Ancho / _miGrafi.Alto
+        End If
         txtDatos_4.Text = nuevoX
         _miGrafi.AnchoGrafico = nuevoX
         txtDatos_5.Text = nuevoY
