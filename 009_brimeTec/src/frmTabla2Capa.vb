@@ -482,7 +482,7 @@ Final:
             btn_Rellena.Enabled = True
             ' A SELECT of all columns is proposed. The text can be edited before pressing
             ' Rellenar.
-            txt_Select.Text = "SELECT * FROM " & ComboBox1.Text & ";"
+            txt_Select.Text = "SELECT * FROM [" & ComboBox1.Text & "];"
         End If
     End Sub
 
