@@ -696,7 +696,7 @@ Public Class frmTabla2Capa_2
                 ' txt_Select as the query, so edits to it change the data loaded.
                 txt_Select.Text = "Variables encontradas en la Hoja " & ComboBox1.Text
             Else
-                txt_Select.Text = "SELECT * FROM " & ComboBox1.Text & ";"
+                txt_Select.Text = "SELECT * FROM [" & ComboBox1.Text & "];"
             End If
         End If
     End Sub
@@ -744,7 +744,7 @@ Public Class frmTabla2Capa_2
                 End If
             Else
                 '********** Se trata de una fuente
-                Dim sComando As String = "SELECT * FROM " & ComboBox7.Text & ";"
+                Dim sComando As String = "SELECT * FROM [" & ComboBox7.Text & "];"
                 Dim miDataAdapt As New OleDb.OleDbDataAdapter(sComando, miConexion)
 
                 Try
