@@ -438,9 +438,10 @@ Public Class frmTabla2Capa_2
                 Dim eraRes As DialogResult = MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
 
                 If eraRes = Windows.Forms.DialogResult.Yes Then
-                    ' On "Yes" to the confirmation, the accept path runs before the dialog is
-                    ' hidden.
+                    ' On "Yes" to the confirmation, the accept path runs and sets the result
+                    ' itself.
                     BAceptar_Click(BAceptar_1, e)
+                    Return
                 ElseIf eraRes = Windows.Forms.DialogResult.Cancel Then
                     bOtraVezNo = True
                     Return
