@@ -645,6 +645,7 @@ Public Class frmListadoCapas
 
                 If resRespuesta = System.Windows.Forms.DialogResult.Yes Then
                     Call BAceptar_Click(BAceptar_1, e)
+                    Exit Sub
                 ElseIf resRespuesta = System.Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If
