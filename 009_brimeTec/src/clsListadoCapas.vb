@@ -301,6 +301,7 @@ Public Class clsListadoCapas
         Me.HayCambios = False
         bOk = True
 fallo:
+        If Not bOk AndAlso miXML IsNot Nothing Then miXML.Close()
         miXML = Nothing
         If Not bOk Then
             MessageBox.Show(APLI_GENE_AVISO32 & " " & eseArchivo.NombreArchivo & ".", APLI_GENE_AVISO33, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -378,7 +379,7 @@ fallo:
                 bOk = True
             End If
         End If
-        ChDir(funGene.dirActual)
+        ChDir(sDirActual)
         Return bOk
     End Function
     Public Function sePuedeCerrar() As Boolean Implements funGene.funDeclara.IConArchivoSerializable.sePuedeCerrar
