@@ -399,6 +399,7 @@ Public Class clsMapa
 
         ' IDEs follow list position, so they are recomputed after the shift.
         Me.reNumeraIDE()
+        Retorno = True
 
         Return Retorno
 
