@@ -300,9 +300,14 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
 
         Try
             ' The root element is looked up under the file name first. Files written by
-            ' ficheroEscribe use MisSapos as the root, and the fallback below finds those.
-            elProyecto = doc.SelectNodes("/" & ruta & "/Proyecto")
-            If elProyecto.Count <= 0 Then
+            ' ficheroEscribe use MisSapos as the root, and the fallback below finds those, also
+            ' when the file name is no valid element name (a leading digit, say).
+            Try
+                elProyecto = doc.SelectNodes("/" & ruta & "/Proyecto")
+            Catch exRuta As System.Xml.XPath.XPathException
+                elProyecto = Nothing
+            End Try
+            If elProyecto Is Nothing OrElse elProyecto.Count <= 0 Then
                 '=========== Compatibilidad con versiones acceso
                 elProyecto = doc.SelectNodes("/MisSapos/Proyecto")
                 If elProyecto.Count > 0 Then
@@ -374,12 +379,13 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
             For nFor = 1 To nVistas
                 oVista = New clsVista(Me)
                 If oVista.DeSerializaXML(nVersion, leyenda & "Vista_" & nFor.ToString & "/", doc) Then
+                    Dim nOrdenLeido As Integer = oVista.Orden
                     dowin = nuevoItem(oVista, oVista.Nombre, True, oVista.Left, oVista.Top, oVista.Width, oVista.Height)
                     ' The saved docActivo holds the Orden an item had when it was saved. Items
                     ' that fail to load are skipped, so later positions shift. When the saved
                     ' Orden matches, the active document moves to the item's new position in
                     ' FEstado.
-                    If oVista.Orden = Me.DocumentoActivo Then Me.DocumentoActivo = dowin.Orden
+                    If nOrdenLeido = Me.DocumentoActivo Then Me.DocumentoActivo = dowin.Orden
                     dowin = Nothing
                 End If
                 oVista = Nothing
@@ -391,8 +397,9 @@ Public Class clsProyectoMisSapos : Inherits clsProyecto
             For nFor = 1 To nVistas
                 oMapa = New clsMapa(Me)
                 If oMapa.DeSerializaXML(nVersion, leyenda & "Mapa_" & nFor.ToString & "/", doc) Then
+                    Dim nOrdenLeido As Integer = oMapa.Orden
                     dowin = nuevoItem(oMapa, oMapa.Nombre, True, oMapa.Left, oMapa.Top, oMapa.Width, oMapa.Height)
-                    If oMapa.Orden = Me.DocumentoActivo Then Me.DocumentoActivo = dowin.Orden
+                    If nOrdenLeido = Me.DocumentoActivo Then Me.DocumentoActivo = dowin.Orden
                     dowin = Nothing
                 End If
                 oMapa = Nothing
@@ -691,6 +698,7 @@ errores:
         bGrabado = True
 
 finalCierre:
+        If Not bGrabado AndAlso grabaXML IsNot Nothing Then grabaXML.Close()
         grabaXML = Nothing
         If Not bGrabado Then
             MessageBox.Show(APLI_GENE_AVISO32 & " " & eseArchivo.NombreArchivo & ".", APLI_GENE_AVISO33, _
