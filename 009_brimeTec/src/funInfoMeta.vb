@@ -156,6 +156,7 @@ Public Module funInfoMeta
             End Try
         End If
 
+        If Not Correcto AndAlso ArchiXML IsNot Nothing Then ArchiXML.Close()
         ArchiXML = Nothing
 
         If Not Correcto Then
@@ -226,6 +227,7 @@ Public Module funInfoMeta
             End Try
         End If
 
+        If Not Correcto AndAlso ArchiXML IsNot Nothing Then ArchiXML.Close()
         ArchiXML = Nothing
 
         If Not Correcto Then
