@@ -160,12 +160,7 @@ Partial Public Module brimeTec
                                 lTD += 1
                                 miLineas(lCntCapas) = miLineas(lCntCapas) & sTab & AlinIzquierda("Sobrecarga:", nJusI) & AlinDerecha(lTD.ToString, nJusD) & "|"
                                 For i = 0 To miCapa.MisSobrecargas.Count - 1
-                                    miSobreCarga = miCapa.MisSobrecargas.Item(i)
-                                    If miSobreCarga.Tipo = clsMapa.TipoGrafico.Texto Then
-                                        lTD += 3
-                                    Else
-                                        lTD += 1
-                                    End If
+                                    lTD += registrosSobrecarga(miCapa.MisSobrecargas.Item(i))
                                 Next
                             End If
                             ' Same condition as the table block below, so the "Tabla:" reference
@@ -233,12 +228,7 @@ Partial Public Module brimeTec
                                 Dim nRegGrafico As Integer = nContador + lCntCapas + 3
                                 For i = 0 To miCapa.MisSobrecargas.Count - 1
                                     miLineas(lCntCapas) = miLineas(lCntCapas) & sTab & AlinIzquierda("Grafico:", nJusI) & AlinDerecha(nRegGrafico, nJusD) & "|"
-                                    miSobreCarga = miCapa.MisSobrecargas.Item(i)
-                                    If miSobreCarga.Tipo = clsMapa.TipoGrafico.Texto Then
-                                        nRegGrafico += 3
-                                    Else
-                                        nRegGrafico += 1
-                                    End If
+                                    nRegGrafico += registrosSobrecarga(miCapa.MisSobrecargas.Item(i))
                                 Next
                                 For i = 0 To miCapa.MisSobrecargas.Count - 1
                                     miSobreCarga = miCapa.MisSobrecargas.Item(i)
@@ -444,6 +434,15 @@ Partial Public Module brimeTec
                 End Try
             End If
         End If
+    End Function
+
+    ''' <summary>
+    ''' Records that an overlay takes in the file: a text overlay is followed by its font and
+    ''' colour records, any other type is a single record.
+    ''' </summary>
+    Private Function registrosSobrecarga(ByVal miSobreCarga As clsGrafiInfo) As Integer
+        If miSobreCarga.Tipo = clsMapa.TipoGrafico.Texto Then Return 3
+        Return 1
     End Function
 #End Region
 

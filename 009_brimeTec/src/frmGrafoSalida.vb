@@ -91,19 +91,12 @@ Public Class frmGrafoSalida
 
             Me.Text = _salida.Titulo
 
-            ' Puts back main pages in their fixed order. Add appends at the end, so all are removed first.
-            TabControl1.TabPages.Remove(tbPagina_2)
-            TabControl1.TabPages.Remove(tbPagina_3)
-            TabControl1.TabPages.Remove(tbPagina_4)
-            TabControl1.TabPages.Remove(tbPagina_5)
-            TabControl1.TabPages.Remove(tbPagina_6)
-            TabControl1.TabPages.Remove(tbPagina_7)
-            If TabControl1.TabPages.IndexOf(tbPagina_2) < 0 Then TabControl1.TabPages.Add(tbPagina_2)
-            If TabControl1.TabPages.IndexOf(tbPagina_3) < 0 Then TabControl1.TabPages.Add(tbPagina_3)
-            If TabControl1.TabPages.IndexOf(tbPagina_4) < 0 Then TabControl1.TabPages.Add(tbPagina_4)
-            If TabControl1.TabPages.IndexOf(tbPagina_5) < 0 Then TabControl1.TabPages.Add(tbPagina_5)
-            If TabControl1.TabPages.IndexOf(tbPagina_6) < 0 Then TabControl1.TabPages.Add(tbPagina_6)
-            If TabControl1.TabPages.IndexOf(tbPagina_7) < 0 Then TabControl1.TabPages.Add(tbPagina_7)
+            ' Puts back main pages in their fixed order. Add appends at the end, so each page is
+            ' taken out first, whether an earlier call removed it or not.
+            For Each pagina As TabPage In {tbPagina_2, tbPagina_3, tbPagina_4, tbPagina_5, tbPagina_6, tbPagina_7}
+                TabControl1.TabPages.Remove(pagina)
+                TabControl1.TabPages.Add(pagina)
+            Next
 
             ' Quitamos las pestañas
             For i = TabControl2.TabPages.Count - 1 To 0 Step -1
