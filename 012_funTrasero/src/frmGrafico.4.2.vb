@@ -425,6 +425,7 @@ Partial Public Class frmGrafico
         elObjGR.Clear(imgSplitter.BackColor)
         elPincel = devuelveBrocha(imgSplitter.ClientRectangle, tipoGradiente.Horizontal, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
         elObjGR.FillRectangle(elPincel, imgSplitter.ClientRectangle)
+        elPincel.Dispose()
         elObjGR.Dispose()
     End Sub
 
@@ -504,6 +505,8 @@ Partial Public Class frmGrafico
         DirectCast(vp, PrintPreviewDialog).Document = elDoc
         resulto = vp.ShowDialog(Me)
         If resulto = DialogResult.OK Then PageSettingsImagen = vp.miPageSettings
+        vp.Dispose()
+        elDoc.Dispose()
     End Sub
 
 
@@ -606,8 +609,12 @@ Partial Public Class frmGrafico
                                 elCln = Nothing
                                 nnn = nnn + 1
                             Next
+                            fRep.Close()
+                            fRep.Dispose()
                             Exit For
                         ElseIf genera = Windows.Forms.DialogResult.Cancel Then
+                            fRep.Close()
+                            fRep.Dispose()
                             Exit For
                         End If
                     End If
