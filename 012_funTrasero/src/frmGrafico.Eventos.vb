@@ -439,6 +439,12 @@ Partial Public Class frmGrafico
 
         mnuArcFin_Click(mnuArcFin, New System.EventArgs())
 
+        ' In hide-only or import mode the window is only hidden, so it stays available to reshow.
+        If (bImportarSeries Or bSoloOcultar) And e.CloseReason = CloseReason.UserClosing Then
+            bCerrarForm = False
+            e.Cancel = True
+        End If
+
     End Sub
 
     Private Sub frmGrafico_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -710,6 +716,8 @@ Partial Public Class frmGrafico
 
         G.FillRectangle(br, imgSplitter.ClientRectangle)
 
+        br.Dispose()
+
         G.Dispose()
 
     End Sub
@@ -775,6 +783,9 @@ Partial Public Class frmGrafico
         If myres = DialogResult.OK Then
             PageSettingsImagen = miVistaPrevia.miPageSettings
         End If
+
+        miVistaPrevia.Dispose()
+        pd.Dispose()
 
 
     End Sub
@@ -947,9 +958,15 @@ Partial Public Class frmGrafico
 
                                 Next MiClonSerieDatos
 
+                                mifrmConfiSerieCorrecao.Close()
+                                mifrmConfiSerieCorrecao.Dispose()
+
                                 Exit For
 
                             ElseIf nRes = Windows.Forms.DialogResult.Cancel Then
+
+                                mifrmConfiSerieCorrecao.Close()
+                                mifrmConfiSerieCorrecao.Dispose()
 
                                 Exit For
 
