@@ -288,6 +288,7 @@ salir:
                         picMapa.Refresh()
                         refresEleGraf(6, True)
                         pln.DrawRectangle(lyp, nX, nY, nAno, nAlto)
+                        pln.Dispose()
                     Case 4
                         Dim nX, nY As Integer
                         ' In mode 4 the image is drawn shifted by the drag. Dragging from (10,10)
