@@ -434,6 +434,7 @@ Partial Public Class frmGrafico
                         picMapa.Refresh()
                         refresEleGraf(6, True)
                         MiGraf.DrawRectangle(MiPince, CSng(bem), CSng(ben), nX, nY)
+                        MiGraf.Dispose()
                     Case 4
                         'Movemos la imagen.......
                         bem = picMapa.ClientRectangle.X + CInt(nX)
