@@ -82,8 +82,9 @@ Public Class frmGraficoTempo
         End Get
         Set(ByVal lValue As clsGrafico)
             Me.miGrafico = lValue
+            Me.miGrafico.Lienzo = Me.picMapa
 
-            cargaGrafico()
+            refrescar()
         End Set
     End Property
 
@@ -132,6 +133,7 @@ Public Class frmGraficoTempo
         ' Skips a canvas too small to draw on. A Bitmap with zero width or height throws.
         If (picMapa.Width * picMapa.Height) < 10 Then Exit Function
         If Not bSiDibujo Then Exit Function
+        If miGrafico Is Nothing Then Exit Function
 
         bSiDibujo = False
 
@@ -174,6 +176,7 @@ Public Class frmGraficoTempo
 
     Private Sub cambiaVisualización()
         Dim oSerieVer As clsRepresentaSerie
+        If miGrafico Is Nothing Then Exit Sub
 
         ' List position i must be the same series as Enumera(i). Both the list and misSeries come
         ' from camposTabla in the same order, with the same Visible, SoyNulo and ParaDatos filter.
@@ -563,6 +566,7 @@ Public Class frmGraficoTempo
 
         Dim nPos As Integer
 
+        If Lista_0.SelectedItem Is Nothing Then Exit Sub
         nPos = Lista_0.Items.IndexOf(Lista_0.SelectedItem)
 
         '--
@@ -689,6 +693,8 @@ Public Class frmGraficoTempo
             ' start as Nothing.
             PageSettingsGrafico = preview.miPageSettings
         End If
+        preview.Dispose()
+        printDoc.Dispose()
     End Sub
 
 
