@@ -79,8 +79,9 @@ Public Class frmGraficoTempo
         End Get
         Set(value As clsGrafico)
             miGrafico = value
+            miGrafico.Lienzo = Me.picMapa
 
-            cargaGrafico()
+            refrescar(True, True)
         End Set
     End Property
 
@@ -524,12 +525,12 @@ Public Class frmGraficoTempo
         txtDatos_1.Text = _rotuloX
         txtDatos_2.Text = _rotuloY
 
-        bMeMeto = True
-        bSiDibujo = True
-
         ' generaSeries must run before cargaGrafico, which reads misSeries. Both run only when a
         ' time-axis field was found.
         If Not miCampoX Is Nothing Then
+            bMeMeto = True
+            bSiDibujo = True
+
             generaSeries()
             cargaGrafico()
         End If
@@ -555,6 +556,7 @@ Public Class frmGraficoTempo
     End Sub
 
     Private Sub Lista_0_ItemCheckChanged() Handles Lista_0.ItemCheckChanged
+        If miGrafico Is Nothing Then Exit Sub
         cambiaVisualización()
     End Sub
 
@@ -695,6 +697,9 @@ Public Class frmGraficoTempo
             ' the next preview. The first preview gets Nothing.
             PageSettingsGrafico = pre.miPageSettings
         End If
+
+        pre.Dispose()
+        printDoc.Dispose()
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton2.Click
