@@ -103,7 +103,7 @@ Public Class frmGraficoXY
             Dim mapaMapa As New Bitmap(picMapa.Width, picMapa.Height)
             Dim G As Graphics = funGDI.preparaLienzo(mapaMapa, False)
 
-            If bRedibujaVista Then
+            If bRedibujaVista AndAlso miGrafico IsNot Nothing Then
                 G.Clear(picMapa.BackColor)
                 miGrafico.dibujarClase(G, New Rectangle(0, 0, picMapa.Width, picMapa.Height), bRedibujaVista, 0, 1)
             End If
@@ -130,6 +130,7 @@ Public Class frmGraficoXY
         refrescar(True, True)
     End Function
     Private Sub cambiaVisualización()
+        If miGrafico Is Nothing Then Exit Sub
         Dim i As Integer
         Dim oso As clsRepresentaSerie
 
@@ -220,9 +221,8 @@ Public Class frmGraficoXY
                         ' An empty cell is stored as -9999.
                         vDaty(i + 1) = -9999.0F
                     Else
-                        ' There is no IsNumeric check here, so non-numeric text makes CSng throw,
-                        ' and nothing here catches it.
-                        vDaty(i + 1) = CSng(sDat)
+                        ' Non-numeric text is stored as -9999, the same as an empty cell.
+                        vDaty(i + 1) = If(IsNumeric(sDat), CSng(sDat), -9999.0F)
                     End If
                 Next
                 ' Every series shares the same Vx, so generaVectorX must have run before this.
@@ -703,11 +703,16 @@ Public Class frmGraficoXY
         If dlgResult = Windows.Forms.DialogResult.OK Then
             Me.PageSettingsGrafico = vPre.miPageSettings
         End If
+        vPre.Dispose()
+        pd.Dispose()
     End Sub
 #End Region
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         ' The title and axis captions from the text boxes are applied only here.
+        txtDatos_0_LostFocus(txtDatos_0, EventArgs.Empty)
+        txtDatos_1_LostFocus(txtDatos_1, EventArgs.Empty)
+        txtDatos_2_LostFocus(txtDatos_2, EventArgs.Empty)
         cambiaRotulos()
     End Sub
 
