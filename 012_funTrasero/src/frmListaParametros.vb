@@ -368,6 +368,7 @@ Public Class frmListaParametros
                 If miRes = DialogResult.Yes Then
                     ' Yes runs the accept path through this same handler.
                     btnAceptar_Click(btnAceptar_1, e)
+                    Exit Sub
                 ElseIf miRes = DialogResult.Cancel Then
                     bOtraVezNo = True
                     Exit Sub
