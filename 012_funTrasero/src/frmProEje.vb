@@ -192,7 +192,7 @@ Public Class frmProEje
         txtDatos_0.Text = oRotulo.Texto
         chkDatos_0.Checked = oRotulo.Visible
 
-        oRotuloDatos = _miEje.RotulosDatos
+        oRotuloDatos = _miEje.RotulosDatos.clonaClase
         cambiaFuente2()
 
         Dim bItem As Boolean
