@@ -149,8 +149,9 @@ Partial Public Class frmProGrafico
                 sale = False
             End If
             If sale Then
-                ' sNombre is refreshed only by DaButi, which runs on load and when the name box
-                ' loses focus.
+                ' sNombre is refreshed by DaButi, which runs on load, when the name box loses
+                ' focus and here.
+                DaButi()
                 _miGrafico.Nombre = sNombre
                 _miGrafico.TituloGrafico = oTitulo
                 _miGrafico.bordeSuperior = oVentana.R.Top
