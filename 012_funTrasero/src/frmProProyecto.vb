@@ -138,8 +138,8 @@ Public Class frmProProyecto
 
                 ' The range check above runs on the unrounded dates. Rounding happens afterwards
                 ' and is stored only when bCrear is True.
-                nDFecha = redondeaFecha(nDFecha, _Proyecto.TratamientoTemporal, True)
-                nHFecha = redondeaFecha(nHFecha, _Proyecto.TratamientoTemporal, False)
+                nDFecha = redondeaFecha(nDFecha, nTratamiento, True)
+                nHFecha = redondeaFecha(nHFecha, nTratamiento, False)
 
                 If bCrear Then
                     _Proyecto.Nombre = txtDatos_0.Text
@@ -171,7 +171,7 @@ Public Class frmProProyecto
         Dim Index As Integer = getIndex(DTPicker.Name)
         Dim nFecha As Date = DTPicker.Value
         ' Index = 1 (the start picker) passes True, matching the start/end flags used when saving.
-        DTPicker.Value = redondeaFecha(nFecha, _Proyecto.TratamientoTemporal, Index = 1)
+        DTPicker.Value = redondeaFecha(nFecha, nTratamiento, Index = 1)
         DaButi()
     End Sub
     Private Sub frmProProyecto_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -222,6 +222,8 @@ Public Class frmProProyecto
                 optTipoDat_2.Checked = True
             Case Tratamiento_Temporal.anual
                 optTipoDat_3.Checked = True
+            Case Tratamiento_Temporal.año_hidro
+                optTipoDat_4.Checked = True
         End Select
 
         NumericUpDown1.Value = _Proyecto.Intervalo
