@@ -223,7 +223,7 @@ Public Class frmProRepreSerie
         If Val(TextBox1.Text) < 1 Then TextBox1.Text = "1"
         ' Entries over 50 are reset to 10, not 50. For example, "75" gives a size of 10.
         If Val(TextBox1.Text) > 50 Then TextBox1.Text = "10"
-        ' After the two checks the text holds 1 to 50, so it fits in a Byte.
-        nTam = CType(TextBox1.Text, Byte)
+        ' After the two checks the leading number is 1 to 50, so it fits in a Byte.
+        nTam = CType(Val(TextBox1.Text), Byte)
     End Sub
 End Class
