@@ -372,6 +372,7 @@ Public Class frmProSerie
             Case Tratamiento_Temporal.diario : optTipoDat_1.Checked = True
             Case Tratamiento_Temporal.mensual : optTipoDat_2.Checked = True
             Case Tratamiento_Temporal.anual : optTipoDat_3.Checked = True
+            Case Tratamiento_Temporal.año_hidro : optTipoDat_4.Checked = True
         End Select
         ' Checking a radio here fires CambiarTipoSerie, which overwrites nTipoValor and the units
         ' text with the type defaults. The series' own values are restored further down, so this
