@@ -359,8 +359,8 @@ Public Class frmProSerie
                 resp = False
             End If
 
-            fechInicio = redondeaFecha(fechInicio, _miSerie.TratamientoTemporal, True)
-            fechFinal = redondeaFecha(fechFinal, _miSerie.TratamientoTemporal, False)
+            fechInicio = redondeaFecha(fechInicio, nTratamiento, True)
+            fechFinal = redondeaFecha(fechFinal, nTratamiento, False)
 
             If resp Then 'Todo perfecto
                 ' Duplicate names are checked only after the other checks pass. The dialog stays
@@ -376,7 +376,7 @@ Public Class frmProSerie
                 ' the existing object is edited in place, and only its name and start date change.
                 If deEscritura Then
                     _miSerie = New clsSerieDatosTempo(txtDatos_0.Text, _
-                                                      DateTimePicker_1.Value, DateTimePicker_2.Value, _
+                                                      fechInicio, fechFinal, _
                                                       nTratamiento, 1)
                     _miSerie.TipoSerieTemporal = nTipoSerie
                     _miSerie.TipoValor = nTipoValor
@@ -425,7 +425,7 @@ Public Class frmProSerie
         fechita = oDTP.Value
         ' Index 1 is the start picker, which rounds toward the start of its period. The end picker
         ' rounds the other way.
-        oDTP.Value = redondeaFecha(fechita, _miSerie.TratamientoTemporal, (inde = 1))
+        oDTP.Value = redondeaFecha(fechita, nTratamiento, (inde = 1))
         DaButi()
     End Sub
 
@@ -471,6 +471,7 @@ Public Class frmProSerie
             Case Tratamiento_Temporal.diario : optTipoDat_1.Checked = True
             Case Tratamiento_Temporal.mensual : optTipoDat_2.Checked = True
             Case Tratamiento_Temporal.anual : optTipoDat_3.Checked = True
+            Case Tratamiento_Temporal.año_hidro : optTipoDat_4.Checked = True
         End Select
 
         nTipoSerie = _miSerie.TipoSerieTemporal
@@ -536,7 +537,7 @@ Public Class frmProSerie
         Else
             txtDatos_2.Text = _miSerie.X_UTM.ToString
         End If
-        If _miSerie.Y_UTM < 100000 Then
+        If _miSerie.Y_UTM < 1000000 Then
             txtDatos_3.Text = ""
         Else
             txtDatos_3.Text = _miSerie.Y_UTM.ToString
