@@ -173,7 +173,7 @@ Public Class frmRegMult
             d1 = redondeaFecha(d1, _miProyecto.TratamientoTemporal, True)
             d2 = redondeaFecha(d2, _miProyecto.TratamientoTemporal, False)
 
-            If bVale_1 AndAlso d1 < _miSerieDep.FechaInicio Or _miSerieDep.FechaFinal < d2 Then
+            If bVale_1 AndAlso (d1 < _miSerieDep.FechaInicio Or _miSerieDep.FechaFinal < d2) Then
                 MsgBox(APLI_TRASERO_AVISO15 + "." + vbCrLf + APLI_TRASERO_AVISO66 + ".", MsgBoxStyle.Exclamation)
                 bVale_1 = False
             End If
@@ -225,6 +225,7 @@ Public Class frmRegMult
         For x = 0 To ListBox1.Items.Count - 1
             ListBox1.SetItemCheckState(x, nValor)
         Next
+        DaButi()
     End Sub
 
     Private Sub ComboBox_2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_2.SelectedIndexChanged
@@ -300,6 +301,15 @@ Public Class frmRegMult
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        DaButi()
+    End Sub
+
+    Private Sub ListBox1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListBox1.ItemCheck
+        ' CheckedIndices is updated only after ItemCheck returns, so the check is deferred.
+        Me.BeginInvoke(New MethodInvoker(AddressOf ComprobarMarcas))
+    End Sub
+
+    Private Sub ComprobarMarcas()
         DaButi()
     End Sub
 
