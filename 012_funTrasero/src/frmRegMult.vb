@@ -224,6 +224,7 @@ Public Class frmRegMult
     For n = 0 To ListBox1.Items.Count - 1
       ListBox1.SetItemCheckState(n, val)
     Next
+    DaButi()
   End Sub
 
   Private Sub ComboBox_2_SelectedIndexChanged(ByVal sender As System.Object, _
