@@ -443,9 +443,9 @@ Public Class frmSerieDesdeBDA
             sCodigo = sAliasIPA1 & "-" & sOctante & "-" & sPunto
             sNombre = Me.DataGridView1.Item(3, moCM.Position).Value.ToString & " (" & eMP.Valor.ToString & ")"
 
-            nX_UTM = Me.DataGridView1.Item(4, moCM.Position).Value.ToString
-            nY_UTM = Me.DataGridView1.Item(5, moCM.Position).Value.ToString
-            nCota = Me.DataGridView1.Item(6, moCM.Position).Value.ToString
+            nX_UTM = Me.DataGridView1.Item(4, moCM.Position).Value.ToString.ToNumber
+            nY_UTM = Me.DataGridView1.Item(5, moCM.Position).Value.ToString.ToNumber
+            nCota = Me.DataGridView1.Item(6, moCM.Position).Value.ToString.ToNumber
             If nTipo = 4 Then
                 '- Caudales
                 eTipoSerie = Tipo_Serie_Temporal.Caudal
@@ -777,13 +777,13 @@ Public Class frmSerieDesdeBDA
                         Select Case nSelPorArea
                             Case 1
                                 sSQL += "WHERE "
-                                sSQL += "TOMA.X_UTM >= " & Me.eseRecArea.xMin
+                                sSQL += "TOMA.X_UTM >= " & Me.eseRecArea.xMin.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.X_UTM <= " & Me.eseRecArea.xMax
+                                sSQL += "TOMA.X_UTM <= " & Me.eseRecArea.xMax.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.Y_UTM >= " & Me.eseRecArea.yMin
+                                sSQL += "TOMA.Y_UTM >= " & Me.eseRecArea.yMin.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.Y_UTM <= " & Me.eseRecArea.yMax
+                                sSQL += "TOMA.Y_UTM <= " & Me.eseRecArea.yMax.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " "
                             Case 2
                                 sSQL += "WHERE "
@@ -1014,7 +1014,7 @@ Public Class frmSerieDesdeBDA
                                          ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ContextMenuStrip1.Show(Me, e.Location)
+            ContextMenuStrip1.Show(Me.DataGridView1, e.Location)
         End If
     End Sub
 
@@ -1125,6 +1125,7 @@ Public Class frmSerieDesdeBDA
 
         '- Si el comboBox sirve a una de las opciones específicas
         '- el Tag es mayor que cero y no se debe cambiar su estado
+        Try
         Select Case acc.nIDE
             Case 2
                 '- Para obtener Temperaturas se debe volver loco, 
@@ -1247,12 +1248,14 @@ Public Class frmSerieDesdeBDA
 
         End Select
 
+        Finally
         ' The notice exists and the cursor was changed only when bMostrada is True.
         If bMostrada Then
             ayuda.cerrarMe()
             ayuda = Nothing
             Me.Cursor = miCursor
         End If
+        End Try
     End Sub
 
     ''' <summary>
