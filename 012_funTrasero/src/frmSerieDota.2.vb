@@ -374,7 +374,7 @@ Partial Public Class frmSerieDota
           miCaja.SelectionStart = miCaja.TextLength
         End If
       Case Keys.C
-        If e.Control Then
+        If e.Control AndAlso txtVol(iNew).Text <> "" Then
           Clipboard.SetText(txtVol(iNew).Text)
         End If
     End Select
