@@ -112,7 +112,7 @@ Public Class frmSerieDota
 			' one click.
 			If bTodoOK = False Then Exit Sub
 			_miSerie.Nombre = txtDatos_0.Text
-			_miSerie.FechaInicio = DateTimePicker_1.Value
+			_miSerie.FechaInicio = dFechaIni
 			' Counts both end dates, so two intervals between the rounded dates give three values. A
 			' hydrological year starts on 1 October: three months on, its boundaries fall on the 1
 			' January that DateDiff counts.
