@@ -592,6 +592,8 @@ Public Class frmTransfer
                         RaiseEvent AhiVaEsaSerie(_miSerieLLU)
                         txtCombo_1.Text = _miSerieLLU.Nombre
                         '
+                    Else
+                        bPasa = False
                     End If
                     '
                 End If
@@ -751,6 +753,7 @@ Public Class frmTransfer
             '
         Catch ex As Exception
             '
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         '
     End Sub
