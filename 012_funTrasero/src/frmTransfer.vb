@@ -378,7 +378,7 @@ Partial Public Class frmTransfer
             bSigo = bVale
         End If
 
-        If bConCalculos And (_miSerieLLU Is Nothing Or _miSerieINF Is Nothing) Then
+        If bConCalculos And (Not bCalculosOK Or _miSerieLLU Is Nothing Or _miSerieINF Is Nothing) Then
             bSigo = False
         End If
 
@@ -532,7 +532,7 @@ Partial Public Class frmTransfer
             If bOK And _miSerieP.obtenerNumeroDatosMalos(dFiniCom, dFfinCom) > 0 Then
                 MsgBox(APLI_TRASERO_AVISO5_1 & "." & vbCrLf & APLI_TRASERO_AVISO6 & ".", MsgBoxStyle.Exclamation)
                 bOK = False
-            Else
+            ElseIf bOK Then
                 If _miSerieP.FechaInicio <> dFiniCom Or _miSerieP.FechaFinal <> dFfinCom Then
                     OQT = _miSerieP.clonaClase()
                     _miSerieP.copiaRestringida(OQT, dFiniCom, dFfinCom, 1)
@@ -611,7 +611,7 @@ Partial Public Class frmTransfer
                     If calculaINF_ESC(_miSerieLLU, oProyCalculo, aValores(10), _miSerieINF, _miSerieESC) Then
                         sCad = ""
 
-                        sCad &= txtCombo_1.Text & ": " & _miSerieLLU.Nombre & ". "
+                        sCad &= Label9.Text & ": " & _miSerieLLU.Nombre & ". "
                         sCad &= lblRotulo_5.Text & ": " & aValores(10).ToString & ". "
 
                         _miSerieINF.Observaciones = "INF ->" & vbCrLf & sCad
