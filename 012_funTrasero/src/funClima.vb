@@ -1131,8 +1131,8 @@ Public Module funClima
                 ' MI_LAT corrects for day length and, in monthly mode, month length. A 31-day
                 ' month with 14 hours of daylight scales by 1.206.
                 ETPB(i) = Math.Round(ANSER * MI_LAT(icon2), 2)
-                icon2 = icon2 + 1
             End If
+            icon2 = icon2 + 1
 
 
             dFechai = fechaMas1(Tipo_Trata, dFechai)
@@ -1572,6 +1572,7 @@ Public Module funClima
         For i = 1 To NA
             coef(i) = 0.000000675001 * (IA(i) ^ 3) - 0.0000771 * (IA(i) ^ 2) + 0.01792 * IA(i) + 0.49239
         Next
+        coef(NA + 1) = coef(NA)
 
         Return coef
 
