@@ -1270,7 +1270,7 @@
 
         APLI_TRASERO_UNIDADES = "Unidades"
         APLI_TRASERO_TIPODATO = "Tipo de datos: 1= Valor Absoluto, 2= Valor Relativo"
-        APLI_TRASERO_TIPOTRATA = "Tipo de tratamiento: 1= diario, 2= mensual, 3= anual"
+        APLI_TRASERO_TIPOTRATA = "Tipo de tratamiento: 1= diario, 2= mensual, 3= anual, 4= año hidrológico"
         APLI_TRASERO_AGRUPA = "Agrupamiento de datos"
         APLI_TRASERO_FECHAINI = "Fecha de inicio"
         APLI_TRASERO_NUMDATOS = "Número total de datos"
