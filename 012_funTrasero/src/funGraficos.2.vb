@@ -104,7 +104,7 @@ Public Module funGraficos
                         End If
                         ' Capped at log10(ValorMax), so after 10^ the maximum never exceeds
                         ' ValorMax.
-                        elGrafico.EjeX.ZoomMax = funGene.funMates.fMin(elGrafico.EjeX.ZoomMin + _
+                        elGrafico.EjeX.ZoomMax = funGene.funMates.fMin(Math.Log10(elGrafico.EjeX.ZoomMin) + _
                                                                                  Math.Log10(elGrafico.EjeX.ValorMaxAux) - _
                                                                                  Math.Log10(elGrafico.EjeX.ValorMinAux) + _
                                                                                  1, Math.Log10(elGrafico.EjeX.ValorMax))
@@ -131,7 +131,7 @@ Public Module funGraficos
                             elGrafico.EjeY.ZoomMin = funGene.funMates.fMax(Math.Log10(elGrafico.EjeY.ValorMinAux) - 1, Math.Log10(0.001F))
                             elGrafico.EjeY.ZoomMin = 10 ^ (elGrafico.EjeY.ZoomMin)
                         End If
-                        elGrafico.EjeY.ZoomMax = funGene.funMates.fMin(elGrafico.EjeY.ZoomMin + _
+                        elGrafico.EjeY.ZoomMax = funGene.funMates.fMin(Math.Log10(elGrafico.EjeY.ZoomMin) + _
                                                                                  Math.Log10(elGrafico.EjeY.ValorMaxAux) - _
                                                                                  Math.Log10(elGrafico.EjeY.ValorMinAux) + _
                                                                                  1, Math.Log10(elGrafico.EjeY.ValorMax))
