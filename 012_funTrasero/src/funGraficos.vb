@@ -119,7 +119,7 @@ Public Module funGraficos
                             elGrafico.EjeX.ZoomMin = fMax(Of Double)(Math.Log10(elGrafico.EjeX.ValorMinAux) - 1, Math.Log10(1))
                             elGrafico.EjeX.ZoomMin = Math.Pow(10, elGrafico.EjeX.ZoomMin)
                         End If
-                        elGrafico.EjeX.ZoomMax = fMin(Of Double)(elGrafico.EjeX.ZoomMin + Math.Log10(elGrafico.EjeX.ValorMaxAux) - Math.Log10(elGrafico.EjeX.ValorMinAux) + 1, Math.Log10(elGrafico.EjeX.ValorMax))
+                        elGrafico.EjeX.ZoomMax = fMin(Of Double)(Math.Log10(elGrafico.EjeX.ZoomMin) + Math.Log10(elGrafico.EjeX.ValorMaxAux) - Math.Log10(elGrafico.EjeX.ValorMinAux) + 1, Math.Log10(elGrafico.EjeX.ValorMax))
                         elGrafico.EjeX.ZoomMax = Math.Pow(10, elGrafico.EjeX.ZoomMax)
                     Else
                         ' The linear zoom-out centres on the midpoint of the two points and shows
@@ -143,7 +143,7 @@ Public Module funGraficos
                             elGrafico.EjeY.ZoomMin = fMax(Of Double)(Math.Log10(elGrafico.EjeY.ValorMinAux) - 1, Math.Log10(0.001F))
                             elGrafico.EjeY.ZoomMin = Math.Pow(10, elGrafico.EjeY.ZoomMin)
                         End If
-                        elGrafico.EjeY.ZoomMax = fMin(Of Double)(elGrafico.EjeY.ZoomMin + Math.Log10(elGrafico.EjeY.ValorMaxAux) - Math.Log10(elGrafico.EjeY.ValorMinAux) + 1, Math.Log10(elGrafico.EjeY.ValorMax))
+                        elGrafico.EjeY.ZoomMax = fMin(Of Double)(Math.Log10(elGrafico.EjeY.ZoomMin) + Math.Log10(elGrafico.EjeY.ValorMaxAux) - Math.Log10(elGrafico.EjeY.ValorMinAux) + 1, Math.Log10(elGrafico.EjeY.ValorMax))
                         elGrafico.EjeY.ZoomMax = Math.Pow(10, elGrafico.EjeY.ZoomMax)
                     Else
                         minY = (minY + maxY) / 2
