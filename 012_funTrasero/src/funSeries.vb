@@ -1250,19 +1250,24 @@ Public Module funSeries
         If laTabla IsNot Nothing AndAlso laTabla.Rows.Count > 0 Then
 
             laFila = laTabla.Rows(0)
+            For Each laFila In laTabla.Rows
+                If Not IsDBNull(laFila(0)) Then Exit For
+            Next
             laColumna = laTabla.Columns(0)
             miTipoFecha = laColumna.DataType
 
-            If miTipoFecha Is Type.GetType("System.DateTime") Then
-                laFecha = CDate(laFila(0))
-            Else
-                ' A first column that is not a date is taken as a year and becomes 1 January of
-                ' that year. Day and month are both 1, so the culture's day/month order does not
-                ' matter.
-                laFecha = CDate("1/1/" & laFila(0).ToString)
-            End If
+            If Not IsDBNull(laFila(0)) Then
+                If miTipoFecha Is Type.GetType("System.DateTime") Then
+                    laFecha = CDate(laFila(0))
+                Else
+                    ' A first column that is not a date is taken as a year and becomes 1 January of
+                    ' that year. Day and month are both 1, so the culture's day/month order does not
+                    ' matter.
+                    laFecha = CDate("1/1/" & laFila(0).ToString)
+                End If
 
-            miSerie.FechaInicio = laFecha
+                miSerie.FechaInicio = laFecha
+            End If
 
             laColumna = laTabla.Columns(1)
 
@@ -1360,7 +1365,7 @@ Public Module funSeries
         Dim fechaAux As Date
         Dim nAux As Integer
         Dim linea As String
-        Dim lector As IO.StreamReader
+        Dim lector As IO.StreamReader = Nothing
 
         cabecera = Nothing
 
@@ -1478,6 +1483,8 @@ Public Module funSeries
 
         Catch ex As Exception
             Return Nothing
+        Finally
+            If lector IsNot Nothing Then lector.Close()
         End Try
 
         Return cabecera
@@ -2251,7 +2258,7 @@ TheEnd:
         '---- casos de tratamientos que no lo sea de la serie inicial
         For i = nIndexIni To nIndexFin
 
-            fechadeSeparaAuxAnt = DateAdd(intervaloFecha(esaSerieTempo.TratamientoTemporal), i - 1, fechadeSeparaAux)
+            fechadeSeparaAuxAnt = DateAdd(intervaloFecha(esaSerieTempo.TratamientoTemporal), i - 1, esaSerieTempo.FechaInicio)
 
             Select Case _tratamiento
 
