@@ -207,6 +207,7 @@ Friend Class frmDatosInterpreta
         If esaInterpreta.MODO = funSLUG.funDeclara.metodo_interpreta.AltaConduc Then
             If esaInterpreta.LE <= 0 Then
                 MessageBox.Show(funGene.funExtensiones.ToUpperFirst(funGene.funDeclara.APLI_GENE_ITEM_ERROR) + " Le <= 0", funGene.funDeclara.APLI_GENE_AVISO37, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Function
             End If
         End If
         bResulta = True
