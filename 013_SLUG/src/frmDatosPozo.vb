@@ -345,9 +345,8 @@ Friend Class frmDatosPozo
         ' LosEnsayos plus one; cambiaLinea, mnuPop and cambiaItemLista all rely on this.
         miReg.Item("Item") = nReg + 1
         miReg.Item("Nombre") = eseItem.Nombre
-        ' The column is typed Date, so the formatted text is converted back when stored and only
-        ' the day is kept.
-        miReg.Item("Fecha") = Format(eseItem.FechaInicio, "dd/MM/yyyy")
+        ' The column is typed Date, so the date is stored directly and only the day is kept.
+        miReg.Item("Fecha") = eseItem.FechaInicio.Date
         miReg.Item("TramoDesde") = eseItem.nIniTramo
         miReg.Item("TramoHasta") = eseItem.nFinTramo
 
@@ -415,7 +414,7 @@ Friend Class frmDatosPozo
         Dim eResp As MsgBoxResult
         Dim eseItem As clsEnsayoSlug
 
-        If InterCerrado(0, nIndex, miTabla.Rows.Count) Then
+        If InterCerrado(0, nIndex, miTabla.Rows.Count - 1) Then
             eseItem = esePozo.LosEnsayos(nIndex)
             sMsj = APLI_TRASERO_AVISO105_1b & eseItem.Nombre & _
                 APLI_TRASERO_AVISO105_2
@@ -567,7 +566,7 @@ Friend Class frmDatosPozo
             If CInt(miReg.Item("Item")) = eseItem.IDE Then
                 miReg.BeginEdit()
                 miReg.Item("Nombre") = eseItem.Nombre
-                miReg.Item("Fecha") = Format(eseItem.FechaInicio, "dd/MM/yyyy")
+                miReg.Item("Fecha") = eseItem.FechaInicio.Date
                 miReg.Item("TramoDesde") = eseItem.nIniTramo
                 miReg.Item("TramoHasta") = eseItem.nFinTramo
                 miReg.EndEdit()
@@ -663,10 +662,11 @@ Friend Class frmDatosPozo
 
             'eliminar
             Case 14
-                quitaItem(nFil)
-                nDestino = nFil - 1
-                nTot -= 1
-                bHayCambios = True
+                If quitaItem(nFil) Then
+                    nDestino = nFil - 1
+                    nTot -= 1
+                    bHayCambios = True
+                End If
 
             'eliminartodos
             Case 21
