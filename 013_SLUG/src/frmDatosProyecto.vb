@@ -331,10 +331,10 @@ Friend Class frmDatosProyecto
         Dim resp As MsgBoxResult
 
         ' nIndex is a 0-based row position and is also used as the LosPozos index.
-        If InterCerrado(0, nIndex, miTabla.Rows.Count) Then
+        If InterCerrado(0, nIndex, miTabla.Rows.Count - 1) Then
             eseItem = eseProyecto.LosPozos(nIndex)
             msg = APLI_TRASERO_AVISO105_1b & eseItem.Nombre & APLI_TRASERO_AVISO105_2
-            resp = MsgBox(msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, APLI_GENE_ITEM_CONFIRMAR)
+            resp = MsgBox(msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
             If resp = MsgBoxResult.Yes Then
                 ' The row is removed and the rest renumbered, then the well is removed from the
                 ' list. Pozo therefore stays 1..n, and row k still maps to LosPozos(k - 1).
@@ -571,10 +571,11 @@ Friend Class frmDatosProyecto
                     RaiseEvent VerPozo(eseItem)
                 End If
             Case IFormuPop.tnPop.nBiQuitar
-                Call quitaItem(k)
-                i = k - 1
-                j = j - 1
-                Me.bHayCambios = True
+                If quitaItem(k) Then
+                    i = k - 1
+                    j = j - 1
+                    Me.bHayCambios = True
+                End If
             Case IFormuPop.tnPop.nBiQuitarTodos
                 ' The list and the table are cleared together to keep them in step.
                 eseProyecto.LosPozos.Clear()
@@ -744,14 +745,22 @@ Friend Class frmDatosProyecto
                         ' A month outside 1 to 12 makes the Date constructor throw. So does a
                         ' month too short for the stored day, as with day 31 and month 4. The year
                         ' is kept.
-                        If IsNumeric(miObjeto.Text) Then _
-                            eseProyecto.Fecha = New Date(eseProyecto.Fecha.Year, CInt(txtDatos_16.Text), eseProyecto.Fecha.Day)
+                        Try
+                            If IsNumeric(miObjeto.Text) Then _
+                                eseProyecto.Fecha = New Date(eseProyecto.Fecha.Year, CInt(txtDatos_16.Text), eseProyecto.Fecha.Day)
+                        Catch ex As Exception
+                            miObjeto.Text = eseProyecto.Fecha.Month.ToString
+                        End Try
 
                     Case IFormuChild.tnCamposTexto.nFecha_Year
                         ' The year must be 1 to 9999. A stored 29 February combined with a
                         ' non-leap year throws.
-                        If IsNumeric(miObjeto.Text) Then _
-                        eseProyecto.Fecha = New Date(CInt(txtDatos_17.Text), eseProyecto.Fecha.Month, eseProyecto.Fecha.Day)
+                        Try
+                            If IsNumeric(miObjeto.Text) Then _
+                            eseProyecto.Fecha = New Date(CInt(txtDatos_17.Text), eseProyecto.Fecha.Month, eseProyecto.Fecha.Day)
+                        Catch ex As Exception
+                            miObjeto.Text = eseProyecto.Fecha.Year.ToString
+                        End Try
 
                     Case IFormuChild.tnCamposTexto.nClave
                         eseProyecto.sClave = txtDatos_18.Text
