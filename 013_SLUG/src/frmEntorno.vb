@@ -68,6 +68,7 @@ Public Class frmEntorno
             Case 1
                 If bSegui Then
 
+                    oDato.Focus()
                     ' The saved values come from aVar, which the LostFocus handlers fill, not from
                     ' the text boxes.
                     ITEMAX = aVar(1)
