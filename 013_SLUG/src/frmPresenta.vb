@@ -24,7 +24,7 @@ Public Class frmPresenta
         ' White pixels, including the form background, become see-through, so only the non-white
         ' parts of the logo show.
         Me.TransparencyKey = Me.BackColor
-        Me.Opacity = 25
+        Me.Opacity = 0.25
 
         Me.SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, BoundsSpecified.Location)
 
