@@ -33,27 +33,28 @@ Partial Public Class frmSlug
         With cmdBoton_2 'interpreta
             ' The report also requires Word; both need the interpretation window active with
             ' measurements or a constant-head test.
-            .Enabled = bHayWord And ActiveMdiChild Is fDatInter _
+            .Enabled = bHayWord And Not ActiveMdiChild Is Nothing AndAlso ActiveMdiChild Is fDatInter _
                 AndAlso Not fDatInter.Interpretacion Is Nothing AndAlso _
                 (fDatInter.Interpretacion.MiEnsayo.HayMedidas Or fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte)
         End With
         mnuProWord.Enabled = cmdBoton_2.Enabled
 
         With cmdBoton_22
-            .Enabled = ActiveMdiChild Is fDatInter _
+            .Enabled = Not ActiveMdiChild Is Nothing AndAlso ActiveMdiChild Is fDatInter _
                 AndAlso Not fDatInter.Interpretacion Is Nothing AndAlso _
                 (fDatInter.Interpretacion.MiEnsayo.HayMedidas Or fDatEnsayo.Ensayo.TipoEnsayo = funSLUG.funDeclara.tipo_ensayo.NivelCte)
         End With
         mnuHerOpti.Enabled = cmdBoton_22.Enabled
 
         ' Only tests with a type can be fixed.
-        mnuHerFijar.Enabled = ActiveMdiChild Is fDatInter _
+        mnuHerFijar.Enabled = Not ActiveMdiChild Is Nothing AndAlso ActiveMdiChild Is fDatInter _
                     AndAlso Not fDatInter.Interpretacion Is Nothing AndAlso _
                     (Not fDatEnsayo.Ensayo Is Nothing) AndAlso _
                     fDatEnsayo.Ensayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.None
 
         With cmdBoton_23
-            .Enabled = (ActiveMdiChild Is fDatEnsayo Or ActiveMdiChild Is fDatMedida Or ActiveMdiChild Is fDatInter) _
+            .Enabled = Not ActiveMdiChild Is Nothing AndAlso _
+                    (ActiveMdiChild Is fDatEnsayo Or ActiveMdiChild Is fDatMedida Or ActiveMdiChild Is fDatInter) _
                     AndAlso Not fDatEnsayo.Ensayo Is Nothing AndAlso _
                     fDatEnsayo.Ensayo.TipoEnsayo <> funSLUG.funDeclara.tipo_ensayo.None
         End With
