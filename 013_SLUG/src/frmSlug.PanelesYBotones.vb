@@ -99,6 +99,7 @@ Partial Public Class frmSlug
 
         If eseItem = -1 Then
             nItemActual = 1
+            eseItem = 1
         End If
 
         ' 0 means the item shown by the previous call.
