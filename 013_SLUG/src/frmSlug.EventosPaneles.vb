@@ -140,11 +140,12 @@ Partial Public Class frmSlug
                 Case 11
                     actualizaCapasPibe()
                     Dim fPibe As New frmVistaSimple(ProyectoActual.Vista)
+                    Try
                     ' The project takes the edited view only on OK; on Cancel it keeps its current
                     ' Vista.
                     If fPibe.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         ProyectoActual.Vista = fPibe.Vista
-                        ProyectoActual.HayCambios = ProyectoActual.HayCambios And fPibe.Vista.HayCambios
+                        ProyectoActual.HayCambios = ProyectoActual.HayCambios Or fPibe.Vista.HayCambios
                         If ProyectoActual.Vista.HayCambios Then
                             Dim unaCapaPozos As brimeTec.clsCapa
                             ' The wells layer is found by this info tag; when no layer carries it,
@@ -167,11 +168,13 @@ Partial Public Class frmSlug
                     End If
                     ' A form shown with ShowDialog is not disposed when it closes, so it is
                     ' released here on both OK and Cancel.
+                    Finally
                     fPibe.Close()
                     fPibe.Dispose()
+                    End Try
             End Select
         Catch ex As Exception
-
+            MessageBox.Show(Me, ex.Message, APLI_GENE_AVISO1, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
