@@ -19,6 +19,8 @@ Public Module funMain
         Dim sActual As String = ""
         Dim sTextoExt As String = ""
 
+        On Error GoTo fallo
+
         bVerAcercaDe = True
 
         '' Iniciar-mensaje
@@ -88,7 +90,7 @@ Public Module funMain
             ' The working folder falls back to the manual's folder, one level up when that folder
             ' is Datos, e.g. "C:\App\Datos\" becomes "C:\App\".
             dirTrabajo = oManual.PathBarra
-            If dirTrabajo.Substring(dirTrabajo.Length - 6).ToLower = "datos\" Then
+            If dirTrabajo.Length >= 6 AndAlso dirTrabajo.Substring(dirTrabajo.Length - 6).ToLower = "datos\" Then
                 dirTrabajo = dirTrabajo.Substring(0, dirTrabajo.Length - 6)
             End If
         End If
@@ -173,8 +175,8 @@ Public Module funMain
 
         ' Fechas Iniciales
         fIni = "01/01/1950"
-        ' The end date is one year after today, as dd/MM/yyyy.
-        fFin = Format(DateAdd(DateInterval.Year, 1, Now()), "dd/MM/yyyy")
+        ' The end date is one year after today.
+        fFin = DateAdd(DateInterval.Year, 1, Today)
 
         '' CARGAR INDICATIVO PARA TODOS LOS ESPACIOS DE NOMBRES DE LA DLL
         cargaVariables()
