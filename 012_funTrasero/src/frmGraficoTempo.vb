@@ -566,9 +566,10 @@ Public Class frmGraficoTempo
 
     Private Sub Lista_0_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lista_0.MouseDoubleClick
         ' Returns when the chart has no series.
-        If miGrafico.Count <= 0 Then Exit Sub
+        If miGrafico Is Nothing OrElse miGrafico.Count <= 0 Then Exit Sub
 
         Dim oIte As Object = Lista_0.SelectedItem
+        If oIte Is Nothing Then Exit Sub
         Dim nItem As Integer = Lista_0.Items.IndexOf(oIte)
 
         Dim oSerie As clsRepresentaSerie = CType(miGrafico.Enumera(nItem), clsRepresentaSerie)
@@ -703,6 +704,10 @@ Public Class frmGraficoTempo
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton2.Click
+        ' The tool bar button takes no focus, so the text boxes are read here as on leaving them.
+        txtDatos_0_LostFocus(txtDatos_0, EventArgs.Empty)
+        txtDatos_1_LostFocus(txtDatos_1, EventArgs.Empty)
+        txtDatos_2_LostFocus(txtDatos_2, EventArgs.Empty)
         cambiaRotulos(True, True)
     End Sub
 
