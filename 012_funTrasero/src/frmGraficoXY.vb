@@ -24,7 +24,8 @@ Public Class frmGraficoXY
         End Get
         Set(ByVal value As clsGrafico)
             miGrafico = value
-            cargaGrafico()
+            miGrafico.Lienzo = picMapa
+            refrescar()
         End Set
     End Property
 
@@ -97,7 +98,7 @@ Public Class frmGraficoXY
                 Me.Cursor = Windows.Forms.Cursors.WaitCursor
                 Dim elBmp As Bitmap = New Bitmap(picMapa.Width, picMapa.Height)
                 Dim G As Graphics = preparaLienzo(elBmp, False)
-                If bRedibujaVista Then
+                If bRedibujaVista AndAlso miGrafico IsNot Nothing Then
                     G.Clear(picMapa.BackColor)
                     miGrafico.dibujarClase(G, New Rectangle(0, 0, picMapa.Width, picMapa.Height), bRedibujaVista, 0, 1)
                 End If
@@ -266,6 +267,7 @@ Public Class frmGraficoXY
     ''' redraw so that hidden series no longer set the scale.
     ''' </summary>
     Private Sub cambiaVisualización()
+        If miGrafico Is Nothing Then Exit Sub
         Dim eItem As clsRepresentaSerie
         For i As Integer = 0 To Lista_0.Items.Count - 1
             eItem = miGrafico.Enumera(i)
@@ -556,8 +558,9 @@ Public Class frmGraficoXY
         Dim ePosicion As Integer
         Dim vItem As clsRepresentaSerie
 
-        If miGrafico.Count <= 0 Then Exit Sub
+        If miGrafico Is Nothing OrElse miGrafico.Count <= 0 Then Exit Sub
         eElObjeto = Lista_0.SelectedItem
+        If eElObjeto Is Nothing Then Exit Sub
 
         ePosicion = Lista_0.Items.IndexOf(eElObjeto)
         vItem = miGrafico.Enumera(ePosicion)
@@ -683,9 +686,15 @@ Public Class frmGraficoXY
 
         ' The page settings are kept for later previews only when the preview is closed with OK.
         If dlgResult = DialogResult.OK Then PageSettingsGrafico = miVistaPrevia.miPageSettings
+        miVistaPrevia.Dispose()
+        printDocument1.Dispose()
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
+        ' The tool bar button takes no focus, so the text boxes are read here as on leaving them.
+        txtDatos_0_LostFocus(txtDatos_0, EventArgs.Empty)
+        txtDatos_1_LostFocus(txtDatos_1, EventArgs.Empty)
+        txtDatos_2_LostFocus(txtDatos_2, EventArgs.Empty)
         cambiaRotulos()
     End Sub
 
