@@ -25,6 +25,7 @@ Partial Public Class frmDepuraSerie
             Dim bru As Brush
             bru = funRelleno.devuelveBrocha(.ClientRectangle, funRelleno.tipoGradiente.Vertical, Color.FromArgb(192, 192, 192), Color.FromArgb(64, 64, 64), False, 20)
             g.FillRectangle(bru, .ClientRectangle)
+            bru.Dispose()
 
             g.Dispose()
         End With
