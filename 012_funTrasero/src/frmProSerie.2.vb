@@ -275,8 +275,8 @@ Public Class frmProSerie
                 MsgBox(APLI_TRASERO_AVISO110) : bValido = False
             End If
 
-            fInicio = redondeaFecha(fInicio, _miSerie.TratamientoTemporal, True)
-            fFin = redondeaFecha(fFin, _miSerie.TratamientoTemporal, False)
+            fInicio = redondeaFecha(fInicio, nTratamiento, True)
+            fFin = redondeaFecha(fFin, nTratamiento, False)
             'aquí han de ir las comprobaciones de integridad
             If bValido Then
                 If Not nombresNoValidos Is Nothing AndAlso nombresNoValidos.Contains(txtDatos_0.Text) Then
@@ -290,7 +290,7 @@ Public Class frmProSerie
                 ' and type. Otherwise only the name and start date of the existing series are
                 ' replaced.
                 If deEscritura Then
-                    _miSerie = New clsSerieDatosTempo(txtDatos_0.Text, DateTimePicker_1.Value, DateTimePicker_2.Value, nTratamiento, 1)
+                    _miSerie = New clsSerieDatosTempo(txtDatos_0.Text, fInicio, fFin, nTratamiento, 1)
                     _miSerie.TipoSerieTemporal = nTipoSerie
                     _miSerie.TipoValor = nTipoValor
                 Else
@@ -333,8 +333,8 @@ Public Class frmProSerie
         miPicker = sender : nInd = getIndex(miPicker.Name)
         fFecha = miPicker.Value
         ' The third argument is True only for the start picker (index 1). Rounding uses the
-        ' series' stored time step, not the one currently selected in the dialog.
-        miPicker.Value = redondeaFecha(fFecha, _miSerie.TratamientoTemporal, nInd = 1)
+        ' time step currently selected in the dialog.
+        miPicker.Value = redondeaFecha(fFecha, nTratamiento, nInd = 1)
         DaButi()
     End Sub
 
@@ -424,7 +424,7 @@ Public Class frmProSerie
         Else
             txtDatos_2.Text = _miSerie.X_UTM.ToString
         End If
-        If _miSerie.Y_UTM < 100000 Then
+        If _miSerie.Y_UTM < 1000000 Then
             txtDatos_3.Text = ""
         Else
             txtDatos_3.Text = _miSerie.Y_UTM.ToString
