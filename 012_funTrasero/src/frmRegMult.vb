@@ -331,4 +331,14 @@ Public Class frmRegMult
     DaButi()
   End Sub
 
+  Private Sub ListBox1_ItemCheck(ByVal sender As System.Object, _
+                            ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListBox1.ItemCheck
+    ' CheckedIndices is updated only after ItemCheck returns, so the check is deferred.
+    Me.BeginInvoke(New MethodInvoker(AddressOf ComprobarMarcas))
+  End Sub
+
+  Private Sub ComprobarMarcas()
+    DaButi()
+  End Sub
+
 End Class
