@@ -176,7 +176,7 @@ Partial Class frmRegMult
         '
         Me.btnSel_0.BackColor = System.Drawing.Color.Transparent
         Me.btnSel_0.Cursor = System.Windows.Forms.Cursors.Default
-        Me.btnSel_0.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnSel_0.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSel_0.ForeColor = System.Drawing.Color.MediumBlue
         resources.ApplyResources(Me.btnSel_0, "btnSel_0")
         Me.btnSel_0.Name = "btnSel_0"
