@@ -114,6 +114,7 @@ Public Class frmImportarSerie
                 Dim ans As System.Windows.Forms.DialogResult = MessageBox.Show(APLI_GENE_AVISO93 + "." + vbCrLf + APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                 If ans = Windows.Forms.DialogResult.Yes Then
                     Call btnAceptar_Click(btnAceptar_1, e)
+                    Exit Sub
                 ElseIf ans = Windows.Forms.DialogResult.Cancel Then
                     bOtraVezNo = True
                     Exit Sub
