@@ -923,6 +923,7 @@ Public Class frmCurvasBomba
                 If nResp = Windows.Forms.DialogResult.Yes Then
                     ' Yes takes the accept path through a recursive call.
                     btnAceptar_Click(btnAceptar_1, e)
+                    Exit Sub
                 ElseIf nResp = Windows.Forms.DialogResult.Cancel Then
                     '' Hay algun error detectado y no me he salido,
                     '' entonces me salgo de la rutina de manera que hay que

@@ -110,6 +110,7 @@ Public Class frmSelFecha : Inherits braraZo.ctlFormRelleno
                 If bHayCambios Then
                     If MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO94, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = DialogResult.No Then
                         BAceptar_Click(BAceptar_1, e)
+                        Exit Sub
                     End If
                 End If
 
