@@ -132,12 +132,11 @@ Public Class frmAgrupaSerie
         DateTimePicker_1.Value = tempoOri.FechaInicio
         DateTimePicker_2.Value = tempoOri.FechaFinal
 
-        ' There is no case for año_hidro, so a source in hydrological years leaves no option
-        ' checked.
         Select Case elTratamiento
             Case Tratamiento_Temporal.diario : Me.optTipoDat_1.Checked = True
             Case Tratamiento_Temporal.mensual : Me.optTipoDat_2.Checked = True
             Case Tratamiento_Temporal.anual : Me.optTipoDat_3.Checked = True
+            Case Tratamiento_Temporal.año_hidro : Me.optTipoDat_4.Checked = True
         End Select
 
         txtDatos_1.Text = tempoOri.Intervalo.ToString
@@ -161,6 +160,7 @@ Public Class frmAgrupaSerie
             Case Tratamiento_Temporal.diario : Me.optTipoDat_11.Checked = True
             Case Tratamiento_Temporal.mensual : Me.optTipoDat_12.Checked = True
             Case Tratamiento_Temporal.anual : Me.optTipoDat_13.Checked = True
+            Case Tratamiento_Temporal.año_hidro : Me.optTipoDat_14.Checked = True
         End Select
 
         txtDatos_11.Text = tempoOri.Intervalo.ToString
