@@ -687,13 +687,13 @@ Public Class frmSerieDesdeBDA
                         If Me.eseRecArea.Area > 0 Then
 
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM >= " & Me.eseRecArea.xMin
+                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM >= " & Me.eseRecArea.xMin.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM <= " & Me.eseRecArea.xMax
+                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM <= " & Me.eseRecArea.xMax.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM >= " & Me.eseRecArea.yMin
+                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM >= " & Me.eseRecArea.yMin.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM <= " & Me.eseRecArea.yMax
+                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM <= " & Me.eseRecArea.yMax.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " "
                         End If
                     End If
@@ -872,13 +872,13 @@ Public Class frmSerieDesdeBDA
                         If Me.eseRecArea.Area > 0 Then
 
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM >= " & Me.eseRecArea.xMin
+                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM >= " & Me.eseRecArea.xMin.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM <= " & Me.eseRecArea.xMax
+                            sSQL = sSQL & "CL_EST_CLIMAT.X_UTM <= " & Me.eseRecArea.xMax.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM >= " & Me.eseRecArea.yMin
+                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM >= " & Me.eseRecArea.yMin.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " AND "
-                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM <= " & Me.eseRecArea.yMax
+                            sSQL = sSQL & "CL_EST_CLIMAT.Y_UTM <= " & Me.eseRecArea.yMax.ToString(Globalization.CultureInfo.InvariantCulture)
                             sSQL = sSQL & " "
                         End If
                     End If
@@ -947,13 +947,13 @@ Public Class frmSerieDesdeBDA
                         Select Case nSelPorArea
                             Case 1
                                 sSQL += "WHERE "
-                                sSQL += "TOMA.X_UTM >= " & Me.eseRecArea.xMin
+                                sSQL += "TOMA.X_UTM >= " & Me.eseRecArea.xMin.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.X_UTM <= " & Me.eseRecArea.xMax
+                                sSQL += "TOMA.X_UTM <= " & Me.eseRecArea.xMax.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.Y_UTM >= " & Me.eseRecArea.yMin
+                                sSQL += "TOMA.Y_UTM >= " & Me.eseRecArea.yMin.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " AND "
-                                sSQL += "TOMA.Y_UTM <= " & Me.eseRecArea.yMax
+                                sSQL += "TOMA.Y_UTM <= " & Me.eseRecArea.yMax.ToString(Globalization.CultureInfo.InvariantCulture)
                                 sSQL += " "
                             Case 2
                                 sSQL += "WHERE "
