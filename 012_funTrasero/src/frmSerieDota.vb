@@ -273,7 +273,7 @@ Public Class frmSerieDota
 					txt.SelectionStart = txt.TextLength
 				End If
 			Case Keys.C
-				If e.Control Then
+				If e.Control AndAlso txtVol(ind).Text <> "" Then
 					Clipboard.SetText(txtVol(ind).Text)
 				End If
 		End Select
