@@ -170,7 +170,7 @@ Partial Public Class frmSerieDota
 
 #Region "recogemos los datos"
       _miSerie.Nombre = txtDatos_0.Text
-      _miSerie.FechaInicio = DateTimePicker_1.Value
+      _miSerie.FechaInicio = dIni
 
       Dim iLong As Integer
       ' Period count includes both ends. With a monthly interval, October to the next September
