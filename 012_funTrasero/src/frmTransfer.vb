@@ -724,7 +724,7 @@ Partial Public Class frmTransfer
             frmTabla.Dispose()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
