@@ -349,7 +349,7 @@ Public Class frmTransfer
                 (ComboBox_0.SelectedIndex < 0) Then DaButi = False
         End If
         '
-        If bConCalculos And (_miSerieLLU Is Nothing Or _miSerieINF Is Nothing) Then DaButi = False
+        If bConCalculos And (Not bCalculosOK Or _miSerieLLU Is Nothing Or _miSerieINF Is Nothing) Then DaButi = False
         '
         btnRun_0.Enabled = bConCalculos AndAlso _
                             (ComboBox_3.Items.Count > 0 And ComboBox_3.SelectedIndex >= 0) AndAlso _
@@ -630,7 +630,7 @@ Public Class frmTransfer
                         sObserv = ""
                         '
                         sM = ""
-                        sM &= txtCombo_1.Text & ": " & _miSerieLLU.Nombre & ". "
+                        sM &= Label9.Text & ": " & _miSerieLLU.Nombre & ". "
                         sM &= lblRotulo_5.Text & ": " & aValores(10).ToString & ". "
                         '
                         sObserv = "INF ->" & vbCrLf & sM
