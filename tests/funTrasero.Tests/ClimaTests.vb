@@ -1,0 +1,33 @@
+Imports funTrasero
+Imports funTrasero.funDeclara
+
+Public Class ClimaTests
+    ' Thirty months of temperatures repeating every year, January at tEnero, ETP by Thornthwaite at 40°.
+    Private Shared Function Etp(ByVal tEnero As Single) As clsSerieDatosTempo
+        Dim v(30) As Single
+        For i As Integer = 1 To 30 : v(i) = CSng(12 - 10 * Math.Cos((i - 1) * Math.PI / 6)) : Next
+        v(1) = tEnero : v(13) = tEnero : v(25) = tEnero
+        Dim temp As New clsSerieDatosTempo("Temperatura", #1/1/2000#, v, Tratamiento_Temporal.mensual)
+        Dim serieEtp As New clsSerieDatosTempo("ETP", #1/1/2000#, #6/1/2002#, Tratamiento_Temporal.mensual)
+        Assert.True(funClima.calculaETP(temp, temp, 40, serieEtp))
+        Return serieEtp
+    End Function
+
+    ' A January below zero gives no ETP, like one at zero, and leaves the months after it as they were.
+    <Fact>
+    Public Sub UnMesBajoCeroNoDesplazaLosSiguientes()
+        Dim bajoCero = Etp(-2), cero = Etp(0)
+        For i As Integer = 1 To 30
+            Assert.Equal(cero(i), bajoCero(i))
+        Next
+    End Sub
+
+    ' The half year after the last whole year takes that year's exponent: same temperatures, same ETP.
+    <Fact>
+    Public Sub ElAnoIncompletoUsaElExponenteDelAnterior()
+        Dim serieEtp = Etp(2)
+        For i As Integer = 25 To 30
+            Assert.Equal(serieEtp(i - 12), serieEtp(i))
+        Next
+    End Sub
+End Class
