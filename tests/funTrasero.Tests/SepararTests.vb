@@ -24,4 +24,13 @@ Public Class SepararTests
         Assert.Equal(500.0F, v(2))
         Assert.Equal(-9999.0F, v(3))
     End Sub
+
+    ' Split to days from its second year, 2000: the leap year's 366 days share its total of 366.
+    <Fact>
+    Public Sub UnAnoTrasElInicioSeSeparaEnSusDias()
+        Dim s As New clsSerieDatosTempo("Aportación", #1/1/1999#, New Single() {0, 365, 366}, Tratamiento_Temporal.anual)
+        Dim v = funSeries.valoresSeparar(s, #1/1/2000#, #1/1/2000#, Tratamiento_Temporal.diario, 1)
+        Assert.Equal(366, UBound(v))
+        Assert.Equal(1.0F, v(1))
+    End Sub
 End Class
