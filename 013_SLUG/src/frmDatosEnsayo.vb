@@ -455,10 +455,10 @@ Friend Class frmDatosEnsayo
         Dim sMsg As String
         Dim eseItem As funSLUG.clsInterpretaSlug
 
-        If funGene.funMates.InterCerrado(0, nIndex, miTabla.Rows.Count) Then
+        If funGene.funMates.InterCerrado(0, nIndex, miTabla.Rows.Count - 1) Then
             eseItem = eseEnsayo.LasInterpretaciones.Item(nIndex)
             sMsg = funTrasero.funDeclara.APLI_TRASERO_AVISO105_1b & eseItem.Nombre & funTrasero.funDeclara.APLI_TRASERO_AVISO105_2
-            eRes = MsgBox(sMsg, vbYesNo Or vbCritical Or vbQuestion, funGene.funDeclara.APLI_GENE_ITEM_CONFIRMAR)
+            eRes = MsgBox(sMsg, vbYesNo Or vbQuestion, funGene.funDeclara.APLI_GENE_ITEM_CONFIRMAR)
             If eRes = vbYes Then
                 miTabla.Rows.RemoveAt(nIndex)
                 renumeraItems()
@@ -713,10 +713,11 @@ Friend Class frmDatosEnsayo
 					RaiseEvent VerItem(eseItem)
 				End If
 			Case 14 'Quitar interpretacion
-				quitaItem(nCurrFil)
-				nCurrCol = nCurrFil - 1
-				nLastFil -= 1
-                bHayCambios = True
+				If quitaItem(nCurrFil) Then
+					nCurrCol = nCurrFil - 1
+					nLastFil -= 1
+					bHayCambios = True
+				End If
 			Case 21 'Quitar todos
                 ' The test's list and the table are both emptied before QuitarTodos is raised, so
                 ' listeners see an empty test.
