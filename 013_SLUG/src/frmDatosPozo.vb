@@ -418,7 +418,7 @@ Friend Class frmDatosPozo
             eseItem = esePozo.LosEnsayos(nIndex)
             sMsj = APLI_TRASERO_AVISO105_1b & eseItem.Nombre & _
                 APLI_TRASERO_AVISO105_2
-            eResp = MsgBox(sMsj, MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
+            eResp = MsgBox(sMsj, MsgBoxStyle.YesNo + MsgBoxStyle.Question, APLI_GENE_ITEM_CONFIRMAR)
             If eResp = MsgBoxResult.Yes Then
                 ' The row is removed and the rest are renumbered before the test leaves the well,
                 ' keeping Item consecutive from 1.
