@@ -28,10 +28,11 @@ Public Class PanelesTests
     End Function
 
     Private Shared Function Panel(nombre As String, elProyecto As clsProyectoSlugTest, ByRef grid As DataGridView) As Form
-        ' The date range that Main sets before any panel opens.
+        ' The date range and the data file that Main sets before any panel opens.
         Dim declara = GetType(SLUG.frmSlug).Assembly.GetType("SLUG.funDeclara")
         declara.GetField("fIni").SetValue(Nothing, #1/1/1950#)
         declara.GetField("fFin").SetValue(Nothing, Today.AddYears(1))
+        declara.GetField("oArchiBD").SetValue(Nothing, New funGene.clsArchivo())
         Dim papa As New Form With {.IsMdiContainer = True}
         papa.Show()
         Dim tipo = GetType(SLUG.frmSlug).Assembly.GetType("SLUG." & nombre)
@@ -362,6 +363,88 @@ Public Class PanelesTests
             Next
             Assert.Equal("0" & coma & "1", txt.Text)
         Next
+        papa.Dispose()
+    End Sub
+
+    ' Quitar on the only row of the project, well and test panels, answered No: the row stays
+    ' alone and the panel has nothing to save.
+    <Fact>
+    Public Sub Quitar_respondido_No_no_cambia_nada()
+        Using responde As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler responde.Tick, Sub()
+                                          For Each d In Application.OpenForms.Cast(Of Form).Where(Function(m) m.GetType.Name = "MessageBoxForm").ToList()
+                                              d.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick()
+                                          Next
+                                      End Sub
+            For Each nombre In {"frmDatosProyecto", "frmDatosPozo", "frmDatosEnsayo"}
+                Dim grid As DataGridView = Nothing
+                Dim f = Panel(nombre, Proyecto(), grid)
+                CType(f, funGene.funDeclara.IFormuPop).mnuPop(14)
+                Assert.Equal(1, grid.Rows.Count)
+                Assert.False(CType(f, funGene.funDeclara.IFormuChild).HayCambios, nombre)
+                f.MdiParent.Dispose()
+            Next
+        End Using
+    End Sub
+
+    ' A test started on 25 December, shown in the well panel under a month-first culture.
+    <Fact>
+    Public Sub Pozo_muestra_la_fecha_del_ensayo_con_cultura_de_mes_primero()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Dim elProyecto = Proyecto()
+            CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0).FechaInicio = #12/25/2024 10:30:00 AM#
+            Dim grid As DataGridView = Nothing
+            Dim f = Panel("frmDatosPozo", elProyecto, grid)
+            Assert.Equal(#12/25/2024#, CDate(grid.Rows(0).Cells("Fecha").Value))
+            f.MdiParent.Dispose()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
+    ' The project's date 31 January, its month typed as 4 (April has no 31st) and the box left:
+    ' the date stays and the box shows its month again.
+    <Fact>
+    Public Sub Proyecto_mes_sin_el_dia_guardado_deja_la_fecha()
+        Dim elProyecto = Proyecto()
+        elProyecto.Fecha = #1/31/2020#
+        Dim grid As DataGridView = Nothing
+        Dim f = Panel("frmDatosProyecto", elProyecto, grid)
+        CType(f, funGene.funDeclara.IFormuChild).MeMeto = True
+        Dim txt = CType(f.Controls.Find("txtDatos_16", True)(0), TextBox)
+        Dim foco = Sub(metodo As String) GetType(Control).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txt, {EventArgs.Empty})
+        foco("OnGotFocus")
+        txt.Text = "4"
+        foco("OnLostFocus")
+        Assert.Equal(#1/31/2020#, elProyecto.Fecha)
+        Assert.Equal("1", txt.Text)
+        f.MdiParent.Dispose()
+    End Sub
+
+    ' A high-conductivity interpretation with Le = 0 does not pass the panel's check, so no fit
+    ' divides by it.
+    <Fact>
+    Public Sub Interpretacion_de_alta_conductividad_con_Le_cero_no_pasa_la_comprobacion()
+        Dim elProyecto = Proyecto()
+        Dim ensayo As clsEnsayoSlug = CType(elProyecto.LosPozos(0), clsPozoEnsayo).LosEnsayos(0)
+        ensayo.LI = 2 : ensayo.RW = 0.1F
+        ensayo.LasInterpretaciones(0).MODO = metodo_interpreta.AltaConduc
+        ensayo.LasInterpretaciones(0).LE = 0
+        Dim papa As New Form With {.IsMdiContainer = True}
+        papa.Show()
+        Dim f = CType(Activator.CreateInstance(GetType(SLUG.frmSlug).Assembly.GetType("SLUG.frmDatosInterpreta"), papa, 5, New Point(0, 0)), Form)
+        f.Show()
+        CType(f, funGene.funDeclara.IFormuChild).meteDatos(elProyecto)
+        Using responde As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler responde.Tick, Sub()
+                                          For Each d In Application.OpenForms.Cast(Of Form).Where(Function(m) m.GetType.Name = "MessageBoxForm").ToList()
+                                              d.Controls.OfType(Of Button).First.PerformClick()
+                                          Next
+                                      End Sub
+            Assert.False(CType(f, funGene.funDeclara.IFormuChild).comprobar())
+        End Using
         papa.Dispose()
     End Sub
 End Class
