@@ -334,11 +334,7 @@ Public Class frmRegMult
   Private Sub ListBox1_ItemCheck(ByVal sender As System.Object, _
                             ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListBox1.ItemCheck
     ' CheckedIndices is updated only after ItemCheck returns, so the check is deferred.
-    Me.BeginInvoke(New MethodInvoker(AddressOf ComprobarMarcas))
-  End Sub
-
-  Private Sub ComprobarMarcas()
-    DaButi()
+    Me.BeginInvoke(New MethodInvoker(AddressOf DaButi))
   End Sub
 
 End Class

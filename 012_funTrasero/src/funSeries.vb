@@ -1249,7 +1249,6 @@ Public Module funSeries
 
         If laTabla IsNot Nothing AndAlso laTabla.Rows.Count > 0 Then
 
-            laFila = laTabla.Rows(0)
             For Each laFila In laTabla.Rows
                 If Not IsDBNull(laFila(0)) Then Exit For
             Next
