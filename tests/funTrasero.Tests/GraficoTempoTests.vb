@@ -9,25 +9,8 @@ Public Class GraficoTempoTests
         If Not conEjeTemporal Then
             For Each c As funGene.clsCampo In tabla.camposTabla(False) : c.ParaEjeTemporal = False : Next
         End If
-        Dim errores As New List(Of Exception)
-        Dim anota As Threading.ThreadExceptionEventHandler = Sub(s, e) errores.Add(e.Exception)
-        AddHandler Application.ThreadException, anota
-        Try
-            Dim periodo As New funDeclara.ListadoSeriesTempo With {.FechaInicio = #1/1/2000#, .FechaFinal = #12/1/2001#, .TratamientoTemporal = funDeclara.Tratamiento_Temporal.mensual, .Intervalo = 1}
-            Using f As New frmGraficoTempo("Lluvia", 1, "Fecha", "mm", tabla, periodo)
-                f.ShowInTaskbar = False
-                Try
-                    f.Show() : Application.DoEvents()
-                    usa(f)
-                    For i As Integer = 1 To 5 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-                Catch ex As Exception
-                    errores.Add(ex)
-                End Try
-            End Using
-        Finally
-            RemoveHandler Application.ThreadException, anota
-        End Try
-        Return errores
+        Dim periodo As New funDeclara.ListadoSeriesTempo With {.FechaInicio = #1/1/2000#, .FechaFinal = #12/1/2001#, .TratamientoTemporal = funDeclara.Tratamiento_Temporal.mensual, .Intervalo = 1}
+        Return FormsOpenTests.ErroresAlUsar(Function() New frmGraficoTempo("Lluvia", 1, "Fecha", "mm", tabla, periodo), usa)
     End Function
 
     ' A table with no field for the time axis gives no chart: the window still resizes and its series are

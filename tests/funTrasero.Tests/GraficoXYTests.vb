@@ -9,24 +9,7 @@ Public Class GraficoXYTests
         If Not conEjeX Then
             For Each c As funGene.clsCampo In tabla.camposTabla(False) : c.ParaEjeX = False : Next
         End If
-        Dim errores As New List(Of Exception)
-        Dim anota As Threading.ThreadExceptionEventHandler = Sub(s, e) errores.Add(e.Exception)
-        AddHandler Application.ThreadException, anota
-        Try
-            Using f As New frmGraficoXY("Lluvia", 1, "Mes", "mm", tabla, 0)
-                f.ShowInTaskbar = False
-                Try
-                    f.Show() : Application.DoEvents()
-                    usa(f)
-                    For i As Integer = 1 To 5 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-                Catch ex As Exception
-                    errores.Add(ex)
-                End Try
-            End Using
-        Finally
-            RemoveHandler Application.ThreadException, anota
-        End Try
-        Return errores
+        Return FormsOpenTests.ErroresAlUsar(Function() New frmGraficoXY("Lluvia", 1, "Mes", "mm", tabla, 0), usa)
     End Function
 
     ' A table with no field for the X axis gives no chart: the window still resizes, and its series are still
