@@ -28,4 +28,16 @@ Partial Public Module funCadenas
         Next
         Return ""
     End Function
+
+    ''' <summary>
+    ''' Removes the characters that the Like operator reads as patterns ([ ] # ? *), so that a text
+    ''' typed by the user can be searched literally inside "*...*".
+    ''' </summary>
+    Public Function quitaParaLike(ByVal sTexto As Object) As String
+        Dim sCad As String = If(sTexto Is Nothing OrElse IsDBNull(sTexto), "", CStr(sTexto))
+        For Each c As Char In "[]#?*"
+            sCad = sCad.Replace(c, "")
+        Next
+        Return sCad
+    End Function
 End Module

@@ -1,4 +1,4 @@
-' Cruce de recuadros que usan las funciones de topología de brimeTec.
+' Cruce de dos recuadros, y de un punto con un recuadro.
 Partial Public Module funTopo
 
     ''' <summary>
@@ -7,6 +7,11 @@ Partial Public Module funTopo
     Public Function interSect(ByVal rect1 As clsGeoRectangulo, ByVal rect2 As clsGeoRectangulo) As Boolean
         Return Not (rect1.xMax < rect2.xMin OrElse rect1.xMin > rect2.xMax OrElse
                     rect1.yMax < rect2.yMin OrElse rect1.yMin > rect2.yMax)
+    End Function
+
+    ''' <summary>True when the point (x, y) lies inside the rectangle, borders included.</summary>
+    Public Function interSect(ByVal x As Double, ByVal y As Double, ByVal elRectangulo As clsGeoRectangulo) As Boolean
+        Return x >= elRectangulo.xMin AndAlso x <= elRectangulo.xMax AndAlso y >= elRectangulo.yMin AndAlso y <= elRectangulo.yMax
     End Function
 
 End Module

@@ -1,5 +1,5 @@
-' Members that 006_funHidro calls on funGDI: the 16 basic colours, numbered 0-15 as the hatch
-' codes store them, and a small sample picture of a symbol.
+' The 16 basic colours, numbered 0-15 as the hatch codes store them, and a small sample
+' picture of a symbol.
 Partial Public Module funGDI
     Public aColoresBasicos() As String = {"Negro", "Azul", "Verde", "Cian", "Rojo", "Magenta", "Marrón", "Gris claro",
                                           "Gris oscuro", "Azul claro", "Verde claro", "Cian claro", "Rojo claro", "Magenta claro", "Amarillo", "Blanco"}

@@ -15,4 +15,8 @@ Partial Public Module funGDI
         If bFlechaIni Then pintaFlecha(g, miLapiz, scnPts(1), scnPts(0), nTam)
     End Sub
 
+    Sub pintaLinea(ByRef draw As System.Drawing.Graphics, ByVal nX1 As Single, ByVal nY1 As Single, ByVal nX2 As Single, ByVal nY2 As Single, ByVal miLapiz As System.Drawing.Pen)
+        draw.DrawLine(miLapiz, nX1, nY1, nX2, nY2)
+    End Sub
+
 End Module

@@ -1,10 +1,5 @@
-' Members that 004_funCroquis calls on funGDI: a straight line from two points given as
-' coordinates, and the number of lines a text takes when wrapped to a width.
+' A text wrapped to a width: the number of lines it takes, and clsTexto written in such a box.
 Partial Public Module funGDI
-    Sub pintaLinea(ByRef draw As System.Drawing.Graphics, ByVal nX1 As Single, ByVal nY1 As Single, ByVal nX2 As Single, ByVal nY2 As Single, ByVal miLapiz As System.Drawing.Pen)
-        draw.DrawLine(miLapiz, nX1, nY1, nX2, nY2)
-    End Sub
-
     ''' <summary>Lines that sTexto fills when written with miFuente in a box nAncho wide (at least 1).</summary>
     Function cuantasLineasTexto(ByVal draw As System.Drawing.Graphics, ByVal sTexto As String, ByVal nAncho As Single, ByVal miFuente As System.Drawing.Font) As Integer
         Dim nCaracteres, nLineas As Integer
