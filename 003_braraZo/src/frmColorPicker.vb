@@ -193,7 +193,7 @@ Public Class frmColorPicker
         ' The frame lies 2 pixels outside each edge: a 25-pixel swatch at (10, 10) gets a 29 by 29
         ' frame at (8, 8).
         Using p As New Pen(Color.Black, 2)
-            g.DrawRectangle(p, CInt(picPic.Left - 2), CInt(picPic.Top - 2), CInt(picPic.Width + 4), CInt(picPic.Height + 4))
+            g.DrawRectangle(p, picPic.Left - 2, picPic.Top - 2, picPic.Width + 4, picPic.Height + 4)
         End Using
         ' Para que se libere la memoria 
         g.Dispose()
