@@ -240,7 +240,7 @@ Partial Public Class clsSimbolo
         '************************************************************
         'Propiedades de dibujado del simbolo de la superfice
 
-        Me._Tipo = 0
+        Me._Tipo = TipoSimbolo.Punto
         'Propiedades para el renderizado del simbolo
         Me.nStyle = 0
         Me._Color = New clsColorSerializable(Color.Black)
