@@ -1157,6 +1157,9 @@ Public Module funDeclara
         Property HayCambios() As Boolean
 
         Function sePuedeCerrar() As Boolean
+        ''' <summary>
+        ''' A False result keeps the item open in confirCerrar.
+        ''' </summary>
         Function guardar() As Boolean
     End Interface
 
