@@ -372,8 +372,7 @@ Private mSelectedImage As Image
         Dim ctrl As Control
         Dim ctrlCollection As Control.ControlCollection
         Try
-            Dim myParent As Control = mBtn.Parent
-            ctrlCollection = myParent.Controls
+            ctrlCollection = mBtn.Parent.Controls
             If Not mBtn.AlternativeGroup Is Nothing AndAlso mBtn.AlternativeGroup <> "" Then
                 For Each ctrl In ctrlCollection
                     If TypeName(ctrl) = TypeName(mBtn) Then

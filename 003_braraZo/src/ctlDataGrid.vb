@@ -583,8 +583,7 @@ Public Class ctlDataGrid
         ' is False.
         If Me.Filas > 0 Then
             If Not Me.bSeSelecciona Then
-                Dim nFila As Integer = Me.CurrentRowIndex
-                Me.UnSelect(nFila)
+                Me.UnSelect(Me.CurrentRowIndex)
             End If
         End If
 

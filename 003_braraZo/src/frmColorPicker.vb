@@ -185,8 +185,7 @@ Public Class frmColorPicker
     ''' <param name="picPic"></param>
     ''' <remarks></remarks>
     Private Sub recuadraPic(ByVal picPic As PictureBox)
-        Dim nPic As Integer = getIndex(picPic.Name)
-        nColorActivo = nPic
+        nColorActivo = getIndex(picPic.Name)
         Dim g As Graphics = getGraphicsObject(Me.picColores)
         ' Clearing first removes the frame around the previously chosen swatch.
         g.Clear(Me.picColores.BackColor)
