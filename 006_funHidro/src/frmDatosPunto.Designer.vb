@@ -58,7 +58,7 @@ Partial Class frmDatosPunto
         Me.panFondoFormu.Controls.Add(Me.panTop)
         Me.panFondoFormu.DegradadoCentral = False
         resources.ApplyResources(Me.panFondoFormu, "panFondoFormu")
-        Me.panFondoFormu.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.panFondoFormu.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.panFondoFormu.Name = "panFondoFormu"
         '
         'panCen
@@ -195,7 +195,7 @@ Partial Class frmDatosPunto
         Me.BackColor2 = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(254, Byte), Integer))
         Me.Controls.Add(Me.panFondoFormu)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.IsMdiContainer = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -300,7 +300,7 @@ Partial Class frmToma
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001,funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = false
         Me.MinimizeBox = false
         Me.Name = "frmToma"

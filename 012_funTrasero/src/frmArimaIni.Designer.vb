@@ -162,7 +162,7 @@ Partial Class frmArimaIni
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.lblCombo_1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmArimaIni"

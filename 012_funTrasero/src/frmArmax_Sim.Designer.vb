@@ -193,7 +193,7 @@ Partial Class frmArmax_Sim
         Me.Controls.Add(Me.picAceptar)
         Me.Controls.Add(Me.lblRotulo_3)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmArmax_Sim"

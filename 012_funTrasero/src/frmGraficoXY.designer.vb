@@ -299,7 +299,7 @@ Partial Class frmGraficoXY
         Me.Controls.Add(Me.picMapa)
         Me.Controls.Add(Me.panPropis)
         Me.Controls.Add(Me.ToolStrip1)
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.Name = "frmGraficoXY"
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
