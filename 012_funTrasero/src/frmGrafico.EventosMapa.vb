@@ -184,11 +184,11 @@ Partial Public Class frmGrafico
 
 #Region "Ayuda"
     Private Sub mnuAyuMan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAyuMan.Click
-        RaiseEvent muestraAyuda(1)
+        RaiseEvent muestraAyuda(eMsgAyuda.Manual)
     End Sub
 
     Private Sub mnuAyuAce_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAyuAce.Click
-        RaiseEvent muestraAyuda(2)
+        RaiseEvent muestraAyuda(eMsgAyuda.AcercaDe)
     End Sub
 
 #End Region
