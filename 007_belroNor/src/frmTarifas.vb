@@ -164,7 +164,7 @@ Partial Public Class frmTarifas
     ''' output is always one page.
     ''' </summary>
     Private Sub OnPrintPage(ByVal sender As Object, ByVal e As Drawing.Printing.PrintPageEventArgs)
-        e.Graphics.DrawImage(braraZo.funVarios.FormToImagen(CType(Me, System.Windows.Forms.Form)), 0, 0)
+        e.Graphics.DrawImage(braraZo.funVarios.FormToImagen(Me), 0, 0)
     End Sub
     ''' <summary>
     ''' Cancel keeps the form open. Yes saves first. No closes without saving.

@@ -36,7 +36,7 @@ Public Class frmArma
             ' form closes.
             System.Threading.Thread.CurrentThread.CurrentUICulture = culturaActual
 
-            CType(Me, System.Windows.Forms.Form).Text = ResourceManager.GetString("titulo")
+            Me.Text = ResourceManager.GetString("titulo")
 
             Me.lblRotulo_0.Text = ResourceManager.GetString("nombre")
             Me.Label1.Text = ResourceManager.GetString("rotulo1")

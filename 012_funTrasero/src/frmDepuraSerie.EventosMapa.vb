@@ -618,7 +618,7 @@ fin:
                     Me.bTracking = False : Me.bDobleClick = False
 
                     ' A new clsGrafico is built on picMapa for every left press.
-                    oGrafico = New funGDI.clsGrafico(CType(picMapa, Control))
+                    oGrafico = New funGDI.clsGrafico(picMapa)
 
                     Select Case nOpcion
                         Case 0  ' puntos

@@ -390,9 +390,7 @@ Public Class frmEstadillo
         End If
     End Sub
     Private Sub frmEstadillo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim oForm As Form
-        oForm = CType(Me, Form)
-        With oForm
+        With Me
             ' Only the location is changed; the form is centred on the primary screen.
             .SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, BoundsSpecified.Location)
         End With

@@ -2386,9 +2386,9 @@ TheEnd:
 
                 If esaSerieTempo.valor(i) <> esaSerieTempo.ValorNulo Then
                     If esaSerieTempo.TipoValor = 2 Then
-                        elDato(k) = CSng(esaSerieTempo.valor(i))
+                        elDato(k) = esaSerieTempo.valor(i)
                     Else
-                        elDato(k) = CSng(esaSerieTempo.valor(i) / esaSerieTempo.Intervalo)
+                        elDato(k) = esaSerieTempo.valor(i) / esaSerieTempo.Intervalo
                     End If
                 Else
                     elDato(k) = esaSerieTempo.ValorNulo
