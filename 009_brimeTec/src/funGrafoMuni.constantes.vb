@@ -1,6 +1,6 @@
 ' Indexes and codes of the municipal network (conductions, nodes, conditions) that the
 ' funGrafoMuni routines and the element forms read by name. The values are the positions and
-' codes those same routines use as plain numbers (funGrafoMuni.5, .7; frmProEleNodo_1.2).
+' codes those routines use, by name or as plain numbers.
 Partial Public Module funGrafoMuni
 
     ''' <summary>Positions in a conduction arc's Variable().</summary>
