@@ -108,11 +108,11 @@ Partial Module funGrafoMuni
       If eseArco.TipoArco = funGrafos.TipoArcos.Conduccion Then
         ' Variable(6) and Variable(8) are the length and the diameter in mm used by the flow
         ' routines. All three values must be positive.
-        If Not (eseArco.Variable(6) > 0 And eseArco.Variable(8) > 0 And eseArco.Variable(9) > 0) Then
+        If Not (eseArco.Variable(CONDPOS.Longitud) > 0 And eseArco.Variable(CONDPOS.Diametro) > 0 And eseArco.Variable(9) > 0) Then
           strAcu1 += ("{\pard\ql\b El arco " & strIniGrafo & eseArco.Texto & strFinGrafo & " no tiene definidas sus características.}\par ")
           K = False
         End If
-        If eseArco.Variable(0) = 1 AndAlso eseArco.CurvaCaracteristica = 0 Then
+        If eseArco.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION AndAlso eseArco.CurvaCaracteristica = 0 Then
           strAcu1 += ("{\pard\ql\b La impulsión " & strIniGrafo & eseArco.Texto & strFinGrafo & " no tiene curva característica asignada.}\par ")
           K = False
         End If
@@ -219,7 +219,7 @@ Partial Module funGrafoMuni
         If NULDO >= 2 Then
           For IC = 1 To NULDO
             For IC1 = IC + 1 To NULDO
-              NUD1 = CONARCO(ENCON(IC), 1)
+              NUD1 = CONARCO(ENCON(IC), SAENT.Salida)
               N1 = _miGrafo.OrdenNodo(NUD1)
               ' Exit For leaves only the IC1 loop, so a non-production supplier ends the
               ' comparisons for this IC.
@@ -228,7 +228,7 @@ Partial Module funGrafoMuni
               ARCO1 = _miGrafo.OrdenArco(ENCON(IC))
               If Not (ARCO1.TipoArco = funGrafos.TipoArcos.Toma Or ARCO1.TipoArco = funGrafos.TipoArcos.Conduccion) Then Exit For
               PRI01 = ARCO1.Prioridad
-              NUD2 = CONARCO(ENCON(IC1), 1)
+              NUD2 = CONARCO(ENCON(IC1), SAENT.Salida)
               N2 = _miGrafo.OrdenNodo(NUD2)
               If Not N2.soyProduccion Then Exit For
               PRI2 = N2.Prioridad
@@ -265,7 +265,7 @@ Partial Module funGrafoMuni
                 ARCOF = CONNUEN(ENC, JUR)
                 ' ARCO holds the start node of an arc entering ENC. Only the first row of REDCAU
                 ' is reset before each trace.
-                ARCO = CONARCO(ARCOF, 1)
+                ARCO = CONARCO(ARCOF, SAENT.Salida)
                 TAM = 1
                 REDCAU(TAM, 1) = ARCO
                 REDCAU(TAM, 2) = CONNUEN(ARCO, 0)
@@ -310,12 +310,12 @@ Partial Module funGrafoMuni
       ARCO1 = _miGrafo.buscaPorIndex(funGrafos.TipoArcos.Conduccion, I)
       ' Variable(2) = -9999 means the flow is not fixed and the computed QGRAV is used instead.
       ' Any other value is a fixed flow in m³/h.
-      If (ARCO1.Variable(2) = -9999 And QGRAV(I) < 0) Or
-            (ARCO1.Variable(2) <> -9999 AndAlso ARCO1.Variable(2) < 0) Then
+      If (ARCO1.Variable(CONDPOS.Qimpo) = -9999 And QGRAV(I) < 0) Or
+            (ARCO1.Variable(CONDPOS.Qimpo) <> -9999 AndAlso ARCO1.Variable(CONDPOS.Qimpo) < 0) Then
         ' ha existido alguna incoherencia en los caudales
         K = False
         Dim caudal As Single
-        If QGRAV(I) < 0 Then caudal = QGRAV(I) Else caudal = ARCO1.Variable(2)
+        If QGRAV(I) < 0 Then caudal = QGRAV(I) Else caudal = ARCO1.Variable(CONDPOS.Qimpo)
         strAcu1 += ("{\pard\ql\b " _
           & strIniGrafo & ARCO1.Texto & strFinGrafo & ": " & funGene.funExtensiones.PadFillRight(Format(caudal, "#,##0.000"), 12) _
           & " m³/hora}\par ")
@@ -349,11 +349,11 @@ Partial Module funGrafoMuni
     ' Matriz is the node–arc incidence matrix: +1 at the start node and -1 at the end node.
     ' CONARCO keeps the same two nodes for each arc.
     Matriz(NDG, nEle) = 1
-    CONARCO(nEle, 1) = NDG
+    CONARCO(nEle, SAENT.Salida) = NDG
     ELEMFIN = eseEle.ElementoFinal
     ESDG = CType(_miGrafo.Item(ELEMFIN - 1), clsGrafoEle).Orden
     Matriz(ESDG, nEle) = -1
-    CONARCO(nEle, 2) = ESDG
+    CONARCO(nEle, SAENT.Entrada) = ESDG
     Return nEle
 
   End Function
@@ -402,7 +402,7 @@ Partial Module funGrafoMuni
         ARCO = _miGrafo.OrdenArco(ARC)
         ' Variable(0) = 0 keeps gravity conductions, while 1 marks an impulsión. Incoming arcs
         ' are stored before outgoing ones, and column 0 holds the count.
-        If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(0) = 0 And ARCO.bActivo Then
+        If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.GRAVEDAD And ARCO.bActivo Then
           ' ES UNA CONDUCCION GRAVITACIONAL AGUAS ARRIBA DEL EQUIPO
           TONO = TONO + 1
           CONEX(IC, TONO) = ARC
@@ -411,7 +411,7 @@ Partial Module funGrafoMuni
       For j1 = 1 To CONNUSA(IC, 0)
         ARC = CONNUSA(IC, j1)
         ARCO = _miGrafo.OrdenArco(ARC)
-        If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(0) = 0 And ARCO.bActivo Then
+        If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.GRAVEDAD And ARCO.bActivo Then
           ' ES UNA CONDUCCION GRAVITACIONAL AGUAS ABAJO DEL EQUIPO
           TONO = TONO + 1
           CONEX(IC, TONO) = ARC
@@ -426,7 +426,7 @@ Partial Module funGrafoMuni
       ' VISTO(ARC) = CHECABLE DE HABER RECORRIDO YA LA CONDUCCIÓN ARC
       ARC = IC
       ARCO = _miGrafo.OrdenArco(ARC)
-      If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(0) = 0 And ARCO.bActivo And Not VISTO(ARC) Then
+      If ARCO.TipoArco = funGrafos.TipoArcos.Conduccion And ARCO.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.GRAVEDAD And ARCO.bActivo And Not VISTO(ARC) Then
         ' VISTO is shared by all seeds, so each conduction starts at most one group. REDGRAV
         ' rows are indexed by the seed arc.
         VISTO(ARC) = True
@@ -620,8 +620,8 @@ Partial Module funGrafoMuni
       SUMA = 0.0#
       For i = 1 To NARCQQ(CONDUC, 0)
         eleArco = _miGrafo.OrdenArco(NARCQQ(CONDUC, i))
-        LONGITUD = eleArco.Variable(6) + eleArco.Variable(7)
-        D = eleArco.Variable(8)
+        LONGITUD = eleArco.Variable(CONDPOS.Longitud) + eleArco.Variable(CONDPOS.Long_Equival)
+        D = eleArco.Variable(CONDPOS.Diametro)
         fila = miTablaMaterial.Select("codigo = '" & Replace(eleArco.sMaterial, "'", "''") & "'")
         RUGOSI = If(fila.Count > 0, CSng(fila(0)(1)), 0.0001F)
         D = D / 1000.0#
@@ -706,30 +706,30 @@ Partial Module funGrafoMuni
 
       ' nodoF is the end and nodoI the start of the conduction. ALTGEO is end minus start, so a
       ' downhill line is negative.
-      nodoF = CONARCO(ARCO.Orden, 2)
+      nodoF = CONARCO(ARCO.Orden, SAENT.Entrada)
       eleNodoInicial = _miGrafo.OrdenNodo(nodoF)
-      nodoI = CONARCO(ARCO.Orden, 1)
+      nodoI = CONARCO(ARCO.Orden, SAENT.Salida)
       elemFinal = _miGrafo.OrdenNodo(nodoI)
 
-      If ARCO.Variable(2) = -9999 Then
+      If ARCO.Variable(CONDPOS.Qimpo) = -9999 Then
         caudal = QGRAV(IE)
       Else
-        caudal = ARCO.Variable(2)
+        caudal = ARCO.Variable(CONDPOS.Qimpo)
       End If
 
       ALTGEO(IE) = COTA(nodoF) - COTA(nodoI)
 
       ' FUNCAU turns a velocity in m/s and a diameter in mm into m³/h. These are the flows at
       ' 0.3 and 2.5 m/s.
-      QEXTCON(1, IE) = FUNCAU(0.3, ARCO.Variable(8))
-      QEXTCON(2, IE) = FUNCAU(2.5, ARCO.Variable(8))
+      QEXTCON(QREFCONDU.MinimoVelo, IE) = FUNCAU(0.3, ARCO.Variable(CONDPOS.Diametro))
+      QEXTCON(QREFCONDU.MaximoVelo, IE) = FUNCAU(2.5, ARCO.Variable(CONDPOS.Diametro))
 
       ' Pasamos el caudal de m³/hora a m³/seg
       hGeo = caudal / 3600.0F
 
       'Calculamos las pérdidas de carga para cada conducción
-      LONGITUDTOTAL = ARCO.Variable(6) + ARCO.Variable(7)
-      DIAMETRO = ARCO.Variable(8) / 1000.0F
+      LONGITUDTOTAL = ARCO.Variable(CONDPOS.Longitud) + ARCO.Variable(CONDPOS.Long_Equival)
+      DIAMETRO = ARCO.Variable(CONDPOS.Diametro) / 1000.0F
       'Coeficiente de rugosidad
       dtFiltro = miTablaMaterial.Select("codigo = '" & Replace(ARCO.sMaterial, "'", "''") & "'")
       RUGOSI = If(dtFiltro.Count > 0, CSng(dtFiltro(0)(1)), 0.0001F)

@@ -88,7 +88,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = If(miConduccion.Variable(0) = 1, "IMPULSION", "GRAVEDAD")
+            Dim loquesea As String = If(miConduccion.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION, "IMPULSION", "GRAVEDAD")
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -126,7 +126,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = miConduccion.Variable(1).ToString
+            Dim loquesea As String = miConduccion.Variable(CONDPOS.COEFILT).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -145,7 +145,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
             ' Column 1 of CONARCO is the outlet node and column 2 the inlet node of the
             ' conduction's arc. The same node index is used for COTA in the elevation rows.
-            miNodo = _miGrafo.OrdenNodo(CONARCO(miConduccion.Orden, 1))
+            miNodo = _miGrafo.OrdenNodo(CONARCO(miConduccion.Orden, SAENT.Salida))
 
             'texto
             Dim loquesea As String = miNodo.Texto
@@ -165,7 +165,7 @@ Partial Public Module funGrafoMuni
         For i As Integer = 1 To NCON
 
             miConduccion = aCONDUC(i)
-            miNodo = _miGrafo.OrdenNodo(CONARCO(miConduccion.Orden, 2))
+            miNodo = _miGrafo.OrdenNodo(CONARCO(miConduccion.Orden, SAENT.Entrada))
 
             'texto
             Dim loquesea As String = miNodo.Texto
@@ -194,7 +194,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = If(miConduccion.Variable(5) = 0, "---", CStr(Choose(miConduccion.Variable(5), "1", "2", "3.0A", "3.1A", "", "6")))
+            Dim loquesea As String = If(miConduccion.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.SinElectr, "---", CStr(Choose(miConduccion.Variable(CONDPOS.Tipo_Electrico), "1", "2", "3.0A", "3.1A", "", "6")))
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -213,7 +213,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = If(miConduccion.Variable(5) > 0, miConduccion.Variable(4).ToString, "---")
+            Dim loquesea As String = If(miConduccion.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr, miConduccion.Variable(CONDPOS.Pot_Leida).ToString, "---")
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -232,7 +232,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = If(miConduccion.Variable(5) > 0, miConduccion.Variable(3).ToString, "---")
+            Dim loquesea As String = If(miConduccion.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr, miConduccion.Variable(CONDPOS.Pot_Activa).ToString, "---")
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -259,18 +259,18 @@ Partial Public Module funGrafoMuni
 
                 'texto
                 Dim loquesea As String = "---"
-                If miConduccion.Variable(5) > 0 Then
+                If miConduccion.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr Then
                     ' Tariff code n shows periods 1 to n, except code 4, which shows only periods
                     ' 1 to 3, like code 3. For example, code 4 fills rows 1 to 3 and code 6 fills
                     ' all six.
-                    Dim ITARI As Integer = CInt(miConduccion.Variable(5))
-                    If ITARI = 4 Then
-                        ITARI = 3
+                    Dim ITARI As Integer = CInt(miConduccion.Variable(CONDPOS.Tipo_Electrico))
+                    If ITARI = TIPOCONDU_ELE.Peria_3_65 Then
+                        ITARI = TIPOCONDU_ELE.Peria_3_1
                     End If
                     ' With tariff 2, period 2 of the power term stays "---", so only period 1 is
                     ' printed. The energy rows below have no such exception, so tariff 2 prints
                     ' energy periods 1 and 2.
-                    If (miConduccion.Variable(5) = 2 And t = 2) Then
+                    If (miConduccion.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.Peria_2 And t = 2) Then
                     ElseIf ITARI >= t Then
                         ' Power rows read VolMax and energy rows read VolMin. Both are indexed
                         ' from zero, so period t is at t - 1.
@@ -303,10 +303,10 @@ Partial Public Module funGrafoMuni
 
                 'texto
                 Dim loquesea As String = "---"
-                If miConduccion.Variable(5) > 0 Then
-                    Dim ITARI As Integer = CInt(miConduccion.Variable(5))
-                    If ITARI = 4 Then
-                        ITARI = 3
+                If miConduccion.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr Then
+                    Dim ITARI As Integer = CInt(miConduccion.Variable(CONDPOS.Tipo_Electrico))
+                    If ITARI = TIPOCONDU_ELE.Peria_3_65 Then
+                        ITARI = TIPOCONDU_ELE.Peria_3_1
                     End If
                     If ITARI >= t Then
                         loquesea = Math.Round(miConduccion.VolMin(t - 1), 6).ToString
@@ -336,7 +336,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = If(miConduccion.Variable(5) = 0, miConduccion.Variable(10).ToString, "---")
+            Dim loquesea As String = If(miConduccion.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.SinElectr, miConduccion.Variable(CONDPOS.CosteFijo).ToString, "---")
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -390,21 +390,21 @@ Partial Public Module funGrafoMuni
                 If esCenca Then
                     texto += " " & laCondicion.sCondi(laCondi.nCondi) & " " & laCondi.nCapa.ToString
                 Else
-                    texto += " " & If(laCondi.nCondi = 11, "Abierta", "Cerrada")
+                    texto += " " & If(laCondi.nCondi = CONDILLAV.Abierta, "Abierta", "Cerrada")
                 End If
 
                 ' Types 1/11 go to start, 2/12 to stop and 3/13 to valley stop. Any other type is
                 ' not placed in a row and does not advance a counter.
                 Select Case laCondi.nTipo
-                    Case 1, 11
+                    Case ACTFINAL.ArranqBomba, ACTFINAL.ArranqBombaOrden
                         nCanArr += 1
                         CancelaArran(nCanArr) &= Space(5) & texto.PadFillRight(anchoColumna)
                         CencillaArran(nCanArr) &= ControlChars.Tab & texto
-                    Case 2, 12
+                    Case ACTFINAL.ParadBomba, ACTFINAL.ParadBombaOrden
                         nCenArr += 1
                         CancelaPara(nCenArr) &= Space(5) & texto.PadFillRight(anchoColumna)
                         CencillaPara(nCenArr) &= ControlChars.Tab & texto
-                    Case 3, 13
+                    Case ACTFINAL.ParadBombaPV, ACTFINAL.ParadBombaPVorden
                         nCanPa += 1
                         CancelaPaVa(nCanPa) &= Space(5) & texto.PadFillRight(anchoColumna)
                         CencillaPaVa(nCanPa) &= ControlChars.Tab & texto
@@ -535,7 +535,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = miConduccion.Variable(6).ToString
+            Dim loquesea As String = miConduccion.Variable(CONDPOS.Longitud).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -554,7 +554,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = miConduccion.Variable(7).ToString
+            Dim loquesea As String = miConduccion.Variable(CONDPOS.Long_Equival).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -592,7 +592,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = miConduccion.Variable(8).ToString
+            Dim loquesea As String = miConduccion.Variable(CONDPOS.Diametro).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -637,7 +637,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = COTA(CONARCO(miConduccion.Orden, 1)).ToString
+            Dim loquesea As String = COTA(CONARCO(miConduccion.Orden, SAENT.Salida)).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -656,7 +656,7 @@ Partial Public Module funGrafoMuni
             miConduccion = aCONDUC(i)
 
             'texto
-            Dim loquesea As String = COTA(CONARCO(miConduccion.Orden, 2)).ToString
+            Dim loquesea As String = COTA(CONARCO(miConduccion.Orden, SAENT.Entrada)).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -694,8 +694,8 @@ Partial Public Module funGrafoMuni
             'texto
             Dim loquesea As String
             ' -9999 marks a conduction with no imposed flow, and it prints as "---".
-            If miConduccion.Variable(2) <> -9999 Then
-                loquesea = miConduccion.Variable(2).ToString
+            If miConduccion.Variable(CONDPOS.Qimpo) <> -9999 Then
+                loquesea = miConduccion.Variable(CONDPOS.Qimpo).ToString
             Else
                 loquesea = "---"
             End If
@@ -715,7 +715,7 @@ Partial Public Module funGrafoMuni
         For i As Integer = 1 To NCON
 
             'texto
-            Dim loquesea As String = QEXTCON(1, i).ToString
+            Dim loquesea As String = QEXTCON(QREFCONDU.MinimoVelo, i).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -732,7 +732,7 @@ Partial Public Module funGrafoMuni
         For i As Integer = 1 To NCON
 
             'texto
-            Dim loquesea As String = QEXTCON(2, i).ToString
+            Dim loquesea As String = QEXTCON(QREFCONDU.MaximoVelo, i).ToString
             texto += Space(5) & loquesea.PadFillRight(anchoColumna)
 
             'array
@@ -753,7 +753,7 @@ Partial Public Module funGrafoMuni
             'texto
             Dim loquesea As String
             ' Variable(0) = 1 is a pumped conduction, so gravity-only values are printed as "---".
-            If miConduccion.Variable(0) = 1 Then
+            If miConduccion.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Then
                 loquesea = "---"
             Else
 
@@ -795,7 +795,7 @@ Partial Public Module funGrafoMuni
 
             'texto
             Dim loquesea As String
-            If miConduccion.Variable(0) = 1 Then
+            If miConduccion.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Then
                 loquesea = "---"
             Else
 
@@ -820,7 +820,7 @@ Partial Public Module funGrafoMuni
 
             'texto
             Dim loquesea As String
-            If miConduccion.Variable(0) = 1 Then
+            If miConduccion.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Then
                 loquesea = "---"
             Else
 

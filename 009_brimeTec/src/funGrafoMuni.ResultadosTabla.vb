@@ -97,7 +97,7 @@ Partial Public Module funGrafoMuni
 
         For i As Integer = 1 To NCON
             With aCONDUC(i)
-                fila(i) = IIf(.Variable(0) = TIPOCONDU.IMPULSION, "IMPULSION", "GRAVEDAD")
+                fila(i) = IIf(.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION, "IMPULSION", "GRAVEDAD")
             End With
         Next
         mitabla.Rows.Add(fila)

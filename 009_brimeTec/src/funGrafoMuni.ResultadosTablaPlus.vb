@@ -141,7 +141,7 @@ Partial Public Module funGrafoMuni
         ' The pump flag is read from the arc stored in Tag. A section without such a Tag is always
         ' shown as having no pump.
         If TypeOf e.Tag Is clsGrafoEleArco Then
-          If CType(e.Tag, clsGrafoEleArco).Variable(0) = 1 Then
+          If CType(e.Tag, clsGrafoEleArco).Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Then
             valCad = "CON BOMBA"
           End If
         End If
@@ -162,7 +162,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = Format(Math.Round(e.Variable(1), 2), "#,##0.00")
+        valCad = Format(Math.Round(e.Variable(CONDPOS.COEFILT), 2), "#,##0.00")
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -191,7 +191,7 @@ Partial Public Module funGrafoMuni
         Else
           ' Sections without a tagged arc take their node from the CONARCO table (column 1 =
           ' start, 2 = end) through _miGrafo.
-          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, 1))
+          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, SAENT.Salida))
         End If
         uFila(j) = n.Texto
         txtCad &= Space(5) & PadFillRight(n.Texto, ANCOEDIT)
@@ -215,7 +215,7 @@ Partial Public Module funGrafoMuni
           e = CType(e.Tag, clsGrafoEleArco)
           n = CType(elGrafoOri.Item(e.ElementoFinal - 1), clsGrafoEleNodo)
         Else
-          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, 2))
+          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, SAENT.Entrada))
         End If
         uFila(j) = n.Texto
         txtCad &= Space(5) & PadFillRight(n.Texto, ANCOEDIT)
@@ -247,12 +247,12 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        If e.Variable(5) = 0 Then
+        If e.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.SinElectr Then
           valCad = NEDATO
         Else
           ' Tariff codes 1..6 map to these labels, and code 5 gives an empty label. Choose returns
           ' Nothing for an index outside 1..6.
-          valCad = Choose(e.Variable(5), "1", "2", "3.0A", "3.1A", "", "6")
+          valCad = Choose(e.Variable(CONDPOS.Tipo_Electrico), "1", "2", "3.0A", "3.1A", "", "6")
         End If
         uFila(j) = valCad
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
@@ -272,7 +272,7 @@ Partial Public Module funGrafoMuni
       If e.bSeRepresenta = True Then
         j = j + 1
         ' Contracted and active power are shown only when a tariff is set (Variable(5) > 0).
-        valCad = If(e.Variable(5) > 0, e.Variable(4).ToString, NEDATO)
+        valCad = If(e.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr, e.Variable(CONDPOS.Pot_Leida).ToString, NEDATO)
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -290,7 +290,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = If(e.Variable(5) > 0, e.Variable(3).ToString, NEDATO)
+        valCad = If(e.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr, e.Variable(CONDPOS.Pot_Activa).ToString, NEDATO)
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -316,14 +316,14 @@ Partial Public Module funGrafoMuni
         If e.bSeRepresenta = True Then
           j = j + 1
           valCad = NEDATO
-          If e.Variable(5) > 0 Then
+          If e.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr Then
             Dim tarifa As Integer
-            tarifa = CInt(e.Variable(5))
+            tarifa = CInt(e.Variable(CONDPOS.Tipo_Electrico))
             ' Code 4 is limited to three periods here and in the energy rows.
-            If tarifa = 4 Then tarifa = 3
+            If tarifa = TIPOCONDU_ELE.Peria_3_65 Then tarifa = TIPOCONDU_ELE.Peria_3_1
             ' For tariff code 2, power period 2 is left as the placeholder, so only period 1 is
             ' shown. The energy rows below do not skip it.
-            If e.Variable(5) = 2 And i = 2 Then
+            If e.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.Peria_2 And i = 2 Then
               'no representamos la segunda
             ElseIf tarifa >= i Then
               ' Period i is read from index i-1. Power prices come from VolMax, energy prices from
@@ -354,10 +354,10 @@ Partial Public Module funGrafoMuni
         If e.bSeRepresenta = True Then
           j = j + 1
           valCad = NEDATO
-          If e.Variable(5) > 0 Then
+          If e.Variable(CONDPOS.Tipo_Electrico) > TIPOCONDU_ELE.SinElectr Then
             Dim tarifa As Integer
-            tarifa = CInt(e.Variable(5))
-            If tarifa = 4 Then tarifa = 3
+            tarifa = CInt(e.Variable(CONDPOS.Tipo_Electrico))
+            If tarifa = TIPOCONDU_ELE.Peria_3_65 Then tarifa = TIPOCONDU_ELE.Peria_3_1
             If tarifa >= i Then
               valCad = Math.Round(e.VolMin(i - 1), 6).ToString
             End If
@@ -383,7 +383,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = If(e.Variable(5) = 0, e.Variable(10).ToString, NEDATO)
+        valCad = If(e.Variable(CONDPOS.Tipo_Electrico) = TIPOCONDU_ELE.SinElectr, e.Variable(CONDPOS.CosteFijo).ToString, NEDATO)
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -416,7 +416,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = e.Variable(6).ToString
+        valCad = e.Variable(CONDPOS.Longitud).ToString
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -434,7 +434,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = e.Variable(7).ToString
+        valCad = e.Variable(CONDPOS.Long_Equival).ToString
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -471,7 +471,7 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        valCad = e.Variable(8).ToString
+        valCad = e.Variable(CONDPOS.Diametro).ToString
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
         txtCadCsv &= vbTab & valCad
@@ -530,10 +530,10 @@ Partial Public Module funGrafoMuni
         j = j + 1
         ' The grid cell is rounded and formatted to 2 decimals. The RTF and tab lines carry the
         ' unrounded COTA value.
-        valCad = Format(Math.Round(COTA(CONARCO(e.Orden, 1)), 2), "#,##0.00")
+        valCad = Format(Math.Round(COTA(CONARCO(e.Orden, SAENT.Salida)), 2), "#,##0.00")
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
-        txtCad &= Space(5) & PadFillRight(COTA(CONARCO(e.Orden, 1)).ToString, ANCOEDIT)
-        txtCadCsv &= vbTab & COTA(CONARCO(e.Orden, 1)).ToString
+        txtCad &= Space(5) & PadFillRight(COTA(CONARCO(e.Orden, SAENT.Salida)).ToString, ANCOEDIT)
+        txtCadCsv &= vbTab & COTA(CONARCO(e.Orden, SAENT.Salida)).ToString
       End If
     Next k
     miTabla.Rows.Add(uFila)
@@ -551,8 +551,8 @@ Partial Public Module funGrafoMuni
         j = j + 1
         ' The end node comes from CONARCO even for sections whose node names were taken from the
         ' tagged arc above.
-        n = _miGrafo.OrdenNodo(CONARCO(e.Orden, 2))
-        desnivel = COTA(CONARCO(e.Orden, 2))
+        n = _miGrafo.OrdenNodo(CONARCO(e.Orden, SAENT.Entrada))
+        desnivel = COTA(CONARCO(e.Orden, SAENT.Entrada))
         ' When the section ends in a tank and Variable(12) = 1, the tank's Variable(3) is added to
         ' the elevation. This sum appears only in the grid cell. The RTF and tab lines keep the
         ' plain COTA of the end node.
@@ -561,8 +561,8 @@ Partial Public Module funGrafoMuni
         End If
         valCad = Format(Math.Round(desnivel, 2), "#,##0.00")
         uFila(j) = funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL)
-        txtCad &= Space(5) & PadFillRight(COTA(CONARCO(e.Orden, 2)).ToString, ANCOEDIT)
-        txtCadCsv &= vbTab & COTA(CONARCO(e.Orden, 2)).ToString
+        txtCad &= Space(5) & PadFillRight(COTA(CONARCO(e.Orden, SAENT.Entrada)).ToString, ANCOEDIT)
+        txtCadCsv &= vbTab & COTA(CONARCO(e.Orden, SAENT.Entrada)).ToString
       End If
     Next k
     miTabla.Rows.Add(uFila)
@@ -599,8 +599,8 @@ Partial Public Module funGrafoMuni
       If e.bSeRepresenta = True Then
         j = j + 1
         ' -9999 marks a flow with no value. It is shown as the placeholder.
-        If e.Variable(2) <> -9999 Then
-          valCad = Format(Math.Round(CDbl(e.Variable(2)), 2), "#,##0.00")
+        If e.Variable(CONDPOS.Qimpo) <> -9999 Then
+          valCad = Format(Math.Round(CDbl(e.Variable(CONDPOS.Qimpo)), 2), "#,##0.00")
         Else
           valCad = NEDATO
         End If
@@ -628,7 +628,7 @@ Partial Public Module funGrafoMuni
           valCad = NEDATO
         Else
           ' Row 1 of QEXTCON holds the minimum flow and row 2 the maximum, per section k.
-          valCad = Format(Math.Round(CDbl(QEXTCON(1, k)), 2), "#,##0.00")
+          valCad = Format(Math.Round(CDbl(QEXTCON(QREFCONDU.MinimoVelo, k)), 2), "#,##0.00")
         End If
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
@@ -651,7 +651,7 @@ Partial Public Module funGrafoMuni
         If e.bActivo = False Then
           valCad = NEDATO
         Else
-          valCad = Format(Math.Round(CDbl(QEXTCON(2, k)), 2), "#,##0.00")
+          valCad = Format(Math.Round(CDbl(QEXTCON(QREFCONDU.MaximoVelo, k)), 2), "#,##0.00")
         End If
         uFila(j) = If(valCad = NEDATO, valCad, funGDI.ajustaAnchoTexto(fuente, valCad.Trim, ANCOVAL))
         txtCad &= Space(5) & PadFillRight(valCad, ANCOEDIT)
@@ -696,7 +696,7 @@ Partial Public Module funGrafoMuni
         j = j + 1
         ' Here Variable(0) is read from the section itself, not from the tagged arc used in the
         ' type row. A value of 1 hides both pressure rows.
-        If e.Variable(0) = 1 Or e.bActivo = False Then
+        If e.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Or e.bActivo = False Then
           valCad = NEDATO
         Else
           ' The inlet pressure is taken from ALMSACON. The outlet pressure below is taken from
@@ -721,10 +721,10 @@ Partial Public Module funGrafoMuni
       e = aCONDUC(k)
       If e.bSeRepresenta = True Then
         j = j + 1
-        If e.Variable(0) = 1 Or e.bActivo = False Then
+        If e.Variable(CONDPOS.Tipo_Gravedad_Impul) = TIPOCONDU.IMPULSION Or e.bActivo = False Then
           valCad = NEDATO
         Else
-          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, 2))
+          n = _miGrafo.OrdenNodo(CONARCO(e.Orden, SAENT.Entrada))
           desnivel = ALMENCON(k)
           ' Applies the same tank rule as the end elevation. Here the sum reaches the grid, RTF
           ' and tab outputs alike, because it is stored in valCad.
