@@ -326,7 +326,7 @@ Partial Public Class frmProEleNodo_1
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ' This is 1 when frm.ConEcuacion is set, otherwise 2. optCurva_CheckedChanged shows
             ' the coefficient boxes only when aVar(0) is 1.
-            aVar(0) = If(frm.ConEcuacion, 1, 2)
+            aVar(IE_TIPO_CURVA) = If(frm.ConEcuacion, CurvaExponencial, CurvaLineal)
             aVar(10) = If(frm.SobreLaBase, 1, 2)
             aVar(11) = frm.A
             aVar(12) = frm.B
@@ -632,12 +632,12 @@ Partial Public Class frmProEleNodo_1
         Call aVar.SetValue(CSng(n), 0)
 
         ' The coefficient boxes apply only when aVar(0) is 1, the equation choice.
-        Me.Label5.Visible = (aVar(0) = 1)
-        Me.Label6.Visible = (aVar(0) = 1)
-        Me.Label43.Visible = (aVar(0) = 1)
-        Me.txtDatos_17.Visible = (aVar(0) = 1)
-        Me.txtDatos_18.Visible = (aVar(0) = 1)
-        Me.txtDatos_19.Visible = (aVar(0) = 1)
+        Me.Label5.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
+        Me.Label6.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
+        Me.Label43.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
+        Me.txtDatos_17.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
+        Me.txtDatos_18.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
+        Me.txtDatos_19.Visible = (aVar(IE_TIPO_CURVA) = CurvaExponencial)
 
 
     End Sub

@@ -141,14 +141,14 @@ Partial Public Class frmProEleNodo_1
         txtDatos_18.Text = aVar(12)
         txtDatos_19.Text = aVar(13)
         ' The coefficient fields and labels are visible only for curve option 1.
-        Label5.Visible = aVar(0) = 1
-        Label6.Visible = aVar(0) = 1
-        Label43.Visible = aVar(0) = 1
-        txtDatos_17.Visible = aVar(0) = 1
-        txtDatos_18.Visible = aVar(0) = 1
-        txtDatos_19.Visible = aVar(0) = 1
-        optCurva_1.Checked = aVar(0) = 1
-        optCurva_2.Checked = aVar(0) = 2
+        Label5.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        Label6.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        Label43.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        txtDatos_17.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        txtDatos_18.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        txtDatos_19.Visible = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        optCurva_1.Checked = aVar(IE_TIPO_CURVA) = CurvaExponencial
+        optCurva_2.Checked = aVar(IE_TIPO_CURVA) = CurvaLineal
     End Sub
 
     Private Sub iniciaVariables()
@@ -228,7 +228,7 @@ Partial Public Class frmProEleNodo_1
         ' With fewer than two points in the fill curve, the curve option is forced to 1.
         ' infoCurvaLlenado then checks optCurva_1 and shows the three coefficient fields instead
         ' of relying on a point list.
-        If _miNodo.EstosSonMisValores.Count < 2 Then aVar(0) = 1
+        If _miNodo.EstosSonMisValores.Count < 2 Then aVar(IE_TIPO_CURVA) = CurvaExponencial
 
         '-control de la curva de llenado -----------------------
         misValores.Clear()
@@ -412,14 +412,14 @@ Partial Public Class frmProEleNodo_1
         txtDatos_9.Visible = True
         ' Initial level comes from aVar(2), the reservoir bottom from aVar(4) and the spillway
         ' from aVar(3). The field order differs from the index order.
-        txtDatos_9.Text = aVar(2)
+        txtDatos_9.Text = aVar(IE_COTA_INICIAL)
         lblUnis_9.Text = "m.s.n.m."
         lblUnis_9.Visible = True
 
         lblRotulo_10.Visible = True
         lblRotulo_10.Text = "Cota fondo vaso (Ho)"
         txtDatos_10.Visible = True
-        txtDatos_10.Text = aVar(4)
+        txtDatos_10.Text = aVar(IE_COTA_BASE)
         lblUnis_10.Text = "m.s.n.m."
         lblUnis_10.Visible = True
 
@@ -427,7 +427,7 @@ Partial Public Class frmProEleNodo_1
         lblRotulo_11.Visible = True
         lblRotulo_11.Text = "Cota aliviadero embalse"
         txtDatos_11.Visible = True
-        txtDatos_11.Text = aVar(3)
+        txtDatos_11.Text = aVar(IE_COTA_VERTEDERO)
         lblUnis_11.Text = "m.s.n.m."
         lblUnis_11.Visible = True
 
