@@ -478,7 +478,7 @@ Partial Public Class frmProEleArco_1
 
         ' The combo is filled before the grid; if cargaTablaEnGrid returns False it is cleared, so
         ' no series can be chosen.
-        cargaCombo(cmbDatos_3, _miGrafo, 11)
+        cargaCombo(cmbDatos_3, _miGrafo, eTipoSerieHidrica.calibracion)
 
         If Not (_miGrafo.SeriesCalibracion Is Nothing) AndAlso _
                                            _miGrafo.SeriesCalibracion.Count > 0 Then

@@ -435,7 +435,7 @@ Partial Public Class frmProEleNodo_1
 
         lblCombo_1.Text = "Serie de calibración"
         lblCombo_1.Visible = True
-        cargaCombo(cmbDatos_1, _miGrafo, 11)
+        cargaCombo(cmbDatos_1, _miGrafo, eTipoSerieHidrica.calibracion)
         cmbDatos_1.Visible = True
         ' The calibration list is checked for Nothing before its count is read.
         If Not _miGrafo.SeriesCalibracion Is Nothing AndAlso _miGrafo.SeriesCalibracion.Count > 0 Then
@@ -515,7 +515,7 @@ Partial Public Class frmProEleNodo_1
 
         lblCombo_1.Text = "Serie de calibración"
         lblCombo_1.Visible = True
-        cargaCombo(cmbDatos_1, _miGrafo, 11)
+        cargaCombo(cmbDatos_1, _miGrafo, eTipoSerieHidrica.calibracion)
         cmbDatos_1.Visible = True
         If Not _miGrafo.SeriesCalibracion Is Nothing AndAlso _miGrafo.SeriesCalibracion.Count > 0 Then
             If Not cargaTablaEnGrid(DataGrid1, sTxt_3) Then

@@ -384,7 +384,7 @@ Partial Public Module funGrafos
         miCombo.Items.Add(New vTipoDuploObjeto(Nothing, "Pendiente de asignación"))
 
         ' Para la tipología de series temporales que sean afluencia de caudal ordinario o extraordinario de un rio 
-        If nOpc = 11 Then
+        If nOpc = eTipoSerieHidrica.calibracion Then
             ' Code 11 reads the calibration series; every other code reads the ordinary time
             ' series.
             misSeriesTempo = eseGrafo.SeriesCalibracion
