@@ -149,7 +149,7 @@ Partial Public Class frmControlEjecucion_2
                     myArco = funGrafoMuni.aTOMAS(Indice)
                     If myArco.bActivo Then
                         codarc = myArco.Orden
-                        nod2 = funGrafoMuni.CONARCO(codarc, 2)
+                        nod2 = funGrafoMuni.CONARCO(codarc, SAENT.Entrada)
                         NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(nod2)
                         ' Stores gross demand, so that after the toma's loss coefficient the
                         ' destination still receives its demand. Example: demand 10 with
@@ -218,7 +218,7 @@ Partial Public Class frmControlEjecucion_2
                     d = numed(ij)
                     'comprobamos si hay un arco que ha sido utilizado. Si es así restamos 1
                     For jk = 1 To funGrafoMuni.CONNUEN(ij, 0)
-                        ArcoOri_Aux = funGrafoMuni.CONARCO(funGrafoMuni.CONNUEN(ij, jk), 1)
+                        ArcoOri_Aux = funGrafoMuni.CONARCO(funGrafoMuni.CONNUEN(ij, jk), SAENT.Salida)
                         If bUsadoNodo(ArcoOri_Aux) = False Then
                             d = d - 1
                         End If
@@ -422,8 +422,8 @@ Partial Public Class frmControlEjecucion_2
                             Nodo = funGrafoMuni.aAPORT(jk)
                             ColumnaAport = Nodo.ColumnaAportDeman
                             numArco = funGrafoMuni.CONNUSA(Nodo.Orden, 1)
-                            nodOri = funGrafoMuni.CONARCO(numArco, 1)
-                            nodDes = funGrafoMuni.CONARCO(numArco, 2)
+                            nodOri = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
+                            nodDes = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
                             NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(nodDes)
                             Select Case TIPAPO(ColumnaAport)
                                 Case 1
@@ -520,7 +520,7 @@ Partial Public Class frmControlEjecucion_2
                                 For jk = 1 To funGrafoMuni.aAPORT.GetUpperBound(0)
                                     Nodo = funGrafoMuni.aAPORT(jk)
                                     numArco = funGrafoMuni.CONNUSA(Nodo.Orden, 1)
-                                    nodDes = funGrafoMuni.CONARCO(numArco, 2)
+                                    nodDes = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
                                     NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(nodDes)
                                     Qint = Nodo.VariableAux(1) * funGrafoMuni.INTER / 3600
                                     V(nodDes) += Qint
@@ -592,9 +592,9 @@ Partial Public Class frmControlEjecucion_2
                                 'Estado de las conducciones según sus condiciones
                                 For nRed = 1 To ARCORES
                                     numArco = RESARCO(nRed)
-                                    nodFin = funGrafoMuni.CONARCO(numArco, 2)
+                                    nodFin = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
                                     NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(nodFin)
-                                    nodIni = funGrafoMuni.CONARCO(numArco, 1)
+                                    nodIni = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
                                     NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(nodIni)
                                     myArco = funGrafoMuni._miGrafo.OrdenArco(numArco)
                                     Qa = V(nodIni)
@@ -784,9 +784,9 @@ Partial Public Class frmControlEjecucion_2
                                     If TestSalida(Indice) Then
                                         myArco = funGrafoMuni.aTOMAS(Indice)
                                         numArco = myArco.Orden
-                                        nodFin = funGrafoMuni.CONARCO(numArco, 2)
+                                        nodFin = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
                                         NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(nodFin)
-                                        nodIni = funGrafoMuni.CONARCO(numArco, 1)
+                                        nodIni = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
                                         NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(nodIni)
                                         CoefPerd = myArco.Variable(1)
                                         Qint = MatrizIndices(myArco.Index, Indice_Mes, hora2) * funGrafoMuni.INTER / 3600
@@ -800,10 +800,10 @@ Partial Public Class frmControlEjecucion_2
                                         ' loss arc and 10 to the destination.
                                         Qperd = Qint * CoefPerd
                                         Qneto = Qint - Qperd
-                                        nodOri = funGrafoMuni.CONARCO(numArco, 1)
-                                        nodDes = funGrafoMuni.CONARCO(numArco, 2)
-                                        nodOriPerd = funGrafoMuni.CONARCO(ArcoPerd, 1)
-                                        nodDesPerd = funGrafoMuni.CONARCO(ArcoPerd, 2)
+                                        nodOri = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
+                                        nodDes = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
+                                        nodOriPerd = funGrafoMuni.CONARCO(ArcoPerd, SAENT.Salida)
+                                        nodDesPerd = funGrafoMuni.CONARCO(ArcoPerd, SAENT.Entrada)
                                         V(nodOri) -= Qneto
                                         V(nodDes) += Qneto
                                         V(nodOriPerd) -= Qperd
@@ -816,8 +816,8 @@ Partial Public Class frmControlEjecucion_2
                                 For nConduc = 1 To NCON
                                     myArco = funGrafoMuni.aCONDUC(nConduc)
                                     numArco = myArco.Orden
-                                    nodFin = funGrafoMuni.CONARCO(numArco, 2)
-                                    nodIni = funGrafoMuni.CONARCO(numArco, 1)
+                                    nodFin = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
+                                    nodIni = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
                                     CoefPerd = myArco.Variable(1)
                                     If funGrafoMuni.RECAL Then
                                         If myArco.VariableAux(6) = 1 Then
@@ -879,13 +879,13 @@ Partial Public Class frmControlEjecucion_2
                                         QDepura = Qint * (1 - CoefDep)
                                         Qperd = (Qint - QDepura) * CoefPerd
                                         Qneto = Qint - QDepura - Qperd
-                                        nodOriPerd = funGrafoMuni.CONARCO(ArcoPerd, 1)
-                                        nodDesPerd = funGrafoMuni.CONARCO(ArcoPerd, 2)
+                                        nodOriPerd = funGrafoMuni.CONARCO(ArcoPerd, SAENT.Salida)
+                                        nodDesPerd = funGrafoMuni.CONARCO(ArcoPerd, SAENT.Entrada)
                                         ' Without a treatment origin, ArcoDep stays 0 and QDepura
                                         ' is 0. The moves through CONARCO(0, …) and the write to
                                         ' Caudal(0) therefore add nothing.
-                                        nodOriDep = funGrafoMuni.CONARCO(ArcoDep, 1)
-                                        nodDesDep = funGrafoMuni.CONARCO(ArcoDep, 2)
+                                        nodOriDep = funGrafoMuni.CONARCO(ArcoDep, SAENT.Salida)
+                                        nodDesDep = funGrafoMuni.CONARCO(ArcoDep, SAENT.Entrada)
                                         V(nodIni) -= Qneto
                                         V(nodFin) += Qneto
                                         V(nodOriPerd) -= Qperd
@@ -907,7 +907,7 @@ Partial Public Class frmControlEjecucion_2
                                         nodIni = oNodo.Orden
                                         NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(nodIni)
                                         numArco = funGrafoMuni._miGrafo.buscaArcoAux(oNodo).Orden
-                                        nodFin = funGrafoMuni.CONARCO(numArco, 2)
+                                        nodFin = funGrafoMuni.CONARCO(numArco, SAENT.Entrada)
                                         ' Anything above capacity Variable(4) spills through the
                                         ' node's auxiliary arc. Caudal of that arc is written
                                         ' every interval, as 0 when there is no spill.
@@ -960,7 +960,7 @@ Partial Public Class frmControlEjecucion_2
                                     For nConduc = 1 To NCON
                                         myArco = funGrafoMuni.aCONDUC(nConduc)
                                         numArco = myArco.Orden
-                                        nodIni = funGrafoMuni.CONARCO(numArco, 1)
+                                        nodIni = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
                                         NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(nodIni)
                                         QBruto = Caudal(numArco) / (1 - myArco.Variable(1))
                                         If Not (myArco.Variable(2) = -9999) And myArco.Variable(2) > 0 Then
@@ -1014,9 +1014,9 @@ Partial Public Class frmControlEjecucion_2
                                             ' of their origin node. Those with zero or negative
                                             ' flow count as outflow.
                                             If Caudal(arcAdj) > 0 Then
-                                                PresAux = Pres(funGrafoMuni.CONARCO(arcAdj, 1))
-                                                CotaAux = CotaNudo(funGrafoMuni.CONARCO(arcAdj, 1))
-                                                NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(funGrafoMuni.CONARCO(arcAdj, 1))
+                                                PresAux = Pres(funGrafoMuni.CONARCO(arcAdj, SAENT.Salida))
+                                                CotaAux = CotaNudo(funGrafoMuni.CONARCO(arcAdj, SAENT.Salida))
+                                                NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(funGrafoMuni.CONARCO(arcAdj, SAENT.Salida))
                                                 myArco = funGrafoMuni._miGrafo.OrdenArco(arcAdj)
                                                 If (NodoOrigen.TipoNodo = funGrafos.TipoNodos.Depuradora Or NodoOrigen.TipoNodo = funGrafos.TipoNodos.Planta_tratamiento) And myArco.TipoArco = funGrafos.TipoArcos.Conduccion_obligatoria Then
                                                     ' Water leaving a treatment node by a mandatory
@@ -1039,10 +1039,10 @@ Partial Public Class frmControlEjecucion_2
                                             ' A leaving arc with negative flow actually enters
                                             ' this node, carrying the quality of its far end.
                                             If Caudal(arcAdj) < 0 Then
-                                                NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(funGrafoMuni.CONARCO(arcAdj, 2))
+                                                NodoDestino = funGrafoMuni._miGrafo.OrdenNodo(funGrafoMuni.CONARCO(arcAdj, SAENT.Entrada))
                                                 myArco = funGrafoMuni._miGrafo.OrdenArco(arcAdj)
-                                                PresAux = Pres(funGrafoMuni.CONARCO(arcAdj, 2))
-                                                CotaAux = CotaNudo(funGrafoMuni.CONARCO(arcAdj, 2))
+                                                PresAux = Pres(funGrafoMuni.CONARCO(arcAdj, SAENT.Entrada))
+                                                CotaAux = CotaNudo(funGrafoMuni.CONARCO(arcAdj, SAENT.Entrada))
                                                 If (NodoDestino.TipoNodo = funGrafos.TipoNodos.Depuradora Or NodoDestino.TipoNodo = funGrafos.TipoNodos.Planta_tratamiento) And myArco.TipoArco = funGrafos.TipoArcos.Conduccion_obligatoria Then
                                                     PresAux = PresAux / (1 - NodoDestino.Variable(1)) * (1 / (1 - NodoDestino.Variable(5)) - NodoDestino.Variable(1))
                                                     CotaAux = CotaAux / (1 - NodoDestino.Variable(1)) * (1 / (1 - NodoDestino.Variable(5)) - NodoDestino.Variable(1))
@@ -1083,8 +1083,8 @@ Partial Public Class frmControlEjecucion_2
                                             arcAdj = funGrafoMuni.CONNUEN(nod1, jk)
                                             ' Treatment nodes average their signed inflows and
                                             ' reduce the result by the factor (1 − Variable(5)).
-                                            SumaPres += Caudal(arcAdj) * Pres(funGrafoMuni.CONARCO(arcAdj, 1))
-                                            SumaCota += Caudal(arcAdj) * CotaNudo(funGrafoMuni.CONARCO(arcAdj, 1))
+                                            SumaPres += Caudal(arcAdj) * Pres(funGrafoMuni.CONARCO(arcAdj, SAENT.Salida))
+                                            SumaCota += Caudal(arcAdj) * CotaNudo(funGrafoMuni.CONARCO(arcAdj, SAENT.Salida))
                                             SumaEntra += Caudal(arcAdj)
                                         Next
                                         If SumaEntra <> 0 Then
@@ -1145,7 +1145,7 @@ Partial Public Class frmControlEjecucion_2
                                 For nConduc = 1 To NCON
                                     myArco = funGrafoMuni.aCONDUC(nConduc)
                                     numArco = myArco.Orden
-                                    nodIni = funGrafoMuni.CONARCO(numArco, 1)
+                                    nodIni = funGrafoMuni.CONARCO(numArco, SAENT.Salida)
                                     NodoOrigen = funGrafoMuni._miGrafo.OrdenNodo(nodIni)
                                     QBruto = CaudalHora(numArco) / (1 - myArco.Variable(1))
                                     If Not (myArco.Variable(2) = -9999) And myArco.Variable(2) > 0 Then

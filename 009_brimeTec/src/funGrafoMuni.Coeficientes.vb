@@ -848,7 +848,7 @@ Partial Public Module funGrafoMuni
             N2 = NCONEC(NS, III, 2)
             CONDUC = NCONEC(NS, III, 0)
             unArco = _miGrafo.OrdenArco(CONDUC)
-            unNodo = _miGrafo.OrdenNodo(CONARCO(unArco.Orden, 2))
+            unNodo = _miGrafo.OrdenNodo(CONARCO(unArco.Orden, SAENT.Entrada))
             ' Only arcs whose end node lies past the first NNUDG(NS) local nodes are checked. A
             ' negative flow there, with a Deposito as the CONARCO column-2 node and Variable(12)
             ' equal to 1, blocks the arc.

@@ -323,9 +323,9 @@ Partial Public Module funGrafoMuni
                             For I = 1 To nNumConduc
                                 miArco = aCONDUC(I)
                                 If miArco IsNot Nothing Then
-                                    nNodoFin = CONARCO(miArco.Orden, 2)
+                                    nNodoFin = CONARCO(miArco.Orden, SAENT.Entrada)
                                     nodoFin = _miGrafo.OrdenNodo(nNodoFin)
-                                    nNodoIni = CONARCO(miArco.Orden, 1)
+                                    nNodoIni = CONARCO(miArco.Orden, SAENT.Salida)
                                     nodoIni = _miGrafo.OrdenNodo(nNodoIni)
                                     fCotaInicial(I) = aCotaNodo(nNodoIni)
                                     fCotaFinal(I) = aCotaNodo(nNodoFin)
@@ -456,8 +456,8 @@ Partial Public Module funGrafoMuni
                                             nAux = miArco.ElementoInicial
                                             If CType(_miGrafo.Item(nAux - 1), clsGrafoEle).TipoBase = funCapas.TipoFormas.Puntos AndAlso CType(_miGrafo.Item(nAux - 1), clsGrafoEleNodo).TipoNodo = funGrafos.TipoNodos.Aportacion Then
                                                 nArco = I
-                                                nNodoIni = CONARCO(nArco, 1)
-                                                nNodoFin = CONARCO(nArco, 2)
+                                                nNodoIni = CONARCO(nArco, SAENT.Salida)
+                                                nNodoFin = CONARCO(nArco, SAENT.Entrada)
                                                 nEnlacesPend(nNodoFin, nNodoIni) -= 1
                                                 bArcoLibre(I) = False
                                             End If
@@ -467,8 +467,8 @@ Partial Public Module funGrafoMuni
                                         ' alongside the arc they belong to.
                                         For I = nPrimerAux To nNumArcos
                                             bArcoLibre(I) = False
-                                            nNodoFin = CONARCO(I, 2)
-                                            nNodoIni = CONARCO(I, 1)
+                                            nNodoFin = CONARCO(I, SAENT.Entrada)
+                                            nNodoIni = CONARCO(I, SAENT.Salida)
                                             nEnlacesPend(nNodoFin, nNodoIni) -= 1
                                         Next
                                         ' A node with no pending incoming link is ready to act as
@@ -518,7 +518,7 @@ Partial Public Module funGrafoMuni
                                                         ' priority, so among parallel arcs the lowest
                                                         ' priority number is taken first. A nonzero pending
                                                         ' count means such an arc exists.
-                                                        Do While Not (CONARCO(CONNUSA(nNodoOrigen, nCond), 2) = nNodoDestino) Or Not bArcoLibre(CONNUSA(nNodoOrigen, nCond))
+                                                        Do While Not (CONARCO(CONNUSA(nNodoOrigen, nCond), SAENT.Entrada) = nNodoDestino) Or Not bArcoLibre(CONNUSA(nNodoOrigen, nCond))
                                                             nCond += 1
                                                         Loop
                                                         nArcoElegido = CONNUSA(nNodoOrigen, nCond)
@@ -587,7 +587,7 @@ Partial Public Module funGrafoMuni
                                                         If miArco.TipoArco = funGrafos.TipoArcos.Conduccion Then
                                                             bPrioriNodo = True
                                                             For Each otroArco In _miGrafo.ListaArcos()
-                                                                If miArco.Orden <> otroArco.Orden AndAlso miArco.TipoArco = funGrafos.TipoArcos.Conduccion AndAlso bArcoLibre(otroArco.Orden) AndAlso CONARCO(miArco.Orden, 2) = CONARCO(otroArco.Orden, 2) Then
+                                                                If miArco.Orden <> otroArco.Orden AndAlso miArco.TipoArco = funGrafos.TipoArcos.Conduccion AndAlso bArcoLibre(otroArco.Orden) AndAlso CONARCO(miArco.Orden, SAENT.Entrada) = CONARCO(otroArco.Orden, SAENT.Entrada) Then
                                                                     nPrioOtro = otroArco.Prioridad
                                                                     If nPrioOtro < nPrioArco Then
                                                                         bPrioriNodo = False
@@ -847,8 +847,8 @@ Partial Public Module funGrafoMuni
                                                                         dx = aAPORT(J)
                                                                         I = dx.ColumnaAportDeman
                                                                         nArco = CONNUSA(dx.Orden, 1)
-                                                                        nNodoIni = CONARCO(nArco, 1)
-                                                                        nNodoFin = CONARCO(nArco, 2)
+                                                                        nNodoIni = CONARCO(nArco, SAENT.Salida)
+                                                                        nNodoFin = CONARCO(nArco, SAENT.Entrada)
                                                                         nodoFin = _miGrafo.OrdenNodo(nNodoFin)
                                                                         ' Converts a daily series value to the volume of one
                                                                         ' interval. mm is multiplied by Variable(5) of the
@@ -896,9 +896,9 @@ Partial Public Module funGrafoMuni
                                                                     ' here.
                                                                     For nOrden = 1 To nNumOrden
                                                                         nArco = nOrdenArcos(nOrden)
-                                                                        nNodoDestino = CONARCO(nArco, 2)
+                                                                        nNodoDestino = CONARCO(nArco, SAENT.Entrada)
                                                                         nodoFin = _miGrafo.OrdenNodo(nNodoDestino)
-                                                                        nNodoOrigen = CONARCO(nArco, 1)
+                                                                        nNodoOrigen = CONARCO(nArco, SAENT.Salida)
                                                                         nodoIni = _miGrafo.OrdenNodo(nNodoOrigen)
                                                                         miArco = _miGrafo.OrdenArco(nArco)
                                                                         ' Available volume is read from the origin when its
@@ -925,10 +925,10 @@ Partial Public Module funGrafoMuni
                                                                             nArcoAux = nPos
                                                                             dPerdido = dCaudal * fPerdida
                                                                             dNeto = dCaudal - dPerdido
-                                                                            nNodoIni = CONARCO(nArco, 1)
-                                                                            nNodoFin = CONARCO(nArco, 2)
-                                                                            nNodoIniAux = CONARCO(nArcoAux, 1)
-                                                                            nNodoFinAux = CONARCO(nArcoAux, 2)
+                                                                            nNodoIni = CONARCO(nArco, SAENT.Salida)
+                                                                            nNodoFin = CONARCO(nArco, SAENT.Entrada)
+                                                                            nNodoIniAux = CONARCO(nArcoAux, SAENT.Salida)
+                                                                            nNodoFinAux = CONARCO(nArcoAux, SAENT.Entrada)
                                                                             aVolNodo(nNodoIni) -= dNeto
                                                                             aVolNodo(nNodoFin) += dNeto
                                                                             aVolNodo(nNodoIniAux) -= dPerdido
@@ -1114,13 +1114,13 @@ Partial Public Module funGrafoMuni
                                                                             dTratado = dTomado * (1.0F - fRendimiento)
                                                                             dPerdido = (dTomado - dTratado) * fPerdida
                                                                             dNeto = dTomado - dTratado - dPerdido
-                                                                            nNodoIni = CONARCO(nArco, 1)
-                                                                            nNodoFin = CONARCO(nArco, 2)
-                                                                            nNodoIniAux = CONARCO(nArcoAux, 1)
-                                                                            nNodoFinAux = CONARCO(nArcoAux, 2)
+                                                                            nNodoIni = CONARCO(nArco, SAENT.Salida)
+                                                                            nNodoFin = CONARCO(nArco, SAENT.Entrada)
+                                                                            nNodoIniAux = CONARCO(nArcoAux, SAENT.Salida)
+                                                                            nNodoFinAux = CONARCO(nArcoAux, SAENT.Entrada)
                                                                             If nArcoDepu > 0 Then
-                                                                                nNodoIniDepu = CONARCO(nArcoDepu, 1)
-                                                                                nNodoFinDepu = CONARCO(nArcoDepu, 2)
+                                                                                nNodoIniDepu = CONARCO(nArcoDepu, SAENT.Salida)
+                                                                                nNodoFinDepu = CONARCO(nArcoDepu, SAENT.Entrada)
                                                                             End If
                                                                             ' Each part is moved from the origin to the
                                                                             ' destination of its own arc, and is also recorded
@@ -1149,8 +1149,8 @@ Partial Public Module funGrafoMuni
                                                                             Else
                                                                                 dDisponible = 0
                                                                             End If
-                                                                            nNodoIni = CONARCO(nArco, 1)
-                                                                            nNodoFin = CONARCO(nArco, 2)
+                                                                            nNodoIni = CONARCO(nArco, SAENT.Salida)
+                                                                            nNodoFin = CONARCO(nArco, SAENT.Entrada)
                                                                             dNeto = dDisponible
                                                                             aVolNodo(nNodoIni) -= dNeto
                                                                             aVolNodo(nNodoFin) += dNeto
@@ -1197,10 +1197,10 @@ Partial Public Module funGrafoMuni
                                                                                             dRetornoAux = (1 - dFraccion) * aCaudalArco(nArcoAux)
                                                                                             aCaudalArco(nArco) -= dRetorno
                                                                                             aCaudalArco(nArcoAux) -= dRetornoAux
-                                                                                            aVolNodo(CONARCO(nArco, 2)) -= CSng(dRetorno)
-                                                                                            aVolNodo(CONARCO(nArcoAux, 2)) -= CSng(dRetornoAux)
-                                                                                            aVolNodo(CONARCO(nArco, 1)) += CSng(dRetorno)
-                                                                                            aVolNodo(CONARCO(nArcoAux, 1)) += CSng(dRetornoAux)
+                                                                                            aVolNodo(CONARCO(nArco, SAENT.Entrada)) -= CSng(dRetorno)
+                                                                                            aVolNodo(CONARCO(nArcoAux, SAENT.Entrada)) -= CSng(dRetornoAux)
+                                                                                            aVolNodo(CONARCO(nArco, SAENT.Salida)) += CSng(dRetorno)
+                                                                                            aVolNodo(CONARCO(nArcoAux, SAENT.Salida)) += CSng(dRetornoAux)
                                                                                         End If
                                                                                     Next
                                                                                 End If
@@ -1244,9 +1244,9 @@ Partial Public Module funGrafoMuni
                                                                     For J = 1 To nNumConduc
                                                                         miArco = aCONDUC(J)
                                                                         nArco = miArco.Orden
-                                                                        nNodoDestino = CONARCO(nArco, 2)
+                                                                        nNodoDestino = CONARCO(nArco, SAENT.Entrada)
                                                                         nodoFin = _miGrafo.OrdenNodo(nNodoDestino)
-                                                                        nNodoOrigen = CONARCO(nArco, 1)
+                                                                        nNodoOrigen = CONARCO(nArco, SAENT.Salida)
                                                                         nodoIni = _miGrafo.OrdenNodo(nNodoOrigen)
                                                                         nPos = _miGrafo.buscaArcoAux(miArco).Orden
                                                                         nArcoAux = nPos
@@ -1302,8 +1302,8 @@ Partial Public Module funGrafoMuni
                                                                         If Not (dx.TipoNodo = funGrafos.TipoNodos.Depuradora) And Not (dx.TipoNodo = funGrafos.TipoNodos.Planta_tratamiento) Then
                                                                             For J = 1 To CONNUEN(I, 0)
                                                                                 nArcoK = CONNUEN(I, J)
-                                                                                dConc = aCalidad(CONARCO(nArcoK, 1))
-                                                                                nodoIni = _miGrafo.OrdenNodo(CONARCO(nArcoK, 1))
+                                                                                dConc = aCalidad(CONARCO(nArcoK, SAENT.Salida))
+                                                                                nodoIni = _miGrafo.OrdenNodo(CONARCO(nArcoK, SAENT.Salida))
                                                                                 miArco = _miGrafo.OrdenArco(nArcoK)
                                                                                 ' Water leaving a treatment node by its forced
                                                                                 ' conduction has its concentration rescaled. The
@@ -1347,7 +1347,7 @@ Partial Public Module funGrafoMuni
                                                                             ' Example: mean 10 with Variable(5) = 0.9 gives 1.
                                                                             For J = 1 To CONNUEN(I, 0)
                                                                                 nArcoK = CONNUEN(I, J)
-                                                                                dMasaEntra += aCaudalArco(nArcoK) * aCalidad(CONARCO(nArcoK, 1))
+                                                                                dMasaEntra += aCaudalArco(nArcoK) * aCalidad(CONARCO(nArcoK, SAENT.Salida))
                                                                                 dEntra += aCaudalArco(nArcoK)
                                                                             Next
                                                                             If dEntra <> 0 Then

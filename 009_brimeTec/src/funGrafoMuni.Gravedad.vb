@@ -436,10 +436,10 @@ Partial Public Module funGrafoMuni
                 For i = 1 To NCOMIG
                     miarco = _miGrafo.buscaPorIndex(funGrafos.TipoArcos.Conduccion, i)
 
-                    kk = CONARCO(miarco.Orden, 2)
+                    kk = CONARCO(miarco.Orden, SAENT.Entrada)
                     m1nudo = _miGrafo.OrdenNodo(kk)
 
-                    jj = CONARCO(miarco.Orden, 1)
+                    jj = CONARCO(miarco.Orden, SAENT.Salida)
                     m2nudo = _miGrafo.OrdenNodo(jj)
 
                     For j = 1 To NDREF
@@ -533,23 +533,23 @@ FIN_GRAVEDAD:
             Dim EXISTE As Boolean
             EXISTE = False
             For i = 1 To NUDOS
-                If CONARCO(REDGRAV(LL, jjg), 1) = NUDOSG(i) Then
+                If CONARCO(REDGRAV(LL, jjg), SAENT.Salida) = NUDOSG(i) Then
                     EXISTE = True
                 End If
             Next
 
             ' Nodes are added in order of first appearance, column 1 before column 2, with no
             ' duplicates.
-            If Not (EXISTE) Then NUDOS = NUDOS + 1 : NUDOSG(NUDOS) = CONARCO(REDGRAV(LL, jjg), 1)
+            If Not (EXISTE) Then NUDOS = NUDOS + 1 : NUDOSG(NUDOS) = CONARCO(REDGRAV(LL, jjg), SAENT.Salida)
 
             EXISTE = False
             For i = 1 To NUDOS
-                If CONARCO(REDGRAV(LL, jjg), 2) = NUDOSG(i) Then
+                If CONARCO(REDGRAV(LL, jjg), SAENT.Entrada) = NUDOSG(i) Then
                     EXISTE = True
                 End If
             Next
 
-            If Not (EXISTE) Then NUDOS = NUDOS + 1 : NUDOSG(NUDOS) = CONARCO(REDGRAV(LL, jjg), 2)
+            If Not (EXISTE) Then NUDOS = NUDOS + 1 : NUDOSG(NUDOS) = CONARCO(REDGRAV(LL, jjg), SAENT.Entrada)
 
         Next
 
@@ -596,11 +596,11 @@ FIN_GRAVEDAD:
 
             For k = 1 To NUDOS
 
-                If CONARCO(ARCOSG(jjg), 1) = NUDOSG(k) Then
+                If CONARCO(ARCOSG(jjg), SAENT.Salida) = NUDOSG(k) Then
                     CONG(jjg, 1) = k
                 End If
 
-                If CONARCO(ARCOSG(jjg), 2) = NUDOSG(k) Then
+                If CONARCO(ARCOSG(jjg), SAENT.Entrada) = NUDOSG(k) Then
                     CONG(jjg, 2) = k
                 End If
 

@@ -17,7 +17,7 @@ Partial Public Module funGrafoMuni
         ' This is a recursive flood over active conduction arcs with Variable(0) = 0. It passes
         ' only through Nodo or Valvula nodes, starting from both ends of arc KK. CONTROL stops an
         ' arc from being added twice, and NG is the running count in REDGRAV(NSISG, ...).
-        Dim nNudo As Integer = CONARCO(KK, 1)
+        Dim nNudo As Integer = CONARCO(KK, SAENT.Salida)
         eseNodo = _miGrafo.OrdenNodo(nNudo)
         If eseNodo.TipoNodo = TipoNodos.Nodo Or eseNodo.TipoNodo = TipoNodos.Valvula Then
             For K = 1 To CONEX(nNudo, 0)
@@ -31,7 +31,7 @@ Partial Public Module funGrafoMuni
                 End If
             Next
         End If
-        nNudo = CONARCO(KK, 2)
+        nNudo = CONARCO(KK, SAENT.Entrada)
         eseNodo = _miGrafo.OrdenNodo(nNudo)
         If eseNodo.TipoNodo = TipoNodos.Nodo Or eseNodo.TipoNodo = TipoNodos.Valvula Then
             For K = 1 To CONEX(nNudo, 0)
@@ -416,10 +416,10 @@ Partial Public Module funGrafoMuni
             If Not (aCond Is Nothing) Then
 
                 Dim iDE As Integer
-                iDE = CONARCO(aCond.Orden, 2)
+                iDE = CONARCO(aCond.Orden, SAENT.Entrada)
                 Dim nudoFin As clsGrafoEleNodo = _miGrafo.OrdenNodo(iDE)
                 Dim iDEIni As Integer
-                iDEIni = CONARCO(aCond.Orden, 1)
+                iDEIni = CONARCO(aCond.Orden, SAENT.Salida)
                 Dim nudoInicio As clsGrafoEleNodo = _miGrafo.OrdenNodo(iDEIni)
 
 
@@ -470,8 +470,8 @@ Partial Public Module funGrafoMuni
         For N = 1 To NCON
             aCond = aCONDUC(N)
             I1 = aCond.Orden
-            J1 = CONARCO(I1, 2)
-            I = CONARCO(I1, 1)
+            J1 = CONARCO(I1, SAENT.Entrada)
+            I = CONARCO(I1, SAENT.Salida)
 
             aCond.VariableAux(3) = COTA(I)
             aCond.VariableAux(4) = COTA(J1)
@@ -633,8 +633,8 @@ Salida:
             If aCond.VariableAux(1) = 0 And aCond.VariableAux(0) <> 0 Then
                 I1 = aCond.Orden
 
-                NN1 = CONARCO(I1, 1)
-                NN2 = CONARCO(I1, 2)
+                NN1 = CONARCO(I1, SAENT.Salida)
+                NN2 = CONARCO(I1, SAENT.Entrada)
                 eseN = _miGrafo.OrdenNodo(NN2)
                 [LONG] = aCond.Variable(8) / 1000
                 KSG = aCond.Variable(6) + aCond.Variable(7)
@@ -729,7 +729,7 @@ Salida:
                     A(NNUDE, NNUDG(NS) + 1) = A(NNUDE, NNUDG(NS) + 1) - YY(N)
                 Else
                     Dim DIFCOTAR1 As Single
-                    eseN = _miGrafo.OrdenNodo(CONARCO(aCond.Orden, 2))
+                    eseN = _miGrafo.OrdenNodo(CONARCO(aCond.Orden, SAENT.Entrada))
                     ' With Variable(12) = 1, a tank at the end adds its Variable(3) to the fixed
                     ' head. CALPPQQ makes the same adjustment.
                     If eseN.TipoNodo = TipoNodos.Deposito And

@@ -82,9 +82,9 @@ Partial Public Module funGrafoMuni
                 J2 = J2 + 1
                 NCONEC(NTS, J2, 0) = RESARCO(ARCI + II)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 1)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Salida)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 2)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Entrada)
             End If
         Next II
         'TRAMOS DE CONDUCCION
@@ -96,9 +96,9 @@ Partial Public Module funGrafoMuni
                 J2 = J2 + 1
                 NCONEC(NTS, J2, 0) = RESARCO(ARCI + II)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 1)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Salida)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 2)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Entrada)
             End If
         Next II
         'CONDUCCION BOMBEO
@@ -110,9 +110,9 @@ Partial Public Module funGrafoMuni
                 J2 = J2 + 1
                 NCONEC(NTS, J2, 0) = RESARCO(ARCI + II)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 1)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Salida)
                 N = N + 1
-                CONTROL(N) = CONARCO(RESARCO(ARCI + II), 2)
+                CONTROL(N) = CONARCO(RESARCO(ARCI + II), SAENT.Entrada)
             End If
         Next II
         'CONDUCCION CON VALVULA
@@ -163,8 +163,8 @@ Partial Public Module funGrafoMuni
         ' global node numbers.
         For II = 1 To extremo2
             For I = 1 To NUDRED(NTS, 0)
-                If NUDRED(NTS, I) = CONARCO(NCONEC(NTS, II, 0), 1) Then NCONEC(NTS, II, 1) = I
-                If NUDRED(NTS, I) = CONARCO(NCONEC(NTS, II, 0), 2) Then NCONEC(NTS, II, 2) = I
+                If NUDRED(NTS, I) = CONARCO(NCONEC(NTS, II, 0), SAENT.Salida) Then NCONEC(NTS, II, 1) = I
+                If NUDRED(NTS, I) = CONARCO(NCONEC(NTS, II, 0), SAENT.Entrada) Then NCONEC(NTS, II, 2) = I
             Next I
         Next II
 
@@ -234,7 +234,7 @@ Partial Public Module funGrafoMuni
                             ARCORES = ARCORES + 1
                             RESARCO(ARCORES) = N
                             CONTROL(N) = True
-                            NUDFI = CONARCO(N, 2)
+                            NUDFI = CONARCO(N, SAENT.Entrada)
                             NUDO = _miGrafo.OrdenNodo(NUDFI)
                             If NUDO.TipoNodo = TipoNodos.Nodo Then
                                 REDO(NUDFI, ARCORES, RESARCO, CONTROL)
@@ -685,7 +685,7 @@ Partial Public Module funGrafoMuni
             UNARCO = _miGrafo.OrdenArco(NARCO)
 
             '--------------------------------------------------
-            UNNUDO = _miGrafo.OrdenNodo(CONARCO(UNARCO.Orden, 2))
+            UNNUDO = _miGrafo.OrdenNodo(CONARCO(UNARCO.Orden, SAENT.Entrada))
             If UNNUDO.TipoNodo = TipoNodos.Deposito And UNARCO.Variable(12) = 1 Then
                 COTA_NUDO_DOCK = COTHG(NUDFI) + UNNUDO.Variable(3)
             Else
@@ -733,7 +733,7 @@ Partial Public Module funGrafoMuni
                     ARCORES = ARCORES + 1
                     RESARCO(ARCORES) = I
                     CONTROL(I) = True
-                    J = CONARCO(I, 1)
+                    J = CONARCO(I, SAENT.Salida)
                     NUDO = _miGrafo.OrdenNodo(J)
                     If NUDO.TipoNodo = TipoNodos.Nodo Then
                         REDO(J, ARCORES, RESARCO, CONTROL)
@@ -750,7 +750,7 @@ Partial Public Module funGrafoMuni
                     ARCORES = ARCORES + 1
                     RESARCO(ARCORES) = I
                     CONTROL(I) = True
-                    J = CONARCO(I, 2)
+                    J = CONARCO(I, SAENT.Entrada)
                     NUDO = _miGrafo.OrdenNodo(J)
                     If NUDO.TipoNodo = TipoNodos.Nodo Then
                         REDO(J, ARCORES, RESARCO, CONTROL)
@@ -810,11 +810,11 @@ Partial Public Module funGrafoMuni
         For ARCO = 1 To ASI
             ARCO2 = ARCO3(ARCO)
             If ARCO <= FLOST Then
-                FINI = CONARCO(ARCO2, 2)
-                NUDOSAL2 = CONARCO(ARCO2, 1)
+                FINI = CONARCO(ARCO2, SAENT.Entrada)
+                NUDOSAL2 = CONARCO(ARCO2, SAENT.Salida)
             Else
-                FINI = CONARCO(ARCO2, 1)
-                NUDOSAL2 = CONARCO(ARCO2, 2)
+                FINI = CONARCO(ARCO2, SAENT.Salida)
+                NUDOSAL2 = CONARCO(ARCO2, SAENT.Entrada)
             End If
             '
             FRST = 0
@@ -879,11 +879,11 @@ Partial Public Module funGrafoMuni
         For ARCO = 1 To ASI
             ARCO2 = ARCO3(ARCO)
             If ARCO <= FLOST Then
-                FINI = CONARCO(ARCO2, 2)
-                NUDOSAL2 = CONARCO(ARCO2, 1)
+                FINI = CONARCO(ARCO2, SAENT.Entrada)
+                NUDOSAL2 = CONARCO(ARCO2, SAENT.Salida)
             Else
-                FINI = CONARCO(ARCO2, 1)
-                NUDOSAL2 = CONARCO(ARCO2, 2)
+                FINI = CONARCO(ARCO2, SAENT.Salida)
+                NUDOSAL2 = CONARCO(ARCO2, SAENT.Entrada)
             End If
             '
             FRST = 0

@@ -186,7 +186,7 @@ Partial Public Module funGrafoMuni
             A1 = CONNUEN(VISITA(kk, 1), VISITA(kk, 2))
             ' The walk moves to the arc's initial node, so it runs upstream against the arc
             ' direction.
-            KV = CONARCO(A1, 1)
+            KV = CONARCO(A1, SAENT.Salida)
             VISITA(kk, 2) -= 1 'disminuyo narc del nudo en 1
             'ahora lo visito.
             kk += 1 'considero el nuevo arco
@@ -439,7 +439,7 @@ Partial Public Module funGrafoMuni
         Loop
         A1 = CONNUEN(VISITA(kk, 1), VISITA(kk, 2))
         iArco = _miGrafo.OrdenArco(A1)
-        NUDRA = CONARCO(A1, 1) 'nudo a dar(origen)
+        NUDRA = CONARCO(A1, SAENT.Salida) 'nudo a dar(origen)
         iNodo = _miGrafo.OrdenNodo(NUDRA)
         ' Unlike RASTREOenTexto, river conductions are followed here as well.
         If iArco.TipoArco = funGrafos.TipoArcos.Toma Or
@@ -629,7 +629,7 @@ Partial Public Module funGrafoMuni
                     ' -1 at the end node.
                     Matriz(iNod, NARCO) = 1
                     'matriz Primaria
-                    CONARCO(NARCO, 1) = iNod
+                    CONARCO(NARCO, SAENT.Salida) = iNod
                     'EN DONDE ENTRA (NUDO INICIAL,ARCO FINAL)
 
                     'reenumera _____________________________________________________
@@ -637,7 +637,7 @@ Partial Public Module funGrafoMuni
                     iNod = CType(_miGrafo.Item(NUDF - 1), clsGrafoEle).Orden
                     Matriz(iNod, NARCO) = -1
                     'EN DONDE SALE (NUDO  FINAL,ARCO FINAL)
-                    CONARCO(NARCO, 2) = iNod
+                    CONARCO(NARCO, SAENT.Entrada) = iNod
                     '****************************************
                 End If
             End If

@@ -42,7 +42,7 @@ Partial Public Module funGrafoMuni
                     CONTINUAR = True
                     For J = 1 To CONNUEN(I, 0)
                         K = CONNUEN(I, J)
-                        miVecino = elGrafo.OrdenNodo(CONARCO(K, 1))
+                        miVecino = elGrafo.OrdenNodo(CONARCO(K, SAENT.Salida))
                         If miVecino.VariableAux(10) = 0 Then
                             CONTINUAR = False
                             Exit For

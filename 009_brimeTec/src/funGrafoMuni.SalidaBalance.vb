@@ -128,7 +128,7 @@ Partial Public Module funGrafoMuni
                         miNombre = miArco.Nombre
                         ' Inflow columns are labelled from the node in CONARCO column 1,
                         ' outflow columns from column 2.
-                        haciaNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 1))
+                        haciaNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Salida))
                         deNodo = Nothing
                         ' A node that is not represented is labelled through its Tag. An arc
                         ' Tag with Variable(0) equal to 1 gives a 1-based ElementoInicial into
@@ -191,7 +191,7 @@ Partial Public Module funGrafoMuni
                     For i_elem = 1 To CONNUSA(i, 0)
                         miArco = _miGrafo.OrdenArco(CONNUSA(i, i_elem))
                         miNombre = miArco.Nombre
-                        haciaApadr = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 2))
+                        haciaApadr = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Entrada))
                         deNodo = Nothing
                         If Not haciaApadr.bSeRepresenta Then
                             'el arco de salida del nodo virtual y sus coeficientes
@@ -652,7 +652,7 @@ Partial Public Module funGrafoMuni
                     For i_elem = 1 To CONNUEN(i, 0)
                         miArco = _miGrafo.OrdenArco(CONNUEN(i, i_elem))
                         miNombre = miArco.Nombre
-                        haciaNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 1))
+                        haciaNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Salida))
                         deNodo = Nothing
                         If Not haciaNodo.bSeRepresenta Then
                             'el arco de salida del nodo virtual y sus coeficientes
@@ -709,7 +709,7 @@ Partial Public Module funGrafoMuni
                     For i_elem = 1 To CONNUSA(i, 0)
                         miArco = _miGrafo.OrdenArco(CONNUSA(i, i_elem))
                         miNombre = miArco.Nombre
-                        haciaApadr = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 2))
+                        haciaApadr = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Entrada))
                         deNodo = Nothing
                         If Not haciaApadr.bSeRepresenta Then
                             'el arco de salida del nodo virtual y sus coeficientes

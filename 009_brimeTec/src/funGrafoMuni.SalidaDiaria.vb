@@ -492,7 +492,7 @@ Partial Public Module funGrafoMuni
                         If miArco.TipoArco = TipoArcos.Conduccion_obligatoria Then
                             ' For mandatory conduction arcs, the title is built by LETRERO from
                             ' the node given by CONARCO(Orden, 1) instead of the arc text.
-                            miNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 1))
+                            miNodo = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Salida))
                             miCampo.Titulo = LETRERO(_miGrafo, miArco, miNodo)
                         Else
                             miCampo.Titulo = miArco.Texto & "|(m3)"

@@ -323,7 +323,7 @@ Partial Public Module funGrafoMuni
                 ' Mandatory conduits take their title from LETRERO together with the node paired
                 ' in CONARCO(Orden, 1). CONARCO must therefore be filled for every arc of that
                 ' type before this runs.
-                miPareja = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 1))
+                miPareja = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Salida))
                 eCampoCol.Titulo = funGrafos.LETRERO(_miGrafo, miArco, miPareja)
             Else
                 eCampoCol.Titulo = miArco.Texto & "|(m3)"

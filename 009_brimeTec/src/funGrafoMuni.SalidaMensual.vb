@@ -466,7 +466,7 @@ Partial Public Module funGrafoMuni
                 miCampo.ParaDatos = True
                 miCampo.MiFormato = formatoN
                 If eseArco.TipoArco = funGrafos.TipoArcos.Conduccion_obligatoria Then
-                    elNodo = _miGrafo.OrdenNodo(CONARCO(eseArco.Orden, 1))
+                    elNodo = _miGrafo.OrdenNodo(CONARCO(eseArco.Orden, SAENT.Salida))
                     miCampo.Titulo = funGrafos.LETRERO(_miGrafo, eseArco, elNodo)
                 Else
                     miCampo.Titulo = eseArco.Texto & "|" & "(m3)"

@@ -300,7 +300,7 @@ Friend CONARCO(,) As Integer
         Dim miEmbalse As clsGrafoEleNodo
         ' For this arc type the title comes from LETRERO and the node found through CONARCO, not
         ' from the arc text. CONARCO must hold a row for every arc Orden used here.
-        miEmbalse = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, 1))
+        miEmbalse = _miGrafo.OrdenNodo(CONARCO(miArco.Orden, SAENT.Salida))
         miCampo.Titulo = funGrafos.LETRERO(_miGrafo, miArco, miEmbalse)
       Else
         miCampo.Titulo = miArco.Texto & "|(m3)"

@@ -466,7 +466,7 @@ Partial Public Module funGrafoMuni
                 If elArco.TipoArco = TipoArcos.Conduccion_obligatoria Then
                     ' Obligatory conduction arcs are titled by LETRERO, using the node found at
                     ' CONARCO(Orden, 1). Other arcs use their Texto plus the unit.
-                    elNodo2 = _miGrafo.OrdenNodo(CONARCO(elArco.Orden, 1))
+                    elNodo2 = _miGrafo.OrdenNodo(CONARCO(elArco.Orden, SAENT.Salida))
                     .Titulo = LETRERO(_miGrafo, elArco, elNodo2)
                 Else
                     .Titulo = elArco.Texto & "|(m3)"
