@@ -107,7 +107,7 @@ Public Class frmTransformSerie
 
         txtDatos_0.Text = miSerie.Nombre
         txtDatos_0.ReadOnly = True
-        txtDatos_1.Text = CType(miSerie.TipoSerieTemporal.ToString, String)
+        txtDatos_1.Text = miSerie.TipoSerieTemporal.ToString
         txtDatos_1.ReadOnly = True
         txtDatos_2.Text = miSerie.Unidades
         txtDatos_2.ReadOnly = True
@@ -123,7 +123,7 @@ Public Class frmTransformSerie
         txtDatos_7.ReadOnly = False
         txtDatos_8.Text = miSerie.Nombre
         txtDatos_8.ReadOnly = False
-        txtDatos_9.Text = CType(miTipoSerie.ToString, String)
+        txtDatos_9.Text = miTipoSerie.ToString
         txtDatos_9.ReadOnly = True
 
         ' Preselects the combo entry equal to the source units. If none matches, the first entry
