@@ -288,9 +288,9 @@ Public Module funAcaro
                     nombre &= cuenta.ToString & ": " & hoja & "-" & oct & "-" & toma
                     datos = New clsSerieDatosTempo
                     With datos
-                        .TipoSerieTemporal = 31
-                        .TipoValor = 2
-                        .TratamientoTemporal = 1
+                        .TipoSerieTemporal = Tipo_Serie_Temporal.Piezometría
+                        .TipoValor = TipoValorSerie.VALOR_TIPO_Cota
+                        .TratamientoTemporal = Tratamiento_Temporal.Diario
                         .FormatoFecha = funTrasero.funTrasero.formatoFecha(1)
                         .Intervalo = 1
 
