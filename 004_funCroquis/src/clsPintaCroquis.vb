@@ -208,11 +208,11 @@ Partial Public Class clsPintaCroquis
                 y2 = wY1 + (wY2 - wY1) / (yMax - yMin) * (oTubo.nHasta - yMin)
                 nAncho = nDimIni * oTubo.nDiam / nnDiamMaxPerfo
                 x1 = nLeftPf + nDimIni * (1 - (oTubo.nDiam / nnDiamMaxPerfo)) / 2
-                miPen.DashStyle = If(oTubo.nTipo > 100, Drawing2D.DashStyle.Dash, Drawing2D.DashStyle.Solid)
+                miPen.DashStyle = If(oTubo.nTipo > ES_UN_FILTRO, Drawing2D.DashStyle.Dash, Drawing2D.DashStyle.Solid)
                 pintaLinea(G, x1, y1, x1, y2, miPen)
                 pintaLinea(G, x1 + nAncho, y1, x1 + nAncho, y2, miPen)
                 aRotus.Add(New vRotus With {.nDesde = oTubo.nDesde, .nHasta = oTubo.nHasta, .nDiame = oTubo.nDiam, .nEspe = oTubo.nEspe,
-                                            .nTop = y1, .nColor = 0, .sTexto = oTubo.nDiam.ToString & " mm", .bPrior = oTubo.nTipo <= 100})
+                                            .nTop = y1, .nColor = 0, .sTexto = oTubo.nDiam.ToString & " mm", .bPrior = oTubo.nTipo <= ES_UN_FILTRO})
             End If
         Next
         miPen.DashStyle = Drawing2D.DashStyle.Solid
@@ -271,7 +271,7 @@ Partial Public Class clsPintaCroquis
             Next
             For Each oTubo As vTubo In eseCroquis.ListaDiametrosEntubacion
                 If oTubo.nHasta = 0 Then Exit For
-                If (oTubo.nDesde = oRotus.nTop Or oTubo.nHasta = oRotus.nTop) And oTubo.nTipo > 100 Then
+                If (oTubo.nDesde = oRotus.nTop Or oTubo.nHasta = oRotus.nTop) And oTubo.nTipo > ES_UN_FILTRO Then
                     oRotus.nColor += 1
                 End If
             Next
@@ -306,7 +306,7 @@ Partial Public Class clsPintaCroquis
 
         For Each oTubo As vTubo In eseCroquis.ListaDiametrosEntubacion
             If oTubo.nHasta = 0 Then Exit For
-            If oTubo.nTipo > 100 Then
+            If oTubo.nTipo > ES_UN_FILTRO Then
                 For n = 0 To aRotusV.Count - 1
                     If oTubo.nDesde = aRotusV(n).nTop Or oTubo.nDesde = 0 Then Exit For
                 Next
@@ -349,7 +349,7 @@ Partial Public Class clsPintaCroquis
 
                 ' A pattern of 0 or less, or 999999, means no fill. The pattern must also exist in
                 ' the loaded list.
-                If nTramaAnu > 0 AndAlso nTramaAnu <> 999999 AndAlso listaTramasAcondicionamiento.Exists(Function(x) x.nIDE = nTramaAnu) Then
+                If nTramaAnu > 0 AndAlso nTramaAnu <> VALOR_NULO AndAlso listaTramasAcondicionamiento.Exists(Function(x) x.nIDE = nTramaAnu) Then
                     nTop = oAnulares.nDesde : nBot = oAnulares.nHasta
                     nDimExt1 = buscaDiametroPerforacion(oAnulares.nDesde, eseCroquis.ListaDiametrosPerforacion)
                     nDimExt2 = buscaDiametroPerforacion(oAnulares.nHasta, eseCroquis.ListaDiametrosPerforacion)
@@ -440,7 +440,7 @@ Partial Public Class clsPintaCroquis
                 oTubo = eseCroquis.ListaDiametrosEntubacion.Find(Function(x) x.Id = oEntu.nNumTubos)
                 nTramaFil = oTubo.nTipo
 
-                If nTramaFil > 0 AndAlso nTramaFil <> 999999 AndAlso listaTubosFiltros.Exists(Function(x) x.nIDE = nTramaFil) Then
+                If nTramaFil > 0 AndAlso nTramaFil <> VALOR_NULO AndAlso listaTubosFiltros.Exists(Function(x) x.nIDE = nTramaFil) Then
                     sTrama = listaTubosFiltros.Find(Function(x) x.nIDE = nTramaFil).Trama
                     oTrama = New clsTrama(nTramaFil, sTrama)
                     dibuTrama(G, nDimLeftIni, nDimFilt1, nDimDiam, nDimInt, oTrama)
@@ -470,7 +470,7 @@ Partial Public Class clsPintaCroquis
         Dim oStrTex As New clsTexto(0, 0, "", New Font("Courier New", nTamTexto, FontStyle.Italic), Color.DarkBlue, AlineacionesTexto.CC, 0)
 
         ' 999999 means no level. The level is drawn only when the well reaches below it.
-        If miProyecto.RepresentaNivelPiezo > 1 AndAlso eseCroquis.NivelPiezometrico <> 999999 AndAlso eseCroquis.ProfundidadPozo > eseCroquis.NivelPiezometrico Then
+        If miProyecto.RepresentaNivelPiezo > 1 AndAlso eseCroquis.NivelPiezometrico <> VALOR_NULO AndAlso eseCroquis.ProfundidadPozo > eseCroquis.NivelPiezometrico Then
             isoTop = wY1 + (wY2 - wY1) / (yMax - yMin) * (eseCroquis.NivelPiezometrico - yMin)
             measureDi = nLeftPf + nDimIni / 2
 
