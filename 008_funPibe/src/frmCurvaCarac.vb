@@ -122,7 +122,7 @@ Public Class frmCurvaCarac
                 dc.SortMode = DataGridViewColumnSortMode.NotSortable
                 dc.ReadOnly = True
                 dc.Width = 52 : nAncho += dc.Width
-                dc.CellTemplate.Style.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(221, Byte), Integer))
+                dc.CellTemplate.Style.BackColor = Color.FromArgb(255, 255, 236, 221)
                 dc.CellTemplate.Style.SelectionBackColor = dc.CellTemplate.Style.BackColor
                 dc.CellTemplate.Style.SelectionForeColor = Grid.DefaultCellStyle.ForeColor
 

@@ -822,9 +822,9 @@ Partial Public Class frmGraficoPibe
 
 		
 		' Each data menu item is enabled only when its series has more than 5 good points.
-		mnuDat_1.Enabled = CType(esaInterpreta.SerieCurvaSimulada, clsSerieDatos).NumeroDatosBuenos > 5
-		mnuDat_2.Enabled = CType(esaInterpreta.SerieTeorica, clsSerieDatos).NumeroDatosBuenos > 5
-		mnuDat_3.Enabled = CType(esaInterpreta.SerieMedida, clsSerieDatos).NumeroDatosBuenos > 5
+		mnuDat_1.Enabled = esaInterpreta.SerieCurvaSimulada.NumeroDatosBuenos > 5
+		mnuDat_2.Enabled = esaInterpreta.SerieTeorica.NumeroDatosBuenos > 5
+		mnuDat_3.Enabled = esaInterpreta.SerieMedida.NumeroDatosBuenos > 5
 	
 	End Sub
 	

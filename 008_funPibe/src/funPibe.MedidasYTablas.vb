@@ -66,7 +66,7 @@ Partial Module funPibe
         "[C_OCT]    = '" & Replace(esePozo.Octante, "'", "''") & "' AND " & _
         "[C_TOMA]   = '" & Replace(esePozo.Punto, "'", "''") & "' AND " & _
         "[NOMBRE]   = '" & Replace(eseEnsayo.Nombre, "'", "''") & "' AND " & _
-        "[F_INICIO] =  " & laComi & CDate(eseEnsayo.FechaInicio).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & laComi & ";"
+        "[F_INICIO] =  " & laComi & eseEnsayo.FechaInicio.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & laComi & ";"
 
         laTabla = funGene.funADO.SacaTabla(esaConexion.Conexion, elSQL)
         ' Any matching row counts, including several.

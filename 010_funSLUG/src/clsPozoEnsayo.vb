@@ -103,7 +103,7 @@ Public Class clsPozoEnsayo
 	End Function
 
 	Public Sub copiaClase(ByVal oClaseOri As clsPozoEnsayo, ByVal bClonaDatos As Boolean)
-		MyBase.copiaClase(DirectCast(oClaseOri, funHidro.clsPuntoDalronia))
+		MyBase.copiaClase(oClaseOri)
 		_miProyecto = oClaseOri._miProyecto
 		bEngravillado = oClaseOri.bEngravillado
 		nDiamPerMin = oClaseOri.nDiamPerMin

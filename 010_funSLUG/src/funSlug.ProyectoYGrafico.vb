@@ -86,7 +86,7 @@ Partial Module funSlug
 
             eGrafi = New funTrasero.clsGrafico With {.TipoDeSeries = funTrasero.funDeclara.Tipo_Serie.XY, .Nombre = eseEnsayo.Nombre & " (" & Format(eseEnsayo.FechaInicio, "dd/MM/yyyy") & ")"}
             sCabece = APLI_PIBE_AVISO211 & " " & EnumToString(esaInterpretacion.MODO)
-            sCabeceZ = CType(esaInterpretacion.PuntoObserva, funGene.clsGeoPunto).ToString
+            sCabeceZ = esaInterpretacion.PuntoObserva.ToString
             eGrafi.TituloGrafico.Texto = sCabeceZ & "  " & sCabece
             eGrafi.RotuloVertical = "H/H0"
             eGrafi.RotuloHorizontal = funPibe.APLI_PIBE_ITEM_SEGUNDOS
@@ -175,7 +175,7 @@ Partial Module funSlug
                 Dim eserie As clsSerieDatosXY
                 Dim iColoTota As Integer
 
-                miGrafi.TituloGrafico.Texto = CType(esaInterpretacion.PuntoObserva, funGene.clsGeoPunto).ToString & "  " & APLI_PIBE_AVISO211 & " " & EnumToString(esaInterpretacion.MODO)
+                miGrafi.TituloGrafico.Texto = esaInterpretacion.PuntoObserva.ToString & "  " & APLI_PIBE_AVISO211 & " " & EnumToString(esaInterpretacion.MODO)
                 eSerieCash = funTrasero.funGraficos.buscaSeriePorTag(miGrafi, funPibe.sSerieDescensoReal)
                 If eSerieCash IsNot Nothing Then
                     eserie = .SerieMedidasCorregidas

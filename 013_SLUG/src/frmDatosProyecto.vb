@@ -540,7 +540,7 @@ Friend Class frmDatosProyecto
             .RowsDefaultCellStyle.SelectionBackColor = funDeclara.oColorSelSi
             .RowsDefaultCellStyle.SelectionForeColor = System.Drawing.Color.Black
             .RowsDefaultCellStyle.BackColor = System.Drawing.Color.WhiteSmoke
-            .AlternatingRowsDefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(236, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(221, Byte), Integer))
+            .AlternatingRowsDefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(255, 236, 255, 221)
         End With
     End Sub
 
@@ -777,7 +777,7 @@ Friend Class frmDatosProyecto
         If Me.bMeMeto And Not eseProyecto Is Nothing Then
             miObjeto = CType(sender, TextBox)
 
-            If CStr(sTexto) <> miObjeto.Text Then
+            If sTexto <> miObjeto.Text Then
                 ' Once set, the flag stays set even if the text is typed back to its original
                 ' value.
                 bHayCambios = bHayCambios Or bMeMeto

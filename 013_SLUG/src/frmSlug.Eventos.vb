@@ -651,10 +651,10 @@ Private Sub mnuProOpen_Click(ByVal sender As System.Object, ByVal e As System.Ev
 
     ' The dialog opens in the examples folder when there is no project or it was never saved.
     ' Otherwise it opens in the folder of the current file.
-    If ProyectoActual Is Nothing OrElse CType(ProyectoActual, clsProyecto).Archivo.NombreCompleto = "" Then
+    If ProyectoActual Is Nothing OrElse ProyectoActual.Archivo.NombreCompleto = "" Then
         elDir = dirEjemplos
     Else
-        elDir = CType(ProyectoActual, clsProyecto).Archivo.PathArchivo
+        elDir = ProyectoActual.Archivo.PathArchivo
     End If
 
     If mePuedoCerrar() Then
