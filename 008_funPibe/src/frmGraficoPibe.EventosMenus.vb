@@ -187,9 +187,9 @@ Partial Public Class frmGraficoPibe
         ' so both vertical axes rescale to the moved series.
         miSerie = miGrafico.Enumera(CInt(mnuI.Tag) - 1)
         If mnuI.Checked Then
-            miSerie.EjeVertical = 2
+            miSerie.EjeVertical = TipoEje.Eje2
         Else
-            miSerie.EjeVertical = 1
+            miSerie.EjeVertical = TipoEje.Eje1
         End If
         miGrafico.reValMaxMinTotal(True)
         Me.refrescar(True, True)

@@ -225,7 +225,7 @@ Partial Public Module funPibe
             miSerieDibu.Visible = bSeriedescensoreal Or bTodasVisibles
             ' Stored volume is in m3, not m3/day, so it goes on the second axis. Its range is kept
             ' in MaxY_n/MinY_n and does not widen the primary Y range.
-            miSerieDibu.EjeVertical = 2
+            miSerieDibu.EjeVertical = TipoEje.Eje2
             miSerieDibu.Tag = sSerie3
             With miGrafi
                 .AddSerie(miSerieDibu)
@@ -340,7 +340,7 @@ Partial Public Module funPibe
             miSerieDibu.miColor = Color.Blue
             miSerieDibu.Grosor = 2
             miSerieDibu.Visible = bSeriecaudal Or bTodasVisibles
-            miSerieDibu.EjeVertical = 2
+            miSerieDibu.EjeVertical = TipoEje.Eje2
             miSerieDibu.Tag = sSerieCaudal
             With miGrafi
                 .AddSerie(miSerieDibu)

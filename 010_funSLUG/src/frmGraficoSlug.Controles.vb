@@ -285,7 +285,7 @@ Partial Public Class frmGraficoSlug
         ' 1-based number, which mnuGraEje2Todas_Click reads.
         mnuGraEje2.DropDownItems.Clear()
         For Each repSerie As clsRepresentaSerie In miGrafico.Enumera
-            Dim unMenu As New ToolStripMenuItem(repSerie.SerieDatos.Nombre) With {.Name = "mnuGraEje2Todas_" & repSerie.IDE, .Tag = repSerie.IDE, .Checked = (repSerie.EjeVertical = 2)}
+            Dim unMenu As New ToolStripMenuItem(repSerie.SerieDatos.Nombre) With {.Name = "mnuGraEje2Todas_" & repSerie.IDE, .Tag = repSerie.IDE, .Checked = (repSerie.EjeVertical = TipoEje.Eje2)}
             AddHandler unMenu.Click, AddressOf mnuGraEje2Todas_Click
             mnuGraEje2.DropDownItems.Add(unMenu)
         Next

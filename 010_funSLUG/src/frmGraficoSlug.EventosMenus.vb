@@ -409,9 +409,9 @@ Partial Public Class frmGraficoSlug
         ' axis, and 1 puts it back.
         serieCoDatos = miGrafico.Enumera(CInt(toolStripMia.Tag) - 1)
         If toolStripMia.Checked Then
-            serieCoDatos.EjeVertical = 2
+            serieCoDatos.EjeVertical = TipoEje.Eje2
         Else
-            serieCoDatos.EjeVertical = 1
+            serieCoDatos.EjeVertical = TipoEje.Eje1
         End If
         ' Ranges are recomputed before the redraw because the series changed axis.
         miGrafico.reValMaxMinTotal(True)
