@@ -696,14 +696,14 @@ Friend Class frmDatosEnsayo
 		' hidden and not yet clicked, yields 0.
 		Dim bHayCelda As Boolean = nLastFil > 0 AndAlso DataGridView_1.CurrentCell IsNot Nothing
 		Dim nCurrFil As Integer = If(bHayCelda, DataGridView_1.CurrentCell.RowIndex, 0)
-		Dim nCurrCol As Integer = If(bHayCelda, DataGridView_1.CurrentCell.RowIndex, 0)
-		Dim nCurrCol0 As Integer = 1
+		Dim nDestino As Integer = If(bHayCelda, DataGridView_1.CurrentCell.RowIndex, 0)
+		Dim nCol As Integer = 1
 
 		Dim eseItem As funSLUG.clsInterpretaSlug
 
 		Select Case nIndex
 			Case 11 'Nueva interpretacion
-				nCurrCol = nuevoItem(True) - 1
+				nDestino = nuevoItem(True) - 1
 				nLastFil += 1
                 bHayCambios = True
 			Case 13 'Ver interpretacion
@@ -714,7 +714,7 @@ Friend Class frmDatosEnsayo
 				End If
 			Case 14 'Quitar interpretacion
 				If quitaItem(nCurrFil) Then
-					nCurrCol = nCurrFil - 1
+					nDestino = nCurrFil - 1
 					nLastFil -= 1
 					bHayCambios = True
 				End If
@@ -731,12 +731,12 @@ Friend Class frmDatosEnsayo
         ' Whenever the table ends up empty, a default interpretation is created without being
         ' opened (bVerItem False). The list is therefore never left empty after a command.
         If nLastFil = 0 Then 'Que hacer si no hay ningun registro
-            nCurrCol = nuevoItem(False) - 1
+            nDestino = nuevoItem(False) - 1
             nLastFil += 1
             cambiaLinea(DataGridView_1, nIndex)
         End If
 
-        braraZo.funParaDataGridView.activaCelda(DataGridView_1, nCurrCol, nCurrCol0)
+        braraZo.funParaDataGridView.activaCelda(DataGridView_1, nDestino, nCol)
 
     End Sub
 
