@@ -139,13 +139,13 @@ Partial Public Class frmSlug
                     muestraGrafico(fDatInter.Interpretacion)
                 Case 11
                     actualizaCapasPibe()
-                    Dim fPibe As New frmVistaSimple(ProyectoActual.Vista)
+                    Dim fVista As New frmVistaSimple(ProyectoActual.Vista)
                     Try
                     ' The project takes the edited view only on OK; on Cancel it keeps its current
                     ' Vista.
-                    If fPibe.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        ProyectoActual.Vista = fPibe.Vista
-                        ProyectoActual.HayCambios = ProyectoActual.HayCambios Or fPibe.Vista.HayCambios
+                    If fVista.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        ProyectoActual.Vista = fVista.Vista
+                        ProyectoActual.HayCambios = ProyectoActual.HayCambios Or fVista.Vista.HayCambios
                         If ProyectoActual.Vista.HayCambios Then
                             Dim unaCapaPozos As brimeTec.clsCapa
                             ' The wells layer is found by this info tag; when no layer carries it,
@@ -169,8 +169,8 @@ Partial Public Class frmSlug
                     ' A form shown with ShowDialog is not disposed when it closes, so it is
                     ' released here on both OK and Cancel.
                     Finally
-                    fPibe.Close()
-                    fPibe.Dispose()
+                    fVista.Close()
+                    fVista.Dispose()
                     End Try
             End Select
         Catch ex As Exception
