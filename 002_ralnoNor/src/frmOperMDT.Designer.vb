@@ -315,7 +315,7 @@ Partial Class frmOperMDT
         Me.CtlPanelRelleno4.Controls.Add(Me.ListBox1)
         Me.CtlPanelRelleno4.Controls.Add(Me.picTitulo_1)
         Me.CtlPanelRelleno4.DegradadoCentral = True
-        Me.CtlPanelRelleno4.Gradiente = CType(1011, funGDI.funRelleno.tipoGradiente)
+        Me.CtlPanelRelleno4.Gradiente = funGDI.funRelleno.tipoGradiente.Transparente_horizontal
         Me.CtlPanelRelleno4.Location = New System.Drawing.Point(259, 292)
         Me.CtlPanelRelleno4.Name = "CtlPanelRelleno4"
         Me.CtlPanelRelleno4.Size = New System.Drawing.Size(170, 103)

@@ -154,7 +154,7 @@ Partial Class frmNombre
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmNombre"

@@ -161,7 +161,7 @@ Partial Class frmNotasPlus
         Me.ClientSize = New System.Drawing.Size(444, 323)
         Me.Controls.Add(Me.picFondo)
         Me.Controls.Add(Me.panBarraHerra)
-        Me.Gradiente = CType(-1, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmNotasPlus"
         Me.panBarraHerra.ResumeLayout(False)

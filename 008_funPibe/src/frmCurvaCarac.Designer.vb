@@ -245,7 +245,7 @@ Partial Class frmCurvaCarac
         Me.Controls.Add(Me.GroupBox_1)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmCurvaCarac"

@@ -315,7 +315,7 @@ Partial Class frmControlEjecucion_2
         Me.picTitulo_2.Controls.Add(Me.btnTitulo_11)
         Me.picTitulo_2.DegradadoCentral = False
         resources.ApplyResources(Me.picTitulo_2, "picTitulo_2")
-        Me.picTitulo_2.Gradiente = CType(0, funGDI.funRelleno.tipoGradiente)
+        Me.picTitulo_2.Gradiente = funGDI.funRelleno.tipoGradiente.Horizontal
         Me.picTitulo_2.Name = "picTitulo_2"
         '
         'lblTitulo_1
@@ -1225,7 +1225,7 @@ Partial Class frmControlEjecucion_2
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MinimizeBox = False
         Me.Name = "frmControlEjecucion_2"
         Me.panCen.ResumeLayout(False)

@@ -143,7 +143,7 @@ Partial Class frmGridDesdeTabla
         Me.Controls.Add(Me.panLef)
         Me.Controls.Add(Me.panBot)
         Me.Controls.Add(Me.panTop)
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MinimizeBox = False
         Me.Name = "frmGridDesdeTabla"
         Me.ShowInTaskbar = False

@@ -36,7 +36,7 @@ Partial Class frmHerraCapaEdi
         Me.CtlPanelRelleno1.Controls.Add(Me.Grid0)
         Me.CtlPanelRelleno1.DegradadoCentral = False
         Me.CtlPanelRelleno1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.CtlPanelRelleno1.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.CtlPanelRelleno1.Location = New System.Drawing.Point(0, 0)
         Me.CtlPanelRelleno1.Name = "CtlPanelRelleno1"
         Me.CtlPanelRelleno1.Size = New System.Drawing.Size(83, 117)
@@ -66,7 +66,7 @@ Partial Class frmHerraCapaEdi
         Me.ctlBoton_0.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.ctlBoton_0.DegradadoCentral = False
         Me.ctlBoton_0.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.ctlBoton_0.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.ctlBoton_0.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.ctlBoton_0.Index = 0
         Me.ctlBoton_0.Location = New System.Drawing.Point(5, 5)
         Me.ctlBoton_0.Name = "ctlBoton_0"

@@ -169,7 +169,7 @@ Partial Class frmProCapa
         Me.CtlPanelRelleno1.Controls.Add(Me.optDatos_1)
         Me.CtlPanelRelleno1.Controls.Add(Me.optDatos_0)
         Me.CtlPanelRelleno1.DegradadoCentral = True
-        Me.CtlPanelRelleno1.Gradiente = CType(-1, funGDI.funRelleno.tipoGradiente)
+        Me.CtlPanelRelleno1.Gradiente = funGDI.funRelleno.tipoGradiente.Ninguno
         resources.ApplyResources(Me.CtlPanelRelleno1, "CtlPanelRelleno1")
         Me.CtlPanelRelleno1.Name = "CtlPanelRelleno1"
         '
@@ -243,7 +243,7 @@ Partial Class frmProCapa
         Me.panReLeyenda.Controls.Add(Me.txtDatos_0)
         Me.panReLeyenda.Controls.Add(Me.lblRotulo_0)
         Me.panReLeyenda.DegradadoCentral = True
-        Me.panReLeyenda.Gradiente = CType(-1, funGDI.funRelleno.tipoGradiente)
+        Me.panReLeyenda.Gradiente = funGDI.funRelleno.tipoGradiente.Ninguno
         resources.ApplyResources(Me.panReLeyenda, "panReLeyenda")
         Me.panReLeyenda.Name = "panReLeyenda"
         '
@@ -742,7 +742,7 @@ Partial Class frmProCapa
         Me.Controls.Add(Me.panReLeyenda)
         Me.Controls.Add(Me.picAceptar)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmProCapa"

@@ -317,7 +317,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_4.BackgroundImage = CType(resources.GetObject("btnAlin_4.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_4.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_4.DegradadoCentral = False
-    Me.btnAlin_4.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_4.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_4.Index = 0
     Me.btnAlin_4.Location = New System.Drawing.Point(32, 32)
     Me.btnAlin_4.Name = "btnAlin_4"
@@ -333,7 +333,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_8.BackgroundImage = CType(resources.GetObject("btnAlin_8.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_8.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_8.DegradadoCentral = False
-    Me.btnAlin_8.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_8.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_8.Index = 0
     Me.btnAlin_8.Location = New System.Drawing.Point(60, 60)
     Me.btnAlin_8.Name = "btnAlin_8"
@@ -349,7 +349,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_7.BackgroundImage = CType(resources.GetObject("btnAlin_7.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_7.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_7.DegradadoCentral = False
-    Me.btnAlin_7.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_7.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_7.Index = 0
     Me.btnAlin_7.Location = New System.Drawing.Point(32, 60)
     Me.btnAlin_7.Name = "btnAlin_7"
@@ -365,7 +365,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_6.BackgroundImage = CType(resources.GetObject("btnAlin_6.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_6.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_6.DegradadoCentral = False
-    Me.btnAlin_6.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_6.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_6.Index = 0
     Me.btnAlin_6.Location = New System.Drawing.Point(4, 60)
     Me.btnAlin_6.Name = "btnAlin_6"
@@ -381,7 +381,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_5.BackgroundImage = CType(resources.GetObject("btnAlin_5.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_5.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_5.DegradadoCentral = False
-    Me.btnAlin_5.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_5.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_5.Index = 0
     Me.btnAlin_5.Location = New System.Drawing.Point(60, 32)
     Me.btnAlin_5.Name = "btnAlin_5"
@@ -397,7 +397,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_3.BackgroundImage = CType(resources.GetObject("btnAlin_3.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_3.DegradadoCentral = False
-    Me.btnAlin_3.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_3.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_3.Index = 0
     Me.btnAlin_3.Location = New System.Drawing.Point(4, 32)
     Me.btnAlin_3.Name = "btnAlin_3"
@@ -413,7 +413,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_2.BackgroundImage = CType(resources.GetObject("btnAlin_2.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_2.DegradadoCentral = False
-    Me.btnAlin_2.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_2.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_2.Index = 0
     Me.btnAlin_2.Location = New System.Drawing.Point(60, 4)
     Me.btnAlin_2.Name = "btnAlin_2"
@@ -429,7 +429,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_1.BackgroundImage = CType(resources.GetObject("btnAlin_1.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_1.DegradadoCentral = False
-    Me.btnAlin_1.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_1.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_1.Index = 0
     Me.btnAlin_1.Location = New System.Drawing.Point(32, 4)
     Me.btnAlin_1.Name = "btnAlin_1"
@@ -445,7 +445,7 @@ Partial Class frmProEleNodo_1
     Me.btnAlin_0.BackgroundImage = CType(resources.GetObject("btnAlin_0.BackgroundImage"), System.Drawing.Image)
     Me.btnAlin_0.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
     Me.btnAlin_0.DegradadoCentral = False
-    Me.btnAlin_0.Gradiente = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.btnAlin_0.Gradiente = funGDI.funRelleno.tipoGradiente.Metal1
     Me.btnAlin_0.Index = 0
     Me.btnAlin_0.Location = New System.Drawing.Point(4, 4)
     Me.btnAlin_0.Name = "btnAlin_0"
@@ -2463,7 +2463,7 @@ Partial Class frmProEleNodo_1
     Me.DataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
     Me.DataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
     Me.DataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-    Me.DataGrid1.Titulo_Relleno = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.DataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Metal1
     '
     'TabPage4
     '
@@ -2519,7 +2519,7 @@ Partial Class frmProEleNodo_1
     Me.CtlDataGrid1.Titulo_Color1 = System.Drawing.Color.Silver
     Me.CtlDataGrid1.Titulo_Color2 = System.Drawing.SystemColors.Control
     Me.CtlDataGrid1.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-    Me.CtlDataGrid1.Titulo_Relleno = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.CtlDataGrid1.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Metal1
     '
     'tbPagina_12
     '
@@ -2553,7 +2553,7 @@ Partial Class frmProEleNodo_1
     Me.CtlDataGrid2.Titulo_Color1 = System.Drawing.Color.Silver
     Me.CtlDataGrid2.Titulo_Color2 = System.Drawing.SystemColors.Control
     Me.CtlDataGrid2.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-    Me.CtlDataGrid2.Titulo_Relleno = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.CtlDataGrid2.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Metal1
     '
     'tbPagina_13
     '
@@ -2586,7 +2586,7 @@ Partial Class frmProEleNodo_1
     Me.CtlDataGrid3.Titulo_Color1 = System.Drawing.Color.Silver
     Me.CtlDataGrid3.Titulo_Color2 = System.Drawing.SystemColors.Control
     Me.CtlDataGrid3.Titulo_ColorSel = System.Drawing.Color.AntiqueWhite
-    Me.CtlDataGrid3.Titulo_Relleno = CType(1001, funGDI.funRelleno.tipoGradiente)
+    Me.CtlDataGrid3.Titulo_Relleno = funGDI.funRelleno.tipoGradiente.Metal1
     '
     'ToolStrip1
     '

@@ -285,7 +285,7 @@ Partial Class frmDatosMedidas
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.panTitulo)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Gradiente = CType(-1, funGDI.funRelleno.tipoGradiente)
+        Me.Gradiente = funGDI.funRelleno.tipoGradiente.Ninguno
         Me.MaximizeBox = False
         Me.Name = "frmDatosMedidas"
         Me.grpDatos.ResumeLayout(False)

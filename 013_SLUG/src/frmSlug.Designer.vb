@@ -719,7 +719,7 @@ Partial Class frmSlug
         Me.prPan_3.Controls.Add(Me.lbl_3)
         Me.prPan_3.DegradadoCentral = True
         resources.ApplyResources(Me.prPan_3, "prPan_3")
-        Me.prPan_3.Gradiente = CType(1011, funGDI.funRelleno.tipoGradiente)
+        Me.prPan_3.Gradiente = funGDI.funRelleno.tipoGradiente.Transparente_horizontal
         Me.prPan_3.Name = "prPan_3"
         '
         'lbl_3
@@ -737,7 +737,7 @@ Partial Class frmSlug
         Me.prPan_2.Controls.Add(Me.lbl_2)
         Me.prPan_2.DegradadoCentral = True
         resources.ApplyResources(Me.prPan_2, "prPan_2")
-        Me.prPan_2.Gradiente = CType(1011, funGDI.funRelleno.tipoGradiente)
+        Me.prPan_2.Gradiente = funGDI.funRelleno.tipoGradiente.Transparente_horizontal
         Me.prPan_2.Name = "prPan_2"
         '
         'lbl_2
@@ -755,7 +755,7 @@ Partial Class frmSlug
         Me.prPan_1.Controls.Add(Me.lbl_1)
         Me.prPan_1.DegradadoCentral = True
         resources.ApplyResources(Me.prPan_1, "prPan_1")
-        Me.prPan_1.Gradiente = CType(1011, funGDI.funRelleno.tipoGradiente)
+        Me.prPan_1.Gradiente = funGDI.funRelleno.tipoGradiente.Transparente_horizontal
         Me.prPan_1.Name = "prPan_1"
         '
         'lbl_1
