@@ -1,5 +1,5 @@
-' Name that 008_funPibe uses for the vertical axis a series is drawn on
-' (clsRepresentaSerie.EjeVertical: 1 the usual axis, 2 the secondary one).
+' The vertical axis a series is drawn on (clsRepresentaSerie.EjeVertical): Eje1 the usual axis,
+' Eje2 the secondary one.
 Public Enum TipoEje As Byte
     Eje1 = 1
     Eje2 = 2

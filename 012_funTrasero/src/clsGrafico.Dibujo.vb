@@ -25,7 +25,7 @@ Partial Public Class clsGrafico
             For Each miSerie As clsRepresentaSerie In misSeries
                 If miSerie.Visible Then
                     If miSerie.TipoRepresentacion = funDeclara.Tipo_Representacion.Barras Then numSeriesBar += 1
-                    If miSerie.EjeVertical = 2 Then bHayEje2 = True
+                    If miSerie.EjeVertical = TipoEje.Eje2 Then bHayEje2 = True
                 End If
             Next
 
@@ -59,7 +59,7 @@ Partial Public Class clsGrafico
             Dim nOffset As Integer = 0
             For Each miSerie As clsRepresentaSerie In misSeries
                 If Not miSerie.Visible OrElse miSerie.SerieDatos Is Nothing Then Continue For
-                Dim eseEje As clsEje = If(miSerie.EjeVertical = 2, oEjeY_2, oEjeY)
+                Dim eseEje As clsEje = If(miSerie.EjeVertical = TipoEje.Eje2, oEjeY_2, oEjeY)
                 Dim nMax As Single = eseEje.ValorMaxAux, nMin As Single = eseEje.ValorMinAux
                 Select Case miSerie.TipoRepresentacion
                     Case funDeclara.Tipo_Representacion.Barras

@@ -1371,7 +1371,7 @@ ByVal miSerie As clsRepresentaSerie, ByVal nMax As Single, ByVal nMin As Single,
             oEjeX.ValorMax = fMax(oEjeX.ValorMax, esaSerie.X_DatoMax)
             oEjeX.ValorMin = fMin(oEjeX.ValorMin, esaSerie.X_DatoMin)
             ' EjeVertical 1 uses the first vertical axis; any other value uses the second.
-            If esaSerie.EjeVertical = 1 Then
+            If esaSerie.EjeVertical = TipoEje.Eje1 Then
                 oEjeY.ValorMax = fMax(oEjeY.ValorMax, esaSerie.Y_DatoMax)
                 oEjeY.ValorMin = fMin(oEjeY.ValorMin, esaSerie.Y_DatoMin)
             Else

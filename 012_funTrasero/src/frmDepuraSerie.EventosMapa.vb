@@ -398,9 +398,9 @@ Handles miGrafico.refrescaLienzo
         miS = CType(miGrafico.Enumera(CInt(tsmi.Tag) - 1), clsRepresentaSerie)
 
         If tsmi.Checked Then
-            miS.EjeVertical = 2
+            miS.EjeVertical = TipoEje.Eje2
         Else
-            miS.EjeVertical = 1
+            miS.EjeVertical = TipoEje.Eje1
         End If
         ' Moving a series between vertical axes changes each axis's range, so totals are
         ' recomputed before redrawing.

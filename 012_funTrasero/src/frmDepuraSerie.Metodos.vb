@@ -247,7 +247,7 @@ Partial Public Class frmDepuraSerie
                     mnuNue.Tag = p.IDE
                     ' Checked when the series is plotted on the second vertical axis. Tag holds
                     ' its IDE.
-                    mnuNue.Checked = (p.EjeVertical = 2)
+                    mnuNue.Checked = (p.EjeVertical = TipoEje.Eje2)
 
                     AddHandler mnuNue.Click, AddressOf mnuGraEje2Todas_Click
                     mnuGraEje2.DropDownItems.AddRange(New ToolStripItem() {mnuNue})

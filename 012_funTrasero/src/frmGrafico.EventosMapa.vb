@@ -172,9 +172,9 @@ Partial Public Class frmGrafico
         ' and unchecked puts it back on axis 1.
         MiSerie = miGrafico.Enumera.Item(CInt(lasQueMnu.Tag) - 1)
         If lasQueMnu.Checked Then
-            MiSerie.EjeVertical = 2
+            MiSerie.EjeVertical = TipoEje.Eje2
         Else
-            MiSerie.EjeVertical = 1
+            MiSerie.EjeVertical = TipoEje.Eje1
         End If
 
         ' Limits are recomputed because the series now counts toward a different axis.

@@ -208,7 +208,7 @@ Partial Public Class frmGrafico
                         mnuPopSerY = New ToolStripMenuItem(otra.SerieDatos.Nombre)
                         mnuPopSerY.Name = "mnuSerEdiTodas_" & otra.IDE
                         mnuPopSerY.Tag = otra.IDE
-                        mnuPopSerY.Checked = otra.EjeVertical = 2
+                        mnuPopSerY.Checked = otra.EjeVertical = TipoEje.Eje2
                         AddHandler mnuPopSerY.Click, AddressOf mnuGraEje2Todas_Click
                         mnuGraEje2.DropDownItems.AddRange(New ToolStripItem() {mnuPopSerY})
                         mnuPopSerY = Nothing
