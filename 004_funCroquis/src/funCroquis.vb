@@ -1189,7 +1189,7 @@ Public Module funCroquis
         elCroquis.Octante = sOctante
         elCroquis.Punto = sPunto
         elCroquis.Nombre = sNombre
-        elCroquis.Tipo = CType(1, funHidro.funDeclara.tipo_captacion)
+        elCroquis.Tipo = funHidro.funDeclara.tipo_captacion.Sondeo
 
         ' Point data is read first, so the sketch fields assigned after it take precedence over
         ' anything sacaDatosPunto sets.
@@ -1254,7 +1254,7 @@ Public Module funCroquis
                 elCroquis.Octante = sOctante
                 elCroquis.Punto = sPunto
                 elCroquis.Nombre = sNombre
-                elCroquis.Tipo = CType(1, funHidro.funDeclara.tipo_captacion)
+                elCroquis.Tipo = funHidro.funDeclara.tipo_captacion.Sondeo
 
                 ' When importing, point data comes from the given inventory connection and photo
                 ' folder instead of the project's.
@@ -1407,7 +1407,7 @@ Public Module funCroquis
                     elCroquis.FechaDatos = New DateTime(CInt(sCadena.Substring(0, 4)), CInt(sCadena.Substring(4, 2)), CInt(sCadena.Substring(6, 2)))
                 End If
 
-                elCroquis.Tipo = CType(1, funHidro.funDeclara.tipo_captacion)
+                elCroquis.Tipo = funHidro.funDeclara.tipo_captacion.Sondeo
 
                 sNombre = elCroquis.Nombre
 
@@ -1438,21 +1438,21 @@ Public Module funCroquis
         ' before "percu" because it contains it. Texts under 5 characters, or matching no key,
         ' give 0.
         Dim sTexto As String
-        Dim elMetodo As funHidro.funDeclara.metodo_perforacion = CType(0, funHidro.funDeclara.metodo_perforacion)
+        Dim elMetodo As funHidro.funDeclara.metodo_perforacion = funHidro.funDeclara.metodo_perforacion.Desconocido
 
         sTexto = sCadena.ToLower.Trim
 
         If sTexto.Length >= 5 Then
             If sTexto.Contains("circula") Then
-                elMetodo = CType(1, funHidro.funDeclara.metodo_perforacion)
+                elMetodo = funHidro.funDeclara.metodo_perforacion.Rotacion
             ElseIf sTexto.Contains("rotopercu") Then
-                elMetodo = CType(9, funHidro.funDeclara.metodo_perforacion)
+                elMetodo = funHidro.funDeclara.metodo_perforacion.Rotopercusion
             ElseIf sTexto.Contains("percu") Then
-                elMetodo = CType(2, funHidro.funDeclara.metodo_perforacion)
+                elMetodo = funHidro.funDeclara.metodo_perforacion.Percusion
             ElseIf sTexto.Contains("rota") Then
-                elMetodo = CType(1, funHidro.funDeclara.metodo_perforacion)
+                elMetodo = funHidro.funDeclara.metodo_perforacion.Rotacion
             ElseIf sTexto.Contains("excava") Then
-                elMetodo = CType(3, funHidro.funDeclara.metodo_perforacion)
+                elMetodo = funHidro.funDeclara.metodo_perforacion.Excavacion
             End If
         End If
 

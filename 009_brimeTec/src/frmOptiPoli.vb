@@ -455,7 +455,7 @@ Public Class frmOptiPoli
   End Sub
 
   Private Sub TextBox1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress, TextBox1.KeyPress, TextBox3.KeyPress
-    e = limitaTeclas(sender, e, CType(3, funGene.funValidaTeclas.RestriccionTeclas), "")
+    e = limitaTeclas(sender, e, funGene.funValidaTeclas.RestriccionTeclas.Solo_numeros, "")
   End Sub
 
   Private Sub TextBox1_LostFocus(sender As Object, e As EventArgs) Handles TextBox1.LostFocus

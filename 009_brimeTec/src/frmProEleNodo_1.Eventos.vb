@@ -800,13 +800,13 @@ Partial Public Class frmProEleNodo_1
         Select Case n
 
             Case 1, 2, 9, 10, 11, 14
-                Rest = CType(4, funValidaTeclas.RestriccionTeclas)
+                Rest = funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos
 
             Case 7, 21
-                Rest = CType(3, funValidaTeclas.RestriccionTeclas)
+                Rest = funValidaTeclas.RestriccionTeclas.Solo_numeros
 
             Case 8, 13, 17, 18, 19
-                Rest = CType(2, funValidaTeclas.RestriccionTeclas)
+                Rest = funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal
 
             Case Else
                 Exit Sub

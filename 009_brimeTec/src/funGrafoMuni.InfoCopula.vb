@@ -320,7 +320,7 @@ Partial Public Module funGrafoMuni
                 MessageBox.Show("El número de datos de las series de demanda no coincide con el número de intervalos.", APLI_GENE_AVISO36, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 GoTo Salida
             End If
-            nn = _miGrafo.ultimoIDESegunTipo(CType(41, funTrasero.funDeclara.Tipo_Serie_Temporal))
+            nn = _miGrafo.ultimoIDESegunTipo(funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones)
             ' APORT and TIPAPO are indexed by series IDE up to the highest one. The unit codes are
             ' mm=1, l/s=2, m3/h=3 and m3/dia=4.
             ReDim APORT(numIntervalos, nn)

@@ -103,7 +103,7 @@ Partial Public Module funGrafos
 
         Dim criterio As String = "SELECT * FROM APORTA;"
         Dim i As Integer
-        Dim series() As funTrasero.clsSerieDatosTempo = TablaTempoLee_1_AUX(miConexion, criterio, CType(41, funTrasero.funDeclara.Tipo_Serie_Temporal), eseGrafo)
+        Dim series() As funTrasero.clsSerieDatosTempo = TablaTempoLee_1_AUX(miConexion, criterio, funTrasero.funDeclara.Tipo_Serie_Temporal.Aportaciones, eseGrafo)
 
         If series IsNot Nothing AndAlso series.Length > 0 Then
             For i = 0 To series.Length - 1
@@ -116,7 +116,7 @@ Partial Public Module funGrafos
         End If
 
         criterio = "SELECT * FROM DEMANDA;"
-        series = TablaTempoLee_1_AUX(miConexion, criterio, CType(42, funTrasero.funDeclara.Tipo_Serie_Temporal), eseGrafo)
+        series = TablaTempoLee_1_AUX(miConexion, criterio, funTrasero.funDeclara.Tipo_Serie_Temporal.Demandas, eseGrafo)
         If series IsNot Nothing AndAlso series.Length > 0 Then
             For i = 0 To series.Length - 1
                 CType(series(i), clsGeoPunto).IDE = i + 1
@@ -126,7 +126,7 @@ Partial Public Module funGrafos
         End If
 
         criterio = "SELECT * FROM CALIBRA;"
-        series = TablaTempoLee_1_AUX(miConexion, criterio, CType(100, funTrasero.funDeclara.Tipo_Serie_Temporal), eseGrafo)
+        series = TablaTempoLee_1_AUX(miConexion, criterio, funTrasero.funDeclara.Tipo_Serie_Temporal.Otra, eseGrafo)
         If series IsNot Nothing AndAlso series.Length > 0 Then
             For i = 0 To series.Length - 1
                 CType(series(i), clsGeoPunto).IDE = i + 1
@@ -203,7 +203,7 @@ Partial Public Module funGrafos
         Dim criterio As String = "SELECT * FROM SERIES;"
         Dim miFila As DataRow
         Dim miSerie As funTrasero.clsSerieDatosTempo
-        Dim series() As funTrasero.clsSerieDatosTempo = TablaTempoLee_1_AUX(miConexion, criterio, CType(0, funTrasero.funDeclara.Tipo_Serie_Temporal), eseGrafo)
+        Dim series() As funTrasero.clsSerieDatosTempo = TablaTempoLee_1_AUX(miConexion, criterio, funTrasero.funDeclara.Tipo_Serie_Temporal.Ninguna, eseGrafo)
 
         criterio = "SELECT * FROM LISTA_SERIES ORDER BY IDE;"
         Dim miTabla As DataTable = funADO.SacaTabla(miConexion, criterio)
