@@ -9,9 +9,9 @@ Partial Public Module funTopo
                     rect1.yMax < rect2.yMin OrElse rect1.yMin > rect2.yMax)
     End Function
 
-    ''' <summary>True when the point (x, y) lies inside the rectangle, borders included.</summary>
+    ''' <summary>True when the point (x, y) lies inside the rectangle, borders included (puntoDentro).</summary>
     Public Function interSect(ByVal x As Double, ByVal y As Double, ByVal elRectangulo As clsGeoRectangulo) As Boolean
-        Return x >= elRectangulo.xMin AndAlso x <= elRectangulo.xMax AndAlso y >= elRectangulo.yMin AndAlso y <= elRectangulo.yMax
+        Return puntoDentro(x, y, elRectangulo)
     End Function
 
 End Module
