@@ -207,7 +207,7 @@ Public Class EstimacionIndirectaForm
             Else
                 ' This is used when no row lies above the target. It draws on the row below reg
                 ' instead.
-                f = res4 + ((colpiezotemp - antierior) * (cota1 - antierior)) / (res1 - res4)
+                f = res4 + ((colpiezotemp - antierior) * (res1 - res4)) / (cota1 - antierior)
             End If
         End If
 
@@ -223,7 +223,7 @@ Public Class EstimacionIndirectaForm
             If colpiezotemp2 < piezodata Then
                 f2 = 0
             Else
-                f2 = res6 + ((colpiezotemp2 - antierior2) * (cota2 - antierior2)) / (res3 - res6)
+                f2 = res6 + ((colpiezotemp2 - antierior2) * (res3 - res6)) / (cota2 - antierior2)
             End If
         End If
 
