@@ -14,6 +14,10 @@ Public Class AgregarCurvaLlenadoForm
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         c_acu = mi_acu
+        ' The parent is the filling-curve table whose grid and data set are saved.
+        midatagridview = CType(mipadre, TablaCurvaLlenadoManualForm).DataGridView1
+        midataset = CType(mipadre, TablaCurvaLlenadoManualForm).midataset
+        mitipocurva = tipopadr
 
     End Sub
 
