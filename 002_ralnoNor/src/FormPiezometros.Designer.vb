@@ -64,7 +64,7 @@ Partial Class FormPiezometros
         '
         'OleDbConnection1
         '
-        Me.OleDbConnection1.ConnectionString = "Provider=SQLOLEDB;Data Source=dbhost.example;User ID=sa;Initial Catalog=BDAServer"
+        Me.OleDbConnection1.ConnectionString = "Provider=SQLOLEDB;Data Source=dbhost.example;Integrated Security=SSPI;Initial Catalog=BDAServer"
         '
         'OleDbDataAdapter1
         '
