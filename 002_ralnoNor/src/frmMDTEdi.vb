@@ -88,7 +88,7 @@ Partial Public Class frmMDTEdi
     End Sub
 
     Private Sub txtDatos_1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatos_1.KeyPress
-        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_y_letras, "")
+        e = funValidaTeclas.limitaTeclas(sender, e, funValidaTeclas.RestriccionTeclas.Solo_numeros_decimal_menos, "")
     End Sub
 
     Private Sub txtDatos_1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDatos_1.LostFocus
