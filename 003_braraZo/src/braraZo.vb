@@ -220,8 +220,9 @@ Public Class ctlDataGridTextBoxColumn
                 End If
                 Exit Select
             Case Keys.C
-                If e.Control Then
-                    ' Copy takes the whole text, not just the selection.
+                If e.Control AndAlso TextBox.Text <> "" Then
+                    ' Copy takes the whole text, not just the selection. An empty box copies
+                    ' nothing, as Clipboard.SetText refuses an empty string.
                     Clipboard.SetText(TextBox.Text)
                 End If
 
