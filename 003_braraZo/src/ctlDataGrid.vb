@@ -518,11 +518,12 @@ Public Class ctlDataGrid
         ' si no se admite el alta de nuevas filas y 
         ' el currentRowIndex es mayor que la ultima fila, 
         ' se elimina esta
-        If Not bAllowNew And nFila >= numFilasMax Then
-            ' When AllowNew is False, moving the current cell to an index at or past numFilasMax
-            ' removes that row from the binding, which drops the row the grid appends for new
-            ' entries. numFilasMax is set only in the AllowNew setter, so it holds the row count
-            ' at the moment AllowNew was last assigned.
+        Dim filaVista As DataRowView = Nothing
+        If nFila >= 0 AndAlso nFila < Filas() Then filaVista = TryCast(CType(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager).List(nFila), DataRowView)
+        If Not bAllowNew AndAlso filaVista IsNot Nothing AndAlso filaVista.IsNew Then
+            ' When AllowNew is False, moving the current cell onto the row the grid appends for
+            ' new entries (a row view still being added) removes that row from the binding. Rows
+            ' already in the list stay, whenever they were bound or added.
             Me.BindingContext(Me.DataSource, Me.DataMember).RemoveAt(nFila)
         End If
 

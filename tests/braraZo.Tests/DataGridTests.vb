@@ -63,4 +63,22 @@ Public Class DataGridTests
             End Using
         End Using
     End Sub
+
+    ' With AllowNew off from before the table is bound, moving to a data row keeps that row.
+    <Fact>
+    Public Sub SinAltasNoBorraFilasDeDatos()
+        Dim dt As New DataTable("t")
+        dt.Columns.Add("a")
+        For Each v In {"1", "2", "3"} : dt.Rows.Add(v) : Next
+        Using f As New Form With {.ShowInTaskbar = False}, g As New ctlDataGrid With {.AllowNew = False}
+            f.Controls.Add(g)
+            g.SetDataBinding(dt, "")
+            Dim ts As New ctlDataGridTableStyle(g, "t")
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "a"))
+            g.TableStyles.Add(ts)
+            f.Show() : Application.DoEvents()
+            g.CurrentCell = New DataGridCell(1, 0)
+            Assert.Equal(3, dt.DefaultView.Count)
+        End Using
+    End Sub
 End Class
