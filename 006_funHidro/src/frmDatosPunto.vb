@@ -195,6 +195,9 @@ Public Class frmDatosPunto
                         Next
                         bCerrarForm = True
                         DialogResult = System.Windows.Forms.DialogResult.OK
+                    Else
+                        ' A point that already exists keeps the dialog open to change its key.
+                        Exit Sub
                     End If
                 Else
                     ' With Accept disabled, FormClosing cancels the close and the dialog stays
@@ -209,8 +212,10 @@ Public Class frmDatosPunto
                 If HayCambios Then
                     vbRestultado = MessageBox.Show(funGene.APLI_GENE_AVISO93 & "." & vbCrLf & funGene.APLI_GENE_AVISO80_1, funGene.APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                     If vbRestultado = Windows.Forms.DialogResult.Yes Then
-                        ' Answering Yes runs the full Accept path, including the duplicate check.
+                        ' Answering Yes runs the full Accept path, including the duplicate check,
+                        ' which closes the dialog with OK or keeps it open.
                         btnAceptar_Click(btnAceptar_1, e)
+                        Exit Sub
                     ElseIf vbRestultado = Windows.Forms.DialogResult.Cancel Then
                         ' The user chose to keep editing, so FormClosing will cancel the close.
                         bOtraVezNo = True

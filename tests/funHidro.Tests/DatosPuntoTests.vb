@@ -38,6 +38,23 @@ Public Class DatosPuntoTests
         End Using
     End Sub
 
+    ' Cancel with unsaved changes, answering Yes to save them, ends the dialog with OK.
+    <Fact>
+    Public Sub CancelarYGuardarDevuelveOK()
+        Dim punto As New clsPuntoDalronia("2317", "4", "0001") With {.Nombre = "Pozo del Molino"}
+        Using f As New frmDatosPunto(New ProyectoInventario With {.SePuedeEscribirBDInventario = True}, punto, False, False),
+              t As New Timer With {.Interval = 100}
+            f.Show() : Application.DoEvents()
+            Dim chk = CType(f.Controls.Find("chkDatos_1", True)(0), CheckBox)
+            chk.Checked = Not chk.Checked
+            ' The save prompt is answered Yes.
+            AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(m) m IsNot f AndAlso m.Modal).ToList.ForEach(Sub(m) m.DialogResult = DialogResult.Yes)
+            t.Start()
+            CType(f.Controls.Find("btnAceptar_0", True)(0), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
     ' Writes with the class's own writer and reads the text back, as a saved file is read.
     Private Function guardaYLee(ByVal escribe As Action(Of Xml.XmlTextWriter)) As Xml.XmlDocument
         Dim sw As New IO.StringWriter
