@@ -212,10 +212,14 @@ Partial Public Class frmTablaTuberias
             Next
             'Nos vamos a cargar la tabla original y la creamos de nuevo. Si existiera
             If Not bSoyNueva Then
-                ' The existing table is dropped before CREATE TABLE runs, because the new table
-                ' reuses the same name. A failed drop ends the save and returns False.
+                ' The existing table is copied to [<name>_copia] and dropped before CREATE TABLE
+                ' runs, because the new table reuses the same name. A failed copy or drop ends the
+                ' save and returns False; a save that fails below puts the copy back.
+                sSQL = "SELECT * INTO [" & sNombreTabla.Trim & "_copia] FROM [" & sNombreTabla.Trim & "]"
+                If Not ejecutaComando(miConexionBD, sSQL) Then Exit Function
                 sSQL = "DROP TABLE [" & sNombreTabla.Trim & "]"
                 If Not ejecutaComando(miConexionBD, sSQL) Then
+                    ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "_copia]")
                     Exit Function
                 End If
             End If
@@ -283,6 +287,12 @@ Partial Public Class frmTablaTuberias
                         If miConexionBD.Conexion.State = ConnectionState.Open Then miConexionBD.Conexion.Close()
                     End If
                 End Try
+            End If
+            ' A failed CREATE TABLE or insert puts the original table back from its copy, which is
+            ' dropped once the table stands.
+            If Not bSoyNueva Then
+                If Not meteTabla Then ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "]")
+                If meteTabla OrElse ejecutaComando(miConexionBD, "SELECT * INTO [" & sNombreTabla.Trim & "] FROM [" & sNombreTabla.Trim & "_copia]") Then ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "_copia]")
             End If
         End If
         ' Reached when DaButi is False, CREATE TABLE fails or the insert throws. The earlier
