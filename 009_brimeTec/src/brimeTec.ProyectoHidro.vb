@@ -9,7 +9,7 @@ Partial Public Module brimeTec
     ''' Builds the fixed legend of 70 lithological units for a hydrogeological project. Each unit is
     ''' one clsSimbolo with a code label, a description in sTexto and two colours. Every unit
     ''' follows the same sequence: construct it, set sTexto, Add it to the list, clear the local,
-    ''' then advance idSimbolo.
+    ''' then advance idSimbolo. The finished list becomes miCapa's legend.
     ''' </summary>
     Public Sub nuevoProyectoPerso_Hidro(ByRef miCapa As clsCapa)
         ' Entries are added in ascending numeric order of their unit codes, from 1 to 255. The
@@ -396,6 +396,7 @@ Partial Public Module brimeTec
         Unit.sTexto = "Calizas margosas y margas"
         listaSimbolos.Add(Unit)
         Unit = Nothing
+        miCapa.MiLeyenda = listaSimbolos
 
 
     End Sub
