@@ -310,7 +310,7 @@ Public Class clsCapaShape
                 ' relies on addFila having just appended that row at the end.
                 Dim nIDE As Integer = CInt(miTablaDBF.Tabla.Rows(miTablaDBF.Tabla.Rows.Count - 1)(miTablaDBF.campoRecNo))
                 If AddEle(nuevoGeoRect, nIDE, 0) Then
-                    eseShape.IDE = nuevoGeoRect.IDE
+                    eseShape.IDE = nIDE
                     eseShape.calculos()
                     misShapes.Add(eseShape)
                     Return True
