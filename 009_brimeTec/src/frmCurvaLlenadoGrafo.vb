@@ -1150,6 +1150,7 @@ Public Class frmCurvaLlenadoGrafo
                 msgResult = MessageBox.Show(APLI_GENE_AVISO93 & "." & vbCrLf & APLI_GENE_AVISO80_1, APLI_GENE_ITEM_CONFIRMAR, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 If msgResult = DialogResult.Yes Then
                     btnAceptar_Click(btnAceptar_1, e)
+                    Exit Sub
                 ElseIf msgResult = DialogResult.Cancel Then
                     '----------------------------------------------------------
                     'No me cierro
