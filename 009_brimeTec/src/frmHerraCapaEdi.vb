@@ -180,8 +180,9 @@ Public Class frmHerraCapaEdi
 
             Case 2  'Fin de edición
                 ' Close runs FormClosing, which may ask to save. BotonPulsado(2) is raised only
-                ' after Close returns.
+                ' after Close returns, and not at all when the prompt kept the form open.
                 Me.Close()
+                If Not Me.IsDisposed Then Exit Sub
 
             Case Else
 
@@ -218,10 +219,11 @@ Public Class frmHerraCapaEdi
 #Region "Eventos"
     Private Sub frmHerraCapaEdi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' The close is never cancelled here. Owners read DescartaCambios, which is True when the
-        ' user chose Cancel or the save failed.
+        ' The close is cancelled, and editing goes on, when the user chose Cancel or the save
+        ' failed; DescartaCambios is then True.
         If nOpc = 0 And _miCapa.HayCambios() Then
             bDescartarCambios = Not capaGrabada()
+            e.Cancel = bDescartarCambios
         End If
     End Sub
     ''' <summary>
