@@ -868,10 +868,10 @@ FINAL:
                     Me.miListaCapas.removeCapa(esInfCapa)
                     Call cargaTabla()
                     Call actualizaBarra()
-                    ' After a delete the same position is selected again. When the list becomes
-                    ' empty, no row is selected.
+                    ' After a delete the same position is selected again, or the new last row
+                    ' when the last one was deleted. When the list becomes empty, no row is selected.
                     If Me.miListaCapas.Count > 0 Then
-                        elIndex = funGene.funMates.fMax(1, elIndex)
+                        elIndex = funGene.funMates.fMax(1, funGene.funMates.fMin(elIndex, Me.DataGridView_1.Rows.Count))
                         Me.DataGridView_1.CurrentCell = Me.DataGridView_1.Rows(elIndex - 1).Cells(2)
                     End If
                     Me.bHayCambios = True
