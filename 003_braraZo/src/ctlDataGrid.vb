@@ -32,7 +32,6 @@ Public Class ctlDataGrid
     Private nFilasFijas As Integer = 0
     Private miTabla As funGene.clsTabla = Nothing
     Private bAllowNew As Boolean
-    Private numFilasMax As Integer
     Public Shadows Event CambioEnTexto(ByVal sender As System.Windows.Forms.Control, ByVal numFil As Integer, ByVal numCol As Integer, ByVal sTexto As String)
     Public Shadows Event ClickEnFila(ByVal sender As System.Windows.Forms.Control, ByVal Fila As DataRow, ByVal e As MouseEventArgs)
     Public Shadows Event ClickEnColumna(ByVal sender As System.Windows.Forms.Control, ByVal Columna As ctlDataGridTextBoxColumn, ByVal e As MouseEventArgs)
@@ -73,7 +72,6 @@ Public Class ctlDataGrid
         End Get
         Set(ByVal Value As Boolean)
             bAllowNew = Value
-            numFilasMax = Filas()
         End Set
     End Property
 
