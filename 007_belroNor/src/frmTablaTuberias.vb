@@ -186,6 +186,7 @@ Partial Public Class frmTablaTuberias
         Dim Row As DataRow
         Dim i, ii As Integer
         Dim sSQL, sSQL2 As String
+        Dim sCopia As String = "[" & sNombreTabla.Trim & "_copia]"
         Dim sCampos() As String
         Dim Colu As DataColumn
         Dim cmd As OleDb.OleDbCommand
@@ -215,11 +216,11 @@ Partial Public Class frmTablaTuberias
                 ' The existing table is copied to [<name>_copia] and dropped before CREATE TABLE
                 ' runs, because the new table reuses the same name. A failed copy or drop ends the
                 ' save and returns False; a save that fails below puts the copy back.
-                sSQL = "SELECT * INTO [" & sNombreTabla.Trim & "_copia] FROM [" & sNombreTabla.Trim & "]"
+                sSQL = "SELECT * INTO " & sCopia & " FROM [" & sNombreTabla.Trim & "]"
                 If Not ejecutaComando(miConexionBD, sSQL) Then Exit Function
                 sSQL = "DROP TABLE [" & sNombreTabla.Trim & "]"
                 If Not ejecutaComando(miConexionBD, sSQL) Then
-                    ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "_copia]")
+                    ejecutaComando(miConexionBD, "DROP TABLE " & sCopia)
                     Exit Function
                 End If
             End If
@@ -292,7 +293,7 @@ Partial Public Class frmTablaTuberias
             ' dropped once the table stands.
             If Not bSoyNueva Then
                 If Not meteTabla Then ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "]")
-                If meteTabla OrElse ejecutaComando(miConexionBD, "SELECT * INTO [" & sNombreTabla.Trim & "] FROM [" & sNombreTabla.Trim & "_copia]") Then ejecutaComando(miConexionBD, "DROP TABLE [" & sNombreTabla.Trim & "_copia]")
+                If meteTabla OrElse ejecutaComando(miConexionBD, "SELECT * INTO [" & sNombreTabla.Trim & "] FROM " & sCopia) Then ejecutaComando(miConexionBD, "DROP TABLE " & sCopia)
             End If
         End If
         ' Reached when DaButi is False, CREATE TABLE fails or the insert throws. The earlier
