@@ -78,13 +78,16 @@ Public Class ProyectoTests
         Assert.Equal({1, 2}, filas.Rows.Cast(Of Data.DataRow).Select(Function(r) CInt(r("ID"))))
     End Sub
 
-    ' Runs the job and answers every message box with its close button, returning their texts, so
-    ' a failed save or read reports instead of waiting for a click.
-    Friend Shared Function Avisos(ByVal trabajo As Action) As List(Of String)
+    ' Runs the job and answers every message box with its close button, or with the button
+    ' captioned sBoton, returning their texts, so a failed save or read reports instead of waiting
+    ' for a click.
+    Friend Shared Function Avisos(ByVal trabajo As Action, Optional ByVal sBoton As String = Nothing) As List(Of String)
         Dim vistos As New List(Of String)
         Dim cierra As EventHandler = Sub()
                                          For Each f As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList
-                                             If f.GetType.Name.Contains("MessageBox") Then vistos.Add(f.Text) : f.Close()
+                                             If Not f.GetType.Name.Contains("MessageBox") Then Continue For
+                                             vistos.Add(f.Text)
+                                             If sBoton Is Nothing Then f.Close() Else f.Controls.OfType(Of Windows.Forms.Button).First(Function(b) b.Text = sBoton).PerformClick()
                                          Next
                                      End Sub
         AddHandler Windows.Forms.Application.Idle, cierra

@@ -10,13 +10,6 @@ Public Class frmCurvaLlenadoGrafoTests
         Dim grafo As New clsCapaGrafo("Cuenca")
         Dim nodo As New clsGrafoEleNodo(TipoNodos.Presa)
         grafo.Add(nodo, False)
-        Dim responde As New Timer With {.Interval = 200}
-        AddHandler responde.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(v) v.GetType.Name = "MessageBoxForm").ToList
-                                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Yes").PerformClick()
-                                      Next
-                                  End Sub
-        responde.Start()
         Using frm As New frmCurvaLlenadoGrafo(grafo, nodo, False)
             Dim pulsa = Sub(sNombre As String) CType(frm.Controls.Find(sNombre, True)(0), Button).PerformClick()
             AddHandler frm.Shown, Sub()
@@ -24,9 +17,10 @@ Public Class frmCurvaLlenadoGrafoTests
                                       pulsa("btnArriba_0")
                                       pulsa("btnAceptar_0")
                                   End Sub
-            Assert.Equal(DialogResult.OK, frm.ShowDialog())
+            Dim resultado As DialogResult
+            ProyectoTests.Avisos(Sub() resultado = frm.ShowDialog(), "Yes")
+            Assert.Equal(DialogResult.OK, resultado)
             Assert.Equal(110, frm.A)
         End Using
-        responde.Stop()
     End Sub
 End Class

@@ -11,20 +11,12 @@ Public Class frmHerraCapaEdiTests
         Dim capa As New clsCapaShape("Pozos", TipoFormas.Puntos, New ArrayList From {New clsCampo("ID", "System.Int32", 11)})
         capa.HayCambios = True
         Dim pulsados As New List(Of Integer)
-        Dim responde As New Timer With {.Interval = 200}
-        AddHandler responde.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(v) v.GetType.Name = "MessageBoxForm").ToList
-                                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
-                                      Next
-                                  End Sub
         Using host As New Form
             Dim frm = funCapas.instanciaFrmHerraCapaEdi(host, capa, 0)
             AddHandler frm.BotonPulsado, Sub(n) pulsados.Add(n)
             frm.Show()
             Application.DoEvents()
-            responde.Start()
-            frm.cambiaBoton(2)
-            responde.Stop()
+            ProyectoTests.Avisos(Sub() frm.cambiaBoton(2), "Cancel")
             Assert.False(frm.IsDisposed)
             Assert.True(frm.Visible)
             Assert.DoesNotContain(2, pulsados)

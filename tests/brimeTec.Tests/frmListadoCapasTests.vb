@@ -20,15 +20,8 @@ Public Class frmListadoCapasTests
         lista.Archivo.NombreCompleto = sLista
         Assert.True(lista.guardar())
         Dim fallos As New List(Of String)
-        Dim responde As New Timer With {.Interval = 200}
-        AddHandler responde.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(v) v.GetType.Name = "MessageBoxForm").ToList
-                                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Yes").PerformClick()
-                                      Next
-                                  End Sub
         Dim alFallar As Threading.ThreadExceptionEventHandler = Sub(s, ev) fallos.Add(ev.Exception.ToString)
         AddHandler Application.ThreadException, alFallar
-        responde.Start()
         Using frm As New frmListadoCapas(0, sDir)
             Dim grid = CType(frm.Controls.Find("DataGridView_1", True)(0), DataGridView)
             AddHandler frm.Shown, Sub()
@@ -36,11 +29,10 @@ Public Class frmListadoCapasTests
                                       CType(frm.Controls.Find("btnGestion_3", True)(0), Button).PerformClick()
                                       frm.Hide()
                                   End Sub
-            frm.ShowDialog()
+            ProyectoTests.Avisos(Sub() frm.ShowDialog(), "Yes")
             Assert.Equal(2, grid.Rows.Count)
             Assert.Equal(1, grid.CurrentCell.RowIndex)
         End Using
-        responde.Stop()
         RemoveHandler Application.ThreadException, alFallar
         Assert.Empty(fallos)
     End Sub
