@@ -329,7 +329,7 @@ Public Module funGDI
                 New Single() {0, -1, 0, 0, 0}, _
                 New Single() {0, 0, -1, 0, 0}, _
                 New Single() {0, 0, 0, 1, 0}, _
-                New Single() {0, 0, 0, 0, 1} _
+                New Single() {1, 1, 1, 0, 1} _
         }
 
         Dim cm As ColorMatrix = New ColorMatrix(ptsArray)

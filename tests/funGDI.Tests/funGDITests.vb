@@ -40,6 +40,17 @@ Public Class funGDITests
         Assert.True(c.R = c.G AndAlso c.G = c.B AndAlso c.R > 0 AndAlso c.R < 255)
     End Sub
 
+    ' The negative takes each channel c to 255 - c: white turns black.
+    <Fact>
+    Sub Negative_InvierteCanales()
+        Dim bmp As New Bitmap(2, 1)
+        bmp.SetPixel(0, 0, Color.FromArgb(10, 100, 200))
+        bmp.SetPixel(1, 0, Color.White)
+        Assert.True(negative(bmp))
+        Assert.Equal(Color.FromArgb(245, 155, 55).ToArgb, bmp.GetPixel(0, 0).ToArgb)
+        Assert.Equal(Color.Black.ToArgb, bmp.GetPixel(1, 0).ToArgb)
+    End Sub
+
     <Fact>
     Sub PintaPunto_SimboloRellenaYCodigos()
         Dim G As Graphics = Nothing
