@@ -628,10 +628,11 @@ Public Class ctlDataGrid
             dt = Me.Tabla
             If Not dt Is Nothing Then
                 ' The row passed to ClickEnFila is found by the binding Position, not by the
-                ' clicked row. dr is Nothing when no DataTable resolves or the table is empty.
+                ' clicked row: the row of the view item there (sorted order, or the row being
+                ' added). dr is Nothing when no DataTable resolves or the list is empty.
                 nFilaAux = Me.BindingContext(Me.DataSource, Me.DataMember).Position
-                If dt.Rows.Count > 0 Then
-                    dr = dt.Rows(nFilaAux)
+                If nFilaAux >= 0 Then
+                    dr = CType(Me.BindingContext(Me.DataSource, Me.DataMember).Current, DataRowView).Row
                 Else
                     dr = Nothing
                 End If

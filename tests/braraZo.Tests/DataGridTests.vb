@@ -81,4 +81,39 @@ Public Class DataGridTests
             Assert.Equal(3, dt.DefaultView.Count)
         End Using
     End Sub
+
+    ' A row header click passes the row shown there: in sorted order, and on the last line the row being added.
+    <Fact>
+    Public Sub ClickEnFilaDaLaFilaPulsada()
+        Dim dt As New DataTable("t")
+        dt.Columns.Add("a")
+        For Each v In {"c", "a", "b"} : dt.Rows.Add(v) : Next
+        dt.DefaultView.Sort = "a"
+        Dim filas As New List(Of DataRow)
+        Using f As New Form With {.ShowInTaskbar = False}, g As New GridPulsado With {.Size = New Size(300, 200)}
+            f.Controls.Add(g)
+            g.SetDataBinding(dt, "")
+            Dim ts As New ctlDataGridTableStyle(g, "t")
+            ts.GridColumnStyles.Add(New ctlDataGridTextBoxColumn(ts, "a"))
+            g.TableStyles.Add(ts)
+            AddHandler g.ClickEnFila, Sub(s, fila, e) filas.Add(fila)
+            f.Show() : Application.DoEvents()
+            g.PulsaCabeceraDeFila(0)
+            g.PulsaCabeceraDeFila(3)
+        End Using
+        Assert.Equal("a", filas(0)("a"))
+        Assert.Equal(DataRowState.Detached, filas(1).RowState)
+    End Sub
+
+    ' Presses a row header as the mouse does: the pointer over it, then down, click and up.
+    Private Class GridPulsado
+        Inherits ctlDataGrid
+        Sub PulsaCabeceraDeFila(nFil As Integer)
+            Dim r As Rectangle = GetCellBounds(0, 0)
+            Dim p As New Point(RowHeaderWidth \ 2, r.Y + r.Height * nFil + r.Height \ 2)
+            Cursor.Position = PointToScreen(p)
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
+            OnMouseDown(e) : OnMouseClick(e) : OnMouseUp(e)
+        End Sub
+    End Class
 End Class
