@@ -492,6 +492,8 @@ Partial Public Class clsPintaCroquis
                             Dim xy As Single, xhei As Single, laHay As Boolean = False, xpted As New List(Of PointF), ypted As New List(Of PointF)
 
                             For Each oDiam As vDatosCroquis In eseCroquis.ListaDiametrosPerforacion
+                                ' An entry with nHasta = 0 ends the list, as in geneRotusV.
+                                If oDiam.nHasta = 0 Then Exit For
                                 If InterAbiertoMax(oDiam.nDesde, eseCroquis.NivelPiezometrico, oDiam.nHasta) Then
                                     laHay = True
                                     xy = oDiam.nHasta - eseCroquis.NivelPiezometrico

@@ -83,4 +83,24 @@ Public Class PintaCroquisTests
             Assert.True(negro > 100, "negro " & negro)
         End Using
     End Sub
+
+    ' A drilling list closed by an entry with nHasta 0 (the end of list that the depth labels
+    ' stop at) draws the same water column as the list without it.
+    <Fact>
+    Public Sub FinDeListaDePerforacionNoCambiaLaColumnaDeAgua()
+        Dim p = proyecto()
+        p.RepresentaNivelPiezo = 3
+        Dim agua As New List(Of Integer)
+        For Each conFin In {False, True}
+            Dim pozo = pozoConCroquis(p)
+            If conFin Then pozo.ListaDiametrosPerforacion.Add(New vDatosCroquis With {.nDesde = 60, .nHasta = 0})
+            Using f = frmPintaCroquis.Instance(p, pozo)
+                f.Show()
+                Application.DoEvents()
+                Assert.True(f.dibujaCroquis())
+                agua.Add(pixeles(CType(f.Controls.Find("picMapa", True)(0), PictureBox), Function(c) c.B > 200 AndAlso c.R < 160))
+            End Using
+        Next
+        Assert.Equal(agua(0), agua(1))
+    End Sub
 End Class
