@@ -11,8 +11,8 @@ Partial Public Module funPibe
 
     ''' <summary>
     ''' Builds one pumping test from the older tables. It returns Nothing when TP_PUNTOS has no row
-    ''' for nIdp or any later query gives no table; any exception is swallowed and the partly filled
-    ''' test is returned.
+    ''' for nIdp, any later query gives no table or an exception stops the load, so a partly filled
+    ''' test is never returned as loaded.
     ''' </summary>
     Private Function sacaVar_1(ByVal esaConexion As clsConexBD, ByVal nIde As Integer, ByVal nIdp As Integer) As clsEnsayoBombeo
         'solo se usa (a mano) para migrar de una BD con variables en campos a datos en lineas
@@ -314,7 +314,7 @@ Partial Public Module funPibe
             Next
 
         Catch ex As Exception
-
+            Return Nothing
         End Try
 
         Return r_oEnsaBomb

@@ -10,8 +10,8 @@ Partial Public Module funPibe
 
     ''' <summary>
     ''' Builds one pumping test from the IPA_AF header and its child tables, all keyed by nIde. It
-    ''' returns Nothing when the header row is missing or any table query returns Nothing. An
-    ''' exception anywhere is swallowed, and the test filled up to that point is returned.
+    ''' returns Nothing when the header row is missing, any table query returns Nothing or an
+    ''' exception stops the load, so a partly filled test is never returned as loaded.
     ''' </summary>
     Private Function sacaVar_3(ByVal esaConexion As funGene.clsConexBD, ByVal nIde As Integer) As clsEnsayoBombeo
         Dim sSql As String
@@ -37,8 +37,8 @@ Partial Public Module funPibe
                 ' accepted, and only a table that comes back as Nothing aborts the load.
                 If Tabla.Rows.Count > 0 Then
                     reggen = Tabla.Rows.Item(0)
-                    ' These fields are read with no null check. A null raises an error, which the
-                    ' outer Catch swallows, so the caller gets the partly filled test.
+                    ' These fields are read with no null check. A null raises an error, and the
+                    ' outer Catch then returns Nothing.
                     lEnsayo.IDE = reggen.Item("ID")
                     lEnsayo.Nombre = funADO.chequeaValorNulo(Tabla, reggen, "NOMBRE")
                     ' el pozo de bombeo, mas tarde lo relacionará con el INP
@@ -404,6 +404,7 @@ Partial Public Module funPibe
             ' Runs only after every ID_AFP lookup above, which compares against the IDs as loaded.
             lEnsayo.renumeraPuntos()
         Catch ex As Exception
+            Return Nothing
         End Try
         Return lEnsayo
     End Function

@@ -11,8 +11,8 @@ Partial Public Module funPibe
     ''' <summary>
     ''' Builds a pumping test from the rows keyed by nIde. The function returns Nothing when IPA_AF
     ''' has no row or when any table read returns Nothing. An empty child table is accepted and
-    ''' leaves that part at its defaults. An exception in any step is swallowed, and the object
-    ''' filled up to that point is returned.
+    ''' leaves that part at its defaults. An exception in any step also gives Nothing, so a partly
+    ''' filled test is never returned as loaded.
     ''' </summary>
     Private Function sacaVar_3_2(ByVal esaConexion As clsConexBD, ByVal nVer As Integer, ByVal nIde As Integer) As clsEnsayoBombeo
         Dim oEnsayo As New clsEnsayoBombeo(esaConexion)
@@ -464,6 +464,7 @@ Partial Public Module funPibe
                 End If
             End With
         Catch ex As Exception
+            Return Nothing
         End Try
 
         Return oEnsayo
