@@ -1797,7 +1797,7 @@ Salida:
     Private Function CALARMA(ByVal p As Integer, ByVal Q As Integer, ByRef PHI() As Single _
             , ByRef TETA() As Single, ByVal DAT1() As Single, ByVal XMED As Single _
             , ByRef DES As Single) As Boolean
-        Dim A1(,) As Single, RES() As Single, X1() As Single, CALANDA() As Single _
+        Dim A1(,) As Single, RES() As Single, X1() As Single, CALANDA() As Single, ANT() As Single _
             , CALNP As Integer, DESANT As Single, TOLDIF As Single, TOLDES As Single _
             , L As Integer, ITER As Integer, ITERMAX As Integer
         Dim NDAT1 As Integer = UBound(DAT1, 1)
@@ -1833,9 +1833,16 @@ Salida:
             DESANT = DES
             If COEFI(CALNP, CALANDA, p, Q, XDAT, A1, DAT1, XMED, RES) = False Then GoTo Salida
             If SISTEMA(CALNP, A1, X1) = False Then GoTo Salida
+            ' X1 is the Gauss–Newton step. A step that does not lower the mean absolute residual
+            ' (near-cancelling AR and MA terms can make it diverge) is taken back and ends the loop.
+            ANT = CALANDA.Clone()
+            For L = 1 To CALNP
+                CALANDA(L) = CALANDA(L) + X1(L)
+            Next L
             RES = RESIDUO(p, Q, CALANDA, XMED, DAT1)
             DES = ERRORES(RES)
             If DES = VALOR_NULO Then GoTo Salida
+            If Not DES < DESANT Then CALANDA = ANT : DES = DESANT : Exit Do
             ITER = ITER + 1
         Loop Until DES < TOLDES Or ITER >= ITERMAX Or Math.Abs(DESANT - DES) < TOLDIF
 
