@@ -1007,16 +1007,18 @@ Public Module funTopoPlus
         i = nIni
         nFin = 0
         Do
-            ' The last element is never a candidate.
-            For j = 0 To misPuntos.Count - 2
-                If (bUsados(j) = False And j <> i) Then
+            ' Every point is a candidate but those lying on the current one, such as a ring's
+            ' closing repeat of its first point.
+            For j = 0 To misPuntos.Count - 1
+                If (bUsados(j) = False And Not misPuntos(j).Equals(misPuntos(i))) Then
                     pA = CType(misPuntos(i), PointF)
                     pB = CType(misPuntos(j), PointF)
                     pH = CType(misPuntos(nFin), PointF)
                     val = funGene.funTopo.productoVectorial(pA, pB, pH)
-                    ' A zero or negative productoVectorial replaces the candidate, so among equal
-                    ' values the last j in index order wins.
-                    If (val <= 0) Then nFin = j
+                    ' A negative productoVectorial replaces the candidate; a zero one (the three
+                    ' points in line) only when j lies farther away, so that points on a side are
+                    ' passed over and a point in line behind is never taken.
+                    If (val < 0) Or (val = 0 And distPuntoPunto(pA, pB) > distPuntoPunto(pA, pH)) Then nFin = j
                 End If
             Next
             i = nFin
@@ -1024,8 +1026,9 @@ Public Module funTopoPlus
                 bUsados(i) = True
                 miColiPuntos.Add(misPuntos(i))
             End If
-            ' The walk ends when it returns to the start point, which is added last.
-            If i = nIni Then Exit Do
+            ' The walk ends when it returns to the start point (or a repeat of it), which is
+            ' added last.
+            If misPuntos(i).Equals(misPuntos(nIni)) Then Exit Do
         Loop
         If miColiPuntos.Count > 0 Then
             Return funShapes.creaPoligono(1, miColiPuntos)
