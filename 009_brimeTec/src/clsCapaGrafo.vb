@@ -1228,8 +1228,8 @@ Partial Public Class clsCapaGrafo
             miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/numero")
             faltan = CInt(miNodo.InnerXml)
             For i = 1 To faltan
-                ' A series entry missing any field is skipped. miSeTeIndex does not advance,
-                ' so the next series takes its slot.
+                ' A series entry missing any field is skipped: its slot stays empty, and
+                ' miSeTeIndex still advances, so every later series keeps its data column.
                 Try
                     miNodo = doc.SelectSingleNode(miCabecera & "series/listaSeriesTemporales/serieTempo_" & i.ToString & "/nombre")
                     sVersion = miNodo.InnerText
@@ -1249,7 +1249,7 @@ Partial Public Class clsCapaGrafo
                     splits(miSeTeIndex).Tag = nCadena
                     miSeTeIndex += 1
                 Catch ex As Exception
-
+                    splits(miSeTeIndex) = Nothing : miSeTeIndex += 1
                 End Try
 
             Next
@@ -1276,7 +1276,7 @@ Partial Public Class clsCapaGrafo
                     splits(miSeTeIndex).Tag = nCadena
                     miSeTeIndex += 1
                 Catch ex As Exception
-
+                    splits(miSeTeIndex) = Nothing : miSeTeIndex += 1
                 End Try
             Next
             ''Ahora los datos de las series de ambos tipos.
@@ -1303,7 +1303,7 @@ Partial Public Class clsCapaGrafo
                 Next
             Next
             For ii = 0 To miSeTeIndex - 1
-                If splits(ii).insertarDatosVector(misDatosTotales(ii)) Then
+                If splits(ii) IsNot Nothing AndAlso splits(ii).insertarDatosVector(misDatosTotales(ii)) Then
                     ' A series whose campo starts with "CL" becomes a calibration series. The
                     ' rest go through AddSerieTempo, which rejects types other than inflow,
                     ' evaporation and demand.

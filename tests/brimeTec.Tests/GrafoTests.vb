@@ -89,6 +89,27 @@ Public Class GrafoTests
         Assert.Equal(Describe(grafo), Describe(leido))
     End Sub
 
+    ' A g_xml file whose first series entry lacks its units is read with the other series on
+    ' their own data column: the demand keeps 10 and 8, not the inflow's 50 and 44.
+    <Fact>
+    Public Sub SeriesEntryWithoutUnitsLeavesTheNextSeriesOnItsColumn()
+        Dim f As New clsArchivo(Path.Combine(ProyectoTests.DirNuevo(), "cuenca.g_xml"), "", "", "")
+        Dim leido As New clsCapaGrafo("Otra")
+        Dim vistos = ProyectoTests.Avisos(Sub()
+                                Assert.True(RedCuenca().ficheroCapaEscribe(f))
+                                Dim doc As New Xml.XmlDocument
+                                doc.Load(f.NombreCompleto)
+                                Dim nodo = doc.SelectSingleNode("/capaGrafo/series/listaSeriesTemporales/serieTempo_1/unidades")
+                                nodo.ParentNode.RemoveChild(nodo)
+                                doc.Save(f.NombreCompleto)
+                                Assert.True(leido.ficheroCapaLee(New clsArchivo(f.NombreCompleto, "", "", "")))
+                            End Sub)
+        Assert.Empty(vistos)
+        Dim riego = leido.SeriesTemporales.Single()
+        Assert.Equal("Riego", riego.Nombre)
+        Assert.Equal({10.0F, 8.0F}, {riego.valor(1), riego.valor(2)})
+    End Sub
+
     ' The ecological model gives its 14 tables. By hand: 50 + 44 = 94 hm3 flow in; the
     ' demand of 10 + 8 = 18 is served whole by the intake (priority 1), so the conduction gets 0;
     ' the junction passes 94 - 18 = 76 on and the demand returns its 18, so the final node gets 94.
