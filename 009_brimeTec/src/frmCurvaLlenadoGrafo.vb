@@ -981,9 +981,11 @@ Public Class frmCurvaLlenadoGrafo
             Next
 
             ' misValores is replaced by a new list, so a list obtained earlier through LosValores
-            ' no longer follows it.
+            ' no longer follows it. The table's old rows are cleared, so the grid holds only
+            ' the imported points.
             If eValsExcel.Count > 1 Then
                 misValores = eValsExcel
+                _miTabla.Rows.Clear()
                 cargaTablaPuntos()
                 sacarDatosDesdeExcel = True
             End If

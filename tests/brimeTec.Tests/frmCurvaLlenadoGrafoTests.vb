@@ -23,4 +23,27 @@ Public Class frmCurvaLlenadoGrafoTests
             Assert.Equal(110, frm.A)
         End Using
     End Sub
+
+    ' A table of three points exported to the workbook and imported back from it: the grid
+    ' holds the three imported points, not the old ones followed by them.
+    <Fact>
+    Public Sub ImportFromWorkbookReplacesThePoints()
+        Dim grafo As New clsCapaGrafo("Cuenca")
+        Dim nodo As New clsGrafoEleNodo(TipoNodos.Presa)
+        grafo.Add(nodo, False)
+        nodo.Variable(0) = 2
+        nodo.EstosSonMisValores.AddRange({New Drawing.PointF(0, 0), New Drawing.PointF(10, 5), New Drawing.PointF(20, 12)})
+        Using frm As New frmCurvaLlenadoGrafo(grafo, nodo, False)
+            Dim grid = CType(frm.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            Dim filas As New List(Of Single)
+            ProyectoTests.Avisos(Sub()
+                                     frm.Show()
+                                     grid.ContextMenuStrip.Items("mnuHerExc_0").PerformClick()
+                                     grid.ContextMenuStrip.Items("mnuHerExc_1").PerformClick()
+                                     filas = CType(grid.DataSource, DataView).Table.Rows.Cast(Of DataRow).Select(Function(r) CSng(r("H"))).ToList
+                                     frm.Close()
+                                 End Sub, "No")
+            Assert.Equal({0.0F, 10.0F, 20.0F}, filas)
+        End Using
+    End Sub
 End Class
