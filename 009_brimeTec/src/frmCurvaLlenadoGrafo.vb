@@ -1500,7 +1500,7 @@ Public Class frmCurvaLlenadoGrafo
     Private Sub mnuPop_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuPop.Opening
         Dim bActivado, bHayExceleandoEnEl As Boolean
 
-        bActivado = CBool(If(DataGridView_1.Rows.Count < 1, 0, If(DataGridView_1.CurrentCell.RowIndex < 0, 0, If(DataGridView_1.SelectedCells.Count <= 0, 0, 1))))
+        bActivado = CBool(If(DataGridView_1.Rows.Count < 1 OrElse DataGridView_1.CurrentCell Is Nothing, 0, If(DataGridView_1.CurrentCell.RowIndex < 0, 0, If(DataGridView_1.SelectedCells.Count <= 0, 0, 1))))
 
         mnuPopInc_0.Enabled = bActivado
         mnuPopInc_1.Enabled = True

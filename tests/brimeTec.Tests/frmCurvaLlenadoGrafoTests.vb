@@ -24,6 +24,25 @@ Public Class frmCurvaLlenadoGrafoTests
         End Using
     End Sub
 
+    ' The grid's pop-up menu opened on a table just shown, before any cell is clicked (no
+    ' current cell under Mono), opens with insert and export offered and delete not.
+    <Fact>
+    Public Sub PopupMenuOpensBeforeAnyCellIsClicked()
+        Dim grafo As New clsCapaGrafo("Cuenca")
+        Dim nodo As New clsGrafoEleNodo(TipoNodos.Presa)
+        grafo.Add(nodo, False)
+        nodo.Variable(0) = 2
+        nodo.EstosSonMisValores.AddRange({New Drawing.PointF(0, 0), New Drawing.PointF(10, 5)})
+        Using frm As New frmCurvaLlenadoGrafo(grafo, nodo, False)
+            frm.Show()
+            Dim grid = CType(frm.Controls.Find("DataGridView_1", True)(0), DataGridView)
+            grid.ContextMenuStrip.Show(grid, New Drawing.Point(5, 5))
+            Dim menu = grid.ContextMenuStrip.Items
+            Assert.Equal({False, True, True}, {menu("mnuPopInc_0").Enabled, menu("mnuPopInc_1").Enabled, menu("mnuHerExc_0").Enabled})
+            grid.ContextMenuStrip.Close()
+        End Using
+    End Sub
+
     ' A table of three points exported to the workbook and imported back from it: the grid
     ' holds the three imported points, not the old ones followed by them.
     <Fact>
