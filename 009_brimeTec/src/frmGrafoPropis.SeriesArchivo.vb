@@ -694,6 +694,7 @@ nueva:
 
     Private Function ArchivoAbrir() As Boolean
         Dim miArchivo As clsArchivo
+        Dim miGrafoAbierto As clsCapaGrafo
         Dim sDir As String = sDirBusqueda
 
         'Salvar si procede
@@ -713,13 +714,15 @@ nueva:
 
         If miArchivo.NombreCompleto = "" Then Exit Function
 
-        _miGrafo = New clsCapaGrafo(miArchivo)
-        ' The form and the search folder are updated only when the loaded graph reports
-        ' EstoyOrdenado.
-        If _miGrafo.EstoyOrdenado Then
+        miGrafoAbierto = New clsCapaGrafo(miArchivo)
+        ' The graph, the form and the search folder are replaced only when the loaded graph
+        ' reports EstoyOrdenado; else the current graph is kept.
+        If miGrafoAbierto.EstoyOrdenado Then
+            _miGrafo = miGrafoAbierto
             actualizaForm()
             bCambiaGrafo = True
             sDirBusqueda = miArchivo.PathArchivo
+            ArchivoAbrir = True
         End If
     End Function
     Private Function ArchivoNuevo() As Boolean
@@ -741,6 +744,7 @@ nueva:
 
             actualizaForm()
             HayCambios = True
+            ArchivoNuevo = True
         End If
 
         frmNu.Close()

@@ -166,4 +166,32 @@ Public Class GrafoTests
             Assert.Equal({"10", "8", "18"}, valores("DataGridView_2"))
         End Using
     End Sub
+
+    ' Archivo > Nuevo in the network's properties, answered with Aceptar, puts the new network in
+    ' the window and drops the results calculated for the one before it.
+    <Fact>
+    Public Sub NewNetworkDropsTheResultsOfTheOneBefore()
+        Dim resultados = GetType(clsCapaGrafo).Assembly.GetType("brimeTec.funGrafos").GetField("misTablasGrafo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim grafo = RedCuenca()
+        resultados.SetValue(Nothing, New clsGrafoSalida(grafo))
+        Dim acepta As EventHandler = Sub()
+                                         For Each f In Application.OpenForms.OfType(Of frmGrafoNuevo).ToList
+                                             Dim hasta = CType(f.Controls.Find("DateTimePicker2", True)(0), DateTimePicker)
+                                             hasta.Value = CType(f.Controls.Find("DateTimePicker1", True)(0), DateTimePicker).Value.AddYears(1)
+                                             CType(f.Controls.Find("BAceptar_1", True)(0), Button).PerformClick()
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, acepta
+        Try
+            Using frm As New frmGrafoPropis(Nothing, grafo, False, "")
+                frm.Show()
+                Dim nuevo = CType(frm.GetType.GetProperty("mnuArchiNuevo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), ToolStripMenuItem)
+                ProyectoTests.Avisos(Sub() nuevo.PerformClick(), "No")
+                Assert.Equal("Gestion hídrica", frm.Controls.Find("txtDatos_0", True)(0).Text)
+            End Using
+        Finally
+            RemoveHandler Application.Idle, acepta
+        End Try
+        Assert.Null(resultados.GetValue(Nothing))
+    End Sub
 End Class
