@@ -236,10 +236,11 @@ Public Class clsCoordena
         theta = lon1 - lon2
 
         ' Spherical law of cosines on degree inputs. This gives the cosine of the central angle
-        ' between the points.
+        ' between the points. Rounding can take it just past 1 for equal points (or past -1 for
+        ' opposite ones), so it is held within -1 to 1 before the arc cosine.
         dist = Math.Sin(deg2rad(lat1)) * Math.Sin(deg2rad(lat2)) + Math.Cos(deg2rad(lat1)) * Math.Cos(deg2rad(lat2)) * Math.Cos(deg2rad(theta))
 
-        dist = Math.Acos(dist)
+        dist = Math.Acos(fMax(-1.0#, fMin(dist, 1.0#)))
 
         dist = rad2deg(dist)
 

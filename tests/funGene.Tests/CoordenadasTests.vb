@@ -12,4 +12,11 @@ Public Class CoordenadasTests
         Assert.Equal(-34.6, nLati, 3)
         Assert.Equal(-58.38, nLong, 3)
     End Sub
+
+    ' The same point twice is zero kilometres apart, also where rounding takes the cosine past 1.
+    <Fact>
+    Public Sub DistanciaDeUnPuntoConsigoMismoEsCero()
+        Dim oCoor As New clsCoordena
+        Assert.Equal(0.0, oCoor.distance(37.1, -3.6, 37.1, -3.6, "K"c))
+    End Sub
 End Class
