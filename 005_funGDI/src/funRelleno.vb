@@ -70,7 +70,7 @@ Public Module funRelleno
         ''' <summary>
         ''' Codes 500-599 draw no lines. The overlay code is the value minus 500.
         ''' </summary>
-        Granitos = 511
+        Granitos = 551
 
         'Artificiales 1000 -> 2000
 

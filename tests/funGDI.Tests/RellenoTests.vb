@@ -12,4 +12,20 @@ Public Class RellenoTests
             End Using
         Next
     End Sub
+
+    ' The granite fill draws its marks (small grey crosses at this size), not the bare background.
+    <Fact>
+    Sub GranitosDibujaSuTrama()
+        Using bmp As New Bitmap(80, 40), G As Graphics = Graphics.FromImage(bmp)
+            Dim r As New RectangleF(0, 0, 80, 40)
+            G.FillRectangle(funRelleno.devuelveBrocha(r, funRelleno.tipoGradiente.Granitos, Color.Black, Color.White, False), r)
+            Dim nOscuros As Integer = 0
+            For x = 0 To 79
+                For y = 0 To 39
+                    If bmp.GetPixel(x, y).R < 250 Then nOscuros += 1
+                Next
+            Next
+            Assert.True(nOscuros > 0)
+        End Using
+    End Sub
 End Class
