@@ -57,6 +57,8 @@ Public Class frmAnularSel
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         losAnulares = AnularesPozo
         elGrupoAnular = AnularesPozo(elAnularSel)
+        ' The rings are edited in a copy of their list, so Cancel leaves the caller's list as it was.
+        elGrupoAnular.aAnu = New List(Of vAnular)(elGrupoAnular.aAnu)
         nMaxColTramas = MaxColTramas
 
     End Sub
