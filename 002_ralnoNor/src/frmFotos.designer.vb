@@ -9,6 +9,12 @@ Partial Class frmFotos
             components.Dispose()
         End If
         MyBase.Dispose(disposing)
+        ' The full-size photos go with the form, so their files are not kept open.
+        If disposing AndAlso misFotos IsNot Nothing Then
+            For Each laFoto As Image In misFotos
+                laFoto.Dispose()
+            Next
+        End If
     End Sub
 
     'Required by the Windows Form Designer

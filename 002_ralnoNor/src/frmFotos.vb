@@ -70,6 +70,13 @@ Public Class frmFotos
             If TypeOf oCtl Is PictureBox AndAlso DirectCast(oCtl, PictureBox).Image IsNot Nothing Then DirectCast(oCtl, PictureBox).Image.Dispose()
             oCtl.Dispose()
         Next miIndex
+        ' The full-size photos of the folder shown before are released too, so their files are not
+        ' kept open.
+        If misFotos IsNot Nothing Then
+            For Each laFoto In misFotos
+                laFoto.Dispose()
+            Next
+        End If
 
         Try
             ' If the listing cannot be opened, the panel stays empty and the cursor is restored.
