@@ -1110,8 +1110,6 @@ Public Module funMDT
         Dim miVecino As vPuntoVecino
         Dim ii As Integer
         Dim jj As Integer
-        Dim nXx As Integer
-        Dim nYy As Integer
         Dim numVecinos As Integer = losVecinos.Count
         '
         Dim C0, SS As Single
@@ -1142,7 +1140,9 @@ Public Module funMDT
                 Next
                 matriz(ii, numVecinos + 1) = 1.0
                 matriz(numVecinos + 1, ii) = 1.0
-                xy0(ii) = distPuntoPunto(VecinoPlus.miPunto.x, VecinoPlus.miPunto.y, nXx, nYy)
+                ' nDistancia is the neighbour's distance to the estimated point, as buscaVecinos
+                ' measures it.
+                xy0(ii) = VecinoPlus.nDistancia
                 xy0(ii) = C0 + SS * xy0(ii)
             Next
             ' False converts to 0 here, which is the corner of the constraint row and column.

@@ -41,4 +41,14 @@ Public Class MallaTests
             Threading.Thread.CurrentThread.CurrentCulture = cultura
         End Try
     End Sub
+
+    ' Kriged from five points (calculaValorPromedio, method 1), the height at (111, 112) comes
+    ' close to the 31 of the point beside it, at (111, 111).
+    <Fact>
+    Public Sub KrigingEstimatesAtTheAskedPoint()
+        Dim puntos As New List(Of punto3D) From {New punto3D(100, 100, 10), New punto3D(110, 101, 20),
+            New punto3D(101, 110, 19), New punto3D(111, 111, 31), New punto3D(120, 99, 30)}
+        Dim vecinos = funMDT.buscaVecinos(111, 112, puntos, 5, 0, 100)
+        Assert.Equal(30.8, funMDT.calculaValorPromedio(vecinos, 1), 1)
+    End Sub
 End Class
