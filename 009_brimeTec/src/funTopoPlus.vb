@@ -45,10 +45,9 @@ Public Module funTopoPlus
             nnX += ((cc - nYY) * (nXX ^ 2 + (nXX * nn) + nn ^ 2))
             nnY += ((nXX - nn) * (nYY ^ 2 + (nYY * cc) + cc ^ 2))
         Next
-        ' Taking absolute values makes the result independent of the ring's winding and means it
-        ' is never negative.
-        If nnX < 0 Then nnX = -nnX
-        If nnY < 0 Then nnY = -nnY
+        ' The edges run backwards, so the sums carry the sign of a clockwise ring; an
+        ' anticlockwise one turns them.
+        If Not miParte.Clockwise Then nnX = -nnX : nnY = -nnY
         nnX = nnX / (6 * (Area))
         nnY = nnY / (6 * (Area))
         mipunto = New PointF(nnX, nnY)
@@ -135,10 +134,10 @@ Public Module funTopoPlus
             nX += ((cc - nYY) * (nXX ^ 2 + (nXX * nn) + nn ^ 2))
             nY += ((nXX - nn) * (nYY ^ 2 + (nYY * cc) + cc ^ 2))
         Next
-        ' The returned coordinates are never negative. A zero Area makes the Double division yield
-        ' infinity or NaN instead of raising an error.
-        If nX < 0 Then nX = -nX
-        If nY < 0 Then nY = -nY
+        ' The edges run backwards, so the sums carry the sign of a clockwise ring; an
+        ' anticlockwise one turns them. A zero Area makes the Double division yield infinity or
+        ' NaN instead of raising an error.
+        If Not miParte.Clockwise Then nX = -nX : nY = -nY
         nnX = nX / (6 * (Area))
         nnY = nY / (6 * (Area))
         Return New PointF(nnX, nnY)

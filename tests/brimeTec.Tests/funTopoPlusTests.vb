@@ -44,4 +44,11 @@ Public Class funTopoPlusTests
         Dim poli = funShapes.creaPoligono(1, Puntos(0, 0, 10, 10, 10, 0, 5, 5))
         Assert.Equal(50.0, Envolvente(Function() funTopoPlus.ConvexHull(poli, False)).Area, 3)
     End Sub
+
+    ' The centroid of the rectangle from (-20,-30) to (-16,-20) is its middle, (-18,-25).
+    <Fact>
+    Public Sub CentroidOfPolygonAtNegativeCoordinates()
+        Dim poli = funShapes.creaPoligono(1, Puntos(-20, -30, -20, -20, -16, -20, -16, -30))
+        Assert.Equal(New PointF(-18, -25), funTopoPlus.buscaCentroide(poli.Item(0)))
+    End Sub
 End Class
