@@ -356,7 +356,7 @@ Partial Public Module funGrafoMuni
         ReDim ACCALIDAD(NNUD, 365)
         ReDim ACCALIDADMES(NNUD, NMESES)
 
-        Using ArchivoDeAlgo As New StreamWriter("D:\kk3.txt", False)
+        Using ArchivoDeAlgo As New StreamWriter(Path.Combine(Path.GetTempPath(), "kk3.txt"), False)
 
             NDIA = 0
 

@@ -31,4 +31,14 @@ Public Class GrafoCurvasYExpresionesTests
         Assert.True(CBool(Llama(GetType(funGrafoMuni), "BoolAnal", "(1o2o3)y4", New Boolean() {False, False, False, True, True})))
         Assert.False(CBool(Llama(GetType(funGrafoMuni), "BoolAnal", "1 y 2 y 3", New Boolean() {False, True, False, True})))
     End Sub
+
+    ' The output step of a run (SALIDA), on an empty graph and a year of daily steps, gives back
+    ' the run's output with its tabs named.
+    <Fact>
+    Public Sub OutputStepReturnsTheNamedTabs()
+        GetType(funGrafoMuni).GetField("_miGrafo", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, New clsCapaGrafo())
+        Dim salida = CType(Llama(GetType(funGrafoMuni), "SALIDA", New Double(0, 366) {}, New Single(0, 366) {}, New Integer(0) {}, New Single(0, 366) {},
+                                 New Double(0, 366) {}, New Double(0, 366) {}, New Single(0, 366) {}, New Single(0, 366) {}, 1440, Nothing), clsGrafoSalida)
+        Assert.Equal("Resumen Mensual", salida.misPestas(CInt(enuPestas.ResultadosMensuales)))
+    End Sub
 End Class
