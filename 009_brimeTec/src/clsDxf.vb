@@ -96,9 +96,9 @@ Friend Class clsDxf
     End Sub
 
     Sub leer(ByRef FileName As String)
-        ' Any error jumps to L0, which closes the file and returns quietly, keeping whatever was
-        ' read so far; the bounds are then not copied into the rectangle. The normal path also
-        ' falls through to L0, and a second Close on a StreamReader has no effect.
+        ' Any error jumps to L0, which closes the file and passes the error on to the caller,
+        ' so a malformed file is not taken for a drawing read. The normal path also falls
+        ' through to L0, and a second Close on a StreamReader has no effect.
         On Error GoTo L0
         Dim archivo As New IO.StreamReader(FileName)
 
@@ -120,6 +120,7 @@ Friend Class clsDxf
 
 L0:
         If archivo IsNot Nothing Then archivo.Close()
+        If Err.Number <> 0 Then Throw Err.GetException()
     End Sub
 
     Private Sub leerSeccionDXF(ByVal sr As IO.StreamReader)

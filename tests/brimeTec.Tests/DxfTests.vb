@@ -18,6 +18,14 @@ Public Class DxfTests
         Assert.True(lectura.Wait(20000))
     End Sub
 
+    ' A drawing with a group code that is no number is not taken for a drawing read.
+    <Fact>
+    Public Sub NonNumericGroupCodeFailsTheRead()
+        Dim f = Path.Combine(ProyectoTests.DirNuevo(), "malo.dxf")
+        File.WriteAllLines(f, {"  0", "SECTION", "  2", "ENTITIES", "  0", "LINE", "  8", "0", "x10", "1.0", "  0", "ENDSEC", "  0", "EOF"})
+        Assert.False(New clsCapaDxf().ficheroCapaLee(New clsArchivo(f, "", "", "")))
+    End Sub
+
     ' The vertices of a light polyline give the drawing its extent.
     <Fact>
     Public Sub LightPolylineGivesTheExtent()
