@@ -427,6 +427,7 @@ Imports System.Xml.Serialization
     ''' <remarks>Si no se pudo aniadir, devuelve false y la dejamos en NOTHING</remarks>
     Public Function Add(ByVal esaCapa As clsCapa) As Boolean
         Dim nVar As Integer
+        Dim recuAnt As clsGeoRectangulo = recuMax.clonaClase
 
         nVar = Count
         Try
@@ -467,6 +468,8 @@ Imports System.Xml.Serialization
             esaCapa = Nothing
             Return True
         Catch ex As Exception
+            ' The layer did not join the view, so RecuadroMaximo goes back to what it was.
+            recuMax.copiaClase(recuAnt)
         End Try
 Leave_Function:
         Return False
@@ -491,12 +494,11 @@ Leave_Function:
             DirCapas = _Proyecto.DirCapas
         End If
 
-        ' Any error jumps to Leave_Function and returns False. True means only that
-        ' cargaCapaDesdeArchi produced a layer.
+        ' Any error jumps to Leave_Function and returns False. True means that
+        ' cargaCapaDesdeArchi produced a layer and Add took it into the view.
         miCapa = cargaCapaDesdeArchi(nTipoCapa, oArchivo, DirCapas, miCapaExt, misCampos)
         If miCapa IsNot Nothing Then
-            Call Add(miCapa)
-            Return True
+            Return Add(miCapa)
         End If
 Leave_Function:
         Return False
