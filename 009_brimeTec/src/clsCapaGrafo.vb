@@ -229,18 +229,18 @@ Partial Public Class clsCapaGrafo
     End Function
 
     Public Function IndexSerCali(ByVal nIDE As Integer) As clsSerieDatosTempo Implements IFuentesDatos.IndexSerCali
-        ' Only IDs from 1 to the number of calibration series are looked up. Anything else
-        ' returns Nothing.
+        ' IDEs are not renumbered when a series is removed, so an IDE may exceed the number of
+        ' calibration series. An IDE that no series holds returns Nothing.
         If InterCerrado(1, nIDE, misSeriesCali.Count) Then
             ' Fast path: series are usually stored with IDE n at position n - 1. Otherwise the
             ' whole list is scanned.
             If misSeriesCali.Item(nIDE - 1).IDE = nIDE Then Return misSeriesCali.Item(nIDE - 1)
-            For Each esaSerie As clsSerieDatosTempo In misSeriesCali
-                If esaSerie.IDE = nIDE Then
-                    Return esaSerie
-                End If
-            Next
         End If
+        For Each esaSerie As clsSerieDatosTempo In misSeriesCali
+            If esaSerie.IDE = nIDE Then
+                Return esaSerie
+            End If
+        Next
         Return Nothing
     End Function
 

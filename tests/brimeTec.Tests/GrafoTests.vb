@@ -110,6 +110,18 @@ Public Class GrafoTests
         Assert.Equal({10.0F, 8.0F}, {riego.valor(1), riego.valor(2)})
     End Sub
 
+    ' After the first of two calibration series is removed, the second is still found by its IDE.
+    <Fact>
+    Public Sub CalibrationSeriesIsFoundAfterTheOneBeforeIsRemoved()
+        Dim grafo As New clsCapaGrafo("Cuenca")
+        Dim primera As New funTrasero.clsSerieDatosTempo("Aforo 1", grafo) With {.IDE = 1}
+        Dim segunda As New funTrasero.clsSerieDatosTempo("Aforo 2", grafo) With {.IDE = 2}
+        grafo.AddSerieCali(primera)
+        grafo.AddSerieCali(segunda)
+        Assert.True(grafo.RemoveSerieCali(primera))
+        Assert.Same(segunda, grafo.IndexSerCali(2))
+    End Sub
+
     ' The ecological model gives its 14 tables. By hand: 50 + 44 = 94 hm3 flow in; the
     ' demand of 10 + 8 = 18 is served whole by the intake (priority 1), so the conduction gets 0;
     ' the junction passes 94 - 18 = 76 on and the demand returns its 18, so the final node gets 94.
