@@ -78,6 +78,7 @@ Public Class frmGraficoXY
     End Sub
 
     Public Function dibuja(ByVal G As Graphics, ByVal nAncho As Single, ByVal nAlto As Single) As Boolean
+        If miGrafico Is Nothing Then Exit Function
         miGrafico.dibuja(G, nAncho, nAlto)
     End Function
 
@@ -255,6 +256,7 @@ Public Class frmGraficoXY
     End Function
 
     Private Function cambiaRotulos(Optional ByVal bRedibujaVista As Boolean = True, Optional ByVal bRedibujaEleGr As Boolean = True) As Boolean
+        If miGrafico Is Nothing Then Exit Function
         miGrafico.TituloGrafico.Texto = _titulo
         miGrafico.RotuloVertical = _rotuloY
         miGrafico.RotuloHorizontal = _rotuloX
@@ -629,6 +631,7 @@ Public Class frmGraficoXY
 
     Private Sub picMapa_MouseUp(sender As Object,
                                 e As MouseEventArgs) Handles picMapa.MouseUp
+        If miGrafico Is Nothing Then Exit Sub
         Select Case e.Button
             Case MouseButtons.Right
                 ' The margins are tested in this order, so a click in a corner of the left margin
@@ -699,6 +702,7 @@ Public Class frmGraficoXY
     End Sub
 
     Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
+        If miGrafico Is Nothing Then Exit Sub
         miGrafico.graficoExportar()
     End Sub
 

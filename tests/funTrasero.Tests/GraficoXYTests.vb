@@ -25,6 +25,20 @@ Public Class GraficoXYTests
         Assert.Empty(errores)
     End Sub
 
+    ' With no chart (no field for the X axis), Aplicar rótulos, Exportar imagen and a right click on the plot do
+    ' nothing and raise no error.
+    <Fact>
+    Public Sub SinCampoXLosBotonesYElClicDerechoNoFallan()
+        Assert.Empty(ErroresAlUsar(False,
+            Sub(f)
+                Dim barra = FormsOpenTests.Busca(Of ToolStrip)(f, "ToolStrip1")
+                CType(barra.Items("ToolStripButton2"), ToolStripButton).PerformClick()
+                CType(barra.Items("ToolStripButton4"), ToolStripButton).PerformClick()
+                Dim plano = FormsOpenTests.Busca(Of PictureBox)(f, "picMapa")
+                GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(plano, {New MouseEventArgs(MouseButtons.Right, 1, plano.Width \ 2, plano.Height \ 2, 0)})
+            End Sub))
+    End Sub
+
     ' The tool bar button that applies the texts takes no focus: the title just typed reaches the chart.
     <Fact>
     Public Sub ElTituloEscritoLlegaAlGraficoAlAplicar()
