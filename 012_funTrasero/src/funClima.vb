@@ -39,8 +39,9 @@ Public Module funClima
 
     ''' <summary>
     ''' Thornthwaite ETP followed by the soil balance. Returns False if either series is missing, if
-    ''' the treatment is neither daily nor monthly, or if there are fewer than 13 values. The output
-    ''' series must already exist. serieETP is replaced by the grouped series when Intervalo &gt; 1.
+    ''' the treatment is neither daily nor monthly, if there are fewer than 13 values, or if daily
+    ''' temperatures cover less than a year. The output series must already exist. serieETP is
+    ''' replaced by the grouped series when Intervalo &gt; 1.
     ''' </summary>
     Public Function calculaETP_ETR_LLU(ByVal serieTemp As clsSerieDatosTempo, _
     ByVal seriePrec As clsSerieDatosTempo, _
@@ -80,6 +81,8 @@ Public Module funClima
                 Else
                     NAETP = NApp \ 12
                 End If
+                ' The heat index needs a whole year of temperatures.
+                If NAETP = 0 Then Return False
 
                 vETP = EVTP(_ITempo.TratamientoTemporal, nLat, _ITempo.FechaInicio, vTempMin, NAETP)
                 ' ETP is computed per single step. For longer steps it is loaded into a clone with
@@ -155,6 +158,7 @@ Public Module funClima
                 Else
                     NAETP = NApp \ 12
                 End If
+                If NAETP = 0 Then Return False
 
                 vETP = EVTP(_ITempo.TratamientoTemporal, nLat, _ITempo.FechaInicio, vTempMin, NAETP)
                 ' Unlike calculaETP_ETR_LLU, the grouped series is not read back here. The caller
@@ -180,7 +184,8 @@ Public Module funClima
 
     ''' <summary>
     ''' Metodo 1 to 7 selects the formula. Any other value leaves vETP with one element, and the
-    ''' function returns False.
+    ''' function returns False. Thornthwaite (1) also returns False for less than a year of daily
+    ''' temperatures.
     ''' </summary>
     Public Function calculaETP(ByVal Metodo As Integer, _
     ByVal _ITempo As funDeclara.ITratamientoTempo, _
@@ -268,6 +273,7 @@ Public Module funClima
                         Else
                             NAETP = NApp \ 12
                         End If
+                        If NAETP = 0 Then Return False
 
                         'traemos las temp.Media da los datos de temp. Mínima. debemos
                         'tener el mismo intervalo que para temperaturas

@@ -30,4 +30,14 @@ Public Class ClimaTests
             Assert.Equal(serieEtp(i - 12), serieEtp(i))
         Next
     End Sub
+
+    ' The heat index needs a whole year of temperatures: 200 days give no ETP, not one that ignores them.
+    <Fact>
+    Public Sub MenosDeUnAnoDiarioNoDaEtp()
+        Dim v(200) As Single
+        For i As Integer = 1 To 200 : v(i) = 15 : Next
+        Dim temp As New clsSerieDatosTempo("Temperatura", #1/1/2001#, v, Tratamiento_Temporal.diario)
+        Dim serieEtp As New clsSerieDatosTempo("ETP", #1/1/2001#, #7/19/2001#, Tratamiento_Temporal.diario)
+        Assert.False(funClima.calculaETP(temp, temp, 40, serieEtp))
+    End Sub
 End Class
