@@ -2532,6 +2532,7 @@ Salidafouri:
         NMOD = 0
         VARR = AUTOVAR(NMOD, MEDR, RUIDO)
         STDR = VARR ^ 0.5
+        ReDim Preserve RUIDO(NMAX)
 
         For L = 1 To NESTIM
             AUX = NORMAL(MEDR, STDR)

@@ -41,4 +41,15 @@ Public Class EstadisTests
         SerieAR1(Function(i) ((i * 37) Mod 11 - 5) * 0.4)
         Assert.True(funEstadis.armaPaso1(1, 1, ECM, RESUL, nOpt))
     End Sub
+
+    ' Generating past the end of the record: 60 months from a 48-month ARMA(1,1) search.
+    <Fact>
+    Public Sub ArmaGeneratesMoreValuesThanTheRecordHolds()
+        SerieAR1(Function(i) 2 * Math.Sin(i * i))
+        Dim ECM() As Single = Nothing, RESUL(,) As Single = Nothing, nOpt As Integer
+        Assert.True(funEstadis.armaPaso1(1, 1, ECM, RESUL, nOpt))
+        Dim serieGen As New clsSerieDatosTempo("Generada", #1/1/2004#, #12/1/2008#, Tratamiento_Temporal.mensual)
+        Assert.True(funEstadis.armaPaso2(1, 1, nOpt, RESUL, 60, serieGen))
+        Assert.Equal(60, serieGen.NumeroDatos)
+    End Sub
 End Class
