@@ -1695,8 +1695,9 @@ Public Module funClima
     ''' <summary>
     ''' Builds one heat index per year as the sum of (T/5)^1.514 over non-negative values; T = 20
     ''' adds 8.16. Daily sums are divided by 30.42 (365/12) so a year of daily terms lands on the
-    ''' monthly scale. TEM must hold NA complete years from index 1. After the loop CONT2 is NA+1,
-    ''' and IMAN(NA+1) is still zero from ReDim, so it always receives the last year's value.
+    ''' monthly scale. TEM holds NA years from index 1; the last one ends with TEM, since years
+    ''' counted as 365 daily values can leave it short of a 29 February. After the loop CONT2 is
+    ''' NA+1, and IMAN(NA+1) is still zero from ReDim, so it always receives the last year's value.
     ''' </summary>
     Private Function INCAN(ByVal Tipo_Trata As funDeclara.Tratamiento_Temporal, _
     ByVal fecha As Date, ByVal TEM As Single(), ByVal NA As Integer) As Single()
@@ -1738,7 +1739,7 @@ Public Module funClima
             'acumulador ini
             IMAN(CONT2) = 0
             ' Runs at least once and stops when the date returns to the starting day and month,
-            ' which is one year per CONT2.
+            ' which is one year per CONT2, or at the end of TEM.
             Do
                 'recorremos j (contadores efectuando la suma de indices)
                 PF = PF + 1
@@ -1754,7 +1755,7 @@ Public Module funClima
                 aux = fecha1.Day
                 mesaux = fecha1.Month
 
-            Loop Until aux = CONTADOR And mesaux = mesIni
+            Loop Until (aux = CONTADOR And mesaux = mesIni) Or PF = UBound(TEM)
             If Tipo_Trata = funDeclara.Tratamiento_Temporal.diario Then
                 'evaporación potencial ajustada al valor normal
                 'que se da en calendarios medios

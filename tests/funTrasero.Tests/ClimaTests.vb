@@ -40,4 +40,14 @@ Public Class ClimaTests
         Dim serieEtp As New clsSerieDatosTempo("ETP", #1/1/2001#, #7/19/2001#, Tratamiento_Temporal.diario)
         Assert.False(funClima.calculaETP(temp, temp, 40, serieEtp))
     End Sub
+
+    ' 365 days from 2 January 2004 fall a 29 February short of a whole year: the year ends with the data.
+    <Fact>
+    Public Sub UnAnoDiarioConBisiestoDaEtp()
+        Dim v(365) As Single
+        For i As Integer = 1 To 365 : v(i) = 15 : Next
+        Dim temp As New clsSerieDatosTempo("Temperatura", #1/2/2004#, v, Tratamiento_Temporal.diario)
+        Dim serieEtp As New clsSerieDatosTempo("ETP", #1/2/2004#, #12/31/2004#, Tratamiento_Temporal.diario)
+        Assert.True(funClima.calculaETP(temp, temp, 40, serieEtp))
+    End Sub
 End Class
